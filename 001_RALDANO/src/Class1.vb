@@ -1,0 +1,150 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Parameters added to cmd remain for later calls on the same instance.
+''' </summary>
+Public Class Class1
+    Public con As SqlConnection
+    Public cmd As New SqlCommand
+    Public da As New SqlDataAdapter
+    Public dt As New DataTable
+    Public Sub New()
+        Try
+            Dim st As String
+            If ClassDatabaseCredentials.IsIntegratedSecurity Then
+                st = "server=" + ClassDatabaseCredentials.serverName + ";integrated security=true;" +
+                        "database=" + ClassDatabaseCredentials.DatabaseName + ";Max Pool Size=500;"
+            Else
+                st = "server=" + ClassDatabaseCredentials.serverName + ";uid=" + ClassDatabaseCredentials.DbUserName + ";pwd=" + ClassDatabaseCredentials.DbPassword + ";" +
+                        "database=" + ClassDatabaseCredentials.DatabaseName + ";Max Pool Size=500;"
+            End If
+
+            con = New SqlConnection(st)
+        Catch ex As Exception
+
+            ' Only failures while building the connection object land here, not failed sign-ins,
+            ' which appear on Open. It then uses Windows sign-in.
+            Dim st As String
+            st = "server=" + ClassDatabaseCredentials.serverName + ";integrated security=true;" +
+                        "database=" + ClassDatabaseCredentials.DatabaseName + ";Max Pool Size=500;"
+
+            con = New SqlConnection(st)
+            ' Every later instance also uses Windows sign-in, since the shared flag stays set.
+            ClassDatabaseCredentials.IsIntegratedSecurity = True
+
+
+        End Try
+    End Sub
+    Public Function getconn() As SqlConnection
+        Try
+
+            ' If Open fails, the connection is returned unopened and the error appears when the
+            ' command runs.
+            If con IsNot Nothing AndAlso Not con.State = ConnectionState.Open Then
+                con.Open()
+            End If
+
+        Catch ex As Exception
+        End Try
+        cmd.Connection = con
+        Return con
+    End Function
+    ''' <summary>
+    ''' Runs whatever text, type and parameters the caller already put on cmd. Errors propagate to
+    ''' the caller.
+    ''' </summary>
+    Public Function executecmd() As Integer
+
+        Try
+            cmd.Connection = getconn()
+            Return cmd.ExecuteNonQuery()
+
+        Finally
+            ' Closing with a transaction open would roll it back, so the connection stays open
+            ' until the caller commits or rolls back.
+            If cmd.Transaction Is Nothing AndAlso con IsNot Nothing AndAlso con.State = ConnectionState.Open Then
+                con.Close()
+            End If
+        End Try
+
+    End Function
+    ''' <summary>
+    ''' Returns the affected row count as text, or the exception message on failure.
+    ''' </summary>
+    Public Function execon(ByVal cmdtxt As String) As String
+
+
+        Try
+            cmd.Connection = getconn()
+            cmd.CommandType = CommandType.Text
+            cmd.CommandText = cmdtxt
+            Dim res As String = cmd.ExecuteNonQuery()
+            Return res
+        Catch ex As Exception
+            Return ex.Message
+        Finally
+            If cmd.Transaction Is Nothing AndAlso con IsNot Nothing AndAlso con.State = ConnectionState.Open Then
+                con.Close()
+            End If
+        End Try
+    End Function
+    Public Function gettable(ByVal cmdtxt As String) As DataTable
+        Try
+
+            cmd.Connection = getconn()
+            cmd.CommandType = CommandType.Text
+            cmd.CommandText = cmdtxt
+            da.SelectCommand = cmd
+            dt = New DataTable
+            da.Fill(dt)
+            Return dt
+
+        Catch ex As Exception
+            ' On error the result is an empty table, just like a query that returns no rows.
+            dt = New DataTable
+            Return dt
+        Finally
+            If cmd.Transaction Is Nothing AndAlso con IsNot Nothing AndAlso con.State = ConnectionState.Open Then
+                con.Close()
+            End If
+        End Try
+    End Function
+    Public Function gettablestore(ByVal cmdtxt As String) As DataTable
+        Try
+
+            cmd.Connection = getconn()
+            cmd.CommandType = CommandType.StoredProcedure
+            cmd.CommandText = cmdtxt
+            da.SelectCommand = cmd
+            dt = New DataTable
+            da.Fill(dt)
+            Return dt
+
+        Catch ex As Exception
+            dt = New DataTable
+            Return dt
+        Finally
+            If cmd.Transaction Is Nothing AndAlso con IsNot Nothing AndAlso con.State = ConnectionState.Open Then
+                con.Close()
+            End If
+        End Try
+    End Function
+    Public Function exeproc(ByVal cmdtxt As String) As String
+        Try
+
+            Dim res As String
+            cmd.Connection = getconn()
+            cmd.CommandType = CommandType.StoredProcedure
+            cmd.CommandText = cmdtxt
+            res = cmd.ExecuteNonQuery()
+
+            Return res
+        Catch ex As Exception
+            Return ex.Message
+        Finally
+            If cmd.Transaction Is Nothing AndAlso con IsNot Nothing AndAlso con.State = ConnectionState.Open Then
+                con.Close()
+            End If
+        End Try
+    End Function
+End Class

@@ -1,0 +1,55 @@
+Partial Class Client_account_ledger
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents todate As DateTimePicker
+    Friend WithEvents fromdate As DateTimePicker
+    Friend WithEvents DataGridView1 As DataGridView
+    Friend WithEvents previewbtn As Button
+    Friend WithEvents DataGridView2 As DataGridView
+    Friend WithEvents All_rad_btn As RadioButton
+    Friend WithEvents PendingClientsRad As RadioButton
+    Friend WithEvents print_btn As Button
+    Friend WithEvents debit_lbl As Label
+    Friend WithEvents credit_lbl As Label
+    Friend WithEvents bal_lbl As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents openingBalTxt As Label
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents ledgerIdtxt As Guna.UI2.WinForms.Guna2TextBox
+    Friend WithEvents mobile_no_txt As Guna.UI2.WinForms.Guna2TextBox
+    Friend WithEvents license_no_txt As Guna.UI2.WinForms.Guna2TextBox
+    Friend WithEvents clientnameTxt As Guna.UI2.WinForms.Guna2TextBox
+    Friend WithEvents cr_no_txt As Guna.UI2.WinForms.Guna2TextBox
+    Friend WithEvents tax_no_txt As Guna.UI2.WinForms.Guna2TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents GunaLabel4 As Guna.UI.WinForms.GunaLabel
+    Friend WithEvents GunaLabel1 As Guna.UI.WinForms.GunaLabel
+    Friend WithEvents GunaLabel3 As Guna.UI.WinForms.GunaLabel
+    Friend WithEvents Label11 As Label
+    Friend WithEvents exitbtn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents CustomerRad As RadioButton
+    Friend WithEvents SupplierRad As RadioButton
+    Friend WithEvents itemgrid As Guna.UI.WinForms.GunaDataGridView
+    Friend WithEvents RefreshBtn As Button
+    Friend WithEvents ReceiptPrintCheckBox As CheckBox
+    Friend WithEvents printDisplaycheck As CheckBox
+    Friend WithEvents A4Printcheck As CheckBox
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents SummaryReport_rad As RadioButton
+    Friend WithEvents detailedReport_rad As RadioButton
+    Friend WithEvents dueRpt_btn As Button
+    Friend WithEvents Column8 As DataGridViewTextBoxColumn
+    Friend WithEvents Column3 As DataGridViewTextBoxColumn
+    Friend WithEvents Column4 As DataGridViewTextBoxColumn
+    Friend WithEvents Column5 As DataGridViewTextBoxColumn
+    Friend WithEvents openingBal As DataGridViewTextBoxColumn
+End Class

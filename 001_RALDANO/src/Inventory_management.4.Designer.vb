@@ -1,0 +1,49 @@
+Partial Class inventory_management
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DamageToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BarcodeMergeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountsLockToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StockTransferToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BillEntryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransactionDeleteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProductLocationFinderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CustomerMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SupplierMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BankAccountToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExpensesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DiscountMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountTypeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProjectItemsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LocationMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RouteMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CityMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StateMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NatureOfAccountsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountGroupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountLedgerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DayBookToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VATToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SupplierPaymentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExpenseEntryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DebtorsAccountsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProfitTakingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountProcessingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StockAccountToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapitalACToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProfitForCapitalAcToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CapitalAcLedgerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashBankToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BankTransactionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashInHandToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BankAccountToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IncomeAndExpenditureToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProfitLossAccountToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PayrollToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PaySlipToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StaffMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DocumentRecordToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BalanceSheetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

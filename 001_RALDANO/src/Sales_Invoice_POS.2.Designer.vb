@@ -1,0 +1,56 @@
+Partial Class sales_invoice_POS
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GunaLinePanel4 As Guna.UI.WinForms.GunaLinePanel
+    Friend WithEvents add_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents GunaLinePanel1 As Guna.UI.WinForms.GunaLinePanel
+    Friend WithEvents vattext As Guna.UI.WinForms.GunaTextBox
+    Friend WithEvents gross_amt_2 As Guna.UI.WinForms.GunaTextBox
+    Friend WithEvents SubTotal_txt As Guna.UI.WinForms.GunaTextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label39 As Label
+    Friend WithEvents Label30 As Label
+    Friend WithEvents Label16 As Label
+    Friend WithEvents GunaLinePanel5 As Guna.UI.WinForms.GunaLinePanel
+    Friend WithEvents minus_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents refresh_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents holdbtn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents savebtn As Button
+    Friend WithEvents recallbtn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents totalitemLable As Label
+    Friend WithEvents totalqtyLable As Label
+    Friend WithEvents backbtn As Button
+    Friend WithEvents forwardbtn As Button
+    Friend WithEvents edit As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents client_combobox As ComboBox
+    Friend WithEvents client_balance_txt As Label
+    Friend WithEvents entryTime As DateTimePicker
+    Friend WithEvents Label6 As Label
+    Friend WithEvents entrydate As DateTimePicker
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Editing_Label As Label
+    Friend WithEvents Printcheck As CheckBox
+    Friend WithEvents exit_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents VoucherSerachPanel As Panel
+    Friend WithEvents invalid_number_labl As Label
+    Friend WithEvents Okbtnpanel As Button
+    Friend WithEvents Exitpanel As Button
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Edittxt As TextBox
+    Friend WithEvents NumberPadPanel As Guna.UI.WinForms.GunaLinePanel
+    Friend WithEvents value_txt As Guna.UI.WinForms.GunaTextBox
+    Friend WithEvents No_9_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_8_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_7_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_6_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_5_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_4_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_3_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_1_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_0_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_2_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_back_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents No_point_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents amt_mode_btn As Guna.UI.WinForms.GunaButton
+End Class

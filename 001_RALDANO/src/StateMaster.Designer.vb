@@ -1,0 +1,264 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class StateMaster
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(StateMaster))
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.Headerlabel = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.countrycomp = New System.Windows.Forms.ComboBox()
+        Me.Label74 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.stateName_ar = New Guna.UI.WinForms.GunaTextBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.stateName_txt = New Guna.UI.WinForms.GunaTextBox()
+        Me.Panel6 = New System.Windows.Forms.Panel()
+        Me.records_Gridview = New Guna.UI.WinForms.GunaDataGridView()
+        Me.Panel8 = New System.Windows.Forms.Panel()
+        Me.save_btn = New Guna.UI.WinForms.GunaButton()
+        Me.exit_btn = New Guna.UI.WinForms.GunaButton()
+        Me.Panel1.SuspendLayout()
+        Me.Panel6.SuspendLayout()
+        CType(Me.records_Gridview, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel8.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Headerlabel
+        '
+        resources.ApplyResources(Me.Headerlabel, "Headerlabel")
+        Me.Headerlabel.BackColor = System.Drawing.Color.MediumTurquoise
+        Me.Headerlabel.Name = "Headerlabel"
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.countrycomp)
+        Me.Panel1.Controls.Add(Me.Label74)
+        Me.Panel1.Controls.Add(Me.Label1)
+        Me.Panel1.Controls.Add(Me.stateName_ar)
+        Me.Panel1.Controls.Add(Me.Label5)
+        Me.Panel1.Controls.Add(Me.stateName_txt)
+        resources.ApplyResources(Me.Panel1, "Panel1")
+        Me.Panel1.Name = "Panel1"
+        '
+        'countrycomp
+        '
+        Me.countrycomp.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.countrycomp.FormattingEnabled = True
+        resources.ApplyResources(Me.countrycomp, "countrycomp")
+        Me.countrycomp.Name = "countrycomp"
+        '
+        'Label74
+        '
+        resources.ApplyResources(Me.Label74, "Label74")
+        Me.Label74.ForeColor = System.Drawing.Color.Black
+        Me.Label74.Name = "Label74"
+        '
+        'Label1
+        '
+        resources.ApplyResources(Me.Label1, "Label1")
+        Me.Label1.ForeColor = System.Drawing.Color.Black
+        Me.Label1.Name = "Label1"
+        '
+        'stateName_ar
+        '
+        resources.ApplyResources(Me.stateName_ar, "stateName_ar")
+        Me.stateName_ar.BaseColor = System.Drawing.Color.White
+        Me.stateName_ar.BorderColor = System.Drawing.Color.Silver
+        Me.stateName_ar.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.stateName_ar.FocusedBaseColor = System.Drawing.Color.White
+        Me.stateName_ar.FocusedBorderColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(88, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.stateName_ar.FocusedForeColor = System.Drawing.SystemColors.ControlText
+        Me.stateName_ar.Name = "stateName_ar"
+        Me.stateName_ar.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
+        Me.stateName_ar.SelectedText = ""
+        '
+        'Label5
+        '
+        resources.ApplyResources(Me.Label5, "Label5")
+        Me.Label5.ForeColor = System.Drawing.Color.Black
+        Me.Label5.Name = "Label5"
+        '
+        'stateName_txt
+        '
+        resources.ApplyResources(Me.stateName_txt, "stateName_txt")
+        Me.stateName_txt.BaseColor = System.Drawing.Color.White
+        Me.stateName_txt.BorderColor = System.Drawing.Color.Silver
+        Me.stateName_txt.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.stateName_txt.FocusedBaseColor = System.Drawing.Color.White
+        Me.stateName_txt.FocusedBorderColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(88, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.stateName_txt.FocusedForeColor = System.Drawing.SystemColors.ControlText
+        Me.stateName_txt.Name = "stateName_txt"
+        Me.stateName_txt.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
+        Me.stateName_txt.SelectedText = ""
+        '
+        'Panel6
+        '
+        resources.ApplyResources(Me.Panel6, "Panel6")
+        Me.Panel6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel6.Controls.Add(Me.records_Gridview)
+        Me.Panel6.Name = "Panel6"
+        '
+        'records_Gridview
+        '
+        Me.records_Gridview.AllowUserToAddRows = False
+        Me.records_Gridview.AllowUserToDeleteRows = False
+        Me.records_Gridview.AllowUserToResizeColumns = False
+        Me.records_Gridview.AllowUserToResizeRows = False
+        DataGridViewCellStyle2.BackColor = System.Drawing.Color.White
+        Me.records_Gridview.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle2
+        Me.records_Gridview.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.records_Gridview.BackgroundColor = System.Drawing.Color.White
+        Me.records_Gridview.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.records_Gridview.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.SingleHorizontal
+        Me.records_Gridview.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle3.BackColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(88, Byte), Integer), CType(CType(255, Byte), Integer))
+        DataGridViewCellStyle3.Font = New System.Drawing.Font("Segoe UI", 10.5!)
+        DataGridViewCellStyle3.ForeColor = System.Drawing.Color.White
+        DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(88, Byte), Integer), CType(CType(255, Byte), Integer))
+        DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.records_Gridview.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle3
+        resources.ApplyResources(Me.records_Gridview, "records_Gridview")
+        Me.records_Gridview.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle4.BackColor = System.Drawing.Color.White
+        DataGridViewCellStyle4.Font = New System.Drawing.Font("Segoe UI", 10.5!)
+        DataGridViewCellStyle4.ForeColor = System.Drawing.Color.Black
+        DataGridViewCellStyle4.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(231, Byte), Integer), CType(CType(229, Byte), Integer), CType(CType(255, Byte), Integer))
+        DataGridViewCellStyle4.SelectionForeColor = System.Drawing.Color.FromArgb(CType(CType(71, Byte), Integer), CType(CType(69, Byte), Integer), CType(CType(94, Byte), Integer))
+        DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.records_Gridview.DefaultCellStyle = DataGridViewCellStyle4
+        Me.records_Gridview.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.records_Gridview.EnableHeadersVisualStyles = False
+        Me.records_Gridview.GridColor = System.Drawing.Color.FromArgb(CType(CType(231, Byte), Integer), CType(CType(229, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.records_Gridview.MultiSelect = False
+        Me.records_Gridview.Name = "records_Gridview"
+        Me.records_Gridview.RowHeadersVisible = False
+        Me.records_Gridview.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.records_Gridview.RowTemplate.Height = 30
+        Me.records_Gridview.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.records_Gridview.Theme = Guna.UI.WinForms.GunaDataGridViewPresetThemes.Guna
+        Me.records_Gridview.ThemeStyle.AlternatingRowsStyle.BackColor = System.Drawing.Color.White
+        Me.records_Gridview.ThemeStyle.AlternatingRowsStyle.Font = Nothing
+        Me.records_Gridview.ThemeStyle.AlternatingRowsStyle.ForeColor = System.Drawing.Color.Empty
+        Me.records_Gridview.ThemeStyle.AlternatingRowsStyle.SelectionBackColor = System.Drawing.Color.Empty
+        Me.records_Gridview.ThemeStyle.AlternatingRowsStyle.SelectionForeColor = System.Drawing.Color.Empty
+        Me.records_Gridview.ThemeStyle.BackColor = System.Drawing.Color.White
+        Me.records_Gridview.ThemeStyle.GridColor = System.Drawing.Color.FromArgb(CType(CType(231, Byte), Integer), CType(CType(229, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.records_Gridview.ThemeStyle.HeaderStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(88, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.records_Gridview.ThemeStyle.HeaderStyle.BorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        Me.records_Gridview.ThemeStyle.HeaderStyle.Font = New System.Drawing.Font("Segoe UI", 10.5!)
+        Me.records_Gridview.ThemeStyle.HeaderStyle.ForeColor = System.Drawing.Color.White
+        Me.records_Gridview.ThemeStyle.HeaderStyle.HeaightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.records_Gridview.ThemeStyle.HeaderStyle.Height = 40
+        Me.records_Gridview.ThemeStyle.ReadOnly = False
+        Me.records_Gridview.ThemeStyle.RowsStyle.BackColor = System.Drawing.Color.White
+        Me.records_Gridview.ThemeStyle.RowsStyle.BorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.SingleHorizontal
+        Me.records_Gridview.ThemeStyle.RowsStyle.Font = New System.Drawing.Font("Segoe UI", 10.5!)
+        Me.records_Gridview.ThemeStyle.RowsStyle.ForeColor = System.Drawing.Color.Black
+        Me.records_Gridview.ThemeStyle.RowsStyle.Height = 30
+        Me.records_Gridview.ThemeStyle.RowsStyle.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(231, Byte), Integer), CType(CType(229, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.records_Gridview.ThemeStyle.RowsStyle.SelectionForeColor = System.Drawing.Color.FromArgb(CType(CType(71, Byte), Integer), CType(CType(69, Byte), Integer), CType(CType(94, Byte), Integer))
+        '
+        'Panel8
+        '
+        resources.ApplyResources(Me.Panel8, "Panel8")
+        Me.Panel8.Controls.Add(Me.save_btn)
+        Me.Panel8.Controls.Add(Me.exit_btn)
+        Me.Panel8.Name = "Panel8"
+        '
+        'save_btn
+        '
+        resources.ApplyResources(Me.save_btn, "save_btn")
+        Me.save_btn.AnimationHoverSpeed = 0.07!
+        Me.save_btn.AnimationSpeed = 0.03!
+        Me.save_btn.BaseColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(88, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.save_btn.BorderColor = System.Drawing.Color.Black
+        Me.save_btn.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.save_btn.FocusedColor = System.Drawing.Color.Empty
+        Me.save_btn.ForeColor = System.Drawing.Color.White
+        Me.save_btn.Image = Nothing
+        Me.save_btn.ImageSize = New System.Drawing.Size(20, 20)
+        Me.save_btn.Name = "save_btn"
+        Me.save_btn.OnHoverBaseColor = System.Drawing.Color.FromArgb(CType(CType(151, Byte), Integer), CType(CType(143, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.save_btn.OnHoverBorderColor = System.Drawing.Color.Black
+        Me.save_btn.OnHoverForeColor = System.Drawing.Color.White
+        Me.save_btn.OnHoverImage = Nothing
+        Me.save_btn.OnPressedColor = System.Drawing.Color.Black
+        Me.save_btn.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'exit_btn
+        '
+        resources.ApplyResources(Me.exit_btn, "exit_btn")
+        Me.exit_btn.AnimationHoverSpeed = 0.07!
+        Me.exit_btn.AnimationSpeed = 0.03!
+        Me.exit_btn.BaseColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(88, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.exit_btn.BorderColor = System.Drawing.Color.Black
+        Me.exit_btn.DialogResult = System.Windows.Forms.DialogResult.None
+        Me.exit_btn.FocusedColor = System.Drawing.Color.Empty
+        Me.exit_btn.ForeColor = System.Drawing.Color.White
+        Me.exit_btn.Image = Nothing
+        Me.exit_btn.ImageSize = New System.Drawing.Size(20, 20)
+        Me.exit_btn.Name = "exit_btn"
+        Me.exit_btn.OnHoverBaseColor = System.Drawing.Color.FromArgb(CType(CType(151, Byte), Integer), CType(CType(143, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.exit_btn.OnHoverBorderColor = System.Drawing.Color.Black
+        Me.exit_btn.OnHoverForeColor = System.Drawing.Color.White
+        Me.exit_btn.OnHoverImage = Nothing
+        Me.exit_btn.OnPressedColor = System.Drawing.Color.Black
+        Me.exit_btn.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'StateMaster
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.Panel8)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Headerlabel)
+        Me.Name = "StateMaster"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.Panel6.ResumeLayout(False)
+        CType(Me.records_Gridview, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel8.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents Headerlabel As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents stateName_ar As Guna.UI.WinForms.GunaTextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents stateName_txt As Guna.UI.WinForms.GunaTextBox
+    Friend WithEvents countrycomp As ComboBox
+    Friend WithEvents Label74 As Label
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents records_Gridview As Guna.UI.WinForms.GunaDataGridView
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents save_btn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents exit_btn As Guna.UI.WinForms.GunaButton
+End Class

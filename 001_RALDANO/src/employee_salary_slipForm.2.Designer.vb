@@ -1,0 +1,70 @@
+Partial Class Employee_salary_slipForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label_employee As Label
+    Friend WithEvents employee_comb As ComboBox
+    Friend WithEvents Label_month As Label
+    Friend WithEvents month_comb As ComboBox
+    Friend WithEvents Label_year As Label
+    Friend WithEvents year_num As NumericUpDown
+    Friend WithEvents Label_slipNo As Label
+    Friend WithEvents slipNumber_txt As TextBox
+    Friend WithEvents Label_payDate As Label
+    Friend WithEvents paymentDate_picker As DateTimePicker
+    Friend WithEvents Label_status As Label
+    Friend WithEvents status_comb As ComboBox
+    Friend WithEvents Label_payMethod As Label
+    Friend WithEvents paymentMethod_comb As ComboBox
+    Friend WithEvents Label_secAttendance As Label
+    Friend WithEvents Label_workingDays As Label
+    Friend WithEvents totalWorkingDays_txt As TextBox
+    Friend WithEvents Label_present As Label
+    Friend WithEvents presentDays_txt As TextBox
+    Friend WithEvents Label_absent As Label
+    Friend WithEvents absentDays_txt As TextBox
+    Friend WithEvents Label_leave As Label
+    Friend WithEvents leaveDays_txt As TextBox
+    Friend WithEvents Label_overtimeH As Label
+    Friend WithEvents overtimeHours_txt As TextBox
+    Friend WithEvents Label_secEarnings As Label
+    Friend WithEvents Label_basic As Label
+    Friend WithEvents basicSalary_txt As TextBox
+    Friend WithEvents Label_housing As Label
+    Friend WithEvents housingAllowance_txt As TextBox
+    Friend WithEvents Label_transport As Label
+    Friend WithEvents transportAllowance_txt As TextBox
+    Friend WithEvents Label_food As Label
+    Friend WithEvents foodAllowance_txt As TextBox
+    Friend WithEvents Label_otherAllow As Label
+    Friend WithEvents otherAllowance_txt As TextBox
+    Friend WithEvents Label_overtimePay As Label
+    Friend WithEvents overtimePay_txt As TextBox
+    Friend WithEvents Label_bonus As Label
+    Friend WithEvents bonus_txt As TextBox
+    Friend WithEvents Label_gross As Label
+    Friend WithEvents grossSalary_txt As TextBox
+    Friend WithEvents Label_secDeductions As Label
+    Friend WithEvents Label_absentDed As Label
+    Friend WithEvents absentDeduction_txt As TextBox
+    Friend WithEvents Label_loanDed As Label
+    Friend WithEvents loanDeduction_txt As TextBox
+    Friend WithEvents Label_otherDed As Label
+    Friend WithEvents otherDeductions_txt As TextBox
+    Friend WithEvents Label_totalDed As Label
+    Friend WithEvents totalDeductions_txt As TextBox
+    Friend WithEvents Label_secSummary As Label
+    Friend WithEvents Label_netSalary As Label
+    Friend WithEvents netSalary_txt As TextBox
+    Friend WithEvents Label_accrualVoucher As Label
+    Friend WithEvents accrualVoucher_txt As TextBox
+    Friend WithEvents Label_paymentVoucher As Label
+    Friend WithEvents paymentVoucher_txt As TextBox
+    Friend WithEvents Label_notes As Label
+    Friend WithEvents notes_txt As TextBox
+    Friend WithEvents rightPanel As Panel
+    Friend WithEvents records_Gridview As DataGridView
+
+    Friend WithEvents filterPanel As Panel
+    Friend WithEvents Label_filterMonth As Label
+
+End Class

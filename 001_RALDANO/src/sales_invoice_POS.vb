@@ -1,0 +1,298 @@
+Imports System.Globalization
+Imports Guna.UI.Lib.ScrollBar
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Public Class sales_invoice_POS
+    Inherits System.Windows.Forms.Form
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents Expiry_Date As DataGridViewTextBoxColumn
+    Friend WithEvents Batch_No As DataGridViewTextBoxColumn
+    ''' <summary>
+    ''' For the combo columns (sizeCombo, colorCombo, Unit, disctype), a cell value that is not in
+    ''' the column's item list raises the grid's DataError event when the cell is formatted.
+    ''' </summary>
+    Friend WithEvents sizeCombo As DataGridViewComboBoxColumn
+    Friend WithEvents colorCombo As DataGridViewComboBoxColumn
+    Friend WithEvents Unit As DataGridViewComboBoxColumn
+    Friend WithEvents Qty As DataGridViewTextBoxColumn
+    Friend WithEvents Price As DataGridViewTextBoxColumn
+    Friend WithEvents disctype As DataGridViewComboBoxColumn
+    Friend WithEvents Discount As DataGridViewTextBoxColumn
+    Friend WithEvents Amount As DataGridViewTextBoxColumn
+    Friend WithEvents vat_cgst_rate As DataGridViewTextBoxColumn
+    Friend WithEvents vat_cgst_amount As DataGridViewTextBoxColumn
+    Friend WithEvents sgst_rate As DataGridViewTextBoxColumn
+    Friend WithEvents sgstAmt As DataGridViewTextBoxColumn
+    Friend WithEvents igstrate As DataGridViewTextBoxColumn
+    Friend WithEvents IgstAmt As DataGridViewTextBoxColumn
+    Friend WithEvents cessRate As DataGridViewTextBoxColumn
+    Friend WithEvents cessAmt As DataGridViewTextBoxColumn
+    Friend WithEvents Item_total As DataGridViewTextBoxColumn
+    Friend WithEvents itemId As DataGridViewTextBoxColumn
+    Friend WithEvents warehouse As DataGridViewTextBoxColumn
+    Friend WithEvents product_name2 As DataGridViewTextBoxColumn
+    Friend WithEvents sl As DataGridViewTextBoxColumn
+    Friend WithEvents del_btn As DataGridViewButtonColumn
+    Friend WithEvents salesPrice As DataGridViewTextBoxColumn
+    Friend WithEvents productId As DataGridViewTextBoxColumn
+    Friend WithEvents NotesBtn As Button
+    Friend WithEvents NotesPanel As Panel
+    Friend WithEvents NotesLabl As Label
+    Friend WithEvents Notescancelbtn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents NotesOkbtn As Guna.UI.WinForms.GunaButton
+    Friend WithEvents notes_richtext As RichTextBox
+
+    Dim default_decimal_numbers As Integer
+    Dim DecimalPoint As String
+    Dim search_item As String
+    Dim pageWidth As Integer
+    Dim promotions As Decimal
+    Dim new_number As Integer
+    Dim stringToCleanUp As String
+    Dim characterToRemove As String
+    Dim cleanNumber As String
+    Dim invoiceType As String
+    Dim userlabel As String
+    Private Sub_button_get As String
+    Private Amount_value As Decimal
+    Private hijri_date_str As String
+    Private vat_apply_type As String
+    Private displayPanel As Panel
+    Private vscroll As PanelScrollHelper
+    Private additional_printer_type_str As String
+    Private additional_printer_name_str As String
+    Private invoice_model_str As String
+    Private product_barcode_str As String
+    Private product_name_2 As String
+    Private dynamiclabel_text As String
+    Private reciept_ptr_str As String
+    Private client_id As String
+    Private qty_total As String
+    Private total_items_count As String
+    Private B As String
+    Private BB As String
+    ''' <summary>
+    ''' An unassigned Date field holds Date.MinValue, so comparing it against a real date always
+    ''' finds it earlier.
+    ''' </summary>
+    Private date1 As Date
+    Private product As String
+    Private calc As Decimal
+    Private sum As Decimal
+    Private disc1 As Decimal
+    Private vat As Decimal
+    ''' <summary>
+    ''' panel_size_str is an Integer despite its suffix.
+    ''' </summary>
+    Private panel_size_str As Integer
+    Private vat1 As Decimal
+    Private expiry As String
+    Private expiry_date_variable As Date
+    Private batch_no1 As String
+    Public barcode_number As String
+    Private quantity As String
+    Private barcode1 As String
+    Private stock As Decimal
+    Private current_qty As Decimal
+    Private conv As Decimal
+    Private WH As String
+    Private late_billing As String
+    Private min_qty As String
+    Private expire_check As String
+    Private min_sell_price_alert As String
+    Private hours As Integer
+    ''' <summary>
+    ''' sales_return_duration_str is a Decimal, so fractional durations are kept as they are.
+    ''' </summary>
+    Private sales_return_duration_str As Decimal
+    Private pro_barcode As String
+    Private product_name As String
+    Private item_total2 As String
+    Private tax1 As Decimal
+    Private product_string As String
+    Private edit_all_inv_status As String
+    Private item_image_string As String
+    Private inv_editing_access As String
+    Private Weighing_Machine As String
+    Private Weighing_Read_type As String
+    Private lock_date_picker As String
+    Private stock_keeping As String
+    Public tax_status As String
+    Public shop_type As String
+    Private ItemTax As Decimal
+    Private disc As Decimal
+    Private vat_percentage As Decimal
+    Private vat_percentage_after_discount As Decimal
+    Private AA As Integer
+    Private tot_disc As Decimal
+    Private exp As Integer
+    Private stock_taking As String
+    Private permission As String
+    Private pc_name As String
+    Private rounding_methed As String
+    ''' <summary>
+    ''' default_tax_perce is an Integer. With implicit conversion, a fractional rate is rounded to
+    ''' even, so 12.5 becomes 12 and 13.5 becomes 14.
+    ''' </summary>
+    Private default_tax_perce As Integer
+    Private country As String
+    Private item_disc As Decimal
+    Private tax_percetage_header As String
+    Private tax_amount_header As String
+    Private average_cost_price_by As String
+    Private apikey As String
+    Private message As String
+    Private numbers As String
+    Private strGet As String
+    Private sendername As String
+    Private url As String
+    Private msg1 As String
+    Private msg2 As String
+    Private inv_no_print As String
+    Private print_status As String
+    Private printer_type_str As String
+    Private vat_status_str As String
+    Private receipt_user_id_str As String
+    Public form_caption_color_string_from_service As String
+    ''' <summary>
+    ''' price_str is a Decimal despite its suffix.
+    ''' </summary>
+    Private price_str As Decimal
+    Private taxable_total_position_y As Integer
+    Private btn_group_position_y As Integer
+    Public total_tax_amt_str As Decimal
+    Private print_copy_str As String
+    Private stock_keeping_str As String
+    Private INV_ABR As String
+    Private ABR As String
+    Private vat_cgst_Percentage As Decimal
+    Private sgst_Percentage As Decimal
+    Private igst_Percentage As Decimal
+    Private cess_Percentage As Decimal
+    Private footer_line_1_str As String
+    Private footer_line_2_str As String
+    Private footer_line_3_str As String
+    Private footer_line_4_str As String
+    Private footer_line_5_str As String
+    Private footer_line_6_str As String
+    Private footer_line_7_str As String
+    Private footer_line_8_str As String
+    Private footer_line_9_str As String
+    Private footer_line_10_str As String
+    Private line As String
+    Private line1 As String
+    Private line2 As String
+    Private line3 As String
+    Private line4 As String
+    Private line5 As String
+    Private line6 As String
+    Private line7 As String
+    Private line8 As String
+    Private line9 As String
+    Private line10 As String
+    Private company_name_str As String
+    Private company_name_str_ar As String
+    Private company_name_str_en As String
+    Private vat_no_str As String
+    Private shop_type_EN As String
+    Private shop_type_AR As String
+    Private CR_No As String
+    Private lan_No As String
+    Private mobile_No As String
+    Private country_name_en As String
+    Private country_name_ar As String
+    Private state_name_en As String
+    Private state_name_ar As String
+    Private cityName As String
+    Private cityName_ar As String
+    Private district As String
+    Private district_ar As String
+    Private streenName As String
+    Private streenName_ar As String
+    Private ad_streenName As String
+    Private ad_streenName_ar As String
+    Private licenseNo As String
+    Private logo_type As String
+    Private paytype_str As String
+    Private paytype2_str As String
+    Public orderNumber As String
+    Public Order_Parent_voucher As String
+    Private Parent_Voucher As String
+    Private UserId As String
+    Private UserName As String
+    Private CompanyId As String
+    Private BranchId As String
+    Private financial_Year As String
+    Private language As String
+    Private MainFormShared As Form
+    Private invoiceSubmitType As String
+    Private InvoiceTableName As String
+    Private TransactionTableName As String
+    Private InvoiceQRTableName As String
+    Private InvoiceEditTableName As String
+    Private TransactionEditTableName As String
+    Private paymentTableName As String
+    Private InvoiceTempTableName As String
+    Private TransactionTempTableName As String
+    Private InvoiceQRTempTableName As String
+    Private vehicleTransTableName As String
+    Private discount_printing As String
+    Private vat_printing As String
+    Private desc_printing_type As String
+    Private line_cuttoff_en As String
+    Private line_cuttoff_ar As String
+    Private headerLabel As String
+    Private productSearchBy As String
+    Private logoInInvoice As String
+    Private margin_product_name_EN As Integer
+    Private margin_product_name_AR As Integer
+    Private margin_qty As Integer
+    Private margin_price As Integer
+    Private margin_item_discount As Integer
+    Private margin_taxAmount As Integer
+    Private margin_itemTotal As Integer
+    Private submitStartDate As Date
+    Private submitstart_status As Boolean
+    ''' <summary>
+    ''' Sizes and radii here are stored as strings, so each use needs a numeric conversion, and a
+    ''' non-numeric value throws at that conversion.
+    ''' </summary>
+    Private Group_hieght As String
+    Private Group_width As String
+    Private Group_radius As String
+    ''' <summary>
+    ''' Unassigned Color fields are Color.Empty, whose alpha is 0, so text or fills drawn with them
+    ''' are not visible.
+    ''' </summary>
+    Private Group_backcolor As Color
+    Private Group_fontcolor As Color
+    Private Group_fontName As String
+    ''' <summary>
+    ''' The Font constructor throws ArgumentException for a size of 0 or less, which is what
+    ''' Group_fontsize holds until assigned.
+    ''' </summary>
+    Private Group_fontsize As Single
+    Private Group_fontstyle As String
+    Private item_hieght As String
+    Private item_width As String
+    Private item_radius As String
+    Private item_backcolor As Color
+    Private item_fontcolor As Color
+    Private item_fontName As String
+    ''' <summary>
+    ''' The same Font size rule applies to item_fontsize, which is also 0 until assigned.
+    ''' </summary>
+    Private item_fontsize As Single
+    Private itemGrid_hieght As String
+    Private printlanguage As String
+    Private ledgerId As String
+    ''' <summary>
+    ''' lastTextBox is Nothing until a text box is assigned, so member access before that throws
+    ''' NullReferenceException.
+    ''' </summary>
+    Private lastTextBox As Guna.UI.WinForms.GunaTextBox
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class sales_travel_service
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents customer_vat_no_txt As TextBox
+    Friend WithEvents mobile_txt As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents customercombo As ComboBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Button1 As Button
+    Friend WithEvents DataGridView1 As Guna.UI.WinForms.GunaDataGridView
+    Friend WithEvents vat_amt_txt As TextBox
+    Friend WithEvents airline_gross_amt As TextBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents gross_amt As TextBox
+    Friend WithEvents net_amt_txt As TextBox
+    Friend WithEvents Label30 As Label
+    Friend WithEvents Label31 As Label
+    Friend WithEvents Label32 As Label
+    Friend WithEvents total_vat_amt As TextBox
+    Friend WithEvents tot_gross_amt As TextBox
+    Friend WithEvents Label26 As Label
+    Friend WithEvents Label33 As Label
+    Friend WithEvents Label36 As Label
+    Friend WithEvents save_btn As Button
+    Friend WithEvents hijri_date_txt As TextBox
+    Friend WithEvents Label42 As Label
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents invalid_number_labl As Label
+    Friend WithEvents Okbtnpanel As Button
+    Friend WithEvents Exitpanel As Button
+    Friend WithEvents Label37 As Label
+    Friend WithEvents Edittxt As TextBox
+    Friend WithEvents airlines_tax_amt As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents service_amt_txt As TextBox
+    Friend WithEvents Label39 As Label
+    Friend WithEvents GunaGroupBox5 As Guna.UI.WinForms.GunaGroupBox
+    Friend WithEvents airlines_net_amt As TextBox
+    Friend WithEvents Label40 As Label
+    Friend WithEvents GunaGroupBox6 As Guna.UI.WinForms.GunaGroupBox
+    Friend WithEvents searchPanel As Panel
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents whatsapp_no As TextBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents passenger_email_id As TextBox
+    Friend WithEvents Label43 As Label
+    Friend WithEvents Passport_no As TextBox
+    Friend WithEvents Label44 As Label
+    Friend WithEvents national_id As TextBox
+    Friend WithEvents Label45 As Label
+    Friend WithEvents Home_mobile_no_txt As TextBox
+    Friend WithEvents Label46 As Label
+    Friend WithEvents Local_mobile_no As TextBox
+    Friend WithEvents Label47 As Label
+End Class

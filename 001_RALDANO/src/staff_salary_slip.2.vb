@@ -1,0 +1,481 @@
+Imports System.Data.SqlClient
+Imports System.Security.Cryptography
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Shared
+Imports System.Data.OleDb
+Partial Public Class staff_salary_slip
+    Inherits System.Windows.Forms.Form
+
+    Private Sub staff_salary_slip_Load(sender As Object, e As EventArgs)
+        salary_month_picker.Format = DateTimePickerFormat.Custom
+        salary_month_picker.CustomFormat = "MMMMyyyy"
+        salary_month_picker.ShowUpDown = True
+        from_month.Format = DateTimePickerFormat.Custom
+        from_month.CustomFormat = "MMMMyyyy"
+        from_month.ShowUpDown = True
+        to_month.Format = DateTimePickerFormat.Custom
+        to_month.CustomFormat = "MMMMyyyy"
+        to_month.ShowUpDown = True
+        currency_comb.Text = "SR"
+        payment_type.Text = "Cash"
+        ' Each mode is read from column 1 of the first matching row, so a missing settings row
+        ' throws here and stops the rest of the load.
+        obj.gettable("SELECT  * FROM [staff_pay_roll_deduct_settings] where  deductions='Advance_Salary'")
+        advance_mode = obj.dt.Rows(0)(1).ToString
+        obj.gettable("SELECT  * FROM [staff_pay_roll_deduct_settings] where  deductions='Medical'")
+        Medical_mode = obj.dt.Rows(0)(1).ToString
+        obj.gettable("SELECT  * FROM [staff_pay_roll_deduct_settings] where  deductions='Insurance'")
+        Insurance_mode = obj.dt.Rows(0)(1).ToString
+        obj.gettable("SELECT  * FROM [staff_pay_roll_deduct_settings] where  deductions='Loan'")
+        Loan_mode = obj.dt.Rows(0)(1).ToString
+        obj.gettable("SELECT  * FROM [staff_pay_roll_deduct_settings] where  deductions='ID_Renewal'")
+        ID_Renewal_mode = obj.dt.Rows(0)(1).ToString
+        obj.gettable("SELECT  * FROM [staff_pay_roll_deduct_settings] where  deductions='Miscellaneous'")
+        Miscellaneous_mode = obj.dt.Rows(0)(1).ToString
+        'Grid Color
+
+        DataGridView2.ColumnHeadersDefaultCellStyle.BackColor = inventory_management.grid_header_back_color
+        DataGridView2.ColumnHeadersDefaultCellStyle.ForeColor = inventory_management.grid_header_font_color
+        DataGridView2.EnableHeadersVisualStyles = False
+        DataGridView2.AlternatingRowsDefaultCellStyle.BackColor = inventory_management.grid_alter_back_color
+        DataGridView2.AlternatingRowsDefaultCellStyle.ForeColor = inventory_management.grid_alter_font_color
+        DataGridView2.DefaultCellStyle.BackColor = inventory_management.grid_default_back_color
+        DataGridView2.DefaultCellStyle.ForeColor = inventory_management.grid_default_font_color
+        obj.gettable("SELECT  [first_name]  FROM [staff_master] group by first_name order by first_name asc")
+        obj.cmd.Parameters.Clear()
+        staff_name_comb.DataSource = obj.dt
+        staff_name_comb.DisplayMember = "first_name"
+        staff_name_comb.ValueMember = "first_name"
+        staff_name_comb.SelectedIndex = -1
+
+        obj.gettable("SELECT  [first_name]  FROM [staff_master] group by first_name order by first_name asc")
+        obj.cmd.Parameters.Clear()
+        staff_name_comb1.DataSource = obj.dt
+        staff_name_comb1.DisplayMember = "first_name"
+        staff_name_comb1.ValueMember = "first_name"
+        staff_name_comb1.SelectedIndex = -1
+
+        bank_details()
+    End Sub
+    Private Sub bank_details()
+        ' Only bank accounts with status '1' are offered for non-cash payments.
+        obj.gettable("SELECT [display_name]   FROM [bank_account_master] where status='1' order by display_name asc")
+        obj.cmd.Parameters.Clear()
+        display_name_comp.DataSource = obj.dt
+        display_name_comp.DisplayMember = "display_name"
+        display_name_comp.ValueMember = "display_name"
+        display_name_comp.SelectedIndex = -1
+    End Sub
+    Private Sub payment_type_SelectedValueChanged(sender As Object, e As EventArgs) Handles payment_type.SelectedValueChanged
+        ' Each payment type enables only the fields it needs, and cash disables the bank account
+        ' choice. A type text not listed here leaves the fields as they were.
+        If payment_type.Text = "Cash" Then
+            online_trx_no.Enabled = False
+            bank_name.Enabled = False
+            chq_no.Enabled = False
+            chq_date.Enabled = False
+
+            narration_txt.Focus()
+
+            display_name_comp.Enabled = False
+        ElseIf payment_type.Text = "Net Bank" Then
+            online_trx_no.Enabled = True
+            bank_name.Enabled = True
+            chq_no.Enabled = False
+            chq_date.Enabled = True
+            Me.ActiveControl = online_trx_no
+            display_name_comp.Enabled = True
+
+        ElseIf payment_type.Text = "G Pay" Then
+            online_trx_no.Enabled = True
+            bank_name.Enabled = True
+            chq_no.Enabled = False
+            chq_date.Enabled = True
+            Me.ActiveControl = online_trx_no
+            display_name_comp.Enabled = True
+        ElseIf payment_type.Text = "Check" Then
+            online_trx_no.Enabled = False
+            bank_name.Enabled = True
+            chq_no.Enabled = True
+            chq_date.Enabled = True
+            bank_name.Focus()
+
+            display_name_comp.Enabled = True
+        ElseIf payment_type.Text = "Debit Card" Then
+            online_trx_no.Enabled = False
+            bank_name.Enabled = True
+            chq_no.Enabled = False
+            chq_date.Enabled = True
+            bank_name.Focus()
+            display_name_comp.Enabled = True
+
+        End If
+
+    End Sub
+    Private Sub staff_id_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles staff_id_txt.KeyPress
+
+        Try
+            ' 13 is Enter, so a lookup runs only when the id is confirmed.
+            If Asc(e.KeyChar) = 13 Then
+                ' obj.cmd is shared, and parameters left by an earlier query would otherwise still
+                ' be attached.
+                obj.cmd.Parameters.Clear()
+                obj.cmd.Parameters.AddWithValue("@staff_id", staff_id_txt.Text)
+                If acc_type_comb.Text = "Salary" Then
+
+
+                ' A Salary lookup fills the pay components first, then accounts_calc,
+                ' commission_calc and grand_salary_calc run in that order. grand_salary_calc reads
+                ' the deduction boxes and the commission that the first two fill in. The total
+                ' computed just below still uses old values and is recomputed afterwards.
+                obj.gettable("SELECT [first_name] ,[second_name] ,[third_name], [basic_salary] ,[HRA] ,[food_allowance],[transportation_A],[commision]   ,[overtime_mode]     ,[overtime_rate] FROM [staff_master]   where  staff_id=@staff_id")
+                    If obj.dt.Rows.Count > 0 Then
+                        basic_salary_txt.Text = obj.dt.Rows(0)(3).ToString
+                        hra_txt.Text = obj.dt.Rows(0)(4).ToString
+                        food_A_txt.Text = obj.dt.Rows(0)(5).ToString
+                        transport_A_txt.Text = obj.dt.Rows(0)(6).ToString
+                        comm_percent_txt.Text = obj.dt.Rows(0)(7).ToString
+                        total_salary_txt.Text = Format(Val(basic_salary_txt.Text) + Val(hra_txt.Text) + Val(food_A_txt.Text) + Val(transport_A_txt.Text) + Val(commision_amt_txt.Text) + Val(overtime_amt_txt.Text) + Val(old_balace_txt.Text), "0.00")
+
+                        over_time_rate_txt.Text = obj.dt.Rows(0)(9).ToString
+
+                        ' Only the first name is set here because the combo's items and values are
+                        ' first names. The other branches join all three name parts.
+                        staff_name_comb.Text = obj.dt.Rows(0)(0).ToString
+                        accounts_calc()
+                        commission_calc()
+                        grand_salary_calc()
+                    Else
+
+                    End If
+
+
+                ElseIf acc_type_comb.Text = "Commission" Then
+
+                    obj.gettable("SELECT [first_name] ,[second_name] ,[third_name] FROM [staff_master]   where  staff_id=@staff_id")
+                    If obj.dt.Rows.Count > 0 Then
+                        staff_name_comb.Text = obj.dt.Rows(0)(0).ToString + " " + obj.dt.Rows(0)(1).ToString + " " + obj.dt.Rows(0)(2).ToString
+                    End If
+
+                    commission_calc()
+                Else
+                    obj.gettable("SELECT [first_name] ,[second_name] ,[third_name] FROM [staff_master]   where  staff_id=@staff_id")
+                    If obj.dt.Rows.Count > 0 Then
+                        staff_name_comb.Text = obj.dt.Rows(0)(0).ToString + " " + obj.dt.Rows(0)(1).ToString + " " + obj.dt.Rows(0)(2).ToString
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+            ' Every failure in the lookup or in the calculations it triggers ends up in this
+            ' message.
+            MsgBox("Error: " + ex.Source + ": " + ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
+        End Try
+    End Sub
+    Private Sub accounts_calc()
+        'Advance Calculation
+        obj.cmd.Parameters.Clear()
+        obj.cmd.Parameters.AddWithValue("@staff_id", staff_id_txt.Text)
+        ' The single @staff_id added above is reused by every query in this method, so the
+        ' parameters must not be cleared before the last query.
+        obj.gettable("SELECT  SUM( [advance]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                paid_advance_str = 0
+            Else
+                paid_advance_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        ' These account_type texts ('Advance Salary', 'ID Renewal') differ from the deductions
+        ' keys in the settings table and must match what saved slips store.
+        obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Advance Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                advance_str = 0
+            Else
+                advance_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        ' Mode 1 writes the balance into advance_txt, which grand_salary_calc deducts. Any other
+        ' mode fills advance_txt1, which is shown but never deducted. The loan, insurance,
+        ' medical, ID renewal and miscellaneous blocks below follow the same rule.
+        If advance_mode = 1 Then
+            advance_txt.Text = advance_str - paid_advance_str
+            new_advance_str = advance_txt.Text
+        Else
+            advance_txt1.Text = advance_str - paid_advance_str
+            new_advance_str = advance_txt1.Text
+        End If
+
+        'old balance amount
+        obj.gettable("SELECT SUM( [old_balance]), SUM( [balance]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                received_old_balance_str = 0
+            Else
+                received_old_balance_str = obj.dt.Rows(0)(0).ToString
+            End If
+            If obj.dt.Rows(0)(1).ToString = DBNull.Value.ToString Then
+                old_balance_str = 0
+            Else
+                old_balance_str = obj.dt.Rows(0)(1).ToString
+            End If
+        End If
+        ' The carried balance is the sum of balances left on Salary slips minus the sum later
+        ' settled as old_balance, e.g. 500 minus 200 gives 300.
+        old_balace_txt.Text = old_balance_str - received_old_balance_str
+        'Loan
+        obj.gettable("SELECT  SUM( [Loan]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                paid_loan_str = 0
+            Else
+                paid_loan_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Loan' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                loan_str = 0
+            Else
+                loan_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        If Loan_mode = 1 Then
+            loan_txt.Text = loan_str - paid_loan_str
+            new_loan_str = loan_txt.Text
+        Else
+            loan_txt1.Text = loan_str - paid_loan_str
+            new_loan_str = loan_txt1.Text
+        End If
+        'insurance
+        obj.gettable("SELECT  SUM( [insurance]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                paid_insurance_str = 0
+            Else
+                paid_insurance_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Insurance' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                insurance_str = 0
+            Else
+                insurance_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        If Insurance_mode = 1 Then
+            insurance_txt.Text = insurance_str - paid_insurance_str
+            new_insurance_str = insurance_txt.Text
+        Else
+            insurance_txt1.Text = insurance_str - paid_insurance_str
+            new_insurance_str = insurance_txt1.Text
+        End If
+        'Medical
+        obj.gettable("SELECT  SUM( [Medical]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                paid_Medical_str = 0
+            Else
+                paid_Medical_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Medical' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                Medical_str = 0
+            Else
+                Medical_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        If Medical_mode = 1 Then
+            medical_txt.Text = Medical_str - paid_Medical_str
+            new_Medical_str = medical_txt.Text
+        Else
+            medical_txt1.Text = Medical_str - paid_Medical_str
+            new_Medical_str = medical_txt1.Text
+        End If
+        'ID_Renewal
+        obj.gettable("SELECT  SUM( [ID_Renewal]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                paid_ID_Renewal_str = 0
+            Else
+                paid_ID_Renewal_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='ID Renewal' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                ID_Renewal_str = 0
+            Else
+                ID_Renewal_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        If ID_Renewal_mode = 1 Then
+            id_renewal_txt.Text = ID_Renewal_str - paid_ID_Renewal_str
+            new_ID_Renewal_str = id_renewal_txt.Text
+        Else
+            id_renewal_txt1.Text = ID_Renewal_str - paid_ID_Renewal_str
+            new_ID_Renewal_str = id_renewal_txt1.Text
+        End If
+        'Miscellaneous
+        obj.gettable("SELECT  SUM( [Miscellaneous]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                paid_Miscellaneous_str = 0
+            Else
+                paid_Miscellaneous_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Miscellaneous' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                Miscellaneous_str = 0
+            Else
+                Miscellaneous_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        If Miscellaneous_mode = 1 Then
+            misc_txt.Text = Miscellaneous_str - paid_Miscellaneous_str
+            new_Miscellaneous_str = misc_txt.Text
+
+        Else
+            misc_txt1.Text = Miscellaneous_str - paid_Miscellaneous_str
+            new_Miscellaneous_str = misc_txt1.Text
+        End If
+    End Sub
+    Private Sub commission_calc()
+        Dim dif As String
+        Dim todate4 As Date
+        Dim fromdate4 As Date
+
+        obj.cmd.Parameters.Clear()
+
+        ' The profit range spans the whole picked month, from day 01 to DaysInMonth. For a 30-day
+        ' month the end text becomes "30-MM-yyyy". Parsing this text depends on the culture's
+        ' day-month order.
+        fromdate4 = CDate(Trim(salary_month_picker.Value.Date.ToString("01-MM-yyyy")))
+        dif = Date.DaysInMonth(salary_month_picker.Value.Year, salary_month_picker.Value.Month)
+
+        todate4 = salary_month_picker.Value.Date.ToString(dif & "-MM-yyyy")
+
+
+        obj.cmd.Parameters.AddWithValue("@fromDate3", fromdate4)
+        obj.cmd.Parameters.AddWithValue("@toDate3", todate4)
+        obj.cmd.Parameters.AddWithValue("@staff_id", staff_id_txt.Text)
+        ' The picker's Text follows the "MMMMyyyy" format set on load, so stored month_and_year
+        ' values must use the same text to match.
+        obj.cmd.Parameters.AddWithValue("@month_and_year", salary_month_picker.Text)
+
+
+        obj.gettable("SELECT  SUM( [commision]) FROM [staff_pay_slip] WHERE  month_and_year=@month_and_year and account_type='Salary' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                paid_commision_str = 0
+            Else
+                paid_commision_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE  month_and_year=@month_and_year and account_type='Commission' and  staff_id=@staff_id")
+        If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+                commision_str = 0
+            Else
+                commision_str = obj.dt.Rows(0)(0).ToString
+            End If
+        End If
+        Dim details As String = 0
+        ' Commission already settled this month is the amount in Salary slips plus amounts paid
+        ' through Commission slips.
+        commision_amt_txt1.Text = commision_str + paid_commision_str
+        ' Commission owed is profit times the highest rate in the range over 100, minus what is
+        ' already settled. For example, profit 10000 at 5 gives 500, and with 200 settled 300
+        ' remains.
+        obj.gettable("select sum([net profit] ),sum([net profit])*max([commision])/100 FROM [tech_proft] where   [date]>=@fromDate3 and [date]<= @toDate3 and staff_id=@staff_id  group by date ")
+        If obj.dt.Rows.Count > 0 Then
+
+            total_profit_txt.Text = Format(Val(obj.dt.Rows(0)(0).ToString), "0.00")
+            commision_amt_txt.Text = Format(Val(obj.dt.Rows(0)(1).ToString - Val(commision_amt_txt1.Text)), "0.00")
+
+        Else
+
+            ' With no profit rows in the month, both profit and commission show zero.
+            total_profit_txt.Text = "0.00"
+            commision_amt_txt.Text = "0.00"
+
+        End If
+    End Sub
+    Private Sub grand_salary_calc()
+        Dim sal_ded As Double
+        sal_ded = Val(basic_salary_txt.Text) + Val(food_A_txt.Text) + Val(transport_A_txt.Text)
+        ' The leave deduction is a daily rate on basic, food and transport, with HRA excluded,
+        ' times days of leave. For example, (3000+300+200)/30*2 = 233.33. Val of an empty or zero
+        ' day count gives 0, and this Double division then gives Infinity or NaN rather than
+        ' throwing.
+        salary_deduct_txt.Text = Format(Val(sal_ded) / Val(total_days_txt.Text) * Val(leave_taken_txt.Text), "0.00")
+
+        ' Gross pay also includes commission, overtime and the carried old balance.
+        total_salary_txt.Text = Format(Val(basic_salary_txt.Text) + Val(hra_txt.Text) + Val(food_A_txt.Text) + Val(transport_A_txt.Text) + Val(commision_amt_txt.Text) + Val(overtime_amt_txt.Text) + Val(old_balace_txt.Text), "0.00")
+        ' Only the deduction boxes without the 1 suffix are summed, so the settings modes decide
+        ' what reduces net pay.
+        total_deduct_txt.Text = Format(Val(salary_deduct_txt.Text) + Val(advance_txt.Text) + Val(loan_txt.Text) + Val(insurance_txt.Text) + Val(misc_txt.Text) + Val(medical_txt.Text) + Val(id_renewal_txt.Text), "0.00")
+        net_salary_txt.Text = Format(Val(total_salary_txt.Text) - Val(total_deduct_txt.Text), "0.00")
+    End Sub
+    Private Sub worked_days_txt_TextChanged(sender As Object, e As EventArgs)
+
+    End Sub
+    Private Sub days_cal()
+        ' Worked days start as the full month. total_days_txt is the divisor for the leave
+        ' deduction.
+        total_days_txt.Text = Date.DaysInMonth(salary_month_picker.Value.Year, salary_month_picker.Value.Month)
+        worked_days_txt.Text = Date.DaysInMonth(salary_month_picker.Value.Year, salary_month_picker.Value.Month)
+    End Sub
+    Private Sub overtime_hours_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles overtime_hours_txt.KeyUp
+        ' An empty hours box gives zero overtime instead of multiplying by a blank.
+        If overtime_hours_txt.Text = "" Then
+            overtime_amt_txt.Text = 0
+        Else
+            overtime_amt_txt.Text = Val(over_time_rate_txt.Text) * Val(overtime_hours_txt.Text)
+        End If
+        ' The recalculation runs on KeyUp, so only typed changes update the totals.
+        grand_salary_calc()
+    End Sub
+    Private Sub overtime_hours_txt_TextChanged(sender As Object, e As EventArgs) Handles overtime_hours_txt.TextChanged
+
+    End Sub
+    Private Sub acc_type_comb_SelectedIndexChanged(sender As Object, e As EventArgs) Handles acc_type_comb.SelectedIndexChanged
+
+
+    End Sub
+    Private Sub acc_type_comb_SelectedValueChanged(sender As Object, e As EventArgs) Handles acc_type_comb.SelectedValueChanged
+        ' Switching account type resets the form and takes a fresh receipt number.
+        clear()
+        new_receipt_no()
+    End Sub
+    Private Sub salary_month_picker_ValueChanged(sender As Object, e As EventArgs) Handles salary_month_picker.ValueChanged
+        days_cal()
+    End Sub
+
+    Private Sub commision_amt_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles commision_amt_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub commision_amt_txt_TextChanged(sender As Object, e As EventArgs) Handles commision_amt_txt.TextChanged
+
+    End Sub
+
+    Private Sub paid_amt_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles paid_amt_txt.KeyUp
+        If acc_type_comb.Text = "Salary" Then
+
+            ' The balance left is only computed for Salary slips. For example, net 2500 with 2000
+            ' paid leaves 500.
+            balance_amt_txt.Text = Format(Val(net_salary_txt.Text) - Val(paid_amt_txt.Text), "0.00")
+        End If
+    End Sub
+
+    Private Sub paid_amt_txt_TextChanged(sender As Object, e As EventArgs) Handles paid_amt_txt.TextChanged
+
+    End Sub
+
+
+End Class

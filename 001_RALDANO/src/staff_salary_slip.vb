@@ -1,0 +1,70 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class staff_salary_slip
+    Inherits System.Windows.Forms.Form
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents Column16 As DataGridViewTextBoxColumn
+    Friend WithEvents Column17 As DataGridViewTextBoxColumn
+    Friend WithEvents Column18 As DataGridViewTextBoxColumn
+    Friend WithEvents Column20 As DataGridViewTextBoxColumn
+
+    ''' <summary>
+    ''' Declared without New, so it is Nothing until assigned; any member access before that throws
+    ''' NullReferenceException.
+    ''' </summary>
+    Dim obj As Class1
+
+    ''' <summary>
+    ''' Despite the _str suffix, these are Decimal fields, so each starts at 0 for every new form
+    ''' instance, not at an empty string; arithmetic on them before any assignment gives 0-based
+    ''' results.
+    ''' </summary>
+    Dim paid_advance_str As Decimal
+    Dim advance_str As Decimal
+    Dim old_balance_str As Decimal
+    Dim received_old_balance_str As Decimal
+    Dim paid_loan_str As Decimal
+    Dim loan_str As Decimal
+    Dim paid_insurance_str As Decimal
+    Dim insurance_str As Decimal
+    Dim paid_Medical_str As Decimal
+    Dim Medical_str As Decimal
+    Dim paid_ID_Renewal_str As Decimal
+    Dim ID_Renewal_str As Decimal
+    Dim paid_Miscellaneous_str As Decimal
+    Dim Miscellaneous_str As Decimal
+    Dim paid_commision_str As Decimal
+    Dim commision_str As Decimal
+
+    ''' <summary>
+    ''' This set starts at 0 for each form instance and is kept apart from the paid_ and plain
+    ''' fields above, so a value in one set never changes another.
+    ''' </summary>
+    Dim new_advance_str As Decimal
+    Dim new_loan_str As Decimal
+    Dim new_insurance_str As Decimal
+    Dim new_Medical_str As Decimal
+    Dim new_ID_Renewal_str As Decimal
+    Dim new_Miscellaneous_str As Decimal
+    Dim new_commission_str As Decimal
+
+    ''' <summary>
+    ''' These String fields start as Nothing. In VB, comparing Nothing with "" using = gives True,
+    ''' so a test against "" cannot tell an unset mode from an empty one.
+    ''' </summary>
+    Dim advance_mode As String
+    Dim Medical_mode As String
+    Dim Insurance_mode As String
+    Dim Loan_mode As String
+    Dim ID_Renewal_mode As String
+    Dim Miscellaneous_mode As String
+
+    ''' <summary>
+    ''' An Integer field, so it starts at 0 on each new instance and keeps its value only for the
+    ''' life of this form.
+    ''' </summary>
+    Dim Hist_Count As Integer
+
+End Class
