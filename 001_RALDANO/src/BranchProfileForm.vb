@@ -784,7 +784,7 @@ Public Class BranchProfileForm
 
     Private Sub browsebtn_Click(sender As Object, e As EventArgs) Handles browsebtn.Click
         Try
-            Dim fd As New OpenFileDialog
+            Dim fd As New System.Windows.Forms.OpenFileDialog
             fd.Filter = "Choose Image (*.jpg;*.jpeg;*.png)|*.jpg;*.jpeg;*.png"
             If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' Image.FromFile keeps the file open for as long as this image is held.

@@ -78,7 +78,7 @@ Public Class ClassThemeManager
                             ThemeButtonBackColor = Color.MediumSlateBlue
                             ThemeButtonFontColor = Color.LightSteelBlue
                             ThemePanelColor = Color.LightSteelBlue
-                            ThemeTabPageColor = Color.RaldanoBlue
+                            ThemeTabPageColor = Color.SkyBlue
                         Case "ColorTheme5"
                             ThemeButtonBackColor = Color.OrangeRed
                             ThemeButtonFontColor = Color.LightSteelBlue

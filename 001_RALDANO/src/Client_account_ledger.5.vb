@@ -258,7 +258,7 @@ Partial Public Class Client_account_ledger
                 End If
                 ' A new PrintDocument is created on every call, so this handler is attached once
                 ' per print. The lambda captures this voucher's type and number.
-                AddHandler pd.PrintPage, Sub(s, ev) PrintAccountsVoucherContent(s, ev, parentVoucher, voucherNo)
+                AddHandler pd.PrintPage, Sub(s, ev) VoucherReceiptPrint.PrintThermalReceipt(ev, parentVoucher, voucherNo)
                 pd.Print()
 
             ElseIf isA4 Then
@@ -279,7 +279,7 @@ Partial Public Class Client_account_ledger
                     End Using
                 End If
 
-                AddHandler pd.PrintPage, Sub(s, ev) PrintAccountsVoucherA4Content(s, ev, parentVoucher, voucherNo)
+                AddHandler pd.PrintPage, Sub(s, ev) VoucherReceiptPrint.PrintInvoice(ev, parentVoucher, voucherNo)
                 pd.Print()
 
             Else
@@ -287,9 +287,9 @@ Partial Public Class Client_account_ledger
                 ' Use saved printer_type_str to decide which content to show
                 Dim useA4Settings As Boolean = (printer_type_str = "A4") OrElse (String.IsNullOrEmpty(reciept_ptr_str) AndAlso Not String.IsNullOrEmpty(a4_ptr_str))
                 If useA4Settings Then
-                    AddHandler pd.PrintPage, Sub(s, ev) PrintAccountsVoucherA4Content(s, ev, parentVoucher, voucherNo)
+                    AddHandler pd.PrintPage, Sub(s, ev) VoucherReceiptPrint.PrintInvoice(ev, parentVoucher, voucherNo)
                 Else
-                    AddHandler pd.PrintPage, Sub(s, ev) PrintAccountsVoucherContent(s, ev, parentVoucher, voucherNo)
+                    AddHandler pd.PrintPage, Sub(s, ev) VoucherReceiptPrint.PrintThermalReceipt(ev, parentVoucher, voucherNo)
                 End If
 
                 Using preview As New PrintPreviewDialog()
@@ -333,7 +333,10 @@ Partial Public Class Client_account_ledger
                     End If
                 End Using
             End If
-            AddHandler pd.PrintPage, Sub(s, ev) PrintThermalInvoiceContent(s, ev, parentVoucher, voucherNo)
+            Dim printReceipt As New ClassPrintReceipt()
+            printReceipt.VoucherNo = voucherNo
+            printReceipt.Parent_Voucher = parentVoucher
+            AddHandler pd.PrintPage, Sub(s, ev) printReceipt.PrintInvoice(ev)
             pd.Print()
 
         Catch ex As Exception

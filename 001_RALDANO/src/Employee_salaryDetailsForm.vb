@@ -1498,7 +1498,7 @@ Public Class Employee_salaryDetailsForm
     ''' </summary>
     Private Sub InitializeSummaryCards()
         Dim cards As Panel() = {cardTotalPanel, cardActivePanel, cardInactivePanel, cardBudgetPanel}
-        For Each card In cards
+        For Each card As Panel In cards
             EnableDoubleBuffer(card)
             AddHandler card.Paint, AddressOf SummaryCard_Paint
             AddHandler card.Resize, AddressOf SummaryCard_Resize

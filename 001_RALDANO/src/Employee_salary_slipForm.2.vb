@@ -6,9 +6,6 @@ Imports RALDANO.Employee_salary_slipForm
 Partial Public Class Employee_salary_slipForm
     Inherits System.Windows.Forms.Form
 
-    ' If set before the form loads, jumps directly to this slip
-    Public Property InitialSlipId As Integer
-
     ' Returns " AND company_id = X AND branch_id = Y" ready to append to any WHERE clause
     Public Function GetCompanyBranchFilter(Optional tableAlias As String = "") As String
         If CompanyId = 0 Then InitializeSharedData()

@@ -350,7 +350,7 @@ End Sub
             backColorCol.HeaderText = If(language = "AR", "لون الخلفية", "Back Color")
             backColorCol.Width = 115
             backColorCol.FlatStyle = FlatStyle.Flat
-            backColorCol.Items.AddRange("Transparent", "White", "LightGray", "Gainsboro", "Black", "Yellow", "LightYellow", "AliceBlue", "LightCyan", "DarkGray", "Gray", "LightRaldanoBlue", "MintCream")
+            backColorCol.Items.AddRange("Transparent", "White", "LightGray", "Gainsboro", "Black", "Yellow", "LightYellow", "AliceBlue", "LightCyan", "DarkGray", "Gray", "LightSkyBlue", "MintCream")
             InvoiceFontSettingsGrid.Columns.Add(backColorCol)
 
             ' With no DataPropertyName, this column is not filled from the data source.

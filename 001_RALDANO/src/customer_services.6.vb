@@ -156,7 +156,7 @@ Partial Public Class customer_services
         If obj.dt.Rows.Count > 0 Then
             ' The loop runs only when rows came back, so an empty result adds nothing and leaves
             ' the cleared grid as it is.
-            For a = 0 To obj.dt.Rows.Count - 1
+            For a As Integer = 0 To obj.dt.Rows.Count - 1
                 Dim saadd As String
                 ' The balance must be numeric text here, since CDbl of an empty or non-numeric
                 ' string throws. Only a positive balance is shown as read: 120.5 shows "120.5",

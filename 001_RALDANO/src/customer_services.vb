@@ -92,6 +92,7 @@ Partial Public Class customer_services
     Private item_no_str As String
     Private access_item_no_str As String
     Private ticket_no_str As String
+    Private DATE_number As String
     Private item_no_str1 As String
     Private customer_str As String
     Private advance_amt_str As String

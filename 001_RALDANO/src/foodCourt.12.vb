@@ -411,19 +411,19 @@ Partial Public Class foodCourt
             Parcel_btn.BackColor = Color.Blue : Parcel_btn.ForeColor = Color.White
             dine_in_btn.BackColor = Color.Red : dine_in_btn.ForeColor = Color.Yellow
             ResetOnlineSelection()
-            If Not String.IsNullOrEmpty(TableNumber) Then sub_button()
+            If Not String.IsNullOrEmpty(A) Then sub_button()
         ElseIf sv = "Delivery" OrElse sv = "توصيل" Then
             Delivery_btn.BackColor = Color.Red : Delivery_btn.ForeColor = Color.Yellow
             Parcel_btn.BackColor = Color.Blue : Parcel_btn.ForeColor = Color.White
             dine_in_btn.BackColor = Color.Blue : dine_in_btn.ForeColor = Color.White
             ResetOnlineSelection()
-            If Not String.IsNullOrEmpty(TableNumber) Then sub_button()
+            If Not String.IsNullOrEmpty(A) Then sub_button()
         ElseIf sv = "Parcel" OrElse sv = "سفري" Then
             Delivery_btn.BackColor = Color.Blue : Delivery_btn.ForeColor = Color.White
             Parcel_btn.BackColor = Color.Red : Parcel_btn.ForeColor = Color.Yellow
             dine_in_btn.BackColor = Color.Blue : dine_in_btn.ForeColor = Color.White
             ResetOnlineSelection()
-            If Not String.IsNullOrEmpty(TableNumber) Then sub_button()
+            If Not String.IsNullOrEmpty(A) Then sub_button()
         Else
             ' Online / delivery channel
             Dim channelName As String = sv

@@ -321,9 +321,9 @@ Partial Public Class foodCourt
                 If CDbl(tot_qty_lbl.Text) > 0 Then
                     If Not isVoucherNumberAllocated Then AllocateNextVoucherNumber()
                     If Parent_Voucher = "Sales Invoice" Then
-                        ' When kot_btn is RaldanoBlue, the token is neither refreshed before saving
+                        ' When kot_btn is SkyBlue, the token is neither refreshed before saving
                         ' nor stored after.
-                        If kot_btn.BackColor = Color.RaldanoBlue Then
+                        If kot_btn.BackColor = Color.SkyBlue Then
                         Else
                             ' The token is refreshed before save() so the saved bill carries the
                             ' token shown. token() after printing stores it and advances the
@@ -335,7 +335,7 @@ Partial Public Class foodCourt
                     save()
                     print("saveBtn")
                     If Parent_Voucher = "Sales Invoice" Then
-                        If kot_btn.BackColor = Color.RaldanoBlue Then
+                        If kot_btn.BackColor = Color.SkyBlue Then
                         Else
                             token()
                         End If

@@ -14,16 +14,16 @@ Partial Public Class inventory_management
     Dim form_Open As New ClassFormOpen
     Dim userPermission As String = ""
     Dim dynamicpanel As New Panel
-    Dim grid_row_height As Integer = 30
-    Dim form__back_color As Color = Color.MintCream
+    Friend grid_row_height As Integer = 30
+    Friend form__back_color As Color = Color.MintCream
     Dim form_font_color As Color = Color.Black
-    Dim grid_header_back_color As Color = Color.LightSeaGreen
-    Dim grid_header_font_color As Color = Color.Black
-    Dim grid_alter_back_color As Color = Color.White
-    Dim grid_alter_font_color As Color = Color.Black
-    Dim grid_default_back_color As Color = Color.WhiteSmoke
-    Dim grid_default_font_color As Color = Color.Black
-    Dim grid_sel_back_color As Color = Color.DodgerBlue
+    Friend grid_header_back_color As Color = Color.LightSeaGreen
+    Friend grid_header_font_color As Color = Color.Black
+    Friend grid_alter_back_color As Color = Color.White
+    Friend grid_alter_font_color As Color = Color.Black
+    Friend grid_default_back_color As Color = Color.WhiteSmoke
+    Friend grid_default_font_color As Color = Color.Black
+    Friend grid_sel_back_color As Color = Color.DodgerBlue
     Dim caption_back_color As Color = Color.MediumTurquoise
     Dim caption_font_color As Color = Color.AliceBlue
     Dim button_color As Color = Color.DarkTurquoise

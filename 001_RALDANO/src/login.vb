@@ -299,7 +299,7 @@ Public Class login
                     obj.gettable("select [shop_type],server_name,Vat_apply_type,Clients_data,Stock_keeping FROM [settings]")
                     If obj.dt.Rows.Count > 0 Then
                         Shoptype = obj.dt.Rows(0)(0).ToString
-                        Servername = obj.dt.Rows(0)(1).ToString
+                        Class_sharedData.Servername = obj.dt.Rows(0)(1).ToString
                         Taxtype = obj.dt.Rows(0)(2).ToString
                         Clients_data = obj.dt.Rows(0)(3).ToString
                         Stock_keeping = obj.dt.Rows(0)(4).ToString

@@ -48,7 +48,6 @@ Partial Public Class sales_invoice_POS
     Dim default_decimal_numbers As Integer
     Dim DecimalPoint As String
     Dim search_item As String
-    Dim pageWidth As Integer
     Dim promotions As Decimal
     Dim new_number As Integer
     Dim stringToCleanUp As String

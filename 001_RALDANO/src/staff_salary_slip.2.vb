@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Partial Public Class staff_salary_slip
     Inherits System.Windows.Forms.Form
 
-    Private Sub staff_salary_slip_Load(sender As Object, e As EventArgs)
+    Private Sub staff_salary_slip_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         salary_month_picker.Format = DateTimePickerFormat.Custom
         salary_month_picker.CustomFormat = "MMMMyyyy"
         salary_month_picker.ShowUpDown = True
@@ -422,7 +422,7 @@ Partial Public Class staff_salary_slip
         total_deduct_txt.Text = Format(Val(salary_deduct_txt.Text) + Val(advance_txt.Text) + Val(loan_txt.Text) + Val(insurance_txt.Text) + Val(misc_txt.Text) + Val(medical_txt.Text) + Val(id_renewal_txt.Text), "0.00")
         net_salary_txt.Text = Format(Val(total_salary_txt.Text) - Val(total_deduct_txt.Text), "0.00")
     End Sub
-    Private Sub worked_days_txt_TextChanged(sender As Object, e As EventArgs)
+    Private Sub worked_days_txt_TextChanged(sender As Object, e As EventArgs) Handles worked_days_txt.TextChanged
 
     End Sub
     Private Sub days_cal()
@@ -477,5 +477,304 @@ Partial Public Class staff_salary_slip
 
     End Sub
 
+    Public Sub clear()
+        staff_id_txt.Text = ""
+        staff_name_comb.SelectedIndex = -1
+        date_picker.Value = Now
+        narration_txt.Text = ""
+        payment_type.Text = "Cash"
+        display_name_comp.SelectedIndex = -1
+        online_trx_no.Text = ""
+        chq_no.Text = ""
+        basic_salary_txt.Text = ""
+        hra_txt.Text = ""
+        food_A_txt.Text = ""
+        transport_A_txt.Text = ""
+        comm_percent_txt.Text = ""
+        total_profit_txt.Text = ""
+        commision_amt_txt.Text = ""
+        commision_amt_txt1.Text = ""
+        old_balace_txt.Text = ""
+        overtime_hours_txt.Text = ""
+        over_time_rate_txt.Text = ""
+        overtime_amt_txt.Text = ""
+        total_salary_txt.Text = ""
+        leave_taken_txt.Text = ""
+        salary_deduct_txt.Text = ""
+        advance_txt.Text = ""
+        loan_txt.Text = ""
+        insurance_txt.Text = ""
+        medical_txt.Text = ""
+        id_renewal_txt.Text = ""
+        misc_txt.Text = ""
+        advance_txt1.Text = ""
+        loan_txt1.Text = ""
+        insurance_txt1.Text = ""
+        medical_txt1.Text = ""
+        id_renewal_txt1.Text = ""
+        misc_txt1.Text = ""
+        total_deduct_txt.Text = ""
+        net_salary_txt.Text = ""
+        paid_amt_txt.Text = ""
+        balance_amt_txt.Text = ""
+        days_cal()
+    End Sub
+
+    ''' <summary>
+    ''' Receipt numbers run over all account types: the highest stored number plus one, or 1 for an
+    ''' empty table.
+    ''' </summary>
+    Private Sub new_receipt_no()
+        obj.cmd.Parameters.Clear()
+        obj.gettable("SELECT MAX(CAST(receipt_no AS INT)) FROM [staff_pay_slip]")
+        If obj.dt.Rows.Count = 0 OrElse obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+            receipt_no_txt.Text = 1
+        Else
+            receipt_no_txt.Text = obj.dt.Rows(0)(0).ToString + 1
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the slip under its receipt number. An existing receipt is replaced (deleted and
+    ''' written again) after the update question.
+    ''' </summary>
+    Private Sub savebtn_Click(sender As Object, e As EventArgs) Handles savebtn.Click
+        Try
+            If acc_type_comb.Text = "" Then
+                MessageBox.Show("Account Type Missing..!!")
+                acc_type_comb.Focus()
+                Exit Sub
+            End If
+            If staff_id_txt.Text = "" Then
+                MessageBox.Show("Staff ID Missing..!!")
+                staff_id_txt.Focus()
+                Exit Sub
+            End If
+            If receipt_no_txt.Text = "" Then new_receipt_no()
+
+            obj.cmd.Parameters.Clear()
+            obj.cmd.Parameters.AddWithValue("@receipt_no", receipt_no_txt.Text)
+            obj.gettable("SELECT receipt_no FROM [staff_pay_slip] WHERE receipt_no=@receipt_no")
+            Dim exists As Boolean = obj.dt.Rows.Count > 0
+            Dim question As String = If(exists, Class_MessageHelper.updateMessage, Class_MessageHelper.SaveMessage)
+            If MsgBox(question, MsgBoxStyle.OkCancel) <> MsgBoxResult.Ok Then Exit Sub
+
+            ' Only a non-cash payment names the bank account it was paid from.
+            Dim bank_code As String = ""
+            If payment_type.Text <> "Cash" AndAlso display_name_comp.Text <> "" Then
+                obj.cmd.Parameters.AddWithValue("@display_name", display_name_comp.Text)
+                obj.gettable("SELECT [code] FROM [bank_account_master] WHERE display_name=@display_name")
+                If obj.dt.Rows.Count > 0 Then bank_code = obj.dt.Rows(0)(0).ToString
+            End If
+
+            obj.cmd.Parameters.Clear()
+            obj.cmd.Parameters.AddWithValue("@receipt_no", receipt_no_txt.Text)
+            obj.cmd.Parameters.AddWithValue("@account_type", acc_type_comb.Text)
+            ' The month is stored as the picker shows it ("MMMMyyyy"), which commission_calc
+            ' matches against.
+            obj.cmd.Parameters.AddWithValue("@month_and_year", salary_month_picker.Text)
+            obj.cmd.Parameters.AddWithValue("@receipt_date", date_picker.Value)
+            obj.cmd.Parameters.AddWithValue("@staff_id", staff_id_txt.Text)
+            obj.cmd.Parameters.AddWithValue("@narration", narration_txt.Text)
+            obj.cmd.Parameters.AddWithValue("@basic_salary", Val(basic_salary_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@HRA", Val(hra_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@food_allowance", Val(food_A_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@transportation_A", Val(transport_A_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@commision", Val(commision_amt_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@old_balance", Val(old_balace_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@ot_hours", Val(overtime_hours_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@ot_rate", Val(over_time_rate_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@ot_amount", Val(overtime_amt_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@total_salary", Val(total_salary_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@total_working_days", Val(total_days_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@worked_days", Val(worked_days_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@leave_days", Val(leave_taken_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@salary_deduction", Val(salary_deduct_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@advance", Val(advance_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@loan", Val(loan_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@insurance", Val(insurance_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@Medical", Val(medical_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@ID_Renewal", Val(id_renewal_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@Miscellaneous", Val(misc_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@total_deduction", Val(total_deduct_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@net_salary", Val(net_salary_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@paid_amount", Val(paid_amt_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@balance", Val(balance_amt_txt.Text))
+            obj.cmd.Parameters.AddWithValue("@user_id", Class_sharedData.UserId)
+            obj.cmd.Parameters.AddWithValue("@bank_holder_code", bank_code)
+
+            If exists Then obj.execon("delete [staff_pay_slip] WHERE receipt_no=@receipt_no")
+            obj.execon("insert into [staff_pay_slip] ([account_type],[month_and_year],[receipt_no],[receipt_date],[staff_id],[narration],[basic_salary],[HRA],[food_allowance],[transportation_A],[commision],[old_balance],[ot_hours],[ot_rate],[ot_amount],[total_salary],[total_working_days],[worked_days],[leave_days],[salary_deduction],[advance],[loan],[insurance],[Medical],[ID_Renewal],[Miscellaneous],[total_deduction],[net_salary],[paid_amount],[balance],[user_id],[bank_holder_code]) " &
+                       "values (@account_type,@month_and_year,@receipt_no,@receipt_date,@staff_id,@narration,@basic_salary,@HRA,@food_allowance,@transportation_A,@commision,@old_balance,@ot_hours,@ot_rate,@ot_amount,@total_salary,@total_working_days,@worked_days,@leave_days,@salary_deduction,@advance,@loan,@insurance,@Medical,@ID_Renewal,@Miscellaneous,@total_deduction,@net_salary,@paid_amount,@balance,@user_id,@bank_holder_code)")
+            obj.cmd.Parameters.Clear()
+
+            clear()
+            new_receipt_no()
+            Me.ActiveControl = staff_id_txt
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
+        End Try
+    End Sub
+
+    Private Sub deletebtn_Click(sender As Object, e As EventArgs) Handles deletebtn.Click
+        Try
+            obj.cmd.Parameters.Clear()
+            obj.cmd.Parameters.AddWithValue("@receipt_no", receipt_no_txt.Text)
+            obj.gettable("SELECT receipt_no FROM [staff_pay_slip] WHERE receipt_no=@receipt_no")
+            If obj.dt.Rows.Count > 0 Then
+                If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
+                    obj.execon("delete [staff_pay_slip] WHERE receipt_no=@receipt_no")
+                    clear()
+                    new_receipt_no()
+                End If
+            End If
+            obj.cmd.Parameters.Clear()
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
+        End Try
+    End Sub
+
+    Private Sub clearbtn_Click(sender As Object, e As EventArgs) Handles clearbtn.Click
+        clear()
+        new_receipt_no()
+    End Sub
+
+    Private Sub exitbtn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Enter loads the slip of the typed receipt number. The account type, staff and month are set
+    ''' first, because their change handlers reset or recalculate the boxes filled after them.
+    ''' </summary>
+    Private Sub receipt_no_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles receipt_no_txt.KeyPress
+        Try
+            If Asc(e.KeyChar) = 13 Then
+                Dim receipt_no As String = receipt_no_txt.Text
+                obj.cmd.Parameters.Clear()
+                obj.cmd.Parameters.AddWithValue("@receipt_no", receipt_no)
+                obj.gettable("SELECT A.[account_type],A.[month_and_year],A.[receipt_date],A.[staff_id],A.[narration],A.[basic_salary],A.[HRA],A.[food_allowance],A.[transportation_A],A.[commision],A.[old_balance],A.[ot_hours],A.[ot_rate],A.[ot_amount],A.[total_salary],A.[total_working_days],A.[worked_days],A.[leave_days],A.[salary_deduction],A.[advance],A.[loan],A.[insurance],A.[Medical],A.[ID_Renewal],A.[Miscellaneous],A.[total_deduction],A.[net_salary],A.[paid_amount],A.[balance],B.[first_name] FROM [staff_pay_slip] A LEFT JOIN [staff_master] B ON A.staff_id=B.staff_id WHERE A.receipt_no=@receipt_no")
+                obj.cmd.Parameters.Clear()
+                If obj.dt.Rows.Count > 0 Then
+                    Dim row As DataRow = obj.dt.Rows(0)
+                    acc_type_comb.Text = row(0).ToString
+                    clear()
+                    staff_id_txt.Text = row(3).ToString
+                    staff_name_comb.Text = row(29).ToString
+                    Dim slip_month As Date
+                    If Date.TryParseExact(row(1).ToString, "MMMMyyyy", Nothing, System.Globalization.DateTimeStyles.None, slip_month) Then
+                        salary_month_picker.Value = slip_month
+                    End If
+                    receipt_no_txt.Text = receipt_no
+                    date_picker.Value = CDate(row(2))
+                    narration_txt.Text = row(4).ToString
+                    basic_salary_txt.Text = row(5).ToString
+                    hra_txt.Text = row(6).ToString
+                    food_A_txt.Text = row(7).ToString
+                    transport_A_txt.Text = row(8).ToString
+                    commision_amt_txt.Text = row(9).ToString
+                    old_balace_txt.Text = row(10).ToString
+                    overtime_hours_txt.Text = row(11).ToString
+                    over_time_rate_txt.Text = row(12).ToString
+                    overtime_amt_txt.Text = row(13).ToString
+                    total_salary_txt.Text = row(14).ToString
+                    total_days_txt.Text = row(15).ToString
+                    worked_days_txt.Text = row(16).ToString
+                    leave_taken_txt.Text = row(17).ToString
+                    salary_deduct_txt.Text = row(18).ToString
+                    advance_txt.Text = row(19).ToString
+                    loan_txt.Text = row(20).ToString
+                    insurance_txt.Text = row(21).ToString
+                    medical_txt.Text = row(22).ToString
+                    id_renewal_txt.Text = row(23).ToString
+                    misc_txt.Text = row(24).ToString
+                    total_deduct_txt.Text = row(25).ToString
+                    net_salary_txt.Text = row(26).ToString
+                    paid_amt_txt.Text = row(27).ToString
+                    balance_amt_txt.Text = row(28).ToString
+                End If
+            End If
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
+        End Try
+    End Sub
+    Private Sub receipt_no_txt_TextChanged(sender As Object, e As EventArgs) Handles receipt_no_txt.TextChanged
+
+    End Sub
+
+    ' A typed amount recalculates the totals, as the overtime and commission boxes do.
+    Private Sub basic_salary_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles basic_salary_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub basic_salary_txt_TextChanged(sender As Object, e As EventArgs) Handles basic_salary_txt.TextChanged
+
+    End Sub
+    Private Sub hra_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles hra_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub hra_txt_TextChanged(sender As Object, e As EventArgs) Handles hra_txt.TextChanged
+
+    End Sub
+    Private Sub food_A_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles food_A_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub food_A_txt_TextChanged(sender As Object, e As EventArgs) Handles food_A_txt.TextChanged
+
+    End Sub
+    Private Sub transport_A_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles transport_A_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub transport_A_txt_TextChanged(sender As Object, e As EventArgs) Handles transport_A_txt.TextChanged
+
+    End Sub
+    Private Sub advance_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles advance_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub advance_txt_TextChanged(sender As Object, e As EventArgs) Handles advance_txt.TextChanged
+
+    End Sub
+    Private Sub loan_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles loan_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub loan_txt_TextChanged(sender As Object, e As EventArgs) Handles loan_txt.TextChanged
+
+    End Sub
+    Private Sub insurance_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles insurance_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub insurance_txt_TextChanged(sender As Object, e As EventArgs) Handles insurance_txt.TextChanged
+
+    End Sub
+    Private Sub medical_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles medical_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub medical_txt_TextChanged(sender As Object, e As EventArgs) Handles medical_txt.TextChanged
+
+    End Sub
+    Private Sub id_renewal_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles id_renewal_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub id_renewal_txt_TextChanged(sender As Object, e As EventArgs) Handles id_renewal_txt.TextChanged
+
+    End Sub
+    Private Sub misc_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles misc_txt.KeyUp
+        grand_salary_calc()
+    End Sub
+    Private Sub misc_txt_TextChanged(sender As Object, e As EventArgs) Handles misc_txt.TextChanged
+
+    End Sub
+
+    ' Worked days and leave days make up the month's total days, so typing one sets the other.
+    Private Sub worked_days_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles worked_days_txt.KeyUp
+        leave_taken_txt.Text = Val(total_days_txt.Text) - Val(worked_days_txt.Text)
+        grand_salary_calc()
+    End Sub
+    Private Sub leave_taken_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles leave_taken_txt.KeyUp
+        worked_days_txt.Text = Val(total_days_txt.Text) - Val(leave_taken_txt.Text)
+        grand_salary_calc()
+    End Sub
+    Private Sub leave_taken_txt_TextChanged(sender As Object, e As EventArgs) Handles leave_taken_txt.TextChanged
+
+    End Sub
 
 End Class

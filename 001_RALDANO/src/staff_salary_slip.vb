@@ -10,11 +10,7 @@ Partial Public Class staff_salary_slip
     Friend WithEvents Column18 As DataGridViewTextBoxColumn
     Friend WithEvents Column20 As DataGridViewTextBoxColumn
 
-    ''' <summary>
-    ''' Declared without New, so it is Nothing until assigned; any member access before that throws
-    ''' NullReferenceException.
-    ''' </summary>
-    Dim obj As Class1
+    Dim obj As New Class1
 
     ''' <summary>
     ''' Despite the _str suffix, these are Decimal fields, so each starts at 0 for every new form

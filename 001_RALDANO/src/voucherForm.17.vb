@@ -14,6 +14,128 @@ Partial Public Class voucherForm
     Inherits Form
 
 
+    ''' <summary>
+    ''' Clears obj.cmd and adds every header parameter of the invoice, history and hold inserts
+    ''' (SQL Server path), so it can run again after the voucher number changes. The inserts that
+    ''' follow in save add their own parameters on top of these.
+    ''' </summary>
+    Private Sub insertParameters()
+        obj.cmd.Parameters.Clear()
+        obj.cmd.Parameters.AddWithValue("@company", CompanyId)
+        obj.cmd.Parameters.AddWithValue("@branch", BranchId)
+        checkout_Paid_amt = ClassVoucherSharedData.shared_paidAmount
+        checkout_Bal_amt = ClassVoucherSharedData.shared_BalanceAmount
+        checkout_refer_no = ClassVoucherSharedData.shared_reference_no
+        checkout_amount_received = ClassVoucherSharedData.shared_amount_received
+        checkout_change_return = ClassVoucherSharedData.shared_change_return
+        VoucherNo = invoicenotxt.Text
+        obj.cmd.Parameters.AddWithValue("@voucher_no", VoucherNo)
+
+        ' 1 = cash, 2 = due, 3 = due with part payment, from the checkout balances.
+        If checkout_Bal_amt = 0 Then
+            obj.cmd.Parameters.AddWithValue("@invoice_type", 1)
+        ElseIf checkout_Bal_amt > 0 And checkout_Paid_amt > 0 Then
+            obj.cmd.Parameters.AddWithValue("@invoice_type", 3)
+        Else
+            obj.cmd.Parameters.AddWithValue("@invoice_type", 2)
+        End If
+
+        ' The chosen ledger is the client; without one the cash ledger stands in, or id 10 when it
+        ' is missing.
+        If Val(clientIdTxt.Text) > 0 Then
+            client_id = clientIdTxt.Text
+        Else
+            obj.gettable("select id from [account_ledger] where ledger_name = N'Cash A/c' and " & GetCompanyBranchFilter(""))
+            If obj.dt.Rows.Count > 0 Then
+                client_id = obj.dt.Rows(0)(0).ToString
+            Else
+                client_id = 10
+            End If
+        End If
+        obj.cmd.Parameters.AddWithValue("@client", client_id)
+        If walk_in_client_radio_button.Checked = True Then
+            obj.cmd.Parameters.AddWithValue("@walk_in_client", ClientDetails.Text)
+        Else
+            obj.cmd.Parameters.AddWithValue("@walk_in_client", "")
+        End If
+        obj.cmd.Parameters.AddWithValue("@date", ClassFormControls.FormatDbDate(entrydate.Value))
+        obj.cmd.Parameters.AddWithValue("@time", ClassFormControls.FormatDbTime(entryTime.Value))
+        obj.cmd.Parameters.AddWithValue("@taxable_amt", taxable_total_val)
+        obj.cmd.Parameters.AddWithValue("@nontaxable_amt", nontaxable_total_val)
+        obj.cmd.Parameters.AddWithValue("@sub_total", Val(SubTotal_txt.Text))
+        obj.cmd.Parameters.AddWithValue("@discount", Val(disc_from_gross_txt.Text))
+        obj.cmd.Parameters.AddWithValue("@taxable_disc_amt", GetTaxableDiscountAmount())
+        obj.cmd.Parameters.AddWithValue("@gross_amt", Val(gross_amt_2.Text))
+        obj.cmd.Parameters.AddWithValue("@vat_cgst_amount", Val(vattext.Text))
+        obj.cmd.Parameters.AddWithValue("@sgst_amount", Val(SgstTotalAmountTxt.Text))
+        obj.cmd.Parameters.AddWithValue("@igst_amount", Val(IgstTotalAmountTxt.Text))
+        obj.cmd.Parameters.AddWithValue("@cess_amount", Val(CessTotalAmountTxt.Text))
+        obj.cmd.Parameters.AddWithValue("@net_amt", Val(Netamttxt.Text))
+        obj.cmd.Parameters.AddWithValue("@Return_amt", Val(return_amt.Text))
+        obj.cmd.Parameters.AddWithValue("@freight_amt", Val(freight_amt_txt.Text))
+        obj.cmd.Parameters.AddWithValue("@discountFromNet", Val(disc_from_net_txt.Text))
+        obj.cmd.Parameters.AddWithValue("@rounding_off", Val(Round_off_txt.Text))
+        obj.cmd.Parameters.AddWithValue("@Net_payable", Val(net_amt_label.Text))
+        obj.cmd.Parameters.AddWithValue("@Paid_amt", Val(checkout_Paid_amt))
+        obj.cmd.Parameters.AddWithValue("@Bal_amt", Val(checkout_Bal_amt))
+        obj.cmd.Parameters.AddWithValue("@amount_received", Val(checkout_amount_received))
+        obj.cmd.Parameters.AddWithValue("@change_return", Val(checkout_change_return))
+        obj.cmd.Parameters.AddWithValue("@advance_amt", 0)
+        obj.cmd.Parameters.AddWithValue("@client_balanace", Val(client_balance_txt.Text))
+
+        ' The number box holds the original invoice of a Sales Invoice or Credit Note, and the
+        ' returned voucher of any other type, as DATA_FETCH loads them back.
+        If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Then
+            obj.cmd.Parameters.AddWithValue("@originalInvoice_no", origin_invoice_no.Text)
+            obj.cmd.Parameters.AddWithValue("@return_trx_no", "")
+        Else
+            obj.cmd.Parameters.AddWithValue("@originalInvoice_no", "")
+            obj.cmd.Parameters.AddWithValue("@return_trx_no", origin_invoice_no.Text)
+        End If
+        ' The fetched document's number goes to the column of its type.
+        Dim quotation_no As String = ""
+        Dim contract_no As String = ""
+        Dim order_no As String = ""
+        Select Case Order_Parent_voucher
+            Case "Quotation"
+                quotation_no = order_no_txt.Text
+            Case "contract"
+                contract_no = order_no_txt.Text
+            Case Else
+                order_no = order_no_txt.Text
+        End Select
+        obj.cmd.Parameters.AddWithValue("@quotation_no", quotation_no)
+        obj.cmd.Parameters.AddWithValue("@contract_no", contract_no)
+        obj.cmd.Parameters.AddWithValue("@order_no", order_no)
+        ' A typed reference (the supplier's bill number) comes before the checkout reference.
+        If refernotxt.Text <> "" Then
+            obj.cmd.Parameters.AddWithValue("@refer_no", refernotxt.Text)
+        Else
+            obj.cmd.Parameters.AddWithValue("@refer_no", If(checkout_refer_no, ""))
+        End If
+        If orderDatePicker.Checked Then
+            obj.cmd.Parameters.AddWithValue("@dueOrderdate", ClassFormControls.FormatDbDate(orderDatePicker.Value))
+        Else
+            obj.cmd.Parameters.AddWithValue("@dueOrderdate", "")
+        End If
+        obj.cmd.Parameters.AddWithValue("@amount_in_words", If(amountinarabic, ""))
+        obj.cmd.Parameters.AddWithValue("@service_ticket_no", "")
+        obj.cmd.Parameters.AddWithValue("@service_item_no", If(service_item_no, ""))
+        obj.cmd.Parameters.AddWithValue("@aditional_terms", "")
+        obj.cmd.Parameters.AddWithValue("@Hijri_date", hijriDateLabel.Text)
+        obj.cmd.Parameters.AddWithValue("@financial_year", financial_Year)
+        If PaymentTermsCombo.SelectedValue IsNot Nothing AndAlso IsNumeric(PaymentTermsCombo.SelectedValue) Then
+            obj.cmd.Parameters.AddWithValue("@paymentTerms", Convert.ToInt32(PaymentTermsCombo.SelectedValue))
+        Else
+            obj.cmd.Parameters.AddWithValue("@paymentTerms", DBNull.Value)
+        End If
+        obj.cmd.Parameters.AddWithValue("@narration", notes_richtext.Text)
+        If Val(voucherId) > 0 Then obj.cmd.Parameters.AddWithValue("@voucher_type_id", Val(voucherId)) Else obj.cmd.Parameters.AddWithValue("@voucher_type_id", DBNull.Value)
+        obj.cmd.Parameters.AddWithValue("@username", UserId)
+        obj.cmd.Parameters.AddWithValue("@entryDate", ClassFormControls.FormatDbDateTime(DateTime.Now))
+        obj.cmd.Parameters.AddWithValue("@editDate", ClassFormControls.FormatDbDateTime(DateTime.Now))
+    End Sub
+
     Sub save()
         Try
             ' The flag is cleared first, so any failure leaves it False. It is set True only at

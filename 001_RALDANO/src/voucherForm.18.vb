@@ -155,9 +155,9 @@ Partial Public Class voucherForm
                         obj.cmd.Parameters.AddWithValue("@EXPIRY", ClassFormControls.FormatDbDate(CType(expDateCell, Date)))
                     ElseIf Date.TryParseExact(expDateStr, dateFormats,
                                               System.Globalization.CultureInfo.InvariantCulture,
-                                              Globalization.DateTimeStyles.None, tmp) Then
+                                              System.Globalization.DateTimeStyles.None, tmp) Then
                         obj.cmd.Parameters.AddWithValue("@EXPIRY", ClassFormControls.FormatDbDate(tmp))
-                    ElseIf Date.TryParse(expDateStr, ClassFormControls.DefaultCulture, Globalization.DateTimeStyles.None, tmp) Then
+                    ElseIf Date.TryParse(expDateStr, ClassFormControls.DefaultCulture, System.Globalization.DateTimeStyles.None, tmp) Then
                         obj.cmd.Parameters.AddWithValue("@EXPIRY", ClassFormControls.FormatDbDate(tmp))
                     ElseIf Date.TryParse(expDateStr, tmp) Then
                         obj.cmd.Parameters.AddWithValue("@EXPIRY", ClassFormControls.FormatDbDate(tmp))

@@ -166,7 +166,7 @@ Partial Public Class voucherForm
     Public editing_Number As Integer = 0
 
     Private isStockRejected As Boolean = False
-    Private focusGridOnNextActivate As Boolean = False
+    Friend focusGridOnNextActivate As Boolean = False
 
     Private Sub print()
         Try

@@ -12,6 +12,96 @@ Imports System.Drawing.Printing
 Partial Public Class voucherForm
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Puts a product entered in the voucher (or handed over by ProductMaster_simpleForm) on
+    ''' obj.cmd and writes it through insert_To_product_master: a new barcode becomes a new product
+    ''' with one base unit, a known one gets the new prices. Prices entered with tax are stored
+    ''' without it, as insert_To_product_master does for a known item.
+    ''' </summary>
+    Public Sub ProductMaster_parameters(ByVal mode As String, ByVal barcode As String, ByVal description As String, ByVal category As String, ByVal unit As String, ByVal cost As Decimal, ByVal salePrice As Decimal, ByVal taxPercent As Decimal)
+        Try
+            If inclusiveTaxPrice_checkbox.Checked AndAlso taxPercent > 0 Then
+                cost = Math.Round(cost / (1 + (taxPercent / 100)), 5)
+                salePrice = Math.Round(salePrice / (1 + (taxPercent / 100)), 5)
+            End If
+
+            obj.cmd.Parameters.Clear()
+            obj.cmd.Parameters.AddWithValue("@barcode", barcode)
+            obj.cmd.Parameters.AddWithValue("@categoryName", category)
+            If language = "AR" Then
+                obj.gettable("SELECT [id] FROM [Category_master] WHERE [category_nameAR] = @categoryName and " & GetCompanyBranchFilter(""))
+            Else
+                obj.gettable("SELECT [id] FROM [Category_master] WHERE [category_nameEN] = @categoryName and " & GetCompanyBranchFilter(""))
+            End If
+            Dim categoryId As Object = DBNull.Value
+            If obj.dt.Rows.Count > 0 Then categoryId = obj.dt.Rows(0)(0)
+
+            ' A new product takes the next ProductId, which is also its code. The history row of a
+            ' known item (matched as insert_To_product_master matches it) keeps that item's product.
+            obj.gettable("SELECT ISNULL(MAX([ProductId]), 0) + 1 FROM [Product_master]")
+            Dim newProductId As Integer = CInt(obj.dt.Rows(0)(0))
+            Dim historyProductId As Integer = newProductId
+            Dim itemQuery As String = "SELECT [ProductId] FROM [product_items] WHERE [barcode] = @barcode and " & GetCompanyBranchFilter("")
+            If Not String.IsNullOrEmpty(product_itemId) Then
+                obj.cmd.Parameters.AddWithValue("@lookupItemId", product_itemId)
+                itemQuery &= " and itemId = @lookupItemId"
+            ElseIf umcombo.Text <> "" Then
+                obj.cmd.Parameters.AddWithValue("@lookupUnit", umcombo.Text)
+                itemQuery &= " and unit = @lookupUnit"
+            End If
+            obj.gettable(itemQuery)
+            If obj.dt.Rows.Count > 0 Then historyProductId = CInt(obj.dt.Rows(0)(0))
+
+            Dim today As Date = Date.Today
+            obj.cmd.Parameters.AddWithValue("@productId", newProductId)
+            obj.cmd.Parameters.AddWithValue("@history_productId", historyProductId)
+            obj.cmd.Parameters.AddWithValue("@company", CompanyId)
+            obj.cmd.Parameters.AddWithValue("@branch", BranchId)
+            obj.cmd.Parameters.AddWithValue("@code", newProductId.ToString())
+            obj.cmd.Parameters.AddWithValue("@product_nameEN", description)
+            obj.cmd.Parameters.AddWithValue("@product_nameAR", description)
+            obj.cmd.Parameters.AddWithValue("@min_stock", 0)
+            obj.cmd.Parameters.AddWithValue("@max_stock", 0)
+            obj.cmd.Parameters.AddWithValue("@batchno", If(Batchno, ""))
+            obj.cmd.Parameters.AddWithValue("@accounts_type", 1)
+            obj.cmd.Parameters.AddWithValue("@taxExemption", "")
+            obj.cmd.Parameters.AddWithValue("@notes", "")
+            obj.cmd.Parameters.AddWithValue("@description", "")
+            obj.cmd.Parameters.AddWithValue("@hsn_code", "")
+            obj.cmd.Parameters.AddWithValue("@category", categoryId)
+            obj.cmd.Parameters.AddWithValue("@sub_category", DBNull.Value)
+            obj.cmd.Parameters.AddWithValue("@brand", DBNull.Value)
+            obj.cmd.Parameters.AddWithValue("@store", 1)
+            obj.cmd.Parameters.AddWithValue("@location", "")
+            obj.cmd.Parameters.AddWithValue("@item_type", "")
+            ' Tax status 1: the item takes its category's tax rate.
+            obj.cmd.Parameters.AddWithValue("@taxstatus", 1)
+            obj.cmd.Parameters.AddWithValue("@status", 1)
+            obj.cmd.Parameters.AddWithValue("@line_no", 1)
+            obj.cmd.Parameters.AddWithValue("@unit", unit)
+            obj.cmd.Parameters.AddWithValue("@conversion", 1)
+            obj.cmd.Parameters.AddWithValue("@cost", cost)
+            obj.cmd.Parameters.AddWithValue("@sale_price", salePrice)
+            obj.cmd.Parameters.AddWithValue("@wholesale_price", salePrice)
+            obj.cmd.Parameters.AddWithValue("@min_sale_price", 0)
+            obj.cmd.Parameters.AddWithValue("@max_sale_price", 0)
+            obj.cmd.Parameters.AddWithValue("@discount", 0)
+            obj.cmd.Parameters.AddWithValue("@disc_type", "Fixed")
+            obj.cmd.Parameters.AddWithValue("@size", "")
+            obj.cmd.Parameters.AddWithValue("@color", "")
+            obj.cmd.Parameters.AddWithValue("@mode", "Base Unit")
+            obj.cmd.Parameters.AddWithValue("@date", today)
+            obj.cmd.Parameters.AddWithValue("@editeddate", today)
+            obj.cmd.Parameters.AddWithValue("@username", UserId)
+            obj.cmd.Parameters.Add("@image", SqlDbType.VarBinary).Value = DBNull.Value
+
+            insert_To_product_master(barcode)
+            obj.cmd.Parameters.Clear()
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
+        End Try
+    End Sub
+
     Private Sub insert_To_product_master(Barcode As String)
         Dim accessMaster As New Class1
 

@@ -376,6 +376,9 @@ Partial Public Class voucherForm
         End Try
     End Sub
 
+    Private _cachedUnitsTable As DataTable
+    Private _cachedUnitsCompanyId As String
+
     Private Sub loadAllUnits()
         Try
             ' Units are cached per CompanyId, so the query runs again only when the company

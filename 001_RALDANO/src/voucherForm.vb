@@ -136,11 +136,7 @@ Partial Public Class voucherForm
     Dim logo_type As String
     Dim cust_vat_no_str As String
     Dim customer_id_str As String
-    ''' <summary>
-    ''' currencies starts as Nothing. It must be given a List before Add or For Each is used on it,
-    ''' or a NullReferenceException follows.
-    ''' </summary>
-    Private currencies As List(Of CurrencyInfo)
+    Private currencies As New List(Of CurrencyInfo)
     Dim amountinarabic As String
     Dim barcode_str_main_sub As String
     Dim additional_printer_type_str As String

@@ -1,0 +1,84 @@
+#!/usr/bin/env bash
+# Builds, tests and starts the programs on Debian with Mono.
+#   ./run.sh test       build everything and run the tests (ends with "N passed, N failed")
+#   ./run.sh raldano    start RALDANO (with PostgreSQL and the SQL Server stand-in)
+#   ./run.sh activator  start the licence-activation tool
+set -euo pipefail
+top=$(cd "$(dirname "$0")" && pwd)
+state=${RALDANO_STATE:-/tmp/raldano-run}
+pgport=${RALDANO_PG_PORT:-5439}
+mkdir -p "$state"; chmod 755 "$state"
+
+deps() {
+    local need=()
+    command -v mono >/dev/null || need+=(mono-complete)
+    command -v xvfb-run >/dev/null || need+=(xvfb xauth)
+    [ -x /usr/lib/postgresql/15/bin/initdb ] || need+=(postgresql postgresql-contrib)
+    [ -e /usr/lib/x86_64-linux-gnu/gssntlmssp/gssntlmssp.so ] || need+=(gss-ntlmssp)
+    if [ ${#need[@]} -gt 0 ]; then
+        apt-get update -qq
+        DEBIAN_FRONTEND=noninteractive apt-get install -y -qq --no-install-recommends "${need[@]}" >/dev/null
+    fi
+}
+
+build() {
+    dotnet build "$top/001_RALDANO/src/RALDANO.vbproj" -nologo -v q
+    dotnet build "$top/002_activator/src/activator.vbproj" -nologo -v q
+    dotnet build "$top/stubs/sqlserver/sqlserver.vbproj" -nologo -v q
+}
+
+# PostgreSQL (run as the postgres user, which it requires) and the SQL Server stand-in on 127.0.0.1:1433
+services() {
+    local bin=/usr/lib/postgresql/15/bin data="$state/pg"
+    if [ ! -d "$data" ]; then
+        install -d -o postgres "$data"
+        runuser -u postgres -- "$bin/initdb" -D "$data" -A trust -U postgres >/dev/null
+    fi
+    chown -R postgres "$data"
+    runuser -u postgres -- "$bin/pg_isready" -h 127.0.0.1 -p "$pgport" -q ||
+        runuser -u postgres -- "$bin/pg_ctl" -D "$data" -o "-p $pgport -k $data -c listen_addresses=127.0.0.1" -l "$data/log" -w start >/dev/null
+    if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
+        SQLSERVER_STANDIN_PG="Host=127.0.0.1;Port=$pgport;Username=postgres;Database=postgres" \
+            nohup dotnet "$top/stubs/sqlserver/bin/Debug/net10.0/sqlserver.dll" >"$state/sqlserver.log" 2>&1 &
+        echo $! >"$state/sqlserver.pid"
+        for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
+    fi
+    echo "WORKGROUP:$(whoami):standin" >"$state/ntlm_users"
+    export NTLM_USER_FILE="$state/ntlm_users" MONO_IOMAP=all
+}
+
+config() {   # ServerConfig.txt beside the exe points the program at the stand-in
+    printf 'ServerName=127.0.0.1\nDatabaseName=inventory\n' >"$1/ServerConfig.txt"
+}
+
+case "${1:-}" in
+test)
+    deps; build
+    dotnet build "$top/tests/RALDANO.Tests/RALDANO.Tests.vbproj" -nologo -v q
+    services
+    trap 'kill "$(cat "$state/sqlserver.pid" 2>/dev/null)" 2>/dev/null; runuser -u postgres -- /usr/lib/postgresql/15/bin/pg_ctl -D "$state/pg" stop -m fast >/dev/null 2>&1' EXIT
+    out=$(mktemp)
+    set +e
+    xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+        "$top/tests/RALDANO.Tests/bin/Debug/net48/RALDANO.Tests.dll" -noshadow 2>&1 | tee "$out"
+    rc=${PIPESTATUS[0]}
+    set -e
+    total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
+    failed=$(grep -oE 'Failed: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
+    errors=$(grep -oE 'Errors: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
+    skipped=$(grep -oE 'Skipped: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
+    echo "$((total - failed - skipped)) passed, $((failed + errors)) failed"
+    exit "$rc" ;;
+raldano)
+    deps; build; services
+    bin="$top/001_RALDANO/src/bin/Debug/net48"; config "$bin"
+    cd "$bin"
+    if [ -n "${DISPLAY:-}" ]; then exec mono RALDANO.exe; else exec xvfb-run -a mono RALDANO.exe; fi ;;
+activator)
+    deps; build; services
+    bin="$top/002_activator/src/bin/Debug/net48"; config "$bin"
+    cd "$bin"
+    if [ -n "${DISPLAY:-}" ]; then exec mono activator.exe; else exec xvfb-run -a mono activator.exe; fi ;;
+*)
+    sed -n '2,5p' "$0"; exit 2 ;;
+esac

@@ -1,0 +1,611 @@
+' SQL Server stand-in: the T-SQL -> PostgreSQL writer. It re-emits a ScriptDom fragment token by token and
+' splices in the rewritten text of the fragments that differ in PostgreSQL (names, literals, variables,
+' functions, types, TOP, APPLY, UPDATE/DELETE ... FROM). Variables are inlined as literals, so every
+' statement it writes is plain SQL text. Names are lower-cased and quoted; result-column spelling is kept
+' on the .NET side (ResultNames).
+Imports System.Globalization
+Imports System.Text
+Imports Microsoft.SqlServer.TransactSql.ScriptDom
+
+Friend Class PgWriter
+    Private ReadOnly toks As IList(Of TSqlParserToken)
+    Private ReadOnly starts As New Dictionary(Of Integer, List(Of TSqlFragment))
+    Private ReadOnly ord As New Dictionary(Of TSqlFragment, Integer)(ReferenceEqualityComparer.Instance)
+    Private ReadOnly vars As Frame
+
+    Private Class Collector : Inherits TSqlFragmentVisitor
+        Public Items As New List(Of TSqlFragment)
+        Public Overrides Sub Visit(node As TSqlFragment)
+            Items.Add(node)
+        End Sub
+    End Class
+
+    Sub New(root As TSqlFragment, frame As Frame)
+        toks = root.ScriptTokenStream
+        vars = frame
+        Dim c As New Collector()
+        root.Accept(c)
+        For i = 0 To c.Items.Count - 1
+            Dim f = c.Items(i)
+            If ord.ContainsKey(f) Then Continue For
+            ord(f) = i
+            If f.FirstTokenIndex < 0 Then Continue For
+            Dim l As List(Of TSqlFragment) = Nothing
+            If Not starts.TryGetValue(f.FirstTokenIndex, l) Then l = New List(Of TSqlFragment) : starts(f.FirstTokenIndex) = l
+            l.Add(f)
+        Next
+    End Sub
+
+    ' ---- core ----
+    Function Emit(f As TSqlFragment) As String
+        If f Is Nothing Then Return ""
+        Dim r = Handle(f)
+        If r IsNot Nothing Then Return r
+        Return Raw(f)
+    End Function
+
+    ' A whole statement, without the trailing semicolon.
+    Function Stmt(s As TSqlFragment) As String
+        Return Emit(s).TrimEnd(" "c, ";"c, ChrW(13), ChrW(10), ChrW(9))
+    End Function
+
+    Function Raw(f As TSqlFragment) As String
+        If f.FirstTokenIndex < 0 Then Return ""
+        Dim o As Integer = -1
+        ord.TryGetValue(f, o)
+        Return EmitRange(f.FirstTokenIndex, f.LastTokenIndex, o)
+    End Function
+
+    Function EmitRange(a As Integer, b As Integer, minOrd As Integer) As String
+        Dim sb As New StringBuilder()
+        Dim i = a
+        While i <= b
+            Dim pick As TSqlFragment = Nothing
+            Dim l As List(Of TSqlFragment) = Nothing
+            If starts.TryGetValue(i, l) Then
+                For Each g In l
+                    If ord(g) > minOrd AndAlso g.LastTokenIndex <= b AndAlso g.LastTokenIndex >= i Then pick = g : Exit For
+                Next
+            End If
+            If pick IsNot Nothing Then
+                sb.Append(Emit(pick))
+                i = pick.LastTokenIndex + 1
+            ElseIf toks(i).TokenType = TSqlTokenType.Exists Then
+                i += 1 ' ExistsPredicate starts at its "(" and writes EXISTS itself
+            ElseIf toks(i).TokenType = TSqlTokenType.Collate Then
+                ' COLLATE x_CS_AS: the one case-sensitive comparison; compare as text
+                sb.Append("::text ")
+                i += 1
+                While i <= b AndAlso (toks(i).TokenType = TSqlTokenType.WhiteSpace OrElse toks(i).TokenType = TSqlTokenType.Identifier)
+                    i += 1
+                End While
+            Else
+                sb.Append(toks(i).Text)
+                i += 1
+            End If
+        End While
+        Return sb.ToString()
+    End Function
+
+    Shared Function Q(name As String) As String
+        Return """" & name.ToLowerInvariant().Replace("""", """""") & """"
+    End Function
+
+    Shared Function Lit(v As Object) As String
+        If v Is Nothing OrElse TypeOf v Is DBNull Then Return "NULL"
+        Select Case True
+            Case TypeOf v Is String : Return "'" & CStr(v).Replace(ChrW(0), "").Replace("'", "''") & "'"
+            Case TypeOf v Is Boolean : Return If(CBool(v), "1", "0")
+            Case TypeOf v Is DateTime : Return "'" & CDate(v).ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture) & "'::timestamp"
+            Case TypeOf v Is DateTimeOffset : Return "'" & CType(v, DateTimeOffset).DateTime.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture) & "'::timestamp"
+            Case TypeOf v Is TimeSpan : Return "'" & CType(v, TimeSpan).ToString("c", CultureInfo.InvariantCulture) & "'::time"
+            Case TypeOf v Is Byte() : Return "'\x" & Convert.ToHexString(CType(v, Byte())) & "'::bytea"
+            Case TypeOf v Is Guid : Return "'" & v.ToString() & "'::uuid"
+            Case TypeOf v Is Double OrElse TypeOf v Is Single
+                Dim d = Convert.ToDouble(v)
+                If Double.IsNaN(d) OrElse Double.IsInfinity(d) Then Return "NULL"
+                Dim s = CDec(d).ToString(CultureInfo.InvariantCulture)
+                Return If(d < 0, "(" & s & ")", s)
+            Case TypeOf v Is Decimal, TypeOf v Is Integer, TypeOf v Is Long, TypeOf v Is Short, TypeOf v Is Byte, TypeOf v Is SByte, TypeOf v Is UInteger, TypeOf v Is ULong, TypeOf v Is UShort
+                Dim s = Convert.ToString(v, CultureInfo.InvariantCulture)
+                Return If(s.StartsWith("-"), "(" & s & ")", s)
+        End Select
+        Return Lit(v.ToString())
+    End Function
+
+    ' ---- types ----
+    Shared Function SqlTypeSpec(dt As DataTypeReference) As String
+        Dim name = dt.Name.BaseIdentifier.Value.ToLowerInvariant()
+        Dim sdt = TryCast(dt, ParameterizedDataTypeReference)
+        If sdt IsNot Nothing AndAlso sdt.Parameters.Count > 0 Then
+            Return name & "(" & String.Join(",", sdt.Parameters.Select(Function(p) If(TypeOf p Is MaxLiteral, "max", p.Value))) & ")"
+        End If
+        Select Case name
+            Case "nvarchar", "varchar", "nchar", "char", "varbinary", "binary" : Return name & "(" & If(name.StartsWith("var") OrElse name.StartsWith("nvar"), "30", "1") & ")"
+            Case "decimal", "numeric" : Return name & "(18,0)"
+            Case "sysname" : Return "nvarchar(128)"
+        End Select
+        Return name
+    End Function
+
+    Shared Function PgType(dt As DataTypeReference) As String
+        Return PgTypeOf(SqlTypeSpec(dt))
+    End Function
+
+    Shared Function PgTypeOf(spec As String) As String
+        Dim name = spec.Split("("c)(0).Trim()
+        Dim args = If(spec.Contains("("), spec.Substring(spec.IndexOf("("c) + 1).TrimEnd(")"c), "")
+        Select Case name
+            Case "int", "integer", "smallint", "tinyint" : Return "integer"
+            Case "bigint" : Return "bigint"
+            Case "bit" : Return "smallint"
+            Case "decimal", "numeric", "dec" : Return "numeric(" & args & ")"
+            Case "money" : Return "numeric(19,4)"
+            Case "smallmoney" : Return "numeric(10,4)"
+            Case "float", "double" : Return "double precision"
+            Case "real" : Return "real"
+            Case "datetime", "smalldatetime" : Return "timestamp(3)"
+            Case "datetime2" : Return "timestamp"
+            Case "datetimeoffset" : Return "timestamptz"
+            Case "date" : Return "date"
+            Case "time" : Return "time"
+            Case "image", "varbinary", "binary", "timestamp", "rowversion" : Return "bytea"
+            Case "uniqueidentifier" : Return "uuid"
+            Case Else : Return "citext"
+        End Select
+    End Function
+
+    ' ---- result names, as SQL Server names the columns of a query ----
+    ' The table of a "SELECT * FROM t" (one table, no joins), whose column spellings name the star's columns.
+    Shared Function StarTable(qe As QueryExpression) As SchemaObjectName
+        Dim qs = TryCast(qe, QuerySpecification)
+        If qs Is Nothing OrElse qs.FromClause Is Nothing OrElse qs.FromClause.TableReferences.Count <> 1 Then Return Nothing
+        Dim t = TryCast(qs.FromClause.TableReferences(0), NamedTableReference)
+        Return If(t Is Nothing, Nothing, t.SchemaObject)
+    End Function
+
+    Shared Function ResultNames(qe As QueryExpression) As List(Of String)
+        Dim l As New List(Of String)
+        While TypeOf qe Is BinaryQueryExpression OrElse TypeOf qe Is QueryParenthesisExpression
+            qe = If(TypeOf qe Is BinaryQueryExpression, CType(qe, BinaryQueryExpression).FirstQueryExpression, CType(qe, QueryParenthesisExpression).QueryExpression)
+        End While
+        Dim qs = TryCast(qe, QuerySpecification)
+        If qs Is Nothing Then Return l
+        For Each e In qs.SelectElements
+            If TypeOf e Is SelectStarExpression Then
+                l.Add(Nothing)
+            ElseIf TypeOf e Is SelectScalarExpression Then
+                Dim s = CType(e, SelectScalarExpression)
+                If s.ColumnName IsNot Nothing Then
+                    l.Add(s.ColumnName.Value)
+                ElseIf TypeOf s.Expression Is ColumnReferenceExpression AndAlso CType(s.Expression, ColumnReferenceExpression).MultiPartIdentifier IsNot Nothing Then
+                    l.Add(CType(s.Expression, ColumnReferenceExpression).MultiPartIdentifier.Identifiers.Last().Value)
+                Else
+                    l.Add("")
+                End If
+            Else
+                l.Add("")
+            End If
+        Next
+        Return l
+    End Function
+
+    ' ---- handlers ----
+    Private Function Handle(f As TSqlFragment) As String
+        Select Case True
+            Case TypeOf f Is Identifier : Return Q(CType(f, Identifier).Value)
+            Case TypeOf f Is SchemaObjectName : Return ObjName(CType(f, SchemaObjectName))
+            Case TypeOf f Is ColumnReferenceExpression
+                Dim c = CType(f, ColumnReferenceExpression)
+                If c.MultiPartIdentifier IsNot Nothing AndAlso c.MultiPartIdentifier.Count >= 3 Then
+                    Dim ids = c.MultiPartIdentifier.Identifiers
+                    Return Q(ids(ids.Count - 2).Value) & "." & Q(ids(ids.Count - 1).Value)
+                End If
+                If c.ColumnType = ColumnType.IdentityCol Then Return "1"
+                Return Nothing
+            Case TypeOf f Is StringLiteral : Return Lit(CType(f, StringLiteral).Value)
+            Case TypeOf f Is MoneyLiteral : Return CType(f, MoneyLiteral).Value.Replace("$", "")
+            Case TypeOf f Is BinaryLiteral
+                Dim v = CType(f, BinaryLiteral).Value
+                Return "'\x" & If(v.StartsWith("0x", StringComparison.OrdinalIgnoreCase), v.Substring(2), v) & "'::bytea"
+            Case TypeOf f Is VariableReference : Return vars.VarLiteral(CType(f, VariableReference).Name)
+            Case TypeOf f Is GlobalVariableExpression : Return vars.GlobalLiteral(CType(f, GlobalVariableExpression).Name)
+            Case TypeOf f Is FunctionCall : Return Func(CType(f, FunctionCall))
+            Case TypeOf f Is ParameterlessCall
+                Select Case CType(f, ParameterlessCall).ParameterlessCallType
+                    Case ParameterlessCallType.CurrentTimestamp : Return "localtimestamp(3)"
+                    Case Else : Return "'dbo'"
+                End Select
+            Case TypeOf f Is ConvertCall
+                Dim c = CType(f, ConvertCall)
+                Return Conv(c.DataType, c.Parameter, c.Style)
+            Case TypeOf f Is TryConvertCall
+                Dim c = CType(f, TryConvertCall)
+                Return Conv(c.DataType, c.Parameter, c.Style)
+            Case TypeOf f Is CastCall
+                Dim c = CType(f, CastCall)
+                Return Conv(c.DataType, c.Parameter, Nothing)
+            Case TypeOf f Is TryCastCall
+                Dim c = CType(f, TryCastCall)
+                Return Conv(c.DataType, c.Parameter, Nothing)
+            Case TypeOf f Is ParseCall
+                Dim c = CType(f, ParseCall)
+                Return Conv(c.DataType, c.StringValue, Nothing)
+            Case TypeOf f Is DataTypeReference : Return PgType(CType(f, DataTypeReference))
+            Case TypeOf f Is IIfCall
+                Dim c = CType(f, IIfCall)
+                Return "(CASE WHEN " & Emit(c.Predicate) & " THEN " & Emit(c.ThenExpression) & " ELSE " & Emit(c.ElseExpression) & " END)"
+            Case TypeOf f Is TopRowFilter : Return ""
+            Case TypeOf f Is QuerySpecification
+                Dim qs = CType(f, QuerySpecification)
+                Dim s = Raw(qs)
+                If qs.TopRowFilter IsNot Nothing AndAlso Not qs.TopRowFilter.Percent Then s &= " LIMIT " & Emit(qs.TopRowFilter.Expression)
+                Return s
+            Case TypeOf f Is SelectScalarExpression
+                Dim s = CType(f, SelectScalarExpression)
+                If s.ColumnName Is Nothing Then Return Nothing
+                Return Emit(s.Expression) & " AS " & Q(s.ColumnName.Value)
+            Case TypeOf f Is SelectSetVariable
+                Return Emit(CType(f, SelectSetVariable).Expression)
+            Case TypeOf f Is UnqualifiedJoin
+                Dim j = CType(f, UnqualifiedJoin)
+                Select Case j.UnqualifiedJoinType
+                    Case UnqualifiedJoinType.CrossApply : Return Emit(j.FirstTableReference) & " CROSS JOIN LATERAL " & Emit(j.SecondTableReference)
+                    Case UnqualifiedJoinType.OuterApply : Return Emit(j.FirstTableReference) & " LEFT JOIN LATERAL " & Emit(j.SecondTableReference) & " ON true"
+                End Select
+                Return Nothing
+            Case TypeOf f Is NamedTableReference
+                Dim t = CType(f, NamedTableReference)
+                Return Emit(t.SchemaObject) & If(t.Alias IsNot Nothing, " AS " & Q(t.Alias.Value), "")
+            Case TypeOf f Is VariableTableReference
+                Dim t = CType(f, VariableTableReference)
+                Return vars.TableVar(t.Variable.Name) & If(t.Alias IsNot Nothing, " AS " & Q(t.Alias.Value), " AS " & Q(t.Variable.Name.TrimStart("@"c)))
+            Case TypeOf f Is WithCtesAndXmlNamespaces
+                Dim w = CType(f, WithCtesAndXmlNamespaces)
+                Return "WITH RECURSIVE " & String.Join(", ", w.CommonTableExpressions.Select(Function(c) Raw(c)))
+            Case TypeOf f Is UpdateSpecification : Return UpdateSql(CType(f, UpdateSpecification))
+            Case TypeOf f Is DeleteSpecification : Return DeleteSql(CType(f, DeleteSpecification))
+            Case TypeOf f Is InsertSpecification : Return InsertSql(CType(f, InsertSpecification))
+            Case TypeOf f Is ExistsPredicate
+                Return "EXISTS " & Emit(CType(f, ExistsPredicate).Subquery)
+            Case TypeOf f Is BooleanComparisonExpression
+                Return EmptyToZero(CType(f, BooleanComparisonExpression))
+        End Select
+        Return Nothing
+    End Function
+
+    Function ObjName(n As SchemaObjectName) As String
+        Dim sch = If(n.SchemaIdentifier IsNot Nothing, n.SchemaIdentifier.Value.ToLowerInvariant(), "")
+        Dim b = n.BaseIdentifier.Value
+        If b.StartsWith("#") Then Return vars.TempTable(b)
+        If sch = "sys" Then Return "ss_sys." & Q(b)
+        If sch = "information_schema" Then Return "ss_is." & Q(b)
+        Return Q(b)
+    End Function
+
+    ' '' compared with a number is 0 in SQL Server (and 1900-01-01 with a date); PostgreSQL rejects it. The
+    ' type of the other side comes from a number literal or from the catalog, for a column of a table of
+    ' the statement.
+    Private Function EmptyToZero(b As BooleanComparisonExpression) As String
+        Dim l = IsEmptyStr(b.FirstExpression), r = IsEmptyStr(b.SecondExpression)
+        If l = r Then Return Nothing
+        Dim other = If(l, b.SecondExpression, b.FirstExpression)
+        Dim t As String = Nothing
+        If TypeOf other Is IntegerLiteral OrElse TypeOf other Is NumericLiteral Then
+            t = "integer"
+        ElseIf TypeOf other Is ColumnReferenceExpression Then
+            t = ColumnPgType(CType(other, ColumnReferenceExpression))
+        End If
+        Dim zero = If(t Is Nothing, Nothing, If(t = "integer" OrElse t = "bigint" OrElse t = "smallint" OrElse t.StartsWith("numeric") OrElse t = "double precision" OrElse t = "real", "0",
+                   If(t.StartsWith("timestamp") OrElse t = "date", "'1900-01-01'", Nothing)))
+        If zero Is Nothing Then Return Nothing
+        Dim lhs = If(l, zero, Emit(b.FirstExpression)), rhs = If(r, zero, Emit(b.SecondExpression))
+        Return lhs & " " & CompOp(b.ComparisonType) & " " & rhs
+    End Function
+
+    Private Shared Function CompOp(t As BooleanComparisonType) As String
+        Select Case t
+            Case BooleanComparisonType.Equals : Return "="
+            Case BooleanComparisonType.GreaterThan : Return ">"
+            Case BooleanComparisonType.LessThan : Return "<"
+            Case BooleanComparisonType.GreaterThanOrEqualTo, BooleanComparisonType.NotLessThan : Return ">="
+            Case BooleanComparisonType.LessThanOrEqualTo, BooleanComparisonType.NotGreaterThan : Return "<="
+        End Select
+        Return "<>"
+    End Function
+
+    Private Function IsEmptyStr(e As ScalarExpression) As Boolean
+        If TypeOf e Is StringLiteral Then Return CType(e, StringLiteral).Value = ""
+        If TypeOf e Is VariableReference Then
+            Dim v As SqlVar = Nothing
+            Return vars.Vars.TryGetValue(CType(e, VariableReference).Name, v) AndAlso TypeOf v.Value Is String AndAlso CStr(v.Value).Trim() = ""
+        End If
+        Return False
+    End Function
+
+    ' The PostgreSQL type of a column reference, from the tables named in the statement.
+    Private Function ColumnPgType(c As ColumnReferenceExpression) As String
+        If c.MultiPartIdentifier Is Nothing Then Return Nothing
+        Dim ids = c.MultiPartIdentifier.Identifiers
+        Dim col = ids.Last().Value.ToLowerInvariant()
+        Dim qual = If(ids.Count >= 2, ids(ids.Count - 2).Value, Nothing)
+        For Each t In ord.Keys.OfType(Of NamedTableReference)()
+            If qual IsNot Nothing AndAlso Not String.Equals(If(t.Alias?.Value, t.SchemaObject.BaseIdentifier.Value), qual, StringComparison.OrdinalIgnoreCase) Then Continue For
+            Dim ty As String = Nothing
+            If vars.Session.TableInfo(ObjName(t.SchemaObject)).Types.TryGetValue(col, ty) Then Return ty
+        Next
+        Return Nothing
+    End Function
+
+    Private Function Args(fc As FunctionCall) As List(Of String)
+        Return fc.Parameters.Select(Function(p) Emit(p)).ToList()
+    End Function
+
+    Private Shared Function DatePartName(e As ScalarExpression) As String
+        Dim s As String
+        If TypeOf e Is ColumnReferenceExpression Then
+            s = CType(e, ColumnReferenceExpression).MultiPartIdentifier.Identifiers.Last().Value
+        ElseIf TypeOf e Is Literal Then
+            s = CType(e, Literal).Value
+        Else
+            s = e.ToString()
+        End If
+        Select Case s.ToLowerInvariant()
+            Case "year", "yy", "yyyy" : Return "year"
+            Case "quarter", "qq", "q" : Return "quarter"
+            Case "month", "mm", "m" : Return "month"
+            Case "dayofyear", "dy", "y" : Return "dayofyear"
+            Case "day", "dd", "d" : Return "day"
+            Case "week", "wk", "ww" : Return "week"
+            Case "weekday", "dw", "w" : Return "weekday"
+            Case "hour", "hh" : Return "hour"
+            Case "minute", "mi", "n" : Return "minute"
+            Case "second", "ss", "s" : Return "second"
+            Case "millisecond", "ms" : Return "millisecond"
+        End Select
+        Return s.ToLowerInvariant()
+    End Function
+
+    Private Function Func(fc As FunctionCall) As String
+        Dim name = fc.FunctionName.Value.ToLowerInvariant()
+        Select Case name
+            Case "isnull" : Dim a = Args(fc) : Return "coalesce(" & a(0) & ", " & a(1) & ")"
+            Case "getdate", "sysdatetime", "current_timestamp" : Return "localtimestamp(3)"
+            Case "getutcdate", "sysutcdatetime" : Return "(now() AT TIME ZONE 'utc')::timestamp(3)"
+            Case "count", "count_big"
+                Return "(" & Raw(fc) & ")::int"
+            Case "dateadd"
+                Dim p = DatePartName(fc.Parameters(0)), n = Emit(fc.Parameters(1)), d = Emit(fc.Parameters(2))
+                If d.StartsWith("'") AndAlso d.EndsWith("'") Then d &= "::timestamp"
+                Dim unit = If(p = "quarter", "3 months", If(p = "dayofyear" OrElse p = "weekday", "1 day", If(p = "millisecond", "1 millisecond", "1 " & p)))
+                Return "(" & d & " + (" & n & ") * interval '" & unit & "')"
+            Case "datediff" : Return "ss_sys.datediff('" & DatePartName(fc.Parameters(0)) & "', " & Emit(fc.Parameters(1)) & ", " & Emit(fc.Parameters(2)) & ")"
+            Case "datepart" : Return "ss_sys.datepart('" & DatePartName(fc.Parameters(0)) & "', " & Emit(fc.Parameters(1)) & ")"
+            Case "datename" : Return "ss_sys.datename('" & DatePartName(fc.Parameters(0)) & "', " & Emit(fc.Parameters(1)) & ")"
+            Case "format" : Dim a = Args(fc) : Return "ss_sys.fmt(" & a(0) & ", " & a(1) & ")"
+            Case "scope_identity" : Return vars.GlobalLiteral("@@IDENTITY")
+            Case "ident_current" : Return "(SELECT last_value FROM pg_sequences WHERE schemaname = 'public' AND sequencename = pg_get_serial_sequence(ss_sys.basename(" & Emit(fc.Parameters(0)) & "), 'id'))"
+            Case "error_message", "error_number", "error_severity", "error_state", "error_line", "error_procedure"
+                Return vars.ErrorLiteral(name)
+            Case "char", "nchar" : Return "chr(" & Emit(fc.Parameters(0)) & ")"
+            Case "unicode" : Return "ascii(" & Emit(fc.Parameters(0)) & ")"
+            Case "log" : Return "ln(" & Emit(fc.Parameters(0)) & ")"
+            Case "log10" : Return "log(" & Emit(fc.Parameters(0)) & ")"
+            Case "square" : Return "power(" & Emit(fc.Parameters(0)) & ", 2)"
+            Case "trim" : Return "btrim(" & Emit(fc.Parameters(0)) & ")"
+            Case "str" : Return "ltrim(to_char(" & Emit(fc.Parameters(0)) & ", 'FM9999999999'))"
+            Case "substring"
+                Dim a = Args(fc) : Return "substring(" & a(0) & ", (" & a(1) & ")::int, (" & a(2) & ")::int)"
+            Case "avg"
+                Return Raw(fc)
+            Case "sum", "min", "max", "row_number", "rank", "dense_rank", "ntile", "lag", "lead", "coalesce", "nullif"
+                Return Raw(fc)
+        End Select
+        ' other functions keep their name (the compat script defines what PostgreSQL lacks)
+        Dim sb As New StringBuilder(name & "(")
+        If fc.UniqueRowFilter = UniqueRowFilter.Distinct Then sb.Append("DISTINCT ")
+        sb.Append(String.Join(", ", Args(fc))).Append(")")
+        If fc.OverClause IsNot Nothing Then sb.Append(" ").Append(Emit(fc.OverClause))
+        Return sb.ToString()
+    End Function
+
+    Private Function Conv(dt As DataTypeReference, p As ScalarExpression, styleExpr As ScalarExpression) As String
+        Dim spec = SqlTypeSpec(dt)
+        Dim t = spec.Split("("c)(0)
+        Dim pg = PgTypeOf(spec)
+        Dim v = Emit(p)
+        Dim style As Integer = -1
+        If styleExpr IsNot Nothing AndAlso TypeOf styleExpr Is IntegerLiteral Then style = CInt(CType(styleExpr, IntegerLiteral).Value)
+        If pg = "citext" Then
+            Dim s As String
+            Dim fmt As String = Nothing
+            Select Case style
+                Case 1 : s = "ss_sys.conv1(" & v & ")"
+                Case 20, 120 : fmt = "YYYY-MM-DD HH24:MI:SS"
+                Case 21, 121, 126 : fmt = "YYYY-MM-DD HH24:MI:SS.MS"
+                Case 8, 108, 24 : fmt = "HH24:MI:SS"
+                Case 103 : fmt = "DD/MM/YYYY"
+                Case 3 : fmt = "DD/MM/YY"
+                Case 104 : fmt = "DD.MM.YYYY"
+                Case 105 : fmt = "DD-MM-YYYY"
+                Case 101 : fmt = "MM/DD/YYYY"
+                Case 102 : fmt = "YYYY.MM.DD"
+                Case 111 : fmt = "YYYY/MM/DD"
+                Case 112 : fmt = "YYYYMMDD"
+                Case 23 : fmt = "YYYY-MM-DD"
+                Case 106 : fmt = "DD Mon YYYY"
+                Case 113 : fmt = "DD Mon YYYY HH24:MI:SS:MS"
+                Case 100, 0 : s = "ss_sys.tostr(" & v & ")"
+            End Select
+            If fmt IsNot Nothing Then
+                s = "to_char(" & v & ", '" & fmt & "')"
+            ElseIf style = -1 OrElse (style <> 1 AndAlso style <> 0 AndAlso style <> 100) Then
+                s = "CAST(" & v & " AS text)"
+            End If
+            Dim n As Integer
+            Dim a = If(spec.Contains("("), spec.Substring(spec.IndexOf("("c) + 1).TrimEnd(")"c), "")
+            If Integer.TryParse(a, n) Then s = "left(" & s & ", " & n & ")"
+            Return "(" & s & ")::citext"
+        End If
+        If (pg = "date" OrElse pg.StartsWith("timestamp")) AndAlso style > 0 Then
+            Return "ss_sys.todate(" & v & ", " & style & ")::" & pg
+        End If
+        If pg = "smallint" Then Return "(CASE WHEN (" & v & ")::numeric <> 0 THEN 1 WHEN (" & v & ")::numeric = 0 THEN 0 END)::smallint"
+        If pg = "integer" OrElse pg = "bigint" Then
+            ' T-SQL truncates numbers on conversion to int, and '' is 0
+            If TypeOf p Is IntegerLiteral Then Return "CAST(" & v & " AS " & pg & ")"
+            Return "ss_sys.toint(" & v & ")::" & pg
+        End If
+        Return "CAST(" & v & " AS " & pg & ")"
+    End Function
+
+    ' ---- DML ----
+    Private Function FindTarget(target As TableReference, from As FromClause, ByRef aliasName As String) As NamedTableReference
+        Dim tn = TryCast(target, NamedTableReference)
+        If tn Is Nothing OrElse from Is Nothing Then Return Nothing
+        Dim key = tn.SchemaObject.BaseIdentifier.Value
+        Dim found As NamedTableReference = Nothing
+        Dim stack As New Stack(Of TableReference)(from.TableReferences)
+        While stack.Count > 0
+            Dim r = stack.Pop()
+            If TypeOf r Is JoinTableReference Then
+                stack.Push(CType(r, JoinTableReference).FirstTableReference)
+                stack.Push(CType(r, JoinTableReference).SecondTableReference)
+            ElseIf TypeOf r Is JoinParenthesisTableReference Then
+                stack.Push(CType(r, JoinParenthesisTableReference).Join)
+            ElseIf TypeOf r Is NamedTableReference Then
+                Dim n = CType(r, NamedTableReference)
+                If (n.Alias IsNot Nothing AndAlso String.Equals(n.Alias.Value, key, StringComparison.OrdinalIgnoreCase)) OrElse
+                   (n.Alias Is Nothing AndAlso String.Equals(n.SchemaObject.BaseIdentifier.Value, key, StringComparison.OrdinalIgnoreCase)) Then
+                    found = n
+                    aliasName = If(n.Alias IsNot Nothing, n.Alias.Value, n.SchemaObject.BaseIdentifier.Value)
+                End If
+            End If
+        End While
+        Return found
+    End Function
+
+    Public UpdatedTable As String   ' the PostgreSQL table an INSERT/UPDATE/DELETE writes to (quoted)
+    Public InsertColumns As List(Of String)
+
+    Private Function Where(w As WhereClause) As String
+        If w Is Nothing Then Return ""
+        If w.Cursor IsNot Nothing Then Throw New SqlEngineException(16930, "WHERE CURRENT OF is not supported by the stand-in.")
+        Return Emit(w.SearchCondition)
+    End Function
+
+    Private Function UpdateSql(u As UpdateSpecification) As String
+        Dim aliasName As String = Nothing
+        Dim t = FindTarget(u.Target, u.FromClause, aliasName)
+        If t IsNot Nothing Then
+            UpdatedTable = Emit(t.SchemaObject)
+        ElseIf TypeOf u.Target Is NamedTableReference Then
+            UpdatedTable = Emit(CType(u.Target, NamedTableReference).SchemaObject)
+        End If
+        Dim sets As New List(Of String)
+        For Each sc In u.SetClauses
+            Dim a = TryCast(sc, AssignmentSetClause)
+            If a Is Nothing Then Throw New SqlEngineException(102, "Unsupported SET clause.")
+            If a.Column Is Nothing Then Throw New SqlEngineException(102, "SET @variable in UPDATE is not supported by the stand-in.")
+            Dim cname = a.Column.MultiPartIdentifier.Identifiers.Last().Value.ToLowerInvariant()
+            Dim col = Q(cname)
+            Dim v = ValueFor(a.NewValue, cname, -1)
+            Select Case a.AssignmentKind
+                Case AssignmentKind.AddEquals : v = col & " + " & v
+                Case AssignmentKind.SubtractEquals : v = col & " - " & v
+                Case AssignmentKind.MultiplyEquals : v = col & " * " & v
+                Case AssignmentKind.DivideEquals : v = col & " / " & v
+            End Select
+            sets.Add(col & " = " & v)
+        Next
+        Dim w = Where(u.WhereClause)
+        If t IsNot Nothing Then
+            Return "UPDATE " & UpdatedTable & " AS ss_t SET " & String.Join(", ", sets) & " FROM " & String.Join(", ", u.FromClause.TableReferences.Select(Function(r) Emit(r))) &
+                " WHERE ss_t.ctid = " & Q(aliasName) & ".ctid" & If(w <> "", " AND (" & w & ")", "")
+        End If
+        Dim tgt = Emit(u.Target)
+        If TypeOf u.Target Is VariableTableReference Then tgt = vars.TableVar(CType(u.Target, VariableTableReference).Variable.Name)
+        Return "UPDATE " & tgt & " SET " & String.Join(", ", sets) &
+            If(u.FromClause IsNot Nothing, " FROM " & String.Join(", ", u.FromClause.TableReferences.Select(Function(r) Emit(r))), "") &
+            If(w <> "", " WHERE " & w, "")
+    End Function
+
+    Private Function DeleteSql(d As DeleteSpecification) As String
+        Dim w = Where(d.WhereClause)
+        Dim aliasName As String = Nothing
+        Dim t = FindTarget(d.Target, d.FromClause, aliasName)
+        If t IsNot Nothing Then
+            UpdatedTable = Emit(t.SchemaObject)
+            Return "DELETE FROM " & UpdatedTable & " AS ss_t USING " & String.Join(", ", d.FromClause.TableReferences.Select(Function(r) Emit(r))) &
+                " WHERE ss_t.ctid = " & Q(aliasName) & ".ctid" & If(w <> "", " AND (" & w & ")", "")
+        End If
+        Dim tgt = Emit(d.Target)
+        If TypeOf d.Target Is VariableTableReference Then tgt = vars.TableVar(CType(d.Target, VariableTableReference).Variable.Name)
+        UpdatedTable = If(TypeOf d.Target Is NamedTableReference, Emit(CType(d.Target, NamedTableReference).SchemaObject), Nothing)
+        Dim s = "DELETE FROM " & tgt
+        If d.FromClause IsNot Nothing Then s &= " USING " & String.Join(", ", d.FromClause.TableReferences.Select(Function(r) Emit(r)))
+        If d.TopRowFilter IsNot Nothing Then
+            Return s & " WHERE ctid IN (SELECT ctid FROM " & tgt & If(w <> "", " WHERE " & w, "") & " LIMIT " & Emit(d.TopRowFilter.Expression) & ")"
+        End If
+        Return s & If(w <> "", " WHERE " & w, "")
+    End Function
+
+
+    Private Function InsertSql(i As InsertSpecification) As String
+        Dim tgt As String
+        If TypeOf i.Target Is VariableTableReference Then
+            tgt = vars.TableVar(CType(i.Target, VariableTableReference).Variable.Name)
+            UpdatedTable = tgt
+        Else
+            tgt = Emit(CType(i.Target, NamedTableReference).SchemaObject)
+            UpdatedTable = tgt
+        End If
+        InsertColumns = i.Columns.Select(Function(c) c.MultiPartIdentifier.Identifiers.Last().Value.ToLowerInvariant()).ToList()
+        Dim s = "INSERT INTO " & tgt
+        If i.Columns.Count = 0 AndAlso UpdatedTable IsNot Nothing AndAlso Not TypeOf i.InsertSource Is ValuesInsertSource OrElse
+           i.Columns.Count = 0 AndAlso UpdatedTable IsNot Nothing AndAlso Not CType(i.InsertSource, ValuesInsertSource).IsDefaultValues Then
+            ' without a column list SQL Server fills every column but the identity
+            Dim meta = vars.Session.TableInfo(UpdatedTable)
+            If meta.Identity IsNot Nothing Then InsertColumns = meta.Columns.Where(Function(c) c <> meta.Identity).ToList()
+        End If
+        If InsertColumns.Count > 0 Then s &= " (" & String.Join(", ", InsertColumns.Select(Function(c) Q(c))) & ")"
+        Dim src = i.InsertSource
+        If TypeOf src Is ValuesInsertSource Then
+            Dim v = CType(src, ValuesInsertSource)
+            If v.IsDefaultValues Then Return s & " DEFAULT VALUES"
+            Dim rows As New List(Of String)
+            For Each rv In v.RowValues
+                Dim vals As New List(Of String)
+                For k = 0 To rv.ColumnValues.Count - 1
+                    vals.Add(ValueFor(rv.ColumnValues(k), If(k < InsertColumns.Count, InsertColumns(k), Nothing), k))
+                Next
+                rows.Add("(" & String.Join(", ", vals) & ")")
+            Next
+            Return s & " VALUES " & String.Join(", ", rows)
+        ElseIf TypeOf src Is SelectInsertSource Then
+            Return s & " " & Emit(CType(src, SelectInsertSource).Select)
+        End If
+        Throw New SqlEngineException(102, "INSERT ... EXEC is handled by the interpreter.")
+    End Function
+
+    ' A value written into a column: '' (or an empty variable) into a number column is 0, into a date 1900-01-01.
+    Private Function ValueFor(e As ScalarExpression, col As String, pos As Integer) As String
+        Dim s = Emit(e)
+        If s <> "''" OrElse UpdatedTable Is Nothing Then Return s
+        Dim ColumnTypes = vars.Session.TableInfo(UpdatedTable).Types
+        Dim t As String = Nothing
+        If col IsNot Nothing Then
+            ColumnTypes.TryGetValue(col, t)
+        ElseIf ColumnTypes.ContainsKey("#" & pos) Then
+            t = ColumnTypes("#" & pos)
+        End If
+        If t Is Nothing Then Return s
+        If t = "integer" OrElse t = "smallint" OrElse t = "bigint" OrElse t = "double precision" OrElse t = "real" Then Return "0"
+        If t.StartsWith("timestamp") OrElse t = "date" Then Return "'1900-01-01'"
+        Return s
+    End Function
+
+    Function EmitSetValue(col As String, e As ScalarExpression) As String
+        Return ValueFor(e, col, -1)
+    End Function
+End Class
