@@ -189,8 +189,8 @@ Public Class ZatcaXmlcreation
     ''' <summary>
     ''' The UBL 2.1 invoice with empty signature, QR and digest places (SignXml fills them). lines:
     ''' name, qty, price and item_discount (without VAT) and vat_cgst_rate; discount is the
-    ''' invoice discount without VAT. typeName 0100000 standard / 0200000 simplified; typeCode 388,
-    ''' 381 or 383, the notes referring to originalInvoice for reason.
+    ''' invoice discount without VAT. typeName 0100000 standard / 0200000 simplified; typeCode 388
+    ''' invoice, 383 debit note or 381 credit note, a note referring to originalInvoice for reason.
     ''' </summary>
     Public Function ComposeXml(ByVal uuid As String, ByVal icv As Integer, ByVal pih As String, ByVal invoiceNo As String, ByVal issued As DateTime,
                                ByVal typeName As String, ByVal typeCode As String, ByVal originalInvoice As String, ByVal reason As String,
@@ -265,7 +265,7 @@ Public Class ZatcaXmlcreation
         Dim exclusive As Decimal = lineTotal - discount
         Dim note As Boolean = typeCode <> "388"
 
-        Return <?xml version="1.0" encoding="UTF-8"?>
+        Dim doc As XDocument = <?xml version="1.0" encoding="UTF-8"?>
                <Invoice>
                    <ext:UBLExtensions>
                        <ext:UBLExtension>
@@ -381,7 +381,20 @@ Public Class ZatcaXmlcreation
                    </cac:LegalMonetaryTotal>
                    <%= invoiceLines %>
                </Invoice>
+        ' The signature's namespaces are declared on its own elements, as in the standard's samples.
+        MoveDeclarations(doc.Root, doc...<sig:UBLDocumentSignatures>(0), "sig", "sac", "sbc")
+        MoveDeclarations(doc.Root, doc...<ds:Signature>(0), "ds")
+        MoveDeclarations(doc.Root, doc...<xades:QualifyingProperties>(0), "xades")
+        Return doc
     End Function
+
+    Private Shared Sub MoveDeclarations(ByVal root As XElement, ByVal el As XElement, ByVal ParamArray prefixes As String())
+        Dim own As List(Of XAttribute) = el.Attributes().ToList()
+        el.ReplaceAttributes(prefixes.Select(Function(p) New XAttribute(XNamespace.Xmlns + p, root.Attribute(XNamespace.Xmlns + p).Value)).ToList(), own)
+        For Each p As String In prefixes
+            root.Attribute(XNamespace.Xmlns + p).Remove()
+        Next
+    End Sub
 
     ''' <summary>
     ''' Fills the signature of a composed invoice and returns its hash: SHA-256 of the canonical XML

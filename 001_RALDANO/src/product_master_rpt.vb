@@ -40,15 +40,17 @@ Public Class product_master_rpt
             themes()
             ' Id 0 stands for all categories.
             Dim categories As DataTable = obj.gettable("SELECT id, category_nameEN, category_nameAR FROM [Category_master] WHERE " & GetCompanyBranchFilter("") & " ORDER BY category_nameEN")
-            Dim allRow As DataRow = categories.NewRow()
-            allRow("id") = 0
-            allRow("category_nameEN") = "All"
-            allRow("category_nameAR") = "الكل"
-            categories.Rows.InsertAt(allRow, 0)
+            If categories.Columns.Contains("id") Then
+                Dim allRow As DataRow = categories.NewRow()
+                allRow("id") = 0
+                allRow("category_nameEN") = "All"
+                allRow("category_nameAR") = "الكل"
+                categories.Rows.InsertAt(allRow, 0)
+            End If
             categoryCombo.DataSource = categories
             categoryCombo.DisplayMember = If(language = "AR", "category_nameAR", "category_nameEN")
             categoryCombo.ValueMember = "id"
-            categoryCombo.SelectedIndex = 0
+            If categoryCombo.Items.Count > 0 Then categoryCombo.SelectedIndex = 0
             datafetch()
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
