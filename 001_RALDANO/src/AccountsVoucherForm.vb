@@ -1317,7 +1317,7 @@ Public Class AccountsVoucherForm
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' Runs until getData stops the timer or clear restarts it.
-        entryTime.Text = DateTime.Now.ToString("hh:mm:ss tt")
+        entryTime.Value = DateTime.Now
     End Sub
     Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         VoucherReceiptPrint.PrintInvoice(e, Parent_Voucher, vouchernotxt.Text)

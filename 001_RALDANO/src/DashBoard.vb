@@ -143,6 +143,10 @@ Public Class DashBoard
                          "A.[net_amt] AS [" & If(language = "AR", "الصافي", "Net Amount") & "] " &
                          "FROM [Sales_invoice] A LEFT JOIN [account_ledger] B ON A.[client] = B.[Id] WHERE " & GetCompanyBranchFilter("A") & " ORDER BY A.[Id] DESC")
             recent_Gridview.DataSource = obj.dt
+            If recent_Gridview.Columns.Count = 4 Then
+                recent_Gridview.Columns(1).DefaultCellStyle.Format = ClassFormControls.DateFormatPattern
+                recent_Gridview.Columns(3).DefaultCellStyle.Format = "N2"
+            End If
         Catch ex As Exception
             If showErrors Then MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try

@@ -322,4 +322,9 @@ Public Class ItemMaster
     Private Sub exitbtn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
         Me.Close()
     End Sub
+
+    Private Sub ItemMaster_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ' The restaurant window hides its button panel while the item master is open.
+        If TypeOf MdiParent Is ParentForm1_POS Then CType(MdiParent, ParentForm1_POS).mainBtn_panel.Visible = True
+    End Sub
 End Class

@@ -105,7 +105,7 @@ Public Class PetrolStation_TankStockForm
                                GetCompanyBranchFilter("") & " ORDER BY tank_name"
             End If
 
-            obj.gettable(tanksSql, True)
+            obj.gettable(tanksSql)
             ' The combo gets its own copy because obj.dt is read again after the next gettable
             ' call, first for fuel types and then for the grid.
             Dim tankDT As DataTable = obj.dt.Copy()
@@ -134,7 +134,7 @@ Public Class PetrolStation_TankStockForm
                                GetCompanyBranchFilter("") & " ORDER BY fuel_name"
             End If
 
-            obj.gettable(ftSql, True)
+            obj.gettable(ftSql)
             Dim ftDT As DataTable = obj.dt.Copy()
             Dim allFtRow As DataRow = ftDT.NewRow()
             allFtRow("Id") = 0
@@ -245,7 +245,7 @@ Public Class PetrolStation_TankStockForm
                       "WHERE " & pgFilter & " ORDER BY T.tank_code"
             End If
 
-            obj.gettable(sql, True)
+            obj.gettable(sql)
             ' Rebinding creates new grid rows. Row colours from an earlier fetch therefore never
             ' carry over, and HighlightStockRows must run after this line.
             records_Gridview.DataSource = obj.dt

@@ -135,9 +135,9 @@ Public Class Registration
                     obj.cmd.Parameters.Clear()
                     If licenseEndDatePicker.Enabled = True Then
                         ' The picker's enabled state chooses the source. When it is enabled, the
-                        ' licence is built from the picker's displayed short-date text and
-                        ' Reg_notxt is ignored.
-                        obj.cmd.Parameters.AddWithValue("@license_no", ClassLicenseManager.Encrypt(licenseEndDatePicker.Text))
+                        ' licence is built from the picker's date as yyyy-MM-dd, as the seed
+                        ' writes it, and Reg_notxt is ignored.
+                        obj.cmd.Parameters.AddWithValue("@license_no", ClassLicenseManager.Encrypt(licenseEndDatePicker.Value.ToString("yyyy-MM-dd")))
                     Else
                         obj.cmd.Parameters.AddWithValue("@license_no", Reg_notxt.Text.Trim)
                     End If

@@ -12,10 +12,8 @@ Partial Public Class Settings
     ''' used, and a field with no row keeps its earlier value.
     ''' </summary>
     Private Sub barcodeDetails()
-        ' Image.FromFile throws if the file is missing. The load handler calls this method outside
-        ' its Try, so that error is not caught there.
         imgPath = Path.Combine(Application.StartupPath, "sr_symbol.png")
-        currency_symbol = Image.FromFile(imgPath)
+        If File.Exists(imgPath) Then currency_symbol = Image.FromFile(imgPath)
         obj.gettable("select company_name_length,company_name_Language FROM [settings]    where " & GetCompanyBranchFilter("") & " ")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0).Item(0).ToString = "" Then

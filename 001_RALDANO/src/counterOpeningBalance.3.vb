@@ -207,7 +207,7 @@ Partial Public Class counterOpeningBalance
                 openingBalanceAmount.Text = Format(Val(obj.dt.Rows(0)(0).ToString()), "0.00")
                 openingAmount.Text = Format(Val(obj.dt.Rows(0)(0).ToString()), "0.00")
                 datelabel.Text = CDate(obj.dt.Rows(0)(1)).ToString("yyyy-MM-dd")
-                openingDatepicker.Text = CDate(obj.dt.Rows(0)(1)).ToString("yyyy-MM-dd")
+                openingDatepicker.Value = CDate(obj.dt.Rows(0)(1)).Date
                 ' The opening date is locked only when an open register exists; the branch below
                 ' leaves the picker as it was.
                 openingDatepicker.Enabled = False
@@ -215,7 +215,7 @@ Partial Public Class counterOpeningBalance
                 openingBalanceAmount.Text = "0.00"
                 openingAmount.Text = "0.00"
                 datelabel.Text = DateTime.Now.ToString("yyyy-MM-dd")
-                openingDatepicker.Text = DateTime.Now.ToString("yyyy-MM-dd")
+                openingDatepicker.Value = DateTime.Today
             End If
 
             ' Build sqlQuery string only

@@ -18,10 +18,9 @@ Partial Public Class foodCourt
     ' Second panel — solid shadow drawn behind the popup
 
     ''' <summary>
-    ''' Shared by all instances of the form. It must be assigned before insert_grig runs, because
-    ''' that method searches and adds to it.
+    ''' Shared by all instances of the form; insert_grig searches and adds to it.
     ''' </summary>
-    Public Shared CartList As List(Of CartItem)
+    Public Shared CartList As New List(Of CartItem)
 
     ' Closes any open variation popup, overlay, and filter
     Private Sub CloseVariantPopup()

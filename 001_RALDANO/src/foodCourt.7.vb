@@ -80,8 +80,7 @@ Partial Public Class foodCourt
         obj.cmd.Parameters.AddWithValue("@time", ClassFormControls.FormatDbTime(entryTime.Value))
 
         ' This is the pre-tax part of each cart line, summed. A subtotal of 115 at 15% gives 100.
-        ' A 0% line counts at its full subtotal. A CartList of Nothing throws, and save's Catch
-        ' handles it.
+        ' A 0% line counts at its full subtotal.
         obj.cmd.Parameters.AddWithValue("@taxable_amt", CartList.Sum(Function(x) (x.Subtotal / (1 + (x.TaxPercentage / 100)))))
         obj.cmd.Parameters.AddWithValue("@nontaxable_amt", 0)
 

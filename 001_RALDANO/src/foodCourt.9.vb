@@ -338,8 +338,7 @@ Partial Public Class foodCourt
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        ' 12-hour clock with an AM/PM marker, e.g. "03:07:45 PM".
-        entryTime.Text = DateTime.Now.ToString("hh:mm:ss tt")
+        entryTime.Value = DateTime.Now
     End Sub
 
     Private Sub pass_ok_btn_Click(sender As Object, e As EventArgs)

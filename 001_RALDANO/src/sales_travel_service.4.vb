@@ -8,7 +8,7 @@ Partial Public Class sales_travel_service
     Inherits Form
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        TimePicker.Text = DateTime.Now().ToString("hh:mm:ss tt")
+        TimePicker.Value = DateTime.Now()
     End Sub
 
     Private Sub suppliercombo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles suppliercombo.SelectedIndexChanged

@@ -29,11 +29,7 @@ Partial Public Class sales_travel_service
     Friend WithEvents total_net_amt As Label
     Friend WithEvents Panel1 As Panel
 
-    ''' <summary>
-    ''' Class-level Dim fields are Private, and their reference types start as Nothing, so each must
-    ''' be assigned before use.
-    ''' </summary>
-    Dim obj As Class1
+    Dim obj As New Class1
     Dim customer_id As String
     Dim supplier_id As String
     Dim passenger_id As String
@@ -42,21 +38,13 @@ Partial Public Class sales_travel_service
     ''' </summary>
     Dim p As Integer
 
-    ''' <summary>
-    ''' Unlike the Dim fields, these are Public, so code outside the form can read and set them.
-    ''' They hold Nothing until assigned, so readers must allow for that.
-    ''' </summary>
-    Public ar_cultur As System.Globalization.CultureInfo
-    Public en_cultur As System.Globalization.CultureInfo
+    Public ar_cultur As System.Globalization.CultureInfo = New Globalization.CultureInfo("ar-sa")
+    Public en_cultur As System.Globalization.CultureInfo = New Globalization.CultureInfo("en-gb")
     Public Parent_Voucher As String
 
     Dim print_copy_str As String
     Dim A As String
-    ''' <summary>
-    ''' These PictureBox fields are not declared WithEvents, so no Handles clause can bind to them,
-    ''' and they stay Nothing until an instance is assigned.
-    ''' </summary>
-    Dim pbQrCodeImg As PictureBox
+    Dim pbQrCodeImg As New PictureBox
 
     Dim printer_type_str As String
     Dim printer_name As String
@@ -77,7 +65,7 @@ Partial Public Class sales_travel_service
     Dim state_name_en As String: Dim state_name_ar As String: Dim cityName As String: Dim cityName_ar As String
     Dim streenName As String
     Dim licenseNo As String
-    Dim logo As PictureBox: Dim logo_type As String
+    Dim logo As New PictureBox: Dim logo_type As String
     Dim cust_vat_no_str As String
     Dim customer_id_str As String
     ''' <summary>

@@ -352,13 +352,11 @@ Partial Public Class staff_salary_slip
 
         obj.cmd.Parameters.Clear()
 
-        ' The profit range spans the whole picked month, from day 01 to DaysInMonth. For a 30-day
-        ' month the end text becomes "30-MM-yyyy". Parsing this text depends on the culture's
-        ' day-month order.
-        fromdate4 = CDate(Trim(salary_month_picker.Value.Date.ToString("01-MM-yyyy")))
+        ' The profit range spans the whole picked month, from day 01 to DaysInMonth.
+        fromdate4 = New Date(salary_month_picker.Value.Year, salary_month_picker.Value.Month, 1)
         dif = Date.DaysInMonth(salary_month_picker.Value.Year, salary_month_picker.Value.Month)
 
-        todate4 = salary_month_picker.Value.Date.ToString(dif & "-MM-yyyy")
+        todate4 = New Date(salary_month_picker.Value.Year, salary_month_picker.Value.Month, CInt(dif))
 
 
         obj.cmd.Parameters.AddWithValue("@fromDate3", fromdate4)

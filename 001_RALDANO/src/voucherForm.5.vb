@@ -40,12 +40,12 @@ Partial Public Class voucherForm
             Me.ActiveControl = barcode_txt
             DataGridView1.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             DataGridView1.Size = New Size(DataGridView1.Width, taxable_total_position_y - 95)
-            DataGridView1.Columns("barcode").ReadOnly = True
+            DataGridView1.Columns("Barcode").ReadOnly = True
             DataGridView1.Columns(1).ReadOnly = True 'product name column is readonly
         Else
 
             DataGridView1.SelectionMode = DataGridViewSelectionMode.CellSelect
-            DataGridView1.Columns("barcode").ReadOnly = False
+            DataGridView1.Columns("Barcode").ReadOnly = False
             DataGridView1.Columns(1).ReadOnly = False 't the product name column is read only false
             If language = "AR" Then
                 DataGridView1.Location = New Point(113, 56)

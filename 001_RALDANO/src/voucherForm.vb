@@ -81,11 +81,11 @@ Partial Public Class voucherForm
     Dim search_by As String      ' for checking varibale to use search by item with name or code
     Dim printlanguage As String
     Dim hours As Integer
-    Dim journalentry As ClassJournalEntries      ' instance of ClassjournalEntries
-    Dim columnVisibility As Class_column_visibility
+    Dim journalentry As New ClassJournalEntries      ' instance of ClassjournalEntries
+    Dim columnVisibility As New Class_column_visibility
     Dim ColorTheme As ClassColorTheme
-    Dim invoiceprint As ClassInvoicePrintFields
-    Dim FormLoadClass As ClassFormLoad
+    Dim invoiceprint As New ClassInvoicePrintFields
+    Dim FormLoadClass As New ClassFormLoad
     Dim ledgerId As String
     Dim sf As StringFormat
     Dim temp_table As String   ' Temp TAble Name declaration
@@ -132,7 +132,7 @@ Partial Public Class voucherForm
     ''' logo is a plain field, so Handles clauses cannot bind to its events, and it is Nothing until
     ''' assigned.
     ''' </summary>
-    Dim logo As PictureBox
+    Dim logo As New PictureBox
     Dim logo_type As String
     Dim cust_vat_no_str As String
     Dim customer_id_str As String

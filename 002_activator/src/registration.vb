@@ -21,7 +21,7 @@ Public Class registration
                 obj.cmd.Parameters.Clear()
 
                 If licenseEndDatePicker.Enabled = True Then
-                    obj.cmd.Parameters.AddWithValue("@license_no", ClassLicenseManager.Encrypt(licenseEndDatePicker.Text))
+                    obj.cmd.Parameters.AddWithValue("@license_no", ClassLicenseManager.Encrypt(licenseEndDatePicker.Value.ToString("yyyy-MM-dd")))
 
                 Else
                     obj.cmd.Parameters.AddWithValue("@license_no", Reg_notxt.Text.Trim)

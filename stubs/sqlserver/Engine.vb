@@ -69,6 +69,16 @@ Partial Public Class PgEngine
         End SyncLock
     End Sub
 
+    ' A dropped database: it gets the compat script again when it is made anew.
+    Friend Sub Forget(pgDb As String)
+        compatDone.TryRemove(pgDb, Nothing)
+        ' idle pooled connections to it were ended by the drop
+        Using c As New NpgsqlConnection(ConnString(pgDb))
+            NpgsqlConnection.ClearPool(c)
+        End Using
+        Invalidate(pgDb)
+    End Sub
+
     Friend Sub Invalidate(pgDb As String)
         NameCache.TryRemove(pgDb, Nothing)
         For Each k In TableCache.Keys.Where(Function(x) x.StartsWith(pgDb & ":")).ToList()

@@ -5,7 +5,7 @@
 ' Column comments hold what PostgreSQL cannot keep: "OriginalName|sqltype(len)", e.g. "ProductId|int",
 ' "name_EN|nvarchar(50)"; table and view comments hold the original spelling of the name.
 Partial Public Class PgEngine
-    Friend Const CompatVersion As String = "ss-compat-8"
+    Friend Const CompatVersion As String = "ss-compat-10"
 
     Friend Const CompatSql As String = "
 CREATE EXTENSION IF NOT EXISTS citext;
@@ -50,6 +50,29 @@ CREATE OR REPLACE FUNCTION datalength(bytea) RETURNS int LANGUAGE sql IMMUTABLE 
 CREATE OR REPLACE FUNCTION charindex(text, text, int DEFAULT 1) RETURNS int LANGUAGE sql IMMUTABLE AS $$
   SELECT CASE WHEN $1 IS NULL OR $2 IS NULL THEN NULL WHEN strpos(lower(substr($2, greatest($3,1))), lower($1)) = 0 THEN 0
               ELSE strpos(lower(substr($2, greatest($3,1))), lower($1)) + greatest($3,1) - 1 END $$;
+-- PATINDEX: the LIKE pattern as a regular expression; a leading or trailing % leaves that end open
+CREATE OR REPLACE FUNCTION ss_sys.likere(p text) RETURNS text LANGUAGE plpgsql IMMUTABLE AS $$
+DECLARE r text := ''; i int := 1; c text; n int := length(p); inb boolean := false; BEGIN
+  WHILE i <= n LOOP
+    c := substr(p, i, 1);
+    IF inb THEN
+      r := r || CASE WHEN c = '\' THEN '\\' ELSE c END;
+      IF c = ']' THEN inb := false; END IF;
+    ELSIF c = '[' THEN r := r || c; inb := true;
+    ELSIF c = '%' THEN r := r || '.*';
+    ELSIF c = '_' THEN r := r || '.';
+    ELSIF c ~ '[.^$*+?(){}|\\]' THEN r := r || '\' || c;
+    ELSE r := r || c;
+    END IF;
+    i := i + 1;
+  END LOOP;
+  RETURN r;
+END $$;
+CREATE OR REPLACE FUNCTION patindex(text, text) RETURNS int LANGUAGE sql IMMUTABLE AS $$
+  SELECT CASE WHEN $1 IS NULL OR $2 IS NULL THEN NULL
+    ELSE regexp_instr($2, CASE WHEN left($1, 1) = '%' THEN '' ELSE '^' END
+      || ss_sys.likere(regexp_replace(regexp_replace($1, '^%', ''), '%$', ''))
+      || CASE WHEN right($1, 1) = '%' THEN '' ELSE '$' END, 1, 1, 0, 'is') END $$;
 CREATE OR REPLACE FUNCTION replicate(text, int) RETURNS text LANGUAGE sql IMMUTABLE AS $$ SELECT repeat($1, $2) $$;
 CREATE OR REPLACE FUNCTION space(int) RETURNS text LANGUAGE sql IMMUTABLE AS $$ SELECT repeat(' ', $1) $$;
 CREATE OR REPLACE FUNCTION isnumeric(text) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT CASE WHEN $1 ~ '^\s*[-+]?(\d+\.?\d*|\.\d+)([eE][-+]?\d+)?\s*$' THEN 1 ELSE 0 END $$;
@@ -102,6 +125,18 @@ CREATE OR REPLACE FUNCTION ss_sys.todate(x text, style int) RETURNS timestamp LA
     WHEN 104 THEN 'DD.MM.YYYY HH24:MI:SS' WHEN 105 THEN 'DD-MM-YYYY HH24:MI:SS' WHEN 101 THEN 'MM/DD/YYYY HH24:MI:SS' WHEN 112 THEN 'YYYYMMDD'
     ELSE 'YYYY-MM-DD HH24:MI:SS' END)::timestamp END $$;
 CREATE OR REPLACE FUNCTION ss_sys.todate(x timestamp, style int) RETURNS timestamp LANGUAGE sql IMMUTABLE AS $$ SELECT x $$;
+-- datetime arithmetic as in T-SQL: a time converts to 1900-01-01 plus that time, and datetime + datetime adds
+-- the second value's distance from 1900-01-01 (CAST([date] AS DATETIME) + CAST([time] AS DATETIME))
+CREATE OR REPLACE FUNCTION ss_sys.timets(time) RETURNS timestamp LANGUAGE sql IMMUTABLE AS $$ SELECT '1900-01-01'::timestamp + $1 $$;
+CREATE OR REPLACE FUNCTION ss_sys.tsplus(timestamp, timestamp) RETURNS timestamp LANGUAGE sql IMMUTABLE AS $$ SELECT $1 + ($2 - '1900-01-01'::timestamp) $$;
+DO $$ BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_cast WHERE castsource='time'::regtype AND casttarget='timestamp'::regtype) THEN
+    CREATE CAST (time AS timestamp) WITH FUNCTION ss_sys.timets(time);
+  END IF;
+  IF NOT EXISTS (SELECT 1 FROM pg_operator WHERE oprname='+' AND oprleft='timestamp'::regtype AND oprright='timestamp'::regtype) THEN
+    CREATE OPERATOR public.+ (leftarg=timestamp, rightarg=timestamp, function=ss_sys.tsplus);
+  END IF;
+END $$;
 -- server and security functions: the answers SQL Server gives once logins and users exist
 CREATE OR REPLACE FUNCTION suser_sid(text) RETURNS bytea LANGUAGE sql STABLE AS $$ SELECT int4send(oid::int) FROM pg_roles WHERE rolname = lower($1) $$;
 CREATE OR REPLACE FUNCTION suser_sname() RETURNS text LANGUAGE sql STABLE AS $$ SELECT 'sa'::text $$;
@@ -203,6 +238,7 @@ CREATE OR REPLACE VIEW ss_sys.procedures AS SELECT * FROM ss_sys.objects WHERE t
 CREATE OR REPLACE VIEW ss_sys.sql_modules AS
   SELECT r.oid::int AS object_id, ('CREATE VIEW ' || r.name || ' AS ' || pg_get_viewdef(r.oid))::citext AS definition FROM ss_sys.rels r WHERE r.relkind = 'v'
   UNION ALL SELECT id, definition::citext FROM ss_sys.procs;
+CREATE OR REPLACE FUNCTION object_definition(int) RETURNS citext LANGUAGE sql STABLE AS $$ SELECT definition FROM ss_sys.sql_modules WHERE object_id = $1 $$;
 CREATE OR REPLACE VIEW ss_sys.columns AS
   SELECT r.oid::int AS object_id, ss_sys.colname(r.oid, a.attnum) AS name, a.attnum::int AS column_id,
     (CASE t.data_type WHEN 'int' THEN 56 WHEN 'bigint' THEN 127 WHEN 'bit' THEN 104 WHEN 'decimal' THEN 106 WHEN 'numeric' THEN 108 WHEN 'float' THEN 62

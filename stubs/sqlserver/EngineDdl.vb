@@ -78,7 +78,10 @@ Partial Friend Class PgSession
                 Next
             Case TypeOf s Is AlterTableConstraintModificationStatement, TypeOf s Is AlterTableSetStatement, TypeOf s Is AlterTableTriggerModificationStatement
             Case TypeOf s Is ViewStatementBody
-                CreateView(CType(s, ViewStatementBody), w)
+                WithUnionTypes(s, fr, Function(w1)
+                                          CreateView(CType(s, ViewStatementBody), w1)
+                                          Return True
+                                      End Function)
             Case TypeOf s Is DropTableStatement
                 Dim d = CType(s, DropTableStatement)
                 For Each o In d.Objects
@@ -148,6 +151,7 @@ Partial Friend Class PgSession
             Case TypeOf s Is DropDatabaseStatement
                 For Each d In CType(s, DropDatabaseStatement).Databases
                     OnMaint("DROP DATABASE IF EXISTS " & PgWriter.Q(Engine.PgDbName(d.Value)) & " WITH (FORCE)")
+                    Engine.Forget(Engine.PgDbName(d.Value))
                 Next
             Case TypeOf s Is CreateLoginStatement
                 Dim c = CType(s, CreateLoginStatement)

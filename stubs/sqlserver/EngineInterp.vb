@@ -530,9 +530,8 @@ Partial Friend Class PgSession
             Return
         End If
         Dim names = PgWriter.ResultNames(s.QueryExpression)
-        Dim w2 = Wr(s, fr)
         Dim st = PgWriter.StarTable(s.QueryExpression)
-        Dim res = Run(w2.Stmt(s), names, True, If(st IsNot Nothing AndAlso names.Contains(Nothing), w2.ObjName(st), Nothing))
+        Dim res = WithUnionTypes(s, fr, Function(w2) Run(w2.Stmt(s), names, True, If(st IsNot Nothing AndAlso names.Contains(Nothing), w2.ObjName(st), Nothing)))
         If s.Into IsNot Nothing Then
             Engine.Invalidate(PgDb)
             AddCount(fr, res.RowCount)
@@ -546,11 +545,21 @@ Partial Friend Class PgSession
         Dim b = TryCast(sv.Expression, BinaryExpression)
         If b Is Nothing OrElse b.BinaryExpressionType <> BinaryExpressionType.Add Then Return False
         Dim l = TryCast(b.FirstExpression, VariableReference)
-        Return l IsNot Nothing AndAlso String.Equals(l.Name, sv.Variable.Name, StringComparison.OrdinalIgnoreCase)
+        If l Is Nothing OrElse Not String.Equals(l.Name, sv.Variable.Name, StringComparison.OrdinalIgnoreCase) Then Return False
+        ' @v = @v + SUM(x) is one row: a plain assignment
+        Dim agg As New PgWriter.AggregateFinder()
+        b.SecondExpression.Accept(agg)
+        Return Not agg.Found
     End Function
 
     Private Sub ExecDml(s As TSqlStatement, fr As Frame)
-        Dim w = Wr(s, fr)
+        WithUnionTypes(s, fr, Function(w)
+                                  ExecDml(s, fr, w)
+                                  Return True
+                              End Function)
+    End Sub
+
+    Private Sub ExecDml(s As TSqlStatement, fr As Frame, w As PgWriter)
         Dim sql = w.Stmt(s)
         If TypeOf s Is InsertStatement AndAlso w.UpdatedTable IsNot Nothing Then
             Dim meta = TableInfo(w.UpdatedTable)

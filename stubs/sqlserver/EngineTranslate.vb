@@ -12,6 +12,7 @@ Friend Class PgWriter
     Private ReadOnly starts As New Dictionary(Of Integer, List(Of TSqlFragment))
     Private ReadOnly ord As New Dictionary(Of TSqlFragment, Integer)(ReferenceEqualityComparer.Instance)
     Private ReadOnly vars As Frame
+    Private ReadOnly setBranches As New HashSet(Of TSqlFragment)(ReferenceEqualityComparer.Instance)
 
     Private Class Collector : Inherits TSqlFragmentVisitor
         Public Items As New List(Of TSqlFragment)
@@ -27,6 +28,10 @@ Friend Class PgWriter
         root.Accept(c)
         For i = 0 To c.Items.Count - 1
             Dim f = c.Items(i)
+            If TypeOf f Is BinaryQueryExpression Then
+                setBranches.Add(CType(f, BinaryQueryExpression).FirstQueryExpression)
+                setBranches.Add(CType(f, BinaryQueryExpression).SecondQueryExpression)
+            End If
             If ord.ContainsKey(f) Then Continue For
             ord(f) = i
             If f.FirstTokenIndex < 0 Then Continue For
@@ -39,9 +44,30 @@ Friend Class PgWriter
     ' ---- core ----
     Function Emit(f As TSqlFragment) As String
         If f Is Nothing Then Return ""
+        Dim cast As String = Nothing
+        If Casts IsNot Nothing AndAlso Casts.TryGetValue(f, cast) Then
+            Casts.Remove(f)
+            Try
+                Return CastTo(Emit(f), cast)
+            Finally
+                Casts(f) = cast
+            End Try
+        End If
         Dim r = Handle(f)
         If r IsNot Nothing Then Return r
         Return Raw(f)
+    End Function
+
+    ' Select-list items of UNION branches that SQL Server converts to the type of higher precedence, with
+    ' that PostgreSQL type (set by PgSession.UnionCasts when PostgreSQL refused to match the types).
+    Public Casts As Dictionary(Of TSqlFragment, String)
+
+    Shared Function CastTo(v As String, pg As String) As String
+        Select Case pg
+            Case "timestamp", "date" : Return "ss_sys.todate((" & v & ")::text, 0)::" & pg
+            Case "time" : Return "nullif(btrim((" & v & ")::text), '')::time"
+        End Select
+        Return "ss_sys.tonum((" & v & ")::text)::" & pg
     End Function
 
     ' A whole statement, without the trailing semicolon.
@@ -240,9 +266,12 @@ Friend Class PgWriter
                 Dim qs = CType(f, QuerySpecification)
                 Dim s = Raw(qs)
                 If qs.TopRowFilter IsNot Nothing AndAlso Not qs.TopRowFilter.Percent Then s &= " LIMIT " & Emit(qs.TopRowFilter.Expression)
-                Return s
+                Return s & LockClause(qs)
             Case TypeOf f Is SelectScalarExpression
                 Dim s = CType(f, SelectScalarExpression)
+                If s.ColumnName Is Nothing AndAlso Casts IsNot Nothing AndAlso Casts.ContainsKey(s.Expression) AndAlso TypeOf s.Expression Is ColumnReferenceExpression Then
+                    Return Emit(s.Expression) & " AS " & Q(CType(s.Expression, ColumnReferenceExpression).MultiPartIdentifier.Identifiers.Last().Value)
+                End If
                 If s.ColumnName Is Nothing Then Return Nothing
                 Return Emit(s.Expression) & " AS " & Q(s.ColumnName.Value)
             Case TypeOf f Is SelectSetVariable
@@ -274,6 +303,44 @@ Friend Class PgWriter
         Return Nothing
     End Function
 
+    Friend Class AggregateFinder : Inherits TSqlFragmentVisitor
+        Public Found As Boolean
+        Public Overrides Sub Visit(node As FunctionCall)
+            Select Case node.FunctionName.Value.ToLowerInvariant()
+                Case "count", "count_big", "sum", "min", "max", "avg", "string_agg", "stdev", "var"
+                    If node.OverClause Is Nothing Then Found = True
+            End Select
+        End Sub
+    End Class
+
+    ' UPDLOCK / XLOCK on a table of the query: its rows stay locked until the transaction ends, as
+    ' FOR UPDATE does (PostgreSQL allows no lock on grouped or aggregated rows; those keep none).
+    Private Function LockClause(qs As QuerySpecification) As String
+        If qs.FromClause Is Nothing OrElse setBranches.Contains(qs) OrElse qs.GroupByClause IsNot Nothing OrElse qs.UniqueRowFilter = UniqueRowFilter.Distinct Then Return ""
+        Dim locked As New List(Of String)
+        Dim stack As New Stack(Of TableReference)(qs.FromClause.TableReferences)
+        While stack.Count > 0
+            Dim r = stack.Pop()
+            If TypeOf r Is QualifiedJoin Then
+                Dim j = CType(r, QualifiedJoin)
+                stack.Push(j.FirstTableReference)
+                If j.QualifiedJoinType = QualifiedJoinType.Inner Then stack.Push(j.SecondTableReference)
+            ElseIf TypeOf r Is NamedTableReference Then
+                Dim t = CType(r, NamedTableReference)
+                If t.TableHints.Any(Function(h) h.HintKind = TableHintKind.UpdLock OrElse h.HintKind = TableHintKind.XLock) AndAlso Not t.SchemaObject.BaseIdentifier.Value.StartsWith("#") Then
+                    locked.Add(Q(If(t.Alias IsNot Nothing, t.Alias.Value, t.SchemaObject.BaseIdentifier.Value)))
+                End If
+            End If
+        End While
+        If locked.Count = 0 Then Return ""
+        Dim agg As New AggregateFinder()
+        For Each e In qs.SelectElements
+            e.Accept(agg)
+        Next
+        If agg.Found Then Return ""
+        Return " FOR UPDATE OF " & String.Join(", ", locked)
+    End Function
+
     Function ObjName(n As SchemaObjectName) As String
         Dim sch = If(n.SchemaIdentifier IsNot Nothing, n.SchemaIdentifier.Value.ToLowerInvariant(), "")
         Dim b = n.BaseIdentifier.Value
@@ -296,11 +363,18 @@ Friend Class PgWriter
         ElseIf TypeOf other Is ColumnReferenceExpression Then
             t = ColumnPgType(CType(other, ColumnReferenceExpression))
         End If
-        Dim zero = If(t Is Nothing, Nothing, If(t = "integer" OrElse t = "bigint" OrElse t = "smallint" OrElse t.StartsWith("numeric") OrElse t = "double precision" OrElse t = "real", "0",
-                   If(t.StartsWith("timestamp") OrElse t = "date", "'1900-01-01'", Nothing)))
+        Dim zero = ZeroOf(t)
         If zero Is Nothing Then Return Nothing
         Dim lhs = If(l, zero, Emit(b.FirstExpression)), rhs = If(r, zero, Emit(b.SecondExpression))
         Return lhs & " " & CompOp(b.ComparisonType) & " " & rhs
+    End Function
+
+    ' What '' becomes in a column of PostgreSQL type t (Nothing: it stays '').
+    Private Shared Function ZeroOf(t As String) As String
+        If t Is Nothing Then Return Nothing
+        If t = "integer" OrElse t = "bigint" OrElse t = "smallint" OrElse t.StartsWith("numeric") OrElse t = "double precision" OrElse t = "real" Then Return "0"
+        If t.StartsWith("timestamp") OrElse t = "date" Then Return "'1900-01-01'"
+        Return Nothing
     End Function
 
     Private Shared Function CompOp(t As BooleanComparisonType) As String
@@ -369,7 +443,15 @@ Friend Class PgWriter
     Private Function Func(fc As FunctionCall) As String
         Dim name = fc.FunctionName.Value.ToLowerInvariant()
         Select Case name
-            Case "isnull" : Dim a = Args(fc) : Return "coalesce(" & a(0) & ", " & a(1) & ")"
+            Case "isnull", "coalesce"
+                ' ISNULL(int_column, '') is 0 in SQL Server: '' takes the type of the column
+                Dim a = Args(fc)
+                If name = "coalesce" AndAlso Not fc.Parameters.Skip(1).Any(Function(p) IsEmptyStr(p)) Then Return Raw(fc)
+                Dim zero = If(TypeOf fc.Parameters(0) Is ColumnReferenceExpression, ZeroOf(ColumnPgType(CType(fc.Parameters(0), ColumnReferenceExpression))), Nothing)
+                For k = 1 To a.Count - 1
+                    If zero IsNot Nothing AndAlso IsEmptyStr(fc.Parameters(k)) Then a(k) = zero
+                Next
+                Return "coalesce(" & String.Join(", ", a) & ")"
             Case "getdate", "sysdatetime", "current_timestamp" : Return "localtimestamp(3)"
             Case "getutcdate", "sysutcdatetime" : Return "(now() AT TIME ZONE 'utc')::timestamp(3)"
             Case "count", "count_big"
@@ -398,7 +480,7 @@ Friend Class PgWriter
                 Dim a = Args(fc) : Return "substring(" & a(0) & ", (" & a(1) & ")::int, (" & a(2) & ")::int)"
             Case "avg"
                 Return Raw(fc)
-            Case "sum", "min", "max", "row_number", "rank", "dense_rank", "ntile", "lag", "lead", "coalesce", "nullif"
+            Case "sum", "min", "max", "row_number", "rank", "dense_rank", "ntile", "lag", "lead", "nullif"
                 Return Raw(fc)
         End Select
         ' other functions keep their name (the compat script defines what PostgreSQL lacks)

@@ -253,7 +253,7 @@ Friend Module TdsTokens
     Private Function Mantissa(d As Decimal, scale As Integer) As BigInteger
         Dim r = Decimal.Round(d, Math.Min(scale, 28), MidpointRounding.AwayFromZero)
         Dim bits = Decimal.GetBits(r), rs = (bits(3) >> 16) And &HFF
-        Dim m = (New BigInteger(CUInt(bits(2))) << 64) Or (New BigInteger(CUInt(bits(1))) << 32) Or New BigInteger(CUInt(bits(0)))
+        Dim m = (New BigInteger(CUInt(bits(2) And &HFFFFFFFFL)) << 64) Or (New BigInteger(CUInt(bits(1) And &HFFFFFFFFL)) << 32) Or New BigInteger(CUInt(bits(0) And &HFFFFFFFFL))
         Return m * BigInteger.Pow(10, scale - rs)
     End Function
 
