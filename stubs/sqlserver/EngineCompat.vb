@@ -5,7 +5,7 @@
 ' Column comments hold what PostgreSQL cannot keep: "OriginalName|sqltype(len)", e.g. "ProductId|int",
 ' "name_EN|nvarchar(50)"; table and view comments hold the original spelling of the name.
 Partial Public Class PgEngine
-    Friend Const CompatVersion As String = "ss-compat-10"
+    Friend Const CompatVersion As String = "ss-compat-11"
 
     Friend Const CompatSql As String = "
 CREATE EXTENSION IF NOT EXISTS citext;
@@ -77,7 +77,7 @@ CREATE OR REPLACE FUNCTION replicate(text, int) RETURNS text LANGUAGE sql IMMUTA
 CREATE OR REPLACE FUNCTION space(int) RETURNS text LANGUAGE sql IMMUTABLE AS $$ SELECT repeat(' ', $1) $$;
 CREATE OR REPLACE FUNCTION isnumeric(text) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT CASE WHEN $1 ~ '^\s*[-+]?(\d+\.?\d*|\.\d+)([eE][-+]?\d+)?\s*$' THEN 1 ELSE 0 END $$;
 CREATE OR REPLACE FUNCTION isnumeric(numeric) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT 1 $$;
-CREATE OR REPLACE FUNCTION isdate(text) RETURNS int LANGUAGE plpgsql IMMUTABLE AS $$ BEGIN PERFORM $1::timestamp; RETURN 1; EXCEPTION WHEN others THEN RETURN 0; END $$;
+CREATE OR REPLACE FUNCTION isdate(text) RETURNS int LANGUAGE plpgsql IMMUTABLE AS $$ BEGIN IF btrim($1) = '' THEN RETURN 0; END IF; PERFORM $1::timestamp; RETURN 1; EXCEPTION WHEN others THEN RETURN 0; END $$;
 CREATE OR REPLACE FUNCTION year(timestamp) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT extract(year FROM $1)::int $$;
 CREATE OR REPLACE FUNCTION month(timestamp) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT extract(month FROM $1)::int $$;
 CREATE OR REPLACE FUNCTION day(timestamp) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT extract(day FROM $1)::int $$;
@@ -120,6 +120,27 @@ CREATE OR REPLACE FUNCTION ss_sys.tostr(x double precision) RETURNS text LANGUAG
 
 CREATE OR REPLACE FUNCTION ss_sys.toint(text) RETURNS numeric LANGUAGE sql IMMUTABLE AS $$ SELECT CASE WHEN btrim($1) = '' THEN 0 ELSE trunc(btrim($1)::numeric) END $$;
 CREATE OR REPLACE FUNCTION ss_sys.toint(numeric) RETURNS numeric LANGUAGE sql IMMUTABLE AS $$ SELECT trunc($1) $$;
+-- implicit conversion of nvarchar on assignment (INSERT/UPDATE of int, decimal, float, bit, datetime, date columns) as
+-- SQL Server does: '' is 0 (1900-01-01 for dates; decimal refuses it), 'True'/'False' are bits, blanks are trimmed
+CREATE OR REPLACE FUNCTION ss_sys.cast_int(text) RETURNS integer LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN btrim($1) = '' THEN 0 ELSE int4in(textout($1)) END $$;
+CREATE OR REPLACE FUNCTION ss_sys.cast_bigint(text) RETURNS bigint LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN btrim($1) = '' THEN 0 ELSE int8in(textout($1)) END $$;
+CREATE OR REPLACE FUNCTION ss_sys.cast_numeric(text) RETURNS numeric LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT numeric_in(textout(btrim($1)), 0, -1) $$;
+CREATE OR REPLACE FUNCTION ss_sys.cast_float(text) RETURNS double precision LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN btrim($1) = '' THEN 0 ELSE float8in(textout($1)) END $$;
+CREATE OR REPLACE FUNCTION ss_sys.cast_bit(text) RETURNS smallint LANGUAGE sql IMMUTABLE STRICT AS $$
+  SELECT CASE lower(btrim($1)) WHEN '' THEN 0 WHEN 'true' THEN 1 WHEN 'false' THEN 0 ELSE (numeric_in(textout(btrim($1)), 0, -1) <> 0)::int END::smallint $$;
+CREATE OR REPLACE FUNCTION ss_sys.cast_ts(text) RETURNS timestamp LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN btrim($1) = '' THEN '1900-01-01'::timestamp ELSE timestamp_in(textout($1), 0, -1) END $$;
+CREATE OR REPLACE FUNCTION ss_sys.cast_date(text) RETURNS date LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN btrim($1) = '' THEN '1900-01-01'::date ELSE timestamp_in(textout($1), 0, -1)::date END $$;
+CREATE OR REPLACE FUNCTION ss_sys.cast_time(text) RETURNS time LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN btrim($1) = '' THEN '00:00'::time ELSE time_in(textout($1), 0, -1) END $$;
+DO $$ DECLARE src text; ty text; fn text; BEGIN
+  FOREACH src IN ARRAY ARRAY['text','citext'] LOOP
+    FOR ty, fn IN SELECT * FROM (VALUES ('integer','cast_int'),('bigint','cast_bigint'),('numeric','cast_numeric'),('double precision','cast_float'),
+                                        ('smallint','cast_bit'),('timestamp','cast_ts'),('date','cast_date'),('time','cast_time')) v LOOP
+      IF NOT EXISTS (SELECT 1 FROM pg_cast WHERE castsource = src::regtype AND casttarget = ty::regtype) THEN
+        EXECUTE format('CREATE CAST (%s AS %s) WITH FUNCTION ss_sys.%s(text) AS ASSIGNMENT', src, ty, fn);
+      END IF;
+    END LOOP;
+  END LOOP;
+END $$;
 CREATE OR REPLACE FUNCTION ss_sys.todate(x text, style int) RETURNS timestamp LANGUAGE sql IMMUTABLE AS $$
   SELECT CASE WHEN btrim(x) = '' THEN '1900-01-01'::timestamp ELSE to_timestamp(btrim(x), CASE style WHEN 103 THEN 'DD/MM/YYYY HH24:MI:SS' WHEN 3 THEN 'DD/MM/YY'
     WHEN 104 THEN 'DD.MM.YYYY HH24:MI:SS' WHEN 105 THEN 'DD-MM-YYYY HH24:MI:SS' WHEN 101 THEN 'MM/DD/YYYY HH24:MI:SS' WHEN 112 THEN 'YYYYMMDD'

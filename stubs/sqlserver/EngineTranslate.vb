@@ -13,6 +13,7 @@ Friend Class PgWriter
     Private ReadOnly ord As New Dictionary(Of TSqlFragment, Integer)(ReferenceEqualityComparer.Instance)
     Private ReadOnly vars As Frame
     Private ReadOnly setBranches As New HashSet(Of TSqlFragment)(ReferenceEqualityComparer.Instance)
+    Private ReadOnly resultLits As New HashSet(Of TSqlFragment)(ReferenceEqualityComparer.Instance)
 
     Private Class Collector : Inherits TSqlFragmentVisitor
         Public Items As New List(Of TSqlFragment)
@@ -32,12 +33,45 @@ Friend Class PgWriter
                 setBranches.Add(CType(f, BinaryQueryExpression).FirstQueryExpression)
                 setBranches.Add(CType(f, BinaryQueryExpression).SecondQueryExpression)
             End If
+            If TypeOf f Is SelectScalarExpression Then MarkResultLiterals(CType(f, SelectScalarExpression).Expression)
             If ord.ContainsKey(f) Then Continue For
             ord(f) = i
             If f.FirstTokenIndex < 0 Then Continue For
             Dim l As List(Of TSqlFragment) = Nothing
             If Not starts.TryGetValue(f.FirstTokenIndex, l) Then l = New List(Of TSqlFragment) : starts(f.FirstTokenIndex) = l
             l.Add(f)
+        Next
+    End Sub
+
+    ' String literals that are the value of a select-list column ('Dr' AS mode, CASE ... THEN 'Dr' ELSE 'Cr' END) are
+    ' citext, so the column compares case-insensitively as under SQL Server's CI collation (PostgreSQL would make it
+    ' text). A CASE is marked only when every result is a literal (or NULL): beside a number the literal converts.
+    Private Sub MarkResultLiterals(e As ScalarExpression)
+        While TypeOf e Is ParenthesisExpression
+            e = CType(e, ParenthesisExpression).Expression
+        End While
+        If TypeOf e Is StringLiteral Then resultLits.Add(e) : Return
+        Dim results As New List(Of ScalarExpression)
+        If TypeOf e Is SearchedCaseExpression Then
+            Dim c = CType(e, SearchedCaseExpression)
+            results.AddRange(c.WhenClauses.Select(Function(w) w.ThenExpression)) : results.Add(c.ElseExpression)
+        ElseIf TypeOf e Is SimpleCaseExpression Then
+            Dim c = CType(e, SimpleCaseExpression)
+            results.AddRange(c.WhenClauses.Select(Function(w) w.ThenExpression)) : results.Add(c.ElseExpression)
+        ElseIf TypeOf e Is IIfCall Then
+            results.Add(CType(e, IIfCall).ThenExpression) : results.Add(CType(e, IIfCall).ElseExpression)
+        Else
+            Return
+        End If
+        Dim bare = results.Where(Function(x) x IsNot Nothing).Select(Function(x)
+                                                                       While TypeOf x Is ParenthesisExpression
+                                                                           x = CType(x, ParenthesisExpression).Expression
+                                                                       End While
+                                                                       Return x
+                                                                   End Function).ToList()
+        If bare.Count = 0 OrElse Not bare.All(Function(x) TypeOf x Is StringLiteral OrElse TypeOf x Is NullLiteral) Then Return
+        For Each x In bare.OfType(Of StringLiteral)()
+            resultLits.Add(x)
         Next
     End Sub
 
@@ -229,7 +263,7 @@ Friend Class PgWriter
                 End If
                 If c.ColumnType = ColumnType.IdentityCol Then Return "1"
                 Return Nothing
-            Case TypeOf f Is StringLiteral : Return Lit(CType(f, StringLiteral).Value)
+            Case TypeOf f Is StringLiteral : Return Lit(CType(f, StringLiteral).Value) & If(resultLits.Contains(f), "::citext", "")
             Case TypeOf f Is MoneyLiteral : Return CType(f, MoneyLiteral).Value.Replace("$", "")
             Case TypeOf f Is BinaryLiteral
                 Dim v = CType(f, BinaryLiteral).Value
@@ -355,7 +389,7 @@ Friend Class PgWriter
     ' the statement.
     Private Function EmptyToZero(b As BooleanComparisonExpression) As String
         Dim l = IsEmptyStr(b.FirstExpression), r = IsEmptyStr(b.SecondExpression)
-        If l = r Then Return Nothing
+        If l = r Then Return BitText(b)
         Dim other = If(l, b.SecondExpression, b.FirstExpression)
         Dim t As String = Nothing
         If TypeOf other Is IntegerLiteral OrElse TypeOf other Is NumericLiteral Then
@@ -366,6 +400,17 @@ Friend Class PgWriter
         Dim zero = ZeroOf(t)
         If zero Is Nothing Then Return Nothing
         Dim lhs = If(l, zero, Emit(b.FirstExpression)), rhs = If(r, zero, Emit(b.SecondExpression))
+        Return lhs & " " & CompOp(b.ComparisonType) & " " & rhs
+    End Function
+
+    ' bit_column = 'True' (or an nvarchar parameter): the text converts to bit, as in SQL Server.
+    Private Function BitText(b As BooleanComparisonExpression) As String
+        Dim l = IsStrValue(b.FirstExpression), r = IsStrValue(b.SecondExpression)
+        If l = r Then Return Nothing
+        Dim other = If(l, b.SecondExpression, b.FirstExpression)
+        If Not TypeOf other Is ColumnReferenceExpression OrElse ColumnPgType(CType(other, ColumnReferenceExpression)) <> "smallint" Then Return Nothing
+        Dim lhs = Emit(b.FirstExpression), rhs = Emit(b.SecondExpression)
+        If l Then lhs = "(" & lhs & ")::text::smallint" Else rhs = "(" & rhs & ")::text::smallint"
         Return lhs & " " & CompOp(b.ComparisonType) & " " & rhs
     End Function
 
@@ -673,7 +718,7 @@ Friend Class PgWriter
     ' A value written into a column: '' (or an empty variable) into a number column is 0, into a date 1900-01-01.
     Private Function ValueFor(e As ScalarExpression, col As String, pos As Integer) As String
         Dim s = Emit(e)
-        If s <> "''" OrElse UpdatedTable Is Nothing Then Return s
+        If UpdatedTable Is Nothing OrElse Not (s = "''" OrElse IsStrValue(e)) Then Return s
         Dim ColumnTypes = vars.Session.TableInfo(UpdatedTable).Types
         Dim t As String = Nothing
         If col IsNot Nothing Then
@@ -682,9 +727,23 @@ Friend Class PgWriter
             t = ColumnTypes("#" & pos)
         End If
         If t Is Nothing Then Return s
+        If s <> "''" Then
+            ' an nvarchar value into a number, bit or date column: SQL Server's implicit conversion (the text casts of the compat script)
+            Return If(ZeroOf(t) IsNot Nothing, s & "::text", s)
+        End If
         If t = "integer" OrElse t = "smallint" OrElse t = "bigint" OrElse t = "double precision" OrElse t = "real" Then Return "0"
         If t.StartsWith("timestamp") OrElse t = "date" Then Return "'1900-01-01'"
         Return s
+    End Function
+
+    ' A string literal, or a variable that holds a string (nvarchar parameters arrive so).
+    Private Function IsStrValue(e As ScalarExpression) As Boolean
+        If TypeOf e Is StringLiteral Then Return True
+        If TypeOf e Is VariableReference Then
+            Dim v As SqlVar = Nothing
+            Return vars.Vars.TryGetValue(CType(e, VariableReference).Name, v) AndAlso TypeOf v.Value Is String
+        End If
+        Return False
     End Function
 
     Function EmitSetValue(col As String, e As ScalarExpression) As String
