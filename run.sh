@@ -44,7 +44,7 @@ services() {
         for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 0.2; done
     fi
     echo "WORKGROUP:$(whoami):standin" >"$state/ntlm_users"
-    export NTLM_USER_FILE="$state/ntlm_users" MONO_IOMAP=all
+    export NTLM_USER_FILE="$state/ntlm_users" MONO_IOMAP=all LANG=en_US.UTF-8
 }
 
 config() {   # ServerConfig.txt beside the exe points the program at the stand-in

@@ -91,7 +91,7 @@ Public Class Barcode_merge
             ' All three statements below reuse these two parameters.
             obj.cmd.Parameters.AddWithValue("@old_barcode", old_barcode_txt.Text)
             obj.cmd.Parameters.AddWithValue("@new_barcode", new_barcode_txt.Text)
-            obj.execon("insert into barcode_merge values (@old_barcode,@new_barcode)")
+            obj.execon("insert into barcode_merge (old_barcode, new_barcode) values (@old_barcode,@new_barcode)")
             obj.execon("update [product_items] set barcode = @new_barcode where  barcode=@old_barcode")
             obj.execon("update [Product_master_history] set barcode = @new_barcode where  barcode=@old_barcode")
 

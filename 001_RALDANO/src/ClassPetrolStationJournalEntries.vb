@@ -131,8 +131,8 @@ Public Class ClassPetrolStationJournalEntries
             ' must be set before accountvoucherDelete, which filters on it.
             obj.gettable("SELECT [id] FROM [voucher_type_master] WHERE [voucher_name] = N'" & VoucherType & "' and " & GetCompanyBranchFilter("") & " ")
             If obj.dt.Rows.Count > 0 Then
-                vouchertype = obj.dt.Rows(0)(0).ToString
-                account_vouchertype = CInt(Val(vouchertype))
+                Me.vouchertype = obj.dt.Rows(0)(0).ToString
+                account_vouchertype = CInt(Val(Me.vouchertype))
             End If
 
             voucher_No = voucherNo
@@ -301,7 +301,7 @@ Public Class ClassPetrolStationJournalEntries
             End If
 
             obj.gettable("SELECT [id] FROM [voucher_type_master] WHERE [voucher_name] = N'" & VoucherType & "' and " & GetCompanyBranchFilter("") & " ")
-            If obj.dt.Rows.Count > 0 Then vouchertype = obj.dt.Rows(0)(0).ToString
+            If obj.dt.Rows.Count > 0 Then Me.vouchertype = obj.dt.Rows(0)(0).ToString
 
             voucher_No = voucherNo
             accountvoucherDelete()

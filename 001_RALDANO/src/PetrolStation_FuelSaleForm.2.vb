@@ -227,8 +227,8 @@ Partial Public Class PetrolStation_FuelSaleForm
             Dim selectedRow As DataRowView = CType(nozzleCombo.SelectedItem, DataRowView)
 
             ' Skips the placeholder row and any nozzle without a fuel type, leaving the current
-            ' fuel type as it is.
-            If Not IsDBNull(selectedRow("FuelTypeID")) AndAlso IsNumeric(selectedRow("FuelTypeID")) Then
+            ' fuel type as it is. A nozzle of the fuel already chosen keeps the pump and nozzle picked.
+            If Not IsDBNull(selectedRow("FuelTypeID")) AndAlso IsNumeric(selectedRow("FuelTypeID")) AndAlso CInt(selectedRow("FuelTypeID")) <> selectedFuelTypeId Then
                 SelectFuelType(CInt(selectedRow("FuelTypeID")))
             End If
         Catch

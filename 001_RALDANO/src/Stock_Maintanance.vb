@@ -302,7 +302,7 @@ Public Class Stock_Maintanance
                 If DataGridView1.Item(0, p).Value Is Nothing OrElse DataGridView1.Item(0, p).Value.ToString.Trim = "" Then
                     Continue For
                 End If
-                Dim itemId As String = DataGridView1.Item("itemId", p).Value?.ToString
+                Dim itemId As String = DataGridView1.Item("ItemId", p).Value?.ToString
 
                 Dim um As String = DataGridView1.Item("Unit", p).Value?.ToString
 
@@ -830,7 +830,7 @@ Public Class Stock_Maintanance
                     ' Scanning the same item again updates its existing row. Qty is replaced with
                     ' the new difference, not added, and the row keeps its serial number, size,
                     ' color and ids.
-                    If r.Cells("itemId").Value IsNot Nothing AndAlso r.Cells("itemId").Value.ToString() = product_itemId Then
+                    If r.Cells("ItemId").Value IsNot Nothing AndAlso r.Cells("ItemId").Value.ToString() = product_itemId Then
                         row = r
                         Exit For
                     End If

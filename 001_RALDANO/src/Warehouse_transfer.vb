@@ -580,7 +580,7 @@ Public Class Warehouse_transfer
     Private Sub product_amster_data()
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
             SetQueryParameter("@user_name", inventory_management.ToolStripStatusLabel3.Text)
-            obj.gettable("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND username= @user_name")
+            obj.gettable("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND a.username= @user_name")
             from_warehouse.Text = obj.dt.Rows(0)(0).ToString()
             If obj.dt.Rows(0)(0).ToString() = DBNull.Value.ToString() Then
                 from_warehouse.Enabled = True
@@ -603,7 +603,7 @@ Public Class Warehouse_transfer
 
         Else
             SetQueryParameter("@user_name", inventory_management.ToolStripStatusLabel3.Text)
-            obj.gettable("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND username= @user_name")
+            obj.gettable("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND a.username= @user_name")
             from_warehouse.Text = obj.dt.Rows(0)(1).ToString()
             If obj.dt.Rows(0)(1).ToString() = DBNull.Value.ToString() Then
                 from_warehouse.Enabled = True

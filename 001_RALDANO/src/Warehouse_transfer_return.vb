@@ -591,7 +591,7 @@ Public Class Warehouse_transfer_return
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
             ' Row 0 is read without a count check. If the user name has no row, the exception is
             ' caught by clear()'s handler.
-            gettable_params("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND username= @p0", inventory_management.ToolStripStatusLabel3.Text)
+            gettable_params("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND a.username= @p0", inventory_management.ToolStripStatusLabel3.Text)
             from_warehouse.Text = obj.dt.Rows(0)(0).ToString()
             ' A user with no linked warehouse gets NULL here, which shows as "". The box is then
             ' left enabled so a warehouse can be chosen by hand.
@@ -615,7 +615,7 @@ Public Class Warehouse_transfer_return
             descrtxt.ValueMember = "product_name_AR"
             descrtxt.SelectedIndex = -1
         Else
-            gettable_params("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND username= @p0", inventory_management.ToolStripStatusLabel3.Text)
+            gettable_params("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND a.username= @p0", inventory_management.ToolStripStatusLabel3.Text)
             from_warehouse.Text = obj.dt.Rows(0)(1).ToString()
             If obj.dt.Rows(0)(1).ToString() = System.DBNull.Value.ToString() Then
                 from_warehouse.Enabled = True

@@ -1,4 +1,4 @@
-Imports Npgsql
+﻿Imports Npgsql
 
 Public Class location_master
     Dim obj As New Class1
@@ -107,9 +107,9 @@ Public Class location_master
             obj.cmd.Parameters.AddWithValue("@location", location_combo.Text)
             obj.cmd.Parameters.AddWithValue("@rack", rack_combo.Text)
             obj.cmd.Parameters.AddWithValue("@remark", remark_txt.Text)
-            ' Values are positional and must follow the table's column order: id, warehouse id,
-            ' main location, rack, remark.
-            obj.execon("insert into [location_master] values (@id,@warehouseid,@location,@rack,@remark)")
+            obj.cmd.Parameters.AddWithValue("@company", Class_sharedData.company_id)
+            obj.cmd.Parameters.AddWithValue("@branch", Class_sharedData.branch_id)
+            obj.execon("insert into [location_master] ([id], [warehouse_id], [main_location], [rack], [remark], [company], [branch]) values (@id,@warehouseid,@location,@rack,@remark,@company,@branch)")
 
 
         Catch ex As Exception

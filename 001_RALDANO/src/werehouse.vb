@@ -1,4 +1,4 @@
-Public Class werehouse
+﻿Public Class werehouse
     ''' <summary>
     ''' One shared helper runs every query, and each gettable call replaces obj.dt, so read the rows
     ''' before issuing the next query.
@@ -108,10 +108,11 @@ Public Class werehouse
             obj.cmd.Parameters.AddWithValue("@location", locationtxt.Text)
             obj.cmd.Parameters.AddWithValue("@telno", teltxt.Text)
             obj.cmd.Parameters.AddWithValue("@mobile", mobtxt.Text)
-            ' The insert is positional, so the table's column order must be id, English name,
-            ' Arabic name, location, phone, mobile. The reads by index 1 to 5 depend on the same
-            ' order.
-            obj.execon("insert into [warehouse_master] values (@id,@warehouseEN,@warehouseAR,@location,@telno,@mobile)")
+            obj.cmd.Parameters.AddWithValue("@company", Class_sharedData.company_id)
+            obj.cmd.Parameters.AddWithValue("@branch", Class_sharedData.branch_id)
+            ' The reads by index 1 to 5 depend on the column order id, English name, Arabic name,
+            ' location, phone, mobile.
+            obj.execon("insert into [warehouse_master] ([id], [warehouseEN], [warehouseAR], [location], [telno], [mobilno], [status], [company], [branch]) values (@id,@warehouseEN,@warehouseAR,@location,@telno,@mobile,1,@company,@branch)")
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try

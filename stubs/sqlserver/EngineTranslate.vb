@@ -13,7 +13,7 @@ Friend Class PgWriter
     Private ReadOnly ord As New Dictionary(Of TSqlFragment, Integer)(ReferenceEqualityComparer.Instance)
     Private ReadOnly vars As Frame
     Private ReadOnly setBranches As New HashSet(Of TSqlFragment)(ReferenceEqualityComparer.Instance)
-    Private ReadOnly resultLits As New HashSet(Of TSqlFragment)(ReferenceEqualityComparer.Instance)
+    Private ReadOnly resultLits As New Dictionary(Of TSqlFragment, KeyValuePair(Of QuerySpecification, Integer))(ReferenceEqualityComparer.Instance)
 
     Private Class Collector : Inherits TSqlFragmentVisitor
         Public Items As New List(Of TSqlFragment)
@@ -33,7 +33,12 @@ Friend Class PgWriter
                 setBranches.Add(CType(f, BinaryQueryExpression).FirstQueryExpression)
                 setBranches.Add(CType(f, BinaryQueryExpression).SecondQueryExpression)
             End If
-            If TypeOf f Is SelectScalarExpression Then MarkResultLiterals(CType(f, SelectScalarExpression).Expression)
+            If TypeOf f Is QuerySpecification Then
+                Dim qs = CType(f, QuerySpecification)
+                For k = 0 To qs.SelectElements.Count - 1
+                    If TypeOf qs.SelectElements(k) Is SelectScalarExpression Then MarkResultLiterals(CType(qs.SelectElements(k), SelectScalarExpression).Expression, qs, k)
+                Next
+            End If
             If ord.ContainsKey(f) Then Continue For
             ord(f) = i
             If f.FirstTokenIndex < 0 Then Continue For
@@ -46,11 +51,12 @@ Friend Class PgWriter
     ' String literals that are the value of a select-list column ('Dr' AS mode, CASE ... THEN 'Dr' ELSE 'Cr' END) are
     ' citext, so the column compares case-insensitively as under SQL Server's CI collation (PostgreSQL would make it
     ' text). A CASE is marked only when every result is a literal (or NULL): beside a number the literal converts.
-    Private Sub MarkResultLiterals(e As ScalarExpression)
+    Private Sub MarkResultLiterals(e As ScalarExpression, qs As QuerySpecification, pos As Integer)
+        Dim at = New KeyValuePair(Of QuerySpecification, Integer)(qs, pos)
         While TypeOf e Is ParenthesisExpression
             e = CType(e, ParenthesisExpression).Expression
         End While
-        If TypeOf e Is StringLiteral Then resultLits.Add(e) : Return
+        If TypeOf e Is StringLiteral Then resultLits(e) = at : Return
         Dim results As New List(Of ScalarExpression)
         If TypeOf e Is SearchedCaseExpression Then
             Dim c = CType(e, SearchedCaseExpression)
@@ -71,9 +77,41 @@ Friend Class PgWriter
                                                                    End Function).ToList()
         If bare.Count = 0 OrElse Not bare.All(Function(x) TypeOf x Is StringLiteral OrElse TypeOf x Is NullLiteral) Then Return
         For Each x In bare.OfType(Of StringLiteral)()
-            resultLits.Add(x)
+            resultLits(x) = at
         Next
     End Sub
+
+    ' A marked literal stays untyped when another branch of its UNION has a number, date or binary in that
+    ' column ('0' AS opening_balance beside an amount): PostgreSQL then converts it, as SQL Server does.
+    Private Function IsCitextLiteral(f As TSqlFragment) As Boolean
+        Dim at As KeyValuePair(Of QuerySpecification, Integer) = Nothing
+        If Not resultLits.TryGetValue(f, at) Then Return False
+        If Not setBranches.Contains(at.Key) Then Return True
+        Dim top As BinaryQueryExpression = Nothing
+        For Each b In ord.Keys.OfType(Of BinaryQueryExpression)()
+            If b.FirstTokenIndex <= at.Key.FirstTokenIndex AndAlso b.LastTokenIndex >= at.Key.LastTokenIndex AndAlso
+               (top Is Nothing OrElse b.LastTokenIndex - b.FirstTokenIndex > top.LastTokenIndex - top.FirstTokenIndex) Then top = b
+        Next
+        If top Is Nothing Then Return True
+        Dim leaves As New List(Of QueryExpression)
+        Dim stack As New Stack(Of QueryExpression)({top})
+        While stack.Count > 0
+            Dim qe = stack.Pop()
+            If TypeOf qe Is BinaryQueryExpression Then
+                stack.Push(CType(qe, BinaryQueryExpression).FirstQueryExpression) : stack.Push(CType(qe, BinaryQueryExpression).SecondQueryExpression)
+            ElseIf TypeOf qe Is QueryParenthesisExpression Then
+                stack.Push(CType(qe, QueryParenthesisExpression).QueryExpression)
+            Else
+                leaves.Add(qe)
+            End If
+        End While
+        For Each branch In leaves.OfType(Of QuerySpecification)()
+            If branch Is at.Key OrElse branch.SelectElements.Count <= at.Value OrElse Not TypeOf branch.SelectElements(at.Value) Is SelectScalarExpression Then Continue For
+            Dim t = ExprPgType(CType(branch.SelectElements(at.Value), SelectScalarExpression).Expression)
+            If t IsNot Nothing AndAlso t <> "citext" AndAlso t <> "text" Then Return False
+        Next
+        Return True
+    End Function
 
     ' ---- core ----
     Function Emit(f As TSqlFragment) As String
@@ -263,7 +301,7 @@ Friend Class PgWriter
                 End If
                 If c.ColumnType = ColumnType.IdentityCol Then Return "1"
                 Return Nothing
-            Case TypeOf f Is StringLiteral : Return Lit(CType(f, StringLiteral).Value) & If(resultLits.Contains(f), "::citext", "")
+            Case TypeOf f Is StringLiteral : Return Lit(CType(f, StringLiteral).Value) & If(IsCitextLiteral(f), "::citext", "")
             Case TypeOf f Is MoneyLiteral : Return CType(f, MoneyLiteral).Value.Replace("$", "")
             Case TypeOf f Is BinaryLiteral
                 Dim v = CType(f, BinaryLiteral).Value
@@ -448,12 +486,73 @@ Friend Class PgWriter
         Dim ids = c.MultiPartIdentifier.Identifiers
         Dim col = ids.Last().Value.ToLowerInvariant()
         Dim qual = If(ids.Count >= 2, ids(ids.Count - 2).Value, Nothing)
+        Dim found As String = Nothing
         For Each t In ord.Keys.OfType(Of NamedTableReference)()
             If qual IsNot Nothing AndAlso Not String.Equals(If(t.Alias?.Value, t.SchemaObject.BaseIdentifier.Value), qual, StringComparison.OrdinalIgnoreCase) Then Continue For
             Dim ty As String = Nothing
-            If vars.Session.TableInfo(ObjName(t.SchemaObject)).Types.TryGetValue(col, ty) Then Return ty
+            If Not vars.Session.TableInfo(ObjName(t.SchemaObject)).Types.TryGetValue(col, ty) Then Continue For
+            If qual IsNot Nothing Then Return ty
+            ' unqualified: the tables of the statement must agree on its type
+            If found IsNot Nothing AndAlso found <> ty Then Return Nothing
+            found = ty
         Next
+        Return found
+    End Function
+
+    ' SQL Server's result type of an expression, as a PostgreSQL type, where the columns' types tell it
+    ' (Nothing when unknown): decimal arithmetic, SUM/AVG/MIN/MAX, ISNULL, ROUND, ABS, CAST/CONVERT.
+    Friend Function ExprPgType(e As ScalarExpression) As String
+        While TypeOf e Is ParenthesisExpression
+            e = CType(e, ParenthesisExpression).Expression
+        End While
+        Select Case True
+            Case TypeOf e Is ColumnReferenceExpression : Return ColumnPgType(CType(e, ColumnReferenceExpression))
+            Case TypeOf e Is IntegerLiteral : Return "integer"
+            Case TypeOf e Is CastCall : Return PgType(CType(e, CastCall).DataType)
+            Case TypeOf e Is ConvertCall : Return PgType(CType(e, ConvertCall).DataType)
+            Case TypeOf e Is VariableReference
+                Dim v As SqlVar = Nothing
+                If vars.Vars.TryGetValue(CType(e, VariableReference).Name, v) Then Return PgTypeOf(v.Spec)
+            Case TypeOf e Is FunctionCall
+                Dim fc = CType(e, FunctionCall)
+                If fc.Parameters.Count = 0 Then Return Nothing
+                Dim t = ExprPgType(fc.Parameters(0))
+                Dim ps As Integer(), n = fc.FunctionName.Value.ToLowerInvariant()
+                Select Case n
+                    Case "sum", "avg"
+                        ps = NumericPS(t)
+                        If ps Is Nothing OrElse Not t.StartsWith("numeric") Then Return Nothing
+                        Return "numeric(38," & If(n = "avg", Math.Max(6, ps(1)), ps(1)) & ")"
+                    Case "min", "max", "isnull", "round", "abs", "floor", "ceiling" : Return t
+                End Select
+            Case TypeOf e Is BinaryExpression
+                Dim b = CType(e, BinaryExpression)
+                Dim t1 = ExprPgType(b.FirstExpression), t2 = ExprPgType(b.SecondExpression)
+                Dim a = NumericPS(t1), c = NumericPS(t2)
+                If a Is Nothing OrElse c Is Nothing Then Return Nothing
+                If t1 = "integer" AndAlso t2 = "integer" Then Return "integer"
+                Dim p, s As Integer
+                Select Case b.BinaryExpressionType
+                    Case BinaryExpressionType.Add, BinaryExpressionType.Subtract
+                        s = Math.Max(a(1), c(1)) : p = Math.Max(a(0) - a(1), c(0) - c(1)) + s + 1
+                    Case BinaryExpressionType.Multiply
+                        s = a(1) + c(1) : p = a(0) + c(0) + 1
+                    Case Else
+                        Return Nothing
+                End Select
+                If p > 38 Then s = Math.Max(Math.Min(s, 6), s - (p - 38)) : p = 38
+                Return "numeric(" & p & "," & s & ")"
+        End Select
         Return Nothing
+    End Function
+
+    ' Precision and scale of a numeric(p,s) or integer type (integer is decimal(10,0)); Nothing otherwise.
+    Private Shared Function NumericPS(t As String) As Integer()
+        If t Is Nothing Then Return Nothing
+        If t = "integer" Then Return {10, 0}
+        Dim m = Text.RegularExpressions.Regex.Match(t, "^numeric\((\d+),\s*(\d+)\)$")
+        If Not m.Success Then Return Nothing
+        Return {CInt(m.Groups(1).Value), CInt(m.Groups(2).Value)}
     End Function
 
     Private Function Args(fc As FunctionCall) As List(Of String)
@@ -492,10 +591,15 @@ Friend Class PgWriter
                 ' ISNULL(int_column, '') is 0 in SQL Server: '' takes the type of the column
                 Dim a = Args(fc)
                 If name = "coalesce" AndAlso Not fc.Parameters.Skip(1).Any(Function(p) IsEmptyStr(p)) Then Return Raw(fc)
+                ' ISNULL(@nvarchar_param, 0) with a value is that nvarchar value (PostgreSQL would make it an int)
+                If name = "isnull" AndAlso TypeOf fc.Parameters(0) Is VariableReference AndAlso IsStrValue(fc.Parameters(0)) Then Return a(0)
                 Dim zero = If(TypeOf fc.Parameters(0) Is ColumnReferenceExpression, ZeroOf(ColumnPgType(CType(fc.Parameters(0), ColumnReferenceExpression))), Nothing)
                 For k = 1 To a.Count - 1
                     If zero IsNot Nothing AndAlso IsEmptyStr(fc.Parameters(k)) Then a(k) = zero
                 Next
+                ' ISNULL has the type of its first argument: ISNULL(SUM(decimal(18,2)), 0) shows 0.00
+                Dim t0 = If(name = "isnull", ExprPgType(fc.Parameters(0)), Nothing)
+                If t0 IsNot Nothing AndAlso t0.StartsWith("numeric(") Then Return "coalesce(" & String.Join(", ", a) & ")::" & t0
                 Return "coalesce(" & String.Join(", ", a) & ")"
             Case "getdate", "sysdatetime", "current_timestamp" : Return "localtimestamp(3)"
             Case "getutcdate", "sysutcdatetime" : Return "(now() AT TIME ZONE 'utc')::timestamp(3)"
@@ -523,9 +627,12 @@ Friend Class PgWriter
             Case "str" : Return "ltrim(to_char(" & Emit(fc.Parameters(0)) & ", 'FM9999999999'))"
             Case "substring"
                 Dim a = Args(fc) : Return "substring(" & a(0) & ", (" & a(1) & ")::int, (" & a(2) & ")::int)"
-            Case "avg"
+            Case "avg", "sum"
+                ' SUM of decimal(p,s) is decimal(38,s), AVG decimal(38,max(6,s)), as in SQL Server
+                Dim t = ExprPgType(fc)
+                If t IsNot Nothing AndAlso t.StartsWith("numeric(") Then Return "(" & Raw(fc) & ")::" & t
                 Return Raw(fc)
-            Case "sum", "min", "max", "row_number", "rank", "dense_rank", "ntile", "lag", "lead", "nullif"
+            Case "min", "max", "row_number", "rank", "dense_rank", "ntile", "lag", "lead", "nullif"
                 Return Raw(fc)
         End Select
         ' other functions keep their name (the compat script defines what PostgreSQL lacks)

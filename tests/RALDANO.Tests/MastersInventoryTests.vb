@@ -1,0 +1,373 @@
+' Other masters and inventory screens (JOBS.md §3, §6) through the program's own handlers, signed in as admin
+' on the SQL Server stand-in and reached from the inventory_management menus.
+Imports System.Reflection
+
+Public Class MastersInventoryTests
+
+    Private Shared Function Field(Of T)(f As Control, name As String) As T
+        Return CType(CObj(f.Controls.Find(name, True).First()), T)
+    End Function
+
+    Private Shared Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
+    Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
+        f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, e})
+    End Sub
+
+    Private Shared Iterator Function AllItems(items As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
+        For Each i As ToolStripItem In items
+            Yield i
+            If TypeOf i Is ToolStripDropDownItem Then
+                For Each c In AllItems(CType(i, ToolStripDropDownItem).DropDownItems)
+                    Yield c
+                Next
+            End If
+        Next
+    End Function
+
+    Private Shared Iterator Function Controls(c As Control) As IEnumerable(Of Control)
+        For Each child As Control In c.Controls
+            Yield child
+            For Each g In Controls(child)
+                Yield g
+            Next
+        Next
+    End Function
+
+    Private Shared Sub Menu(im As Form, name As String)
+        Controls(im).OfType(Of ToolStrip)().SelectMany(Function(s) AllItems(s.Items)).First(Function(i) i.Name = name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
+    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f IsNot Nothing Then
+                                    tm.Stop()
+                                    act(f)
+                                End If
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>Answers each message box with OK (Yes for a yes/no box) and keeps its caption and text.</summary>
+    Private Shared Function AnswerOk(shown As List(Of String)) As IDisposable
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
+                                    Dim t = f.GetType()
+                                    shown.Add(f.Text & ": " & CStr(t.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                    Dim kind = CType(t.GetField("msgbox_buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), MessageBoxButtons)
+                                    Dim answer = If(kind = MessageBoxButtons.YesNo OrElse kind = MessageBoxButtons.YesNoCancel, "YesClick", "OkClick")
+                                    t.GetMethod(answer, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>
+    ''' Signs in as admin through the program's startup login (which opens inventory_management) and runs job on it. The voucher
+    ''' screen's clock is a DateTimePicker that Mono parses with the culture's own time pattern, so the job
+    ''' runs in a culture with a 12-hour clock, as a Windows desktop would have.
+    ''' </summary>
+    Private Shared Sub SignedIn(shown As List(Of String), job As Action(Of inventory_management))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        UseTestDatabase()
+        ' the program starts with login's default instance, whose user name the screens read back
+        Dim forms = GetType(login).Assembly.GetType("RALDANO.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim f = CType(forms.GetType().GetProperty("login").GetValue(forms), login)
+        Try
+            Using AnswerOk(shown)
+                f.Show()
+                Application.DoEvents()
+                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
+                Field(Of TextBox)(f, "PasswordText").Text = ""
+                Field(Of Button)(f, "OK").PerformClick()
+                Application.DoEvents()
+                job(CType(Class_sharedData.MainForm, inventory_management))
+            End Using
+        Finally
+            ' closing the parent ends the process (End), so it and its login are only hidden, as in the program
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ''' <summary>Types into a master screen opened from its menu and presses its save button.</summary>
+    Private Shared Function Saved(Of T As Form)(im As inventory_management, menuName As String, save As String, values As Dictionary(Of String, String)) As T
+        Menu(im, menuName)
+        Dim f = Opened(Of T)()
+        For Each kv In values
+            Field(Of Control)(f, kv.Key).Text = kv.Value
+        Next
+        Field(Of Control)(f, save).GetType().GetMethod("PerformClick").Invoke(Field(Of Control)(f, save), Nothing)
+        Application.DoEvents()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub CategoryTranslatedWithoutNetworkStillSavesItsEnglishName()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Menu(im, "CategoryToolStripMenuItem1")
+                            Dim cat = Opened(Of category)()
+                            Field(Of TextBox)(cat, "categorynameENtxt").Text = "Spices"
+                            ' the translate box asks a web service, which this machine cannot reach
+                            Field(Of CheckBox)(cat, "arabic_convrtr_check").Checked = True
+                            Field(Of ComboBox)(cat, "vat_cgst_comp").SelectedIndex = 1
+                            Field(Of Button)(cat, "savebtn").PerformClick()
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [Category_master] WHERE [category_nameEN] = N'Spices'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SubCategoryAndBrandAreSavedFromTheirMasters()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Saved(Of SubCategoryForm)(im, "SubCategoryToolStripMenuItem", "savebtn", New Dictionary(Of String, String) From {{"SubCategory_nameEn_txt", "Whole"}, {"SubCategory_nameAr_txt", "كامل"}})
+                            Saved(Of BrandForm)(im, "BrandMasterToolStripMenuItem", "savebtn", New Dictionary(Of String, String) From {{"Brand_nameEn_txt", "Acme"}, {"Brand_nameAr_txt", "أكمي"}})
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [Sub_Category_master] WHERE [Sub_category_nameEN] = N'Whole'")))
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [Brand_master] WHERE [brand_nameEN] = N'Acme'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CityIsSavedUnderAStateSavedForItsCountry()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Saved(Of StateMaster)(im, "StateMasterToolStripMenuItem", "save_btn", New Dictionary(Of String, String) From {{"countrycomp", "Saudi Arabia"}, {"stateName_txt", "Riyadh Region"}, {"stateName_ar", "منطقة الرياض"}})
+                            Saved(Of CityMaster)(im, "CityMasterToolStripMenuItem", "save_btn", New Dictionary(Of String, String) From {{"statecomp", "Riyadh Region"}, {"cityName_txt", "Diriyah"}, {"cityName_Ar_txt", "الدرعية"}})
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [cityMaster] c JOIN [stateMaster] s ON s.ID = c.state WHERE c.cityName = N'Diriyah' AND s.stateName = N'Riyadh Region'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentTypeTermsAndConditionsAreSaved()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Saved(Of paymentType)(im, "PaymentTypeToolStripMenuItem", "savebtn", New Dictionary(Of String, String) From {{"PaymentTypeENtxt", "Mada"}, {"PaymentTypeARtxt", "مدى"}, {"LedgerCombo", "Cash"}})
+                            Saved(Of PaymentTermsForm)(im, "PaymentTermsToolStripMenuItem", "savebtn", New Dictionary(Of String, String) From {{"PaymentTermsEntxt", "Net 30"}, {"PaymentTermsARtxt", "30 يوم"}, {"creditDaysTxt", "30"}})
+                            Saved(Of TermsAndConditionsForm)(im, "TermsAndConditionsToolStripMenuItem", "savebtn", New Dictionary(Of String, String) From {{"voucherType_combo", "Sales Invoice"}, {"line_txt1", "Goods once sold are not returned"}})
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [payment_type] WHERE [payment_type_name] = N'Mada'")))
+                            Assert.Equal(30, CInt(Scalar("SELECT [credit_days] FROM [payment_terms] WHERE [payment_terms_en] = N'Net 30'")))
+                            Assert.Equal("Goods once sold are not returned", CStr(Scalar("SELECT [line1] FROM [TermsAndConditions] WHERE [voucher_type] = N'Sales Invoice'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WarehouseSavedAgainStaysWithItsCompanyAndTakesALocationFoundByTheFinder()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Menu(im, "StoreToolStripMenuItem")
+                            Dim w = Opened(Of werehouse)()
+                            ' picking id 1 loads the shop warehouse; saving it again rewrites its row
+                            Field(Of ComboBox)(w, "ComboBox1").SelectedItem = "1"
+                            Assert.Equal("shop", Field(Of TextBox)(w, "warehouseENtxt").Text)
+                            Field(Of TextBox)(w, "locationtxt").Text = "Front counter"
+                            Field(Of Button)(w, "savebtn").PerformClick()
+                            Assert.Equal("Front counter", CStr(Scalar("SELECT [location] FROM [warehouse_master] WHERE [id] = 1 AND [company] = 1 AND [branch] = 1")))
+                            Saved(Of location_master)(im, "LocationMasterToolStripMenuItem", "savebtn", New Dictionary(Of String, String) From {{"warehousecombo", "shop"}, {"location_combo", "Aisle 3"}, {"rack_combo", "R2"}, {"remark_txt", "top shelf"}})
+                            Assert.Equal("Aisle 3", CStr(Scalar("SELECT [main_location] FROM [location_master] WHERE [warehouse_id] = '1' AND [rack] = 'R2' AND [company] = 1")))
+                        End Sub)
+    End Sub
+
+    Private Shared Sub Exec(sql As String)
+        Dim obj As New Class1
+        obj.execon(sql)
+    End Sub
+
+    ''' <summary>A product of one base unit under category 1, entered as the product master stores it.</summary>
+    Private Shared Sub Product(id As Integer, barcode As String, name As String)
+        Exec("DELETE FROM product_items WHERE ProductId = " & id)
+        Exec("DELETE FROM Product_master WHERE ProductId = " & id)
+        Exec("INSERT INTO Product_master (ProductId, company, branch, code, product_name_EN, product_name_AR, category, status, tax_status, store) VALUES (" & id & ", 1, 1, '" & id & "', N'" & name & "', N'" & name & "', 1, 1, 1, '1')")
+        Exec("INSERT INTO product_items (line_no, company, branch, ProductId, barcode, unit, conversion, cost, sale_price, mode) VALUES (1, 1, 1, " & id & ", '" & barcode & "', 'PCS', 1, 5, 10, 'Base Unit')")
+    End Sub
+
+    <Fact>
+    Public Sub StockAdjustmentStoresTheCountedDifferenceAndTheStockFollows()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Product(9601, "SA9601", "Adjusted tea")
+                            Menu(im, "StockAdjustmentToolStripMenuItem")
+                            Dim sm = Opened(Of Stock_Maintanance)()
+                            Field(Of TextBox)(sm, "Barcodetxt").Text = "SA9601"
+                            Raise(sm, "Barcodetxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Assert.Equal("0", Field(Of TextBox)(sm, "stock_available_txt1").Text)
+                            Field(Of TextBox)(sm, "qtytxt").Text = "7"
+                            Raise(sm, "qtytxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Field(Of Control)(sm, "savebtn").GetType().GetMethod("PerformClick").Invoke(Field(Of Control)(sm, "savebtn"), Nothing)
+                            Application.DoEvents()
+                            Assert.Equal(7D, CDec(Scalar("SELECT SUM(qty) FROM [Stock_Maintanance] s JOIN [product_items] i ON i.itemId = s.itemid WHERE i.barcode = 'SA9601'")))
+                            Assert.Equal(7D, CDec(Scalar("SELECT CurrentStock FROM [STOCK] WHERE barcode = 'SA9601'")))
+                            ' an unknown barcode is refused and adds no line
+                            Field(Of TextBox)(sm, "Barcodetxt").Text = "NO-SUCH"
+                            Raise(sm, "Barcodetxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Assert.Contains(shown, Function(m) m.Contains("Barcode not found: NO-SUCH"))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BarcodeMergeMovesTheItemToANewlyDrawnBarcode()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Product(9602, "OLD9602", "Merged soap")
+                            Menu(im, "BarcodeMergeToolStripMenuItem")
+                            Dim bm = Opened(Of Barcode_merge)()
+                            Field(Of TextBox)(bm, "old_barcode_txt").Text = "OLD9602"
+                            Raise(bm, "old_barcode_txt_LostFocus", EventArgs.Empty)
+                            Assert.Equal("Merged soap", Field(Of TextBox)(bm, "product_name_txt").Text)
+                            Field(Of CheckBox)(bm, "CheckBox1").Checked = True
+                            Dim drawn = Field(Of TextBox)(bm, "new_barcode_txt").Text
+                            Assert.NotEqual("", drawn)
+                            Field(Of Button)(bm, "merge_btn").PerformClick()
+                            Application.DoEvents()
+                            Assert.Equal(9602, CInt(Scalar("SELECT ProductId FROM [product_items] WHERE barcode = '" & drawn & "'")))
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [barcode_merge] WHERE old_barcode = 'OLD9602'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BaseUnitConverterMakesTheNewBarcodeTheBaseUnitAndRollsBackAnUnknownOne()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Product(9603, "BU9603", "Converted rice")
+                            Menu(im, "BaseUnitChangeToolStripMenuItem")
+                            Dim bc = Opened(Of barcode_converter)()
+                            Field(Of TextBox)(bc, "oldBaseUnitBarcode_txt").Text = "BU9603"
+                            Field(Of TextBox)(bc, "NewBaseUnitBarcode_txt").Text = "BU9603-KG"
+                            Field(Of Button)(bc, "merge_btn").PerformClick()
+                            Application.DoEvents()
+                            Assert.Equal("Base Unit", CStr(Scalar("SELECT mode FROM [product_items] WHERE barcode = 'BU9603-KG' AND ProductId = 9603 AND line_no = 2")))
+                            Assert.Equal("", CStr(Scalar("SELECT mode FROM [product_items] WHERE barcode = 'BU9603'")))
+                            ' an unknown old barcode writes nothing, not even the log row
+                            Field(Of TextBox)(bc, "oldBaseUnitBarcode_txt").Text = "NONE9603"
+                            Field(Of TextBox)(bc, "NewBaseUnitBarcode_txt").Text = "NONE9603-KG"
+                            Field(Of Button)(bc, "merge_btn").PerformClick()
+                            Application.DoEvents()
+                            Assert.Contains(shown, Function(m) m.Contains("Old base unit barcode not found"))
+                            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [barcode_converter] WHERE old_barcode = 'NONE9603'")))
+                        End Sub)
+    End Sub
+
+    Private Shared Sub Click(f As Control, name As String)
+        Dim b = Field(Of Control)(f, name)
+        b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub BulkUpdateWritesTheNewSalePriceOfTheItemFound()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Product(9604, "BK9604", "Bulk oil")
+                            Menu(im, "ProductBulkUpdationToolStripMenuItem")
+                            Dim pb = Opened(Of ProductBulkUpdationForm)()
+                            Field(Of TextBox)(pb, "BarcodeTxt").Text = "BK9604"
+                            Click(pb, "searchbtn")
+                            Dim grid = Field(Of DataGridView)(pb, "records_Gridview")
+                            Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+                            ' the settings show prices with 15 % tax, and the typed price is stored without it
+                            Assert.Equal(11.5D, CDec(grid.Rows(0).Cells("Current Sale Price").Value))
+                            grid.Rows(0).Cells("New Sale Price").Value = 23D
+                            Click(pb, "ApplyAllBtn")
+                            Assert.Equal(20D, CDec(Scalar("SELECT sale_price FROM [product_items] WHERE barcode = 'BK9604'")))
+                            Assert.Contains(shown, Function(m) m.Contains("1 product(s) updated successfully!"))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LocationFinderShowsTheRackOfAnItem()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM location_master WHERE rack = 'R9605'")
+                            Exec("INSERT INTO location_master (id, warehouse_id, main_location, rack, company, branch) VALUES (9605, '1', 'Cold room', 'R9605', 1, 1)")
+                            Product(9605, "LF9605", "Found milk")
+                            Exec("UPDATE Product_master SET location = 9605 WHERE ProductId = 9605")
+                            Menu(im, "ProductLocationFinderToolStripMenuItem")
+                            Dim lf = Opened(Of location_finder)()
+                            Field(Of ComboBox)(lf, "Barcode_comp").Text = "LF9605"
+                            Click(lf, "find_btn")
+                            Dim row = Field(Of DataGridView)(lf, "DataGridView2").Rows(0)
+                            Assert.Equal({"LF9605", "Found milk", "shop", "Cold room", "R9605"}, Enumerable.Range(0, 5).Select(Function(i) CStr(row.Cells(i).Value)).ToArray())
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CompanyProfileSavesItsNameTaxNumberAndLogo()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Menu(im, "CompanyProfileToolStripMenuItem")
+                            Dim cp = Opened(Of CompanyProfile)()
+                            Field(Of TextBox)(cp, "comptxtEN").Text = "Raldano Test Trading"
+                            Field(Of TextBox)(cp, "vatnotxt").Text = "300000000000003"
+                            ' a logo chosen from a PNG file keeps its PNG encoding
+                            Dim png As New IO.MemoryStream
+                            Using bmp As New Drawing.Bitmap(8, 8)
+                                bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
+                            End Using
+                            Field(Of PictureBox)(cp, "PictureBox1").Image = Drawing.Image.FromStream(png)
+                            Click(cp, "savebtn")
+                            Assert.Equal("Raldano Test Trading", CStr(Scalar("SELECT company_name_EN FROM [company_profile] WHERE id = 1")))
+                            Assert.Equal("300000000000003", CStr(Scalar("SELECT tax_no FROM [company_profile] WHERE id = 1")))
+                            Dim logo = CType(Scalar("SELECT logo FROM [company_profile] WHERE id = 1"), Byte())
+                            Assert.Equal(&H89, CInt(logo(0)))
+                            Assert.Equal("PNG", Text.Encoding.ASCII.GetString(logo, 1, 3))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NewBranchWithoutLogoIsSavedAndListedWithItsCity()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM branch_profile WHERE branch_name_EN = 'North 9606'")
+                            Menu(im, "BranchProfileToolStripMenuItem")
+                            Dim bl = Opened(Of BranchListForm)()
+                            Using OnShown(Of BranchProfileForm)(Sub(bp)
+                                                                    Field(Of TextBox)(bp, "BranchTxtEN").Text = "North 9606"
+                                                                    Field(Of ComboBox)(bp, "cityname").Text = "Riyadh"
+                                                                    Click(bp, "savebtn")
+                                                                    If bp.Visible Then bp.Close()
+                                                                End Sub)
+                                Click(bl, "new_btn")
+                            End Using
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [branch_profile] WHERE branch_name_EN = 'North 9606' AND logo IS NULL AND company_name = '1' AND cityName = '2'")))
+                            Assert.Contains(Field(Of DataGridView)(bl, "records_Gridview").Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) CStr(c.FormattedValue) = "North 9606"))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClientMergeMovesInvoicesToTheKeptCustomerAndDropsTheOther()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM account_ledger WHERE id IN (9701, 9702)")
+                            Exec("INSERT INTO account_ledger (id, company, branch, ledger_name, ledger_name_ar, parent_group) VALUES (9701, 1, 1, N'Merge Kept', N'Merge Kept', 15), (9702, 1, 1, N'Merge Dup', N'Merge Dup', 15)")
+                            Exec("DELETE FROM Sales_invoice WHERE voucher_no = 'CM-9702'")
+                            Exec("INSERT INTO Sales_invoice (company, branch, voucher_no, client) VALUES (1, 1, 'CM-9702', 9702)")
+                            Menu(im, "ClientsMergeToolStripMenuItem")
+                            Dim cm = Opened(Of ClientMergeForm)()
+                            Field(Of RadioButton)(cm, "customer_rad").Checked = True
+                            Dim grid = Field(Of DataGridView)(cm, "records_Gridview")
+                            Dim pick = Sub(id As String)
+                                           Dim r = grid.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = id)
+                                           grid.ClearSelection()
+                                           r.Selected = True
+                                       End Sub
+                            pick("9701")
+                            Click(cm, "orginSelectBtn")
+                            pick("9702")
+                            Click(cm, "selectbtn")
+                            Click(cm, "merge_btn")
+                            Assert.Equal(9701, CInt(Scalar("SELECT client FROM [Sales_invoice] WHERE voucher_no = 'CM-9702'")))
+                            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [account_ledger] WHERE id = 9702")))
+                        End Sub)
+    End Sub
+End Class
