@@ -63,17 +63,20 @@ test)
         echo $! >"$state/xvfb.pid"; export DISPLAY=":$d"
         for _ in $(seq 50); do [ -e "/tmp/.X11-unix/X$d" ] && break; sleep 0.1; done
     fi
-    out=$(mktemp)
-    set +e
-    mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-        "$top/tests/RALDANO.Tests/bin/Debug/net48/RALDANO.Tests.dll" -noshadow 2>&1 | tee "$out"
-    rc=${PIPESTATUS[0]}
-    set -e
-    total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
-    failed=$(grep -oE 'Failed: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
-    errors=$(grep -oE 'Errors: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
-    skipped=$(grep -oE 'Skipped: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
-    echo "$((total - failed - skipped)) passed, $((failed + errors)) failed"
+    # each test class runs in a process of its own: the program keeps its state in shared fields and
+    # default form instances, as one running program does
+    rc=0; passed=0; failed=0
+    for cls in $(sed -n 's/^Public Class \([A-Za-z0-9_]*Tests\)$/\1/p' "$top"/tests/RALDANO.Tests/*.vb); do
+        out=$(mktemp)
+        mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+            "$top/tests/RALDANO.Tests/bin/Debug/net48/RALDANO.Tests.dll" -noshadow -class "RALDANO.Tests.$cls" >"$out" 2>&1 || rc=1
+        grep -vE '^(X11 Error| {2}(Error|Request|Resource ID|Serial|Hwnd|Control):|$)' "$out" || true
+        total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
+        bad=$(grep -oE '(Failed|Errors): [0-9]+' "$out" | awk -F': ' '{ n += $2 } END { print n + 0 }')
+        [ "$total" -gt 0 ] || { bad=$((bad + 1)); rc=1; }
+        passed=$((passed + total - bad)); failed=$((failed + bad))
+    done
+    echo "$passed passed, $failed failed"
     exit "$rc" ;;
 raldano)
     deps; build; services

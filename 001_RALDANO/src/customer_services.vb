@@ -54,11 +54,7 @@ Partial Public Class customer_services
     Friend WithEvents Label22 As Label
     Friend WithEvents Mobile_notxt As TextBox
 
-    ''' <summary>
-    ''' Dim at class level declares a Private field. obj starts as Nothing until something assigns
-    ''' it.
-    ''' </summary>
-    Dim obj As Class1
+    Dim obj As New Class1
     Dim A As String
     Dim customer_name As String
     ''' <summary>

@@ -449,7 +449,7 @@ Partial Public Class sales_travel_service
             domestic_radio_btn.Checked = True
         End If
         salesdate.Value = obj.dt.Rows(0).Item(10).ToString
-        TimePicker.Text = obj.dt.Rows(0).Item(11).ToString
+        TimePicker.Value = DateTime.Parse(obj.dt.Rows(0).Item(11).ToString)
 
         If obj.dt.Rows.Count > 0 Then
             For i = 0 To obj.dt.Rows.Count - 1 Step +1

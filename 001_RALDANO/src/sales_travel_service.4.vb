@@ -437,9 +437,8 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
 
             Dim company_name As String = company_name_str
             Dim vat_no As String = vat_no_str
-            ' The date and time texts are joined and parsed with the current culture, so an AM/PM
-            ' time from TimePicker parses.
-            Dim date_time As DateTime = CDate(salesdate.Text & " " & TimePicker.Text)
+            ' The date comes from salesdate and the time of day from TimePicker.
+            Dim date_time As DateTime = salesdate.Value.Date.Add(TimePicker.Value.TimeOfDay)
 
             ' HH gives 24-hour time although the clock shows hh tt. T and Z are written as literal
             ' characters, and the time is not converted to UTC here.

@@ -496,7 +496,24 @@ Friend Class PgWriter
             If found IsNot Nothing AndAlso found <> ty Then Return Nothing
             found = ty
         Next
-        Return found
+        If found IsNot Nothing OrElse qual Is Nothing Then Return found
+        ' a column of a derived table: the type of its select item
+        For Each d In ord.Keys.OfType(Of QueryDerivedTable)()
+            If d.Alias Is Nothing OrElse Not String.Equals(d.Alias.Value, qual, StringComparison.OrdinalIgnoreCase) Then Continue For
+            Dim qe = d.QueryExpression
+            While TypeOf qe Is QueryParenthesisExpression
+                qe = CType(qe, QueryParenthesisExpression).QueryExpression
+            End While
+            Dim qs = TryCast(qe, QuerySpecification)
+            If qs Is Nothing Then Return Nothing
+            For Each el In qs.SelectElements.OfType(Of SelectScalarExpression)()
+                Dim n = If(el.ColumnName?.Value, If(TypeOf el.Expression Is ColumnReferenceExpression AndAlso CType(el.Expression, ColumnReferenceExpression).MultiPartIdentifier IsNot Nothing,
+                                                    CType(el.Expression, ColumnReferenceExpression).MultiPartIdentifier.Identifiers.Last().Value, Nothing))
+                If n IsNot Nothing AndAlso String.Equals(n, col, StringComparison.OrdinalIgnoreCase) Then Return ExprPgType(el.Expression)
+            Next
+            Return Nothing
+        Next
+        Return Nothing
     End Function
 
     ' SQL Server's result type of an expression, as a PostgreSQL type, where the columns' types tell it

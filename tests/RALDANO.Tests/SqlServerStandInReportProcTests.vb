@@ -6,8 +6,10 @@ Public Class SqlServerStandInReportProcTests
 
     Private Shared prepared As Boolean
     Private Shared customerA, customerB, cash As Integer
-    Private Shared ReadOnly fromDate As New Date(Date.Today.Year, 1, 1)
-    Private Shared ReadOnly toDate As New Date(Date.Today.Year, 12, 31)
+    ' a year of its own, so that the vouchers other tests save today stay out of these totals
+    Private Shared ReadOnly day As New Date(2001, 6, 15)
+    Private Shared ReadOnly fromDate As New Date(2001, 1, 1)
+    Private Shared ReadOnly toDate As New Date(2001, 12, 31)
 
     Private Shared Function Ledger(name As String) As Integer
         Dim obj As New Class1
@@ -31,7 +33,7 @@ Public Class SqlServerStandInReportProcTests
         obj.cmd.Parameters.AddWithValue("@voucher_no", voucherNo)
         obj.cmd.Parameters.AddWithValue("@client", client)
         obj.cmd.Parameters.AddWithValue("@amount", amount)
-        obj.cmd.Parameters.AddWithValue("@date", Date.Today)
+        obj.cmd.Parameters.AddWithValue("@date", day)
         Assert.Equal("1", obj.execon("INSERT INTO [Sales_invoice] ([company], [branch], [voucher_no], [invoice_type], [client], [date], [time], [sub_total], [gross_amt], [net_amt], [Net_payable], [paid_amt], [bal_amt], [financial_year], [username], [voucher_type_id], " &
                                      "[discount], [vat_cgst_amount], [sgst_amount], [igst_amount], [cess_amount], [freight_amt], [discountFromNet], [rounding_off]) " &
                                      "VALUES (1, 1, @voucher_no, 2, @client, @date, '10:00:00', @amount, @amount, @amount, @amount, 0, @amount, 1, 1, 2, 0, 0, 0, 0, 0, 0, 0, 0)"))
@@ -46,8 +48,8 @@ Public Class SqlServerStandInReportProcTests
     Private Shared Sub Receipt(voucherNo As String, client As Integer, amount As Decimal)
         Dim receiptType = CStr(Scalar("SELECT [Id] FROM [voucher_type_master] WHERE [voucher_name] = 'Receipt'"))
         Dim je As New ClassJournalEntries
-        je.JournalEntryFromAccountVoucher(voucherNo, Date.Today, Date.Now, "receipt", "", "Cr", CStr(client), CStr(cash), 0, amount, "1", "Receipt", "Multi Entry", receiptType, "sub", receiptType, "Receipt", "1")
-        je.JournalEntryFromAccountVoucher(voucherNo, Date.Today, Date.Now, "receipt", "", "Dr", CStr(cash), CStr(client), amount, 0, "1", "Receipt", "Multi Entry", receiptType, "main", receiptType, "Receipt", "1")
+        je.JournalEntryFromAccountVoucher(voucherNo, day, day.AddHours(10), "receipt", "", "Cr", CStr(client), CStr(cash), 0, amount, "1", "Receipt", "Multi Entry", receiptType, "sub", receiptType, "Receipt", "1")
+        je.JournalEntryFromAccountVoucher(voucherNo, day, day.AddHours(10), "receipt", "", "Dr", CStr(cash), CStr(client), amount, 0, "1", "Receipt", "Multi Entry", receiptType, "main", receiptType, "Receipt", "1")
     End Sub
 
     Private Shared Sub Prepare()
@@ -169,7 +171,7 @@ Public Class SqlServerStandInReportProcTests
         ' LedgerReport's balance brought forward: journal_entry_master_view, whose UNION ALL branches mix
         ' '0' with decimal columns, as the start-up made it
         Dim obj As New Class1
-        obj.cmd.Parameters.AddWithValue("@oldBalanceTillDate2", Date.Today.AddDays(1))
+        obj.cmd.Parameters.AddWithValue("@oldBalanceTillDate2", day.AddDays(1))
         obj.cmd.Parameters.AddWithValue("@ledgerId", customerA)
         obj.gettable("SELECT ISNULL(SUM([debit_amount] - credit_amount), 0) AS intial_balance FROM [journal_entry_master_view] WHERE [date] < @oldBalanceTillDate2 AND " & Class_db_selection.GetCompanyBranchFilter() & " AND ledger_id = @ledgerId")
         Assert.Equal(1, obj.dt.Rows.Count)

@@ -1,0 +1,316 @@
+' The POS sales screen and the documents around a sale and a purchase (JOBS.md §4, §5), signed in as admin
+' on the SQL Server stand-in and reached from the inventory_management menus, as a person would reach them.
+Imports System.Reflection
+
+Public Class PosScreenTests
+
+    Private Shared ReadOnly checkouts As New List(Of Checkout)
+
+    Private Shared Function Field(Of T)(f As Control, name As String) As T
+        Return CType(CObj(f.Controls.Find(name, True).First()), T)
+    End Function
+
+    Private Shared Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
+    Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
+        f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, {Nothing, e})
+    End Sub
+
+    Private Shared Iterator Function AllItems(items As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
+        For Each i As ToolStripItem In items
+            Yield i
+            If TypeOf i Is ToolStripDropDownItem Then
+                For Each c In AllItems(CType(i, ToolStripDropDownItem).DropDownItems)
+                    Yield c
+                Next
+            End If
+        Next
+    End Function
+
+    Private Shared Iterator Function Controls(c As Control) As IEnumerable(Of Control)
+        For Each child As Control In c.Controls
+            Yield child
+            For Each g In Controls(child)
+                Yield g
+            Next
+        Next
+    End Function
+
+    Private Shared Sub Menu(im As Form, name As String)
+        Controls(im).OfType(Of ToolStrip)().SelectMany(Function(s) AllItems(s.Items)).First(Function(i) i.Name = name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
+    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f IsNot Nothing Then
+                                    tm.Stop()
+                                    act(f)
+                                End If
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>Answers each message box with OK (Yes for a yes/no box) and keeps its caption and text.</summary>
+    Private Shared Function AnswerOk(shown As List(Of String)) As IDisposable
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
+                                    Dim t = f.GetType()
+                                    shown.Add(f.Text & ": " & CStr(t.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                    Dim kind = CType(t.GetField("msgbox_buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), MessageBoxButtons)
+                                    Dim answer = If(kind = MessageBoxButtons.YesNo OrElse kind = MessageBoxButtons.YesNoCancel, "YesClick", "OkClick")
+                                    t.GetMethod(answer, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>
+    ''' Signs in as admin through login (which opens inventory_management) and runs job on it, each message
+    ''' box answered with OK/Yes and kept in shown. The screens' clocks are DateTimePickers that Mono parses
+    ''' with the culture's own time pattern, so the job runs in a culture with a 12-hour clock.
+    ''' </summary>
+    Private Shared Sub SignedIn(shown As List(Of String), job As Action(Of inventory_management))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        UseTestDatabase()
+        ' the program starts with login's default instance, whose user name the screens read back
+        Dim forms = GetType(login).Assembly.GetType("RALDANO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Dim f = CType(forms.GetType().GetProperty("login").GetValue(forms), login)
+        Try
+            Using AnswerOk(shown)
+                f.Show()
+                Application.DoEvents()
+                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
+                Field(Of TextBox)(f, "PasswordText").Text = ""
+                Field(Of Button)(f, "OK").PerformClick()
+                Application.DoEvents()
+                job(CType(Class_sharedData.MainForm, inventory_management))
+            End Using
+        Finally
+            ' the screens show their checkout without disposing it; Mono's finalizer would lay it out
+            ' again on its own thread after the fonts are gone and end the run, so it is disposed here
+            checkouts.ForEach(Sub(c) c.Dispose())
+            checkouts.Clear()
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ''' <summary>A category (15 % VAT), a unit and a product with that unit, each through its own master screen.</summary>
+    Private Shared Sub NewProduct(im As inventory_management, barcode As String, cost As String, price As String)
+        Menu(im, "CategoryToolStripMenuItem1")
+        Dim cat = Opened(Of category)()
+        Field(Of TextBox)(cat, "categorynameENtxt").Text = "Cat " & barcode
+        Field(Of TextBox)(cat, "categorynameARtxt").Text = "Cat " & barcode   ' both names are checked for repeats
+        Field(Of ComboBox)(cat, "vat_cgst_comp").SelectedIndex = 1
+        Field(Of Button)(cat, "savebtn").PerformClick()
+        cat.Close()
+        Menu(im, "UnitToolStripMenuItem")
+        Dim un = Opened(Of unit_master)()
+        Field(Of TextBox)(un, "unitNameEn_txt").Text = "U" & barcode
+        Field(Of Button)(un, "savebtn").PerformClick()
+        un.Close()
+        Using OnShown(Of Product_Master)(Sub(pm)
+                                             Field(Of TextBox)(pm, "name_en_txt").Text = "Item " & barcode
+                                             Field(Of ComboBox)(pm, "categoryCombo").Text = "Cat " & barcode
+                                             Dim units = Field(Of DataGridView)(pm, "unitsGrid").Rows(0)
+                                             units.Cells("barcode").Value = barcode
+                                             units.Cells("unit").Value = "U" & barcode
+                                             units.Cells("cost").Value = cost
+                                             units.Cells("sale_price").Value = price
+                                             Field(Of Button)(pm, "savebtn").PerformClick()
+                                             pm.Close()
+                                         End Sub)
+            Menu(im, "ProductMasterToolStripMenuItem2")
+        End Using
+    End Sub
+
+    ''' <summary>Opens the POS screen from its menu and scans each barcode into it.</summary>
+    Private Shared Function Pos(im As inventory_management, ParamArray barcodes As String()) As sales_invoice_POS
+        Menu(im, "SalesInvoicePOSToolStripMenuItem")
+        Dim p = Opened(Of sales_invoice_POS)()
+        For Each b In barcodes
+            Field(Of TextBox)(p, "Barcode_txt").Text = b
+            Raise(p, "Barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+        Next
+        Return p
+    End Function
+
+    ''' <summary>Pays the whole sale in cash in the checkout; a checkout that refuses is left through its exit.</summary>
+    Private Shared Sub PayInCash(c As Checkout)
+        checkouts.Add(c)
+        Raise(c, "cash_click_handler", EventArgs.Empty)
+        Field(Of Button)(c, "checkout_save_btn").PerformClick()
+        If c.Visible Then Field(Of Button)(c, "checkout_exit_btn").PerformClick()
+    End Sub
+
+    Private Shared Function Journal(voucherType As Integer, no As String) As String
+        Dim obj As New Class1
+        obj.gettable("SELECT l.ledger_name, j.accountsMode, j.debit_amount, j.credit_amount FROM [journal_entry] j INNER JOIN [account_ledger] l ON l.id = j.ledger_name WHERE j.voucher_type = " & voucherType & " AND j.voucher_no = '" & no & "' ORDER BY l.ledger_name, j.accountsMode, j.debit_amount, j.credit_amount")
+        Return String.Join("; ", obj.dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString() & " " & r(1).ToString() & " " & Format(r(2), "0.00") & "/" & Format(r(3), "0.00")))
+    End Function
+
+    <Fact>
+    Public Sub PosSaleSplitBetweenCashAndCardIsPaidByBothAndSentToTheReceiptPrinter()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        Dim pay As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PS200", "40", "100")
+                            ' a receipt printer named in the printer settings: the screen prints each sale to it
+                            Dim pr As New Class1
+                            pr.execon("INSERT INTO [printer_settings] ([system_name], [company], [branch], [receipt_printer1], [Printer_type], [printing_copy]) SELECT '" & SystemInformation.ComputerName & "', [company], [branch], 'POS-Receipt', [Printer_type], 1 FROM [printer_settings]")
+                            Dim p = Pos(im, "PS200")
+                            pr.execon("DELETE FROM [printer_settings] WHERE [system_name] = '" & SystemInformation.ComputerName & "'")
+                            no = Field(Of Control)(p, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(Sub(c)
+                                                           checkouts.Add(c)
+                                                           Raise(c, "split_click_handler", EventArgs.Empty)
+                                                           Dim grid = Field(Of DataGridView)(c, "paymenttypeGrid")
+                                                           For Each r As DataGridViewRow In grid.Rows
+                                                               pay.Add(CStr(r.Cells(1).Value))
+                                                               Dim amount = If(CStr(r.Cells(1).Value).ToLower() = "cash", 70, If(CStr(r.Cells(1).Value).ToLower().Contains("card"), 45, 0))
+                                                               r.Cells(2).Value = amount
+                                                               c.GetType().GetMethod("paymenttypeGrid_CellEndEdit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {grid, New DataGridViewCellEventArgs(2, r.Index)})
+                                                           Next
+                                                           Field(Of Button)(c, "checkout_save_btn").PerformClick()
+                                                           If c.Visible Then Field(Of Button)(c, "checkout_exit_btn").PerformClick()
+                                                       End Sub)
+                                Field(Of Button)(p, "savebtn").PerformClick()
+                            End Using
+                            Application.DoEvents()
+                            DisposeScreen(p)
+                        End Sub)
+        ' no print server runs here: the print fails inside Mono and the screen says so after the save
+        Assert.Contains(shown, Function(m) m.StartsWith("Printing Warning: Printer Error"))
+        Dim obj As New Class1
+        obj.gettable("SELECT payment_type_id, amount FROM [Sales_payment_detail] WHERE voucher_no = '" & no & "' ORDER BY amount")
+        Assert.Equal("2:45.00,1:70.00", String.Join(",", obj.dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString() & ":" & Format(r(1), "0.00"))))
+        ' the sale and its tax are shared between the cash and bank ledgers as the payment was
+        Assert.Equal("Bank Dr 5.87/0.00; Bank Dr 39.13/0.00; Cash A/c Dr 9.13/0.00; Cash A/c Dr 60.87/0.00; Output Tax Cr 0.00/5.87; Output Tax Cr 0.00/9.13; Sales Cr 0.00/39.13; Sales Cr 0.00/60.87", Journal(2, no))
+    End Sub
+
+    <Fact>
+    Public Sub PosReturnOfASaleBringsTheStockBack()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PS300", "40", "50")
+                            Dim p = Pos(im, "PS300")
+                            Dim sold = Field(Of Control)(p, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(p, "savebtn").PerformClick()
+                            End Using
+                            ' the POS return button of the parent window opens the same screen as a credit note
+                            Class_sharedData.ParentVoucher = "Credit Note"
+                            im.sales_POS_form_open()
+                            Dim r = Opened(Of sales_invoice_POS)()
+                            no = Field(Of Control)(r, "invoicenotxt").Text
+                            Field(Of TextBox)(r, "origin_invoice_no").Text = sold
+                            Using OnShown(Of ReturnForm)(Sub(rf)
+                                                             Field(Of Button)(rf, "add_all_btn").PerformClick()
+                                                             Field(Of Button)(rf, "OK").PerformClick()
+                                                         End Sub)
+                                Raise(r, "returnVoucherFindBtn_Click", EventArgs.Empty)
+                            End Using
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(r, "savebtn").PerformClick()
+                            End Using
+                            Application.DoEvents()
+                            DisposeScreen(r)
+                        End Sub)
+        Assert.Equal("Cash A/c Cr 0.00/7.50; Cash A/c Cr 0.00/50.00; Output Tax Dr 7.50/0.00; Sales Return Dr 50.00/0.00", Journal(3, no))
+        Assert.Equal(1D, CDec(Scalar("SELECT [SalesReturnQty] FROM [STOCK] WHERE [barcode] = 'PS300'")))
+        Assert.Equal(0D, CDec(Scalar("SELECT [CurrentStock] FROM [STOCK] WHERE [barcode] = 'PS300'")))
+    End Sub
+
+    <Fact>
+    Public Sub HeldPosSaleIsRecalledIntoTheScreen()
+        Dim shown As New List(Of String)
+        Dim recalled As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PS400", "40", "50")
+                            Dim p = Pos(im, "PS400", "PS400")
+                            Field(Of Button)(p, "holdbtn").PerformClick()
+                            Application.DoEvents()
+                            Assert.Equal(0, Field(Of DataGridView)(p, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+                            Field(Of Button)(p, "recallbtn").PerformClick()
+                            Application.DoEvents()
+                            Dim h = Opened(Of holded_sales_invoice)()
+                            Raise(h, "DataGridView1_DoubleClick", EventArgs.Empty)
+                            Application.DoEvents()
+                            Dim line = Field(Of DataGridView)(p, "DataGridView1").Rows(0)
+                            recalled = CStr(line.Cells("Barcode").Value) & " x " & CStr(line.Cells("Qty").Value)
+                            DisposeScreen(p)
+                        End Sub)
+        Assert.Equal("PS400 x 2", recalled)
+    End Sub
+
+    <Fact>
+    Public Sub PriceCheckShowsTheLastSalePriceOfAnItem()
+        Dim shown As New List(Of String)
+        Dim rows As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PC500", "40", "80")
+                            Dim p = Pos(im, "PC500")
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(p, "savebtn").PerformClick()
+                            End Using
+                            DisposeScreen(p)
+                            Using OnShown(Of PriceCheckForm)(Sub(pc)
+                                                                 Field(Of TextBox)(pc, "barcodeTxt").Text = "PC500"
+                                                                 Raise(pc, "barcodeTxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                                                                 Dim g = Field(Of DataGridView)(pc, "PriceDataGrid")
+                                                                 rows = String.Join(";", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+                                                                 pc.Close()
+                                                             End Sub)
+                                Controls(im).OfType(Of ToolStrip)().SelectMany(Function(st) AllItems(st.Items)).First(Function(i) i.Name = "pricecheckIcon").PerformClick()
+                            End Using
+                        End Sub)
+        Assert.StartsWith("PC500|Item PC500|92.00", rows)
+    End Sub
+
+    <Fact>
+    Public Sub SalesOrderIsFetchedIntoASalesInvoice()
+        Dim shown As New List(Of String)
+        Dim fetched As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "SO600", "40", "50")
+                            Menu(im, "SalesOrderToolStripMenuItem")
+                            Dim v = Opened(Of voucherForm)()
+                            Field(Of TextBox)(v, "barcode_txt").Text = "SO600"
+                            Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            ' an order takes the quantity typed into the entry fields and the line added
+                            If Field(Of DataGridView)(v, "DataGridView1").Rows.Cast(Of DataGridViewRow)().All(Function(r) r.IsNewRow) Then
+                                Field(Of TextBox)(v, "qtytxt").Text = "3"
+                                Raise(v, "addbtn_Click", EventArgs.Empty)
+                            End If
+                            Dim order = Field(Of Control)(v, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(v, "savebtn").PerformClick()
+                            End Using
+                            Menu(im, "SalesInvoiceToolStripMenuItem")
+                            Dim inv = Opened(Of voucherForm)()
+                            Using OnShown(Of OrderConform_Form)(Sub(oc)
+                                                                    Field(Of RadioButton)(oc, "SalesOrderRad").Checked = True
+                                                                    Field(Of TextBox)(oc, "ordernumberTxt").Text = order
+                                                                    Field(Of Button)(oc, "order_confirn_btn").PerformClick()
+                                                                End Sub)
+                                Field(Of Button)(inv, "orderfetchBtn").PerformClick()
+                            End Using
+                            Dim line = Field(Of DataGridView)(inv, "DataGridView1").Rows(0)
+                            fetched = CStr(line.Cells("Barcode").Value) & " " & CStr(line.Cells("Description").Value) & " x " & CStr(line.Cells("Qty").Value)
+                        End Sub)
+        Assert.Equal("SO600 Item SO600 x 3", fetched)
+    End Sub
+End Class
