@@ -47,8 +47,9 @@ services() {
     export NTLM_USER_FILE="$state/ntlm_users" MONO_IOMAP=all LANG=en_US.UTF-8
 }
 
-config() {   # ServerConfig.txt beside the exe points the program at the stand-in
+config() {   # ServerConfig.txt beside the exe points the program at the stand-in; invoice\ takes its PDF exports
     printf 'ServerName=127.0.0.1\nDatabaseName=inventory\n' >"$1/ServerConfig.txt"
+    mkdir -p "$1/invoice"
 }
 
 case "${1:-}" in

@@ -5,7 +5,7 @@
 ' Column comments hold what PostgreSQL cannot keep: "OriginalName|sqltype(len)", e.g. "ProductId|int",
 ' "name_EN|nvarchar(50)"; table and view comments hold the original spelling of the name.
 Partial Public Class PgEngine
-    Friend Const CompatVersion As String = "ss-compat-11"
+    Friend Const CompatVersion As String = "ss-compat-12"
 
     Friend Const CompatSql As String = "
 CREATE EXTENSION IF NOT EXISTS citext;
@@ -120,6 +120,7 @@ CREATE OR REPLACE FUNCTION ss_sys.tostr(x double precision) RETURNS text LANGUAG
 
 CREATE OR REPLACE FUNCTION ss_sys.toint(text) RETURNS numeric LANGUAGE sql IMMUTABLE AS $$ SELECT CASE WHEN btrim($1) = '' THEN 0 ELSE trunc(btrim($1)::numeric) END $$;
 CREATE OR REPLACE FUNCTION ss_sys.toint(numeric) RETURNS numeric LANGUAGE sql IMMUTABLE AS $$ SELECT trunc($1) $$;
+CREATE OR REPLACE FUNCTION ss_sys.toint(double precision) RETURNS numeric LANGUAGE sql IMMUTABLE AS $$ SELECT trunc($1::numeric) $$;
 -- implicit conversion of nvarchar on assignment (INSERT/UPDATE of int, decimal, float, bit, datetime, date columns) as
 -- SQL Server does: '' is 0 (1900-01-01 for dates; decimal refuses it), 'True'/'False' are bits, blanks are trimmed
 CREATE OR REPLACE FUNCTION ss_sys.cast_int(text) RETURNS integer LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN btrim($1) = '' THEN 0 ELSE int4in(textout($1)) END $$;

@@ -1,0 +1,356 @@
+' The parents chosen by shop type and theme, and the restaurant, petrol-station and travels jobs (JOBS.md
+' §2, §10-§12), signed in as admin on the SQL Server stand-in, as a person would reach them.
+Imports System.Reflection
+
+Public Class PosPetrolTravelTests
+
+    Private Shared ReadOnly checkouts As New List(Of Form)
+
+    Private Shared Function Field(Of T)(f As Control, name As String) As T
+        Return CType(CObj(f.Controls.Find(name, True).First()), T)
+    End Function
+
+    Private Shared Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    Private Shared Iterator Function Controls(c As Control) As IEnumerable(Of Control)
+        For Each child As Control In c.Controls
+            Yield child
+            For Each g In Controls(child)
+                Yield g
+            Next
+        Next
+    End Function
+
+    ''' <summary>A click on a button, or on a card or label as the mouse gives it.</summary>
+    Private Shared Sub Click(c As Control)
+        If TypeOf c Is Button Then
+            CType(c, Button).PerformClick()
+        Else
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The button whose caption (its first line) is text.</summary>
+    Private Shared Function ButtonText(root As Control, text As String) As Control
+        Return Controls(root).OfType(Of Button)().First(Function(b) b.Text.Split(ChrW(13), ChrW(10))(0).Trim() = text)
+    End Function
+
+    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
+    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f IsNot Nothing Then
+                                    tm.Stop()
+                                    If TypeOf f Is Checkout Then checkouts.Add(f)
+                                    act(f)
+                                End If
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    Private Shared Function PayInCheckout() As IDisposable
+        Return OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
+    End Function
+
+    ''' <summary>Answers each message box with OK (Yes for a yes/no box).</summary>
+    Private Shared Function AnswerOk() As IDisposable
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
+                                    Dim t = f.GetType()
+                                    Dim kind = CType(t.GetField("msgbox_buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), MessageBoxButtons)
+                                    Dim answer = If(kind = MessageBoxButtons.YesNo OrElse kind = MessageBoxButtons.YesNoCancel, "YesClick", "OkClick")
+                                    t.GetMethod(answer, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
+                                Next
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    Private Shared Sub Exec(sql As String, ParamArray values As Object())
+        Dim obj As New Class1
+        For i = 0 To values.Length - 1
+            obj.cmd.Parameters.AddWithValue("@p" & i, values(i))
+        Next
+        Assert.True(IsNumeric(obj.execon(sql)))
+    End Sub
+
+    ''' <summary>
+    ''' Signs in as admin through login with the shop type in settings and this computer's theme, and
+    ''' runs job on the parent that sign-in opens. The shop type and theme go
+    ''' back afterwards, for the other tests sign in on the same database.
+    ''' </summary>
+    Private Shared Sub SignedIn(shopType As String, theme As String, job As Action(Of Form))
+        UseTestDatabase()
+        Exec("UPDATE [settings] SET [shop_type] = @p0", shopType)
+        Exec("UPDATE [Computer_settings] SET [Themes] = @p0 WHERE [system_name] = @p1", theme, SystemInformation.ComputerName)
+        ' a new login reads the theme on load, as a start of the program does
+        Dim f As New login()
+        Try
+            Using AnswerOk()
+                f.Show()
+                Application.DoEvents()
+                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
+                Field(Of TextBox)(f, "PasswordText").Text = ""
+                Field(Of Button)(f, "OK").PerformClick()
+                Application.DoEvents()
+                job(Class_sharedData.MainForm)
+            End Using
+        Finally
+            checkouts.ForEach(Sub(c) c.Dispose())
+            checkouts.Clear()
+            ' closing a parent ends the process (End), so it is only hidden
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+            Exec("UPDATE [settings] SET [shop_type] = @p0", "Super Market")
+            Exec("UPDATE [Computer_settings] SET [Themes] = @p0 WHERE [system_name] = @p1", "theme1", SystemInformation.ComputerName)
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("Restaurant", "theme1", "ParentForm1_POS", "saleButton", "foodCourt")>
+    <InlineData("Travels", "theme1", "parentForm_travels", "saleButton", "sales_travel_service")>
+    <InlineData("Petrol Station", "theme1", "ParentForm_PetrolStation", "dashboard_btn", "PetrolStation_DashboardForm")>
+    <InlineData("Super Market", "theme2", "parentForm1", "dashboard_Btn", "DashBoard")>
+    <InlineData("Super Market", "theme3", "ParentForm3", "dashboard_Btn", "DashBoard")>
+    <InlineData("Super Market", "theme4", "ParentForm2", "stock_addition_btn", "Stock_status")>
+    Public Sub SignInOpensTheParentOfTheShopTypeAndItsButtonOpensItsScreen(shopType As String, theme As String, parent As String, button As String, screen As String)
+        Dim opened As String = Nothing
+        SignedIn(shopType, theme, Sub(p)
+                                      Assert.Equal(parent, p.GetType().Name)
+                                      Assert.True(p.Visible)
+                                      For Each child In p.MdiChildren.Where(Function(c) c.GetType().Name = screen).ToList()
+                                          child.Close()
+                                      Next
+                                      Click(Field(Of Button)(p, button))
+                                      opened = p.MdiChildren.Select(Function(c) c.GetType().Name).FirstOrDefault(Function(n) n = screen)
+                                      For Each child In p.MdiChildren.ToList()
+                                          child.Close()
+                                      Next
+                                  End Sub)
+        Assert.Equal(screen, opened)
+    End Sub
+
+    ''' <summary>
+    ''' Dine-in: an item group and a food item from the restaurant parent's item screens, a table from
+    ''' its table master, the order sent to the kitchen for that table, then recalled at the table and
+    ''' billed; the bill is saved under the number the screen showed and the next number is offered.
+    ''' </summary>
+    <Fact>
+    Public Sub DineInOrderSentToTheKitchenIsBilledUnderTheShownNumber()
+        Dim billNo As String = Nothing, nextNo As String = Nothing, kotNo As String = Nothing
+        SignedIn("Restaurant", "theme1", Sub(p)
+                                             Click(Field(Of Button)(p, "itemMaserMainBtn"))
+                                             Click(Field(Of Button)(p, "dynamicTestBtn2"))
+                                             Dim g = Opened(Of ItemGroupMaster)()
+                                             Field(Of TextBox)(g, "group_name_en").Text = "Grill FC1"
+                                             Field(Of ComboBox)(g, "vat_cgst_comp").Text = "Tax 15 %"
+                                             Field(Of Control)(g, "button_position").Text = "1"
+                                             Click(Field(Of Button)(g, "savebtn"))
+                                             g.Close()
+                                             Click(Field(Of Button)(p, "itemMaserMainBtn"))
+                                             Click(Field(Of Button)(p, "dynamicTestBtn1"))
+                                             Dim im = Opened(Of ItemMaster)()
+                                             Field(Of TextBox)(im, "item_name_en_txt").Text = "Tikka FC1"
+                                             Field(Of ComboBox)(im, "groupCombo").Text = "Grill FC1"
+                                             Dim row = Field(Of DataGridView)(im, "variationsGrid").Rows(0)
+                                             row.Cells("unit").Value = "Plate"
+                                             row.Cells("sale_price").Value = "20"
+                                             Click(Field(Of Button)(im, "savebtn"))
+                                             im.Close()
+                                             Click(Field(Of Button)(p, "masterMainBtn"))
+                                             Click(Field(Of Button)(p, "dynamicMasterBtn14"))
+                                             Dim tm = Opened(Of TableMaster)()
+                                             Dim tableNo = Field(Of TextBox)(tm, "tableNoTxt").Text
+                                             Field(Of TextBox)(tm, "table_name_txt").Text = "Window FC1"
+                                             Click(Field(Of Button)(tm, "savebtn"))
+                                             tm.Close()
+
+                                             Click(Field(Of Button)(p, "saleButton"))
+                                             Dim fc = Opened(Of foodCourt)()
+                                             Dim order = Sub(addItem As Boolean)
+                                                             Using OnShown(Of Table_selection)(Sub(t) Click(ButtonText(t, tableNo & " - Window FC1")))
+                                                                 Click(Field(Of Button)(fc, "table_sel_btn"))
+                                                             End Using
+                                                             If addItem Then
+                                                                 Click(ButtonText(Field(Of Control)(fc, "SideButtonFlowLayoutPanel"), "Grill FC1"))
+                                                                 Dim card = Field(Of Control)(fc, "itemPanel").Controls.Cast(Of Control)().First(Function(c) c.Controls.Cast(Of Control)().Any(Function(l) l.Text = "Tikka FC1"))
+                                                                 Click(card)
+                                                                 Click(card)
+                                                             End If
+                                                         End Sub
+                                             order(True)
+                                             kotNo = CStr(Scalar("SELECT ISNULL(MAX(CAST([voucher_no] AS INT)), 0) + 1 FROM [KOT_invoice]"))
+                                             Click(Field(Of Button)(fc, "kot_btn"))
+                                             order(False)
+                                             Assert.Equal("46.00", Field(Of Control)(fc, "net_amt_label").Text)
+                                             billNo = Field(Of Control)(fc, "invoicenotxt").Text
+                                             Using PayInCheckout()
+                                                 Click(Field(Of Button)(fc, "savebtn"))
+                                             End Using
+                                             nextNo = Field(Of Control)(fc, "invoicenotxt").Text
+                                             fc.Close()
+                                         End Sub)
+        Assert.Equal("Window FC1", Scalar("SELECT t.[table_name] FROM [KOT_ExtraFields] k INNER JOIN [table_master] t ON t.[table_no] = k.[table_no] WHERE k.[voucher_no] = '" & kotNo & "' AND k.[serve_type] = 'Dine In'"))
+        Assert.Equal(kotNo, Scalar("SELECT [order_no] FROM [Sales_invoice] WHERE [voucher_no] = '" & billNo & "' AND [net_amt] = 46"))
+        Assert.Equal(2D, CDec(Scalar("SELECT SUM(t.[qty]) FROM [sales_transaction] t WHERE t.[voucher_no] = '" & billNo & "'")))
+        Assert.Equal(CInt(billNo) + 1, CInt(nextNo))
+    End Sub
+
+    ''' <summary>Opens a screen of the petrol parent's side menu section.</summary>
+    Private Shared Function Menu(Of T As Form)(p As Form, section As String, item As String) As T
+        Click(Field(Of Button)(p, section))
+        Click(ButtonText(p, item))
+        Return Opened(Of T)()
+    End Function
+
+    ''' <summary>A fuel type (tag, 2.30 with 15 % VAT), its tank of 10000 L, a pump and a nozzle, each from the Fuel Master menu.</summary>
+    Private Shared Sub FuelMasters(p As Form, tag As String)
+        Dim ft = Menu(Of PetrolStation_FuelTypeForm)(p, "Fuel_master_main_btn", "FUEL TYPE MASTER")
+        Field(Of TextBox)(ft, "fuelCodetxt").Text = tag
+        Field(Of TextBox)(ft, "fuelNametxt").Text = "Diesel " & tag
+        Field(Of TextBox)(ft, "unitPricetxt").Text = "2.30"
+        Field(Of TextBox)(ft, "costPricetxt").Text = "2.07"
+        Field(Of ComboBox)(ft, "vat_cgst_comp").Text = "Tax 15 %"
+        Click(Field(Of Button)(ft, "savebtn"))
+        ft.Close()
+        Dim tk = Menu(Of PetrolStation_TankForm)(p, "Fuel_master_main_btn", "TANK MASTER")
+        Field(Of TextBox)(tk, "tankCodetxt").Text = tag
+        Field(Of TextBox)(tk, "tankNametxt").Text = "Tank " & tag
+        Field(Of ComboBox)(tk, "fuelTypeCombo").Text = "Diesel " & tag
+        Field(Of TextBox)(tk, "capacitytxt").Text = "20000"
+        Field(Of TextBox)(tk, "currentLeveltxt").Text = "10000"
+        Field(Of TextBox)(tk, "minThresholdtxt").Text = "1000"
+        Click(Field(Of Button)(tk, "savebtn"))
+        tk.Close()
+        Dim pm = Menu(Of PetrolStation_PumpForm)(p, "Fuel_master_main_btn", "PUMP MASTER")
+        Field(Of TextBox)(pm, "pumpCodetxt").Text = tag
+        Field(Of TextBox)(pm, "pumpNametxt").Text = "Pump " & tag
+        Field(Of ComboBox)(pm, "tankCombo").Text = "Tank " & tag
+        Field(Of TextBox)(pm, "meterReadingtxt").Text = "0"
+        Click(Field(Of Button)(pm, "savebtn"))
+        pm.Close()
+        Dim nz = Menu(Of PetrolStation_NozzleForm)(p, "Fuel_master_main_btn", "NOZZLE MASTER")
+        Field(Of TextBox)(nz, "nozzleCodetxt").Text = tag
+        Field(Of TextBox)(nz, "nozzleNametxt").Text = "Nozzle " & tag
+        Field(Of ComboBox)(nz, "pumpCombo").Text = "Pump " & tag
+        Field(Of ComboBox)(nz, "fuelTypeCombo").Text = "Diesel " & tag
+        Field(Of TextBox)(nz, "meterReadingtxt").Text = "0"
+        Click(Field(Of Button)(nz, "savebtn"))
+        nz.Close()
+    End Sub
+
+    Private Shared Function NewTag() As String
+        Return "PS" & CInt(Scalar("SELECT COUNT(*) FROM [PetrolStation_FuelTypes]")) + 1
+    End Function
+
+    ''' <summary>
+    ''' Masters, a price change to 2.53, then a sale of 10 L on the fuel's nozzle to a new customer paid
+    ''' in cash through checkout: the sale keeps its pump and nozzle, the tank's stock falls by 10 L and
+    ''' the cash is received from the customer under the sale's number.
+    ''' </summary>
+    <Fact>
+    Public Sub FuelSaleOnANozzleTakesItsTankStockAndPostsTheCustomersReceipt()
+        Dim tag As String = Nothing, voucherNo As String = Nothing
+        SignedIn("Petrol Station", "theme1", Sub(p)
+                                                 tag = NewTag()
+                                                 FuelMasters(p, tag)
+                                                 Dim pr = Menu(Of PetrolStation_Fuel_PriceForm)(p, "Fuel_master_main_btn", "FUEL PRICE UPDATE")
+                                                 Field(Of DataGridView)(pr, "fuelPrices_grid").Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Fuel Name").Value) = "Diesel " & tag).Cells("Unit Price").Value = "2.53"
+                                                 Click(Field(Of Button)(pr, "savebtn"))
+                                                 pr.Close()
+
+                                                 Click(Field(Of Button)(p, "sales_main_btn"))
+                                                 Dim s = Opened(Of PetrolStation_FuelSaleForm)()
+                                                 Using OnShown(Of accountLedgerForm)(Sub(l)
+                                                                                         Field(Of TextBox)(l, "ledger_name_txt").Text = "Fleet " & tag
+                                                                                         Click(Field(Of Button)(l, "savebtn"))
+                                                                                     End Sub)
+                                                     Click(Field(Of Button)(s, "new_customer_btn"))
+                                                 End Using
+                                                 Field(Of ComboBox)(s, "clientCombo").Text = "Fleet " & tag
+                                                 Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
+                                                 Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
+                                                 Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
+                                                 Field(Of TextBox)(s, "qtytxt").Text = "10"
+                                                 Field(Of CheckBox)(s, "Printcheck").Checked = False
+                                                 voucherNo = Field(Of TextBox)(s, "voucherNotxt").Text
+                                                 Using PayInCheckout()
+                                                     Click(Field(Of Button)(s, "savebtn"))
+                                                 End Using
+                                                 s.Close()
+                                             End Sub)
+        Assert.Equal("Nozzle " & tag & " Pump " & tag & " 25.30", Scalar("SELECT n.[NozzleName] + ' ' + p.[PumpName] + ' ' + CAST(CAST(s.[net_amt] AS DECIMAL(10, 2)) AS NVARCHAR(20)) FROM [PetrolStation_Sales] s INNER JOIN [PetrolStation_Nozzles] n ON n.[Id] = s.[NozzleID] INNER JOIN [PetrolStation_Pumps] p ON p.[Id] = s.[PumpID] WHERE s.[voucher_no] = '" & voucherNo & "'"))
+        Assert.Equal(9990D, CDec(Scalar("SELECT [CurrentStockLiters] FROM [petrol_station_stock] WHERE [TankName] = 'Tank " & tag & "'")))
+        Dim obj As New Class1
+        obj.gettable("SELECT l.[ledger_name], r.[accountsMode], r.[debit_amount], r.[credit_amount] FROM [receipt_voucher] r INNER JOIN [account_ledger] l ON l.[id] = r.[ledger_name] INNER JOIN [voucher_type_master] v ON v.[id] = r.[entry_from] AND v.[voucher_name] = 'Sales Invoice' WHERE r.[entry_from_no] = '" & voucherNo & "' ORDER BY r.[accountsMode] DESC")
+        Assert.Equal("Cash A/c Dr 25.30 0.00; Fleet " & tag & " Cr 0.00 25.30", String.Join("; ", obj.dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString() & " " & r(1).ToString() & " " & Format(r(2), "0.00") & " " & Format(r(3), "0.00"))))
+    End Sub
+
+    ''' <summary>A dip of 9985 L in a full 10000 L tank is kept with its -15 L variance, and Tank Stock then shows the dip.</summary>
+    <Fact>
+    Public Sub TankDipReadingKeepsTheVarianceAndSetsTheTankToTheDip()
+        Dim tag As String = Nothing, system As String = Nothing, variance As String = Nothing, stock As Decimal
+        SignedIn("Petrol Station", "theme1", Sub(p)
+                                                 tag = NewTag()
+                                                 FuelMasters(p, tag)
+                                                 Dim r = Menu(Of PetrolStation_TankReadingForm)(p, "purchase_main_btn", "TANK DIP READING")
+                                                 Field(Of ComboBox)(r, "tankCombo").Text = "Tank " & tag
+                                                 system = Field(Of TextBox)(r, "systemLeveltxt").Text
+                                                 Field(Of TextBox)(r, "diptxt").Text = "9985"
+                                                 variance = Field(Of TextBox)(r, "variancetxt").Text
+                                                 Click(Field(Of Button)(r, "savebtn"))
+                                                 r.Close()
+                                                 Dim st = Menu(Of PetrolStation_TankStockForm)(p, "purchase_main_btn", "TANK STOCK")
+                                                 stock = Field(Of DataGridView)(st, "records_Gridview").Rows.Cast(Of DataGridViewRow)().Where(Function(x) CStr(x.Cells("Tank Name").Value) = "Tank " & tag).Select(Function(x) CDec(x.Cells("Current Stock (L)").Value)).FirstOrDefault()
+                                                 st.Close()
+                                             End Sub)
+        Assert.Equal(10000D, CDec(system))
+        Assert.Equal(-15D, CDec(variance))
+        Assert.Equal(-15D, CDec(Scalar("SELECT d.[VarianceLiters] FROM [PetrolStation_TankDipReadings] d INNER JOIN [PetrolStation_Tanks] t ON t.[Id] = d.[TankID] WHERE t.[TankName] = 'Tank " & tag & "'")))
+        ' the Tank Stock screen shows the tank at the dip
+        Assert.Equal(9985D, stock)
+    End Sub
+
+    ''' <summary>
+    ''' A ticket entered on the travel service invoice is saved under the invoice with the passenger and
+    ''' the totals, and saving the invoice stores its QR code and exports it as PDF under the invoice number.
+    ''' </summary>
+    <Fact>
+    Public Sub TravelTicketIsSavedOnTheInvoiceAndTheInvoiceExportedAsPdf()
+        Dim inv As String = Nothing, total As String = Nothing
+        SignedIn("Travels", "theme1", Sub(p)
+                                          Click(Field(Of Button)(p, "saleButton"))
+                                          Dim f = Opened(Of sales_travel_service)()
+                                          inv = Field(Of TextBox)(f, "invoicenotxt").Text
+                                          Field(Of ComboBox)(f, "suppliercombo").Text = "Saudia TR1"
+                                          Field(Of ComboBox)(f, "travel_from_comb").Text = "RUH"
+                                          Field(Of ComboBox)(f, "travel_to_comb").Text = "JED"
+                                          Field(Of TextBox)(f, "ticket_no_txt").Text = "065-TR1"
+                                          Field(Of ComboBox)(f, "customercombo").Text = "Omar TR1"
+                                          Field(Of ComboBox)(f, "Passenger_name_txt").Text = "Khalid TR1"
+                                          ' the amounts are worked out as they are typed
+                                          For Each a In {"airline_gross_amt|400", "airlines_tax_amt|50", "service_amt_txt|100"}
+                                              Dim box = Field(Of TextBox)(f, a.Split("|"c)(0))
+                                              box.Text = a.Split("|"c)(1)
+                                              GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.D0)})
+                                          Next
+                                          Click(Field(Of Button)(f, "save_btn"))
+                                          total = Field(Of Control)(f, "total_net_amt").Text
+                                          Directory.CreateDirectory(Path.Combine(Application.StartupPath, "invoice"))
+                                          File.Delete(Path.Combine(Application.StartupPath, "invoice", "Sales-" & inv & ".pdf"))
+                                          Field(Of CheckBox)(f, "save_pdf_check").Checked = True
+                                          Click(Field(Of Button)(f, "savebtn"))
+                                          f.Close()
+                                      End Sub)
+        Assert.Equal("565.00", total)
+        Assert.Equal("Khalid TR1 565.00", Scalar("SELECT c.[passenger_name_EN] + ' ' + CAST(CAST(a.[sale_net_amt] AS DECIMAL(10, 2)) AS NVARCHAR(20)) FROM [sales_travel_agency] a INNER JOIN [passenger_master] c ON c.[passenger_id] = a.[Passenger_id] WHERE a.[Bill_no] = '" & inv & "' AND a.[ticket_no] = '065-TR1'"))
+        Assert.True(File.Exists(Path.Combine(Application.StartupPath, "invoice", "Sales-" & inv & ".pdf")))
+        ' the invoice's QR code is stored for the printed invoice
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [inv_QR_code] WHERE [voucher_no] = '" & inv & "'")))
+    End Sub
+End Class
