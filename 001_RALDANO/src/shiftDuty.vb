@@ -318,67 +318,67 @@ Public Class shiftDuty
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Sunday'")
         If obj.dt.Rows.Count > 0 Then
-            sundayfromtime.Text = obj.dt.Rows(0).Item(0).ToString
-            sundaytotime.Text = obj.dt.Rows(0).Item(1).ToString
+            sundayfromtime.Value = Date.Parse(obj.dt.Rows(0).Item(0).ToString)
+            sundaytotime.Value = Date.Parse(obj.dt.Rows(0).Item(1).ToString)
         Else
             ' A day with no stored row shows the whole day, 00:00:00 to 23:59:59, the same range
             ' the defaults in timeformat use.
-            sundayfromtime.Text = "00:00:00"
-            sundaytotime.Text = "23:59:59"
+            sundayfromtime.Value = Date.Parse("00:00:00")
+            sundaytotime.Value = Date.Parse("23:59:59")
         End If
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Monday'")
         If obj.dt.Rows.Count > 0 Then
-            mondayfromtime.Text = obj.dt.Rows(0).Item(0).ToString
-            mondaytotime.Text = obj.dt.Rows(0).Item(1).ToString
+            mondayfromtime.Value = Date.Parse(obj.dt.Rows(0).Item(0).ToString)
+            mondaytotime.Value = Date.Parse(obj.dt.Rows(0).Item(1).ToString)
         Else
-            mondayfromtime.Text = "00:00:00"
-            mondaytotime.Text = "23:59:59"
+            mondayfromtime.Value = Date.Parse("00:00:00")
+            mondaytotime.Value = Date.Parse("23:59:59")
         End If
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Tuesday'")
         If obj.dt.Rows.Count > 0 Then
-            tuesdayfromtime.Text = obj.dt.Rows(0).Item(0).ToString
-            tuesdaytotime.Text = obj.dt.Rows(0).Item(1).ToString
+            tuesdayfromtime.Value = Date.Parse(obj.dt.Rows(0).Item(0).ToString)
+            tuesdaytotime.Value = Date.Parse(obj.dt.Rows(0).Item(1).ToString)
         Else
-            tuesdayfromtime.Text = "00:00:00"
-            tuesdaytotime.Text = "23:59:59"
+            tuesdayfromtime.Value = Date.Parse("00:00:00")
+            tuesdaytotime.Value = Date.Parse("23:59:59")
         End If
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Wednesday'")
         If obj.dt.Rows.Count > 0 Then
-            wednesdayfromtime.Text = obj.dt.Rows(0).Item(0).ToString
-            wednesdaytotime.Text = obj.dt.Rows(0).Item(1).ToString
+            wednesdayfromtime.Value = Date.Parse(obj.dt.Rows(0).Item(0).ToString)
+            wednesdaytotime.Value = Date.Parse(obj.dt.Rows(0).Item(1).ToString)
         Else
-            wednesdayfromtime.Text = "00:00:00"
-            wednesdaytotime.Text = "23:59:59"
+            wednesdayfromtime.Value = Date.Parse("00:00:00")
+            wednesdaytotime.Value = Date.Parse("23:59:59")
         End If
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Thursday'")
         If obj.dt.Rows.Count > 0 Then
-            thursdayfromtime.Text = obj.dt.Rows(0).Item(0).ToString
-            thursdaytotime.Text = obj.dt.Rows(0).Item(1).ToString
+            thursdayfromtime.Value = Date.Parse(obj.dt.Rows(0).Item(0).ToString)
+            thursdaytotime.Value = Date.Parse(obj.dt.Rows(0).Item(1).ToString)
         Else
-            thursdayfromtime.Text = "00:00:00"
-            thursdaytotime.Text = "23:59:59"
+            thursdayfromtime.Value = Date.Parse("00:00:00")
+            thursdaytotime.Value = Date.Parse("23:59:59")
         End If
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Friday'")
         If obj.dt.Rows.Count > 0 Then
-            fridayfromtime.Text = obj.dt.Rows(0).Item(0).ToString
-            fridaytotime.Text = obj.dt.Rows(0).Item(1).ToString
+            fridayfromtime.Value = Date.Parse(obj.dt.Rows(0).Item(0).ToString)
+            fridaytotime.Value = Date.Parse(obj.dt.Rows(0).Item(1).ToString)
         Else
-            fridayfromtime.Text = "00:00:00"
-            fridaytotime.Text = "23:59:59"
+            fridayfromtime.Value = Date.Parse("00:00:00")
+            fridaytotime.Value = Date.Parse("23:59:59")
         End If
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Saturday'")
         If obj.dt.Rows.Count > 0 Then
-            saturdayfromtime.Text = obj.dt.Rows(0).Item(0).ToString
-            saturdaytotime.Text = obj.dt.Rows(0).Item(1).ToString
+            saturdayfromtime.Value = Date.Parse(obj.dt.Rows(0).Item(0).ToString)
+            saturdaytotime.Value = Date.Parse(obj.dt.Rows(0).Item(1).ToString)
         Else
-            saturdayfromtime.Text = "00:00:00"
-            saturdaytotime.Text = "23:59:59"
+            saturdayfromtime.Value = Date.Parse("00:00:00")
+            saturdaytotime.Value = Date.Parse("23:59:59")
         End If
 
 
