@@ -70,7 +70,7 @@ test)
     for cls in $(sed -n 's/^Public Class \([A-Za-z0-9_]*Tests\)$/\1/p' "$top"/tests/RALDANO.Tests/*.vb); do
         out=$(mktemp)
         mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-            "$top/tests/RALDANO.Tests/bin/Debug/net48/RALDANO.Tests.dll" -noshadow -class "RALDANO.Tests.$cls" >"$out" 2>&1 || rc=1
+            "$top/tests/RALDANO.Tests/bin/Debug/net48/RALDANO.Tests.dll" -noshadow -appdomains denied -class "RALDANO.Tests.$cls" >"$out" 2>&1 || rc=1
         grep -vE '^(X11 Error| {2}(Error|Request|Resource ID|Serial|Hwnd|Control):|$)' "$out" || true
         total=$(grep -oE 'Total: [0-9]+' "$out" | tail -1 | grep -oE '[0-9]+' || echo 0)
         bad=$(grep -oE '(Failed|Errors): [0-9]+' "$out" | awk -F': ' '{ n += $2 } END { print n + 0 }')

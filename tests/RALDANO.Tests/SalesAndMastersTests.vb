@@ -1,0 +1,286 @@
+' Masters, sales, purchases and stock through the program's own screens (JOBS.md §3-§6), signed in as admin
+' on the SQL Server stand-in and reached from the inventory_management menus, as a person would reach them.
+Imports System.Reflection
+
+Public Class SalesAndMastersTests
+
+    Private Shared Function Field(Of T)(f As Control, name As String) As T
+        Return CType(CObj(f.Controls.Find(name, True).First()), T)
+    End Function
+
+    Private Shared Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
+    Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
+        f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, e})
+    End Sub
+
+    Private Shared Iterator Function AllItems(items As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
+        For Each i As ToolStripItem In items
+            Yield i
+            If TypeOf i Is ToolStripDropDownItem Then
+                For Each c In AllItems(CType(i, ToolStripDropDownItem).DropDownItems)
+                    Yield c
+                Next
+            End If
+        Next
+    End Function
+
+    Private Shared Iterator Function Controls(c As Control) As IEnumerable(Of Control)
+        For Each child As Control In c.Controls
+            Yield child
+            For Each g In Controls(child)
+                Yield g
+            Next
+        Next
+    End Function
+
+    Private Shared Sub Menu(im As Form, name As String)
+        Controls(im).OfType(Of ToolStrip)().SelectMany(Function(s) AllItems(s.Items)).First(Function(i) i.Name = name).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ' the dialogs a test answered: a closed dialog is only hidden, and is disposed when the test ends
+    Private Shared ReadOnly dialogs As New List(Of Form)
+
+    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
+    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f IsNot Nothing Then
+                                    tm.Stop()
+                                    dialogs.Add(f)
+                                    act(f)
+                                End If
+                            End Sub
+        tm.Start()
+        Return tm
+    End Function
+
+    ''' <summary>Signs in as admin through login (which opens inventory_management) and runs job on it.</summary>
+    Private Shared Sub SignedIn(shown As List(Of String), job As Action(Of inventory_management))
+        UseTestDatabase()
+        Dim f As New login()
+        Try
+            Using AnswerMessageBoxes(shown, DialogResult.OK)
+                f.Show()
+                Application.DoEvents()
+                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
+                Field(Of TextBox)(f, "PasswordText").Text = ""
+                Field(Of Button)(f, "OK").PerformClick()
+                Application.DoEvents()
+                job(CType(Class_sharedData.MainForm, inventory_management))
+            End Using
+        Finally
+            ' closing the parent ends the process (End), so it and its login are only hidden, as in the program
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+            For Each d In dialogs.Where(Function(x) Not x.IsDisposed).ToList()
+                DisposeScreen(d)
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>A category, a unit and a product with that unit, each through its own master screen.</summary>
+    Private Shared Sub NewProduct(im As inventory_management, barcode As String, cost As String, price As String)
+        Menu(im, "CategoryToolStripMenuItem1")
+        Dim cat = Opened(Of category)()
+        Field(Of TextBox)(cat, "categorynameENtxt").Text = "Cat " & barcode
+        Field(Of TextBox)(cat, "categorynameARtxt").Text = "فئة " & barcode
+        Field(Of ComboBox)(cat, "vat_cgst_comp").SelectedIndex = 1   ' Tax 15 %
+        Field(Of Button)(cat, "savebtn").PerformClick()
+        Menu(im, "UnitToolStripMenuItem")
+        Field(Of TextBox)(Opened(Of unit_master)(), "unitNameEn_txt").Text = "U" & barcode
+        Field(Of Button)(Opened(Of unit_master)(), "savebtn").PerformClick()
+        Using OnShown(Of Product_Master)(Sub(pm)
+                                             Field(Of TextBox)(pm, "name_en_txt").Text = "Item " & barcode
+                                             Field(Of ComboBox)(pm, "categoryCombo").Text = "Cat " & barcode
+                                             Dim units = Field(Of DataGridView)(pm, "unitsGrid").Rows(0)
+                                             units.Cells("barcode").Value = barcode
+                                             units.Cells("unit").Value = "U" & barcode
+                                             units.Cells("cost").Value = cost
+                                             units.Cells("sale_price").Value = price
+                                             Field(Of Button)(pm, "savebtn").PerformClick()
+                                             pm.Close()
+                                         End Sub)
+            Menu(im, "ProductMasterToolStripMenuItem2")
+        End Using
+    End Sub
+
+    ''' <summary>Opens a voucher from its menu and enters barcode as its product search box takes it.</summary>
+    Private Shared Function Voucher(im As inventory_management, menuName As String, barcode As String, qty As String) As voucherForm
+        Menu(im, menuName)
+        Dim v = Opened(Of voucherForm)()
+        Field(Of TextBox)(v, "barcode_txt").Text = barcode
+        Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+        If qty IsNot Nothing Then
+            ' the full search box fills the entry fields; the quantity is typed and the line added
+            Field(Of TextBox)(v, "qtytxt").Text = qty
+            Raise(v, "addbtn_Click", EventArgs.Empty)
+        End If
+        Return v
+    End Function
+
+    ''' <summary>Saves the voucher, paying in cash in the checkout where the voucher asks for it.</summary>
+    Private Shared Function Save(v As voucherForm) As String
+        Dim no = Field(Of Control)(v, "invoicenotxt").Text
+        Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
+            Field(Of Button)(v, "savebtn").PerformClick()
+        End Using
+        Application.DoEvents()
+        Return no
+    End Function
+
+    Private Shared Function Stock(barcode As String, column As String) As Decimal
+        Return CDec(Scalar("SELECT [" & column & "] FROM [STOCK] WHERE [barcode] = '" & barcode & "'"))
+    End Function
+
+    Private Shared Function Journal(voucherType As Integer, no As String) As String
+        Dim obj As New Class1
+        obj.gettable("SELECT l.ledger_name, j.accountsMode, j.debit_amount, j.credit_amount FROM [journal_entry] j INNER JOIN [account_ledger] l ON l.id = j.ledger_name WHERE j.voucher_type = " & voucherType & " AND j.voucher_no = '" & no & "' ORDER BY l.ledger_name, j.accountsMode")
+        Return String.Join("; ", obj.dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString() & " " & r(1).ToString() & " " & Format(r(2), "0.00") & "/" & Format(r(3), "0.00")))
+    End Function
+
+    <Fact>
+    Public Sub CustomerSavedFromClientDetailsIsListedThere()
+        Dim shown As New List(Of String)
+        Dim listed As Boolean
+        SignedIn(shown, Sub(im)
+                            Using OnShown(Of ClientDetailForm)(Sub(list)
+                                                                   Using OnShown(Of accountLedgerForm)(Sub(ledger)
+                                                                                                           Field(Of TextBox)(ledger, "ledger_name_txt").Text = "Walk Customer A"
+                                                                                                           Field(Of TextBox)(ledger, "mob_no_txt").Text = "0501112223"
+                                                                                                           Field(Of Button)(ledger, "savebtn").PerformClick()
+                                                                                                       End Sub)
+                                                                       Field(Of Button)(list, "newbtn").PerformClick()
+                                                                   End Using
+                                                                   listed = Field(Of DataGridView)(list, "clientDataGrid").Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells("ClientName").Value) = "Walk Customer A")
+                                                                   list.Close()
+                                                               End Sub)
+                                Menu(im, "CustomerMasterToolStripMenuItem")
+                            End Using
+                        End Sub)
+        Assert.True(listed)
+        Assert.Equal("Sundry Debtors", Scalar("SELECT g.account_group_name FROM [account_ledger] l INNER JOIN [account_group] g ON g.Id = l.parent_group WHERE l.ledger_name = 'Walk Customer A' AND l.Mob_no = '0501112223'"))
+    End Sub
+
+    <Fact>
+    Public Sub ProductFromTheMastersIsFoundInASalesInvoice()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PM100", "40", "50")
+                            Dim line = Field(Of DataGridView)(Voucher(im, "SalesInvoiceToolStripMenuItem", "PM100", Nothing), "DataGridView1").Rows(0)
+                            Assert.Equal("Item PM100", line.Cells("Description").Value)
+                            Assert.Equal("UPM100", line.Cells("Unit").Value)
+                            ' the category's 15 % VAT on the sale price
+                            Assert.Equal(57.5D, CDec(line.Cells("Item_total").Value))
+                        End Sub)
+        Assert.Equal("Base Unit", Scalar("SELECT pi.mode FROM [product_items] pi INNER JOIN [Product_master] pm ON pm.ProductId = pi.ProductId INNER JOIN [Category_master] c ON c.id = pm.category WHERE pi.barcode = 'PM100' AND c.category_nameEN = 'Cat PM100' AND pi.unit = 'UPM100' AND pi.cost = 40"))
+    End Sub
+
+    <Fact>
+    Public Sub SalesInvoiceSavedTakesItsNumberTakesStockAndPostsCashSalesAndTax()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing, nextNo As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "SI200", "40", "50")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "SI200", Nothing)
+                            no = Save(v)
+                            nextNo = Field(Of Control)(v, "invoicenotxt").Text
+                        End Sub)
+        Assert.DoesNotContain(shown, Function(m) m.StartsWith("Connection Error"))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [Sales_invoice] WHERE voucher_no = '" & no & "' AND net_amt = 57.5")))
+        Assert.Equal(CStr(Val(no) + 1), nextNo)
+        Assert.Equal(-1D, Stock("SI200", "CurrentStock"))
+        Assert.Equal("Cash A/c Dr 50.00/0.00; Cash A/c Dr 7.50/0.00; Output Tax Cr 0.00/7.50; Sales Cr 0.00/50.00", Journal(2, no))
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseInvoiceSavedAddsStockAndPostsPurchaseAndInputTax()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PI300", "40", "50")
+                            no = Save(Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "PI300", "10"))
+                        End Sub)
+        Assert.Equal(10D, Stock("PI300", "PurchaseQty"))
+        Assert.Equal(10D, Stock("PI300", "CurrentStock"))
+        Assert.Equal("Cash A/c Cr 0.00/400.00; Cash A/c Cr 0.00/60.00; Input Tax Dr 60.00/0.00; Purchase Dr 400.00/0.00", Journal(1, no))
+    End Sub
+
+    <Fact>
+    Public Sub SalesReturnOfAnInvoiceBringsItsStockBackAndReversesItsPosting()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "SR400", "40", "50")
+                            Dim sold = Save(Voucher(im, "SalesInvoiceToolStripMenuItem", "SR400", Nothing))
+                            Menu(im, "PurchaseInvoiceToolStripMenuItem")   ' the Sales Return menu
+                            Dim v = Opened(Of voucherForm)()
+                            Field(Of TextBox)(v, "origin_invoice_no").Text = sold
+                            Using OnShown(Of ReturnForm)(Sub(r)
+                                                             Field(Of Button)(r, "add_all_btn").PerformClick()
+                                                             Field(Of Button)(r, "OK").PerformClick()
+                                                         End Sub)
+                                Field(Of Button)(v, "returnVoucherFindBtn").PerformClick()
+                            End Using
+                            no = Save(v)
+                        End Sub)
+        Assert.Equal(1D, Stock("SR400", "SalesReturnQty"))
+        Assert.Equal(0D, Stock("SR400", "CurrentStock"))
+        Assert.Equal("Cash A/c Cr 0.00/50.00; Cash A/c Cr 0.00/7.50; Output Tax Dr 7.50/0.00; Sales Return Dr 50.00/0.00", Journal(3, no))
+    End Sub
+
+    <Fact>
+    Public Sub OpeningStockIsShownByTheStockStatusScreen()
+        Dim shown As New List(Of String)
+        Dim row As DataGridViewRow = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "OS500", "40", "50")
+                            Save(Voucher(im, "StockMaintainToolStripMenuItem", "OS500", "12"))
+                            Save(Voucher(im, "SalesInvoiceToolStripMenuItem", "OS500", Nothing))
+                            Menu(im, "ItemStockToolStripMenuItem")
+                            Dim s = Opened(Of Stock_status)()
+                            Field(Of Control)(s, "BarcodeTxt").Text = "OS500"
+                            
+                            Field(Of Button)(s, "searchbtn").PerformClick()
+                            row = Field(Of DataGridView)(s, "stockGrid").Rows(0)
+                        End Sub)
+        Assert.Equal("12", CStr(row.Cells("opening_stock").Value))
+        Assert.Equal("1", CStr(row.Cells("Sales").Value))
+        Assert.Equal("11", CStr(row.Cells("Stock").Value))
+    End Sub
+
+    <Fact>
+    Public Sub SavedSalesInvoiceIsPreviewedOnAnA4Printer()
+        Dim shown As New List(Of String)
+        Dim previewed As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
+        Dim selection As String = Nothing
+        Dim no As String = Nothing
+        ' this computer's printer settings, as the settings screen keeps them: an A4 printer, no print by default
+        UseTestDatabase()
+        Dim obj As New Class1
+        obj.cmd.Parameters.AddWithValue("@pc", SystemInformation.ComputerName)
+        obj.execon("DELETE FROM [printer_settings] WHERE system_name = @pc")
+        obj.execon("INSERT INTO [printer_settings] ([company], [branch], [system_name], [receipt_printer1], [printer_type], [printing_copy], [default_print_mode]) VALUES (1, 1, @pc, 'A4 Printer', 'A4', '1', 'Off')")
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PR600", "40", "50")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "PR600", Nothing)
+                            Field(Of CheckBox)(v, "printDisplaycheck").Checked = True
+                            Using OnShown(Of report)(Sub(r)
+                                                         Dim viewer = Field(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(r, "CrystalReportViewer1")
+                                                         previewed = CType(viewer.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                                                         selection = viewer.SelectionFormula
+                                                         r.Close()
+                                                     End Sub)
+                                no = Save(v)
+                            End Using
+                        End Sub)
+        obj.execon("DELETE FROM [printer_settings] WHERE system_name = @pc")
+        Assert.NotNull(previewed)
+        Assert.Matches("Invoice_EN_A4_\d\.rpt$", previewed.FileName)
+        Assert.Contains("{voucher_invoice_view.voucher_no}='" & no & "'", selection)
+    End Sub
+End Class
