@@ -7,10 +7,6 @@ Public Class AccountsAndReportsTests
     Implements IDisposable
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    Private Shared Function Field(Of T)(f As Control, name As String) As T
-        Return CType(CObj(f.Controls.Find(name, True).First()), T)
-    End Function
-
     Private Shared Sub Click(f As Control, name As String)
         Field(Of Button)(f, name).PerformClick()
         Application.DoEvents()

@@ -6,30 +6,6 @@ Public Class DutyScheduleTests
 
     Private Shared ReadOnly Days As String() = {"sunday", "monday", "tuesday", "wednesday", "thursday", "friday", "saturday"}
 
-    Private Shared Function Field(Of T)(f As Control, name As String) As T
-        Return CType(CObj(f.Controls.Find(name, True).First()), T)
-    End Function
-
-    Private Shared Iterator Function AllItems(items As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
-        For Each i As ToolStripItem In items
-            Yield i
-            If TypeOf i Is ToolStripDropDownItem Then
-                For Each c In AllItems(CType(i, ToolStripDropDownItem).DropDownItems)
-                    Yield c
-                Next
-            End If
-        Next
-    End Function
-
-    Private Shared Iterator Function Controls(c As Control) As IEnumerable(Of Control)
-        For Each child As Control In c.Controls
-            Yield child
-            For Each g In Controls(child)
-                Yield g
-            Next
-        Next
-    End Function
-
     ''' <summary>Signs in as admin through the program's startup login and runs job on its parent; admin's shifts are cleared before and after.</summary>
     Private Shared Sub SignedIn(shown As List(Of String), job As Action(Of inventory_management))
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture

@@ -4,10 +4,6 @@ Imports System.Reflection
 
 Public Class HrSettingsTests
 
-    Private Shared Function Field(Of T)(f As Control, name As String) As T
-        Return CType(CObj(f.Controls.Find(name, True).First()), T)
-    End Function
-
     ''' <summary>Text typed into a box: its KeyUp (or, for Enter, its KeyPress) event fires as a key would fire it.</summary>
     Private Shared Sub Typed(box As Control, text As String)
         box.Text = text

@@ -4,42 +4,9 @@ Imports System.Reflection
 
 Public Class MastersInventoryTests
 
-    Private Shared Function Field(Of T)(f As Control, name As String) As T
-        Return CType(CObj(f.Controls.Find(name, True).First()), T)
-    End Function
-
-    Private Shared Function Opened(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
     ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
     Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
         f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, e})
-    End Sub
-
-    Private Shared Iterator Function AllItems(items As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
-        For Each i As ToolStripItem In items
-            Yield i
-            If TypeOf i Is ToolStripDropDownItem Then
-                For Each c In AllItems(CType(i, ToolStripDropDownItem).DropDownItems)
-                    Yield c
-                Next
-            End If
-        Next
-    End Function
-
-    Private Shared Iterator Function Controls(c As Control) As IEnumerable(Of Control)
-        For Each child As Control In c.Controls
-            Yield child
-            For Each g In Controls(child)
-                Yield g
-            Next
-        Next
-    End Function
-
-    Private Shared Sub Menu(im As Form, name As String)
-        Controls(im).OfType(Of ToolStrip)().SelectMany(Function(s) AllItems(s.Items)).First(Function(i) i.Name = name).PerformClick()
-        Application.DoEvents()
     End Sub
 
     ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>

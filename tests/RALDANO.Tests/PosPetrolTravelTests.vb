@@ -6,23 +6,6 @@ Public Class PosPetrolTravelTests
 
     Private Shared ReadOnly checkouts As New List(Of Form)
 
-    Private Shared Function Field(Of T)(f As Control, name As String) As T
-        Return CType(CObj(f.Controls.Find(name, True).First()), T)
-    End Function
-
-    Private Shared Function Opened(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Last()
-    End Function
-
-    Private Shared Iterator Function Controls(c As Control) As IEnumerable(Of Control)
-        For Each child As Control In c.Controls
-            Yield child
-            For Each g In Controls(child)
-                Yield g
-            Next
-        Next
-    End Function
-
     ''' <summary>A click on a button, or on a card or label as the mouse gives it.</summary>
     Private Shared Sub Click(c As Control)
         If TypeOf c Is Button Then

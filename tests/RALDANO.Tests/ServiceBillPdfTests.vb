@@ -5,10 +5,6 @@ Imports System.Reflection
 Public Class ServiceBillPdfTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    Private Shared Function Field(Of T)(f As Control, name As String) As T
-        Return CType(CObj(f.Controls.Find(name, True).First()), T)
-    End Function
-
     Private Shared Sub Click(f As Control, name As String)
         Dim c = Field(Of Control)(f, name)
         c.GetType().GetMethod("PerformClick", Type.EmptyTypes).Invoke(c, Nothing)
