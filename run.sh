@@ -58,9 +58,9 @@ test)
     dotnet build "$top/tests/RALDANO.Tests/RALDANO.Tests.vbproj" -nologo -v q
     services
     trap 'kill "$(cat "$state/sqlserver.pid" 2>/dev/null)" "$(cat "$state/xvfb.pid" 2>/dev/null)" 2>/dev/null; runuser -u postgres -- /usr/lib/postgresql/15/bin/pg_ctl -D "$state/pg" stop -m fast >/dev/null 2>&1' EXIT
-    if [ -z "${DISPLAY:-}" ]; then   # a display of our own for the forms the tests open
+    if [ -z "${DISPLAY:-}" ]; then   # a display of our own for the forms the tests open, kept up between their processes
         d=90; while [ -e "/tmp/.X$d-lock" ]; do d=$((d + 1)); done
-        Xvfb ":$d" -screen 0 1280x1024x24 -ac -nolisten tcp >/dev/null 2>&1 &
+        Xvfb ":$d" -screen 0 1280x1024x24 -ac -nolisten tcp -noreset >/dev/null 2>&1 &
         echo $! >"$state/xvfb.pid"; export DISPLAY=":$d"
         for _ in $(seq 50); do [ -e "/tmp/.X11-unix/X$d" ] && break; sleep 0.1; done
     fi
