@@ -4,7 +4,8 @@ Imports System.Reflection
 
 Public Class PosPetrolTravelTests
 
-    Private Shared ReadOnly checkouts As New List(Of Form)
+    ' the dialogs a test opened: a closed dialog is only hidden, and is disposed when the test ends
+    Private Shared ReadOnly dialogs As New List(Of Form)
 
     ''' <summary>A click on a button, or on a card or label as the mouse gives it.</summary>
     Private Shared Sub Click(c As Control)
@@ -28,7 +29,7 @@ Public Class PosPetrolTravelTests
                                 Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
                                 If f IsNot Nothing Then
                                     tm.Stop()
-                                    If TypeOf f Is Checkout Then checkouts.Add(f)
+                                    dialogs.Add(f)
                                     act(f)
                                 End If
                             End Sub
@@ -85,8 +86,8 @@ Public Class PosPetrolTravelTests
                 job(Class_sharedData.MainForm)
             End Using
         Finally
-            checkouts.ForEach(Sub(c) c.Dispose())
-            checkouts.Clear()
+            dialogs.Distinct().ToList().ForEach(Sub(d) d.Dispose())
+            dialogs.Clear()
             ' closing a parent ends the process (End), so it is only hidden
             If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
             Exec("UPDATE [settings] SET [shop_type] = @p0", "Super Market")

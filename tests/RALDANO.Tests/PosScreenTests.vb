@@ -4,7 +4,8 @@ Imports System.Reflection
 
 Public Class PosScreenTests
 
-    Private Shared ReadOnly checkouts As New List(Of Checkout)
+    ' the dialogs a test opened: a closed dialog is only hidden, and is disposed when the test ends
+    Private Shared ReadOnly dialogs As New List(Of Form)
 
     ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
     Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
@@ -18,6 +19,7 @@ Public Class PosScreenTests
                                 Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
                                 If f IsNot Nothing Then
                                     tm.Stop()
+                                    dialogs.Add(f)
                                     act(f)
                                 End If
                             End Sub
@@ -64,10 +66,10 @@ Public Class PosScreenTests
                 job(CType(Class_sharedData.MainForm, inventory_management))
             End Using
         Finally
-            ' the screens show their checkout without disposing it; Mono's finalizer would lay it out
-            ' again on its own thread after the fonts are gone and end the run, so it is disposed here
-            checkouts.ForEach(Sub(c) c.Dispose())
-            checkouts.Clear()
+            ' Mono's finalizer would lay an undisposed dialog out again on its own thread after the display
+            ' is gone and end the run, so each is disposed here
+            dialogs.Distinct().ToList().ForEach(Sub(d) d.Dispose())
+            dialogs.Clear()
             If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
@@ -115,7 +117,7 @@ Public Class PosScreenTests
 
     ''' <summary>Pays the whole sale in cash in the checkout; a checkout that refuses is left through its exit.</summary>
     Private Shared Sub PayInCash(c As Checkout)
-        checkouts.Add(c)
+        dialogs.Add(c)
         Raise(c, "cash_click_handler", EventArgs.Empty)
         Field(Of Button)(c, "checkout_save_btn").PerformClick()
         If c.Visible Then Field(Of Button)(c, "checkout_exit_btn").PerformClick()
@@ -141,7 +143,7 @@ Public Class PosScreenTests
                             pr.execon("DELETE FROM [printer_settings] WHERE [system_name] = '" & SystemInformation.ComputerName & "'")
                             no = Field(Of Control)(p, "invoicenotxt").Text
                             Using OnShown(Of Checkout)(Sub(c)
-                                                           checkouts.Add(c)
+                                                           dialogs.Add(c)
                                                            Raise(c, "split_click_handler", EventArgs.Empty)
                                                            Dim grid = Field(Of DataGridView)(c, "paymenttypeGrid")
                                                            For Each r As DataGridViewRow In grid.Rows
