@@ -7,17 +7,6 @@ Public Class AccountsAndReportsTests
     Implements IDisposable
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    Private Shared Sub Click(f As Control, name As String)
-        Field(Of Button)(f, name).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>The program's default instance of a screen (My.Forms), as its menus open it.</summary>
-    Private Shared Function Screen(Of T As Form)() As T
-        Dim forms = GetType(login).Assembly.GetType("RALDANO.My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty(GetType(T).Name, Flags).GetValue(forms), T)
-    End Function
-
     Private Shared Sub Menu(im As Form, item As String)
         CType(im.GetType().GetProperty(item, Flags).GetValue(im), ToolStripItem).PerformClick()
         Application.DoEvents()
@@ -27,11 +16,7 @@ Public Class AccountsAndReportsTests
         UseTestDatabase()
         Dim f As New login()
         Using AnswerMessageBoxes(New List(Of String))
-            f.Show()
-            Application.DoEvents()
-            Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
-            Field(Of TextBox)(f, "PasswordText").Text = ""
-            Click(f, "OK")
+            Screens.SignIn(f)
         End Using
         Return Class_sharedData.MainForm
     End Function

@@ -1,6 +1,5 @@
 ' The Duty Schedule screen (shiftDuty, from inventory_management's UserDutySchedule menu) and the shift check
 ' at login (Class_dutyshift), signed in as admin on the SQL Server stand-in.
-Imports System.Reflection
 
 Public Class DutyScheduleTests
 
@@ -12,16 +11,10 @@ Public Class DutyScheduleTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
         UseTestDatabase()
         Scalar("delete from shiftSchedule where username in (select userid from user_master where username='admin')")
-        Dim forms = GetType(login).Assembly.GetType("RALDANO.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim f = CType(forms.GetType().GetProperty("login").GetValue(forms), login)
+        Dim f = Screen(Of login)()
         Try
             Using AnswerMessageBoxes(shown, DialogResult.OK)
-                f.Show()
-                Application.DoEvents()
-                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
-                Field(Of TextBox)(f, "PasswordText").Text = ""
-                Field(Of Button)(f, "OK").PerformClick()
-                Application.DoEvents()
+                SignIn(f)
                 job(CType(Class_sharedData.MainForm, inventory_management))
             End Using
         Finally
@@ -35,8 +28,7 @@ Public Class DutyScheduleTests
     Public Sub HoursSavedOnTheScreenAreStoredAndLetTheUserInInsideThem()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
-                            Controls(im).OfType(Of ToolStrip)().SelectMany(Function(s) AllItems(s.Items)).First(Function(i) i.Name = "UserDutyScheduleToolStripMenuItem").PerformClick()
-                            Application.DoEvents()
+                            Menu(im, "UserDutyScheduleToolStripMenuItem")
                             Dim f = Application.OpenForms.OfType(Of shiftDuty)().Last()
                             Try
                                 Field(Of ComboBox)(f, "user_comp").Text = "admin"
@@ -45,7 +37,7 @@ Public Class DutyScheduleTests
                                     Field(Of DateTimePicker)(f, d & "totime").Value = Date.Today.AddHours(23).AddMinutes(59).AddSeconds(59)
                                 Next
                                 Field(Of RadioButton)(f, "loginblockRad").Checked = True
-                                f.GetType().GetMethod("saveBtn_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty})
+                                Raise(f, "saveBtn_Click", EventArgs.Empty)
                                 Application.DoEvents()
                             Finally
                                 DisposeScreen(f)

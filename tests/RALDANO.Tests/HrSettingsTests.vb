@@ -4,20 +4,8 @@ Imports System.Reflection
 
 Public Class HrSettingsTests
 
-    ''' <summary>Text typed into a box: its KeyUp (or, for Enter, its KeyPress) event fires as a key would fire it.</summary>
-    Private Shared Sub Typed(box As Control, text As String)
-        box.Text = text
-        GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.D0)})
-    End Sub
-
     Private Shared Sub PressEnter(box As Control)
         GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
-    End Sub
-
-    Private Shared Sub Exec(sql As String)
-        Dim obj As New Class1
-        Dim result As String = obj.execon(sql)
-        Assert.True(IsNumeric(result), result)
     End Sub
 
     Private Shared Sub SignedInAs(userId As Integer)
@@ -217,10 +205,7 @@ Public Class HrSettingsTests
 
             Class_sharedData.MainForm = Nothing
             Using AnswerMessageBoxes(captions)
-                signIn.Show()
-                Field(Of ComboBox)(signIn, "usernametxt1").Text = "admin"
-                Field(Of TextBox)(signIn, "PasswordText").Text = ""
-                Field(Of Button)(signIn, "OK").PerformClick()
+                Screens.SignIn(signIn)
             End Using
             Assert.Equal("Inv", Class_sharedData.Taxtype)
         Finally

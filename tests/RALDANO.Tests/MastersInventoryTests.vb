@@ -4,70 +4,6 @@ Imports System.Reflection
 
 Public Class MastersInventoryTests
 
-    ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
-    Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
-        f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, e})
-    End Sub
-
-    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
-    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f IsNot Nothing Then
-                                    tm.Stop()
-                                    act(f)
-                                End If
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
-    ''' <summary>Answers each message box with OK (Yes for a yes/no box) and keeps its caption and text.</summary>
-    Private Shared Function AnswerOk(shown As List(Of String)) As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
-                                    Dim t = f.GetType()
-                                    shown.Add(f.Text & ": " & CStr(t.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-                                    Dim kind = CType(t.GetField("msgbox_buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), MessageBoxButtons)
-                                    Dim answer = If(kind = MessageBoxButtons.YesNo OrElse kind = MessageBoxButtons.YesNoCancel, "YesClick", "OkClick")
-                                    t.GetMethod(answer, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
-                                Next
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
-    ''' <summary>
-    ''' Signs in as admin through the program's startup login (which opens inventory_management) and runs job on it. The voucher
-    ''' screen's clock is a DateTimePicker that Mono parses with the culture's own time pattern, so the job
-    ''' runs in a culture with a 12-hour clock, as a Windows desktop would have.
-    ''' </summary>
-    Private Shared Sub SignedIn(shown As List(Of String), job As Action(Of inventory_management))
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        UseTestDatabase()
-        ' the program starts with login's default instance, whose user name the screens read back
-        Dim forms = GetType(login).Assembly.GetType("RALDANO.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim f = CType(forms.GetType().GetProperty("login").GetValue(forms), login)
-        Try
-            Using AnswerOk(shown)
-                f.Show()
-                Application.DoEvents()
-                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
-                Field(Of TextBox)(f, "PasswordText").Text = ""
-                Field(Of Button)(f, "OK").PerformClick()
-                Application.DoEvents()
-                job(CType(Class_sharedData.MainForm, inventory_management))
-            End Using
-        Finally
-            ' closing the parent ends the process (End), so it and its login are only hidden, as in the program
-            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
     ''' <summary>Types into a master screen opened from its menu and presses its save button.</summary>
     Private Shared Function Saved(Of T As Form)(im As inventory_management, menuName As String, save As String, values As Dictionary(Of String, String)) As T
         Menu(im, menuName)
@@ -75,8 +11,7 @@ Public Class MastersInventoryTests
         For Each kv In values
             Field(Of Control)(f, kv.Key).Text = kv.Value
         Next
-        Field(Of Control)(f, save).GetType().GetMethod("PerformClick").Invoke(Field(Of Control)(f, save), Nothing)
-        Application.DoEvents()
+        Click(f, save)
         Return f
     End Function
 
@@ -146,11 +81,6 @@ Public Class MastersInventoryTests
                         End Sub)
     End Sub
 
-    Private Shared Sub Exec(sql As String)
-        Dim obj As New Class1
-        obj.execon(sql)
-    End Sub
-
     ''' <summary>A product of one base unit under category 1, entered as the product master stores it.</summary>
     Private Shared Sub Product(id As Integer, barcode As String, name As String)
         Exec("DELETE FROM product_items WHERE ProductId = " & id)
@@ -171,8 +101,7 @@ Public Class MastersInventoryTests
                             Assert.Equal("0", Field(Of TextBox)(sm, "stock_available_txt1").Text)
                             Field(Of TextBox)(sm, "qtytxt").Text = "7"
                             Raise(sm, "qtytxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
-                            Field(Of Control)(sm, "savebtn").GetType().GetMethod("PerformClick").Invoke(Field(Of Control)(sm, "savebtn"), Nothing)
-                            Application.DoEvents()
+                            Click(sm, "savebtn")
                             Assert.Equal(7D, CDec(Scalar("SELECT SUM(qty) FROM [Stock_Maintanance] s JOIN [product_items] i ON i.itemId = s.itemid WHERE i.barcode = 'SA9601'")))
                             Assert.Equal(7D, CDec(Scalar("SELECT CurrentStock FROM [STOCK] WHERE barcode = 'SA9601'")))
                             ' an unknown barcode is refused and adds no line
@@ -223,12 +152,6 @@ Public Class MastersInventoryTests
                             Assert.Contains(shown, Function(m) m.Contains("Old base unit barcode not found"))
                             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [barcode_converter] WHERE old_barcode = 'NONE9603'")))
                         End Sub)
-    End Sub
-
-    Private Shared Sub Click(f As Control, name As String)
-        Dim b = Field(Of Control)(f, name)
-        b.GetType().GetMethod("PerformClick").Invoke(b, Nothing)
-        Application.DoEvents()
     End Sub
 
     <Fact>

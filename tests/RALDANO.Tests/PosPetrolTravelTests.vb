@@ -4,9 +4,6 @@ Imports System.Reflection
 
 Public Class PosPetrolTravelTests
 
-    ' the dialogs a test opened: a closed dialog is only hidden, and is disposed when the test ends
-    Private Shared ReadOnly dialogs As New List(Of Form)
-
     ''' <summary>A click on a button, or on a card or label as the mouse gives it.</summary>
     Private Shared Sub Click(c As Control)
         If TypeOf c Is Button Then
@@ -22,47 +19,9 @@ Public Class PosPetrolTravelTests
         Return Controls(root).OfType(Of Button)().First(Function(b) b.Text.Split(ChrW(13), ChrW(10))(0).Trim() = text)
     End Function
 
-    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
-    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f IsNot Nothing Then
-                                    tm.Stop()
-                                    dialogs.Add(f)
-                                    act(f)
-                                End If
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     Private Shared Function PayInCheckout() As IDisposable
         Return OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
     End Function
-
-    ''' <summary>Answers each message box with OK (Yes for a yes/no box).</summary>
-    Private Shared Function AnswerOk() As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
-                                    Dim t = f.GetType()
-                                    Dim kind = CType(t.GetField("msgbox_buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), MessageBoxButtons)
-                                    Dim answer = If(kind = MessageBoxButtons.YesNo OrElse kind = MessageBoxButtons.YesNoCancel, "YesClick", "OkClick")
-                                    t.GetMethod(answer, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
-                                Next
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
-    Private Shared Sub Exec(sql As String, ParamArray values As Object())
-        Dim obj As New Class1
-        For i = 0 To values.Length - 1
-            obj.cmd.Parameters.AddWithValue("@p" & i, values(i))
-        Next
-        Assert.True(IsNumeric(obj.execon(sql)))
-    End Sub
 
     ''' <summary>
     ''' Signs in as admin through login with the shop type in settings and this computer's theme, and
@@ -77,17 +36,11 @@ Public Class PosPetrolTravelTests
         Dim f As New login()
         Try
             Using AnswerOk()
-                f.Show()
-                Application.DoEvents()
-                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
-                Field(Of TextBox)(f, "PasswordText").Text = ""
-                Field(Of Button)(f, "OK").PerformClick()
-                Application.DoEvents()
+                SignIn(f)
                 job(Class_sharedData.MainForm)
             End Using
         Finally
-            dialogs.Distinct().ToList().ForEach(Sub(d) d.Dispose())
-            dialogs.Clear()
+            DisposeDialogs()
             ' closing a parent ends the process (End), so it is only hidden
             If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
             Exec("UPDATE [settings] SET [shop_type] = @p0", "Super Market")
@@ -319,9 +272,7 @@ Public Class PosPetrolTravelTests
                                           Field(Of ComboBox)(f, "Passenger_name_txt").Text = "Khalid TR1"
                                           ' the amounts are worked out as they are typed
                                           For Each a In {"airline_gross_amt|400", "airlines_tax_amt|50", "service_amt_txt|100"}
-                                              Dim box = Field(Of TextBox)(f, a.Split("|"c)(0))
-                                              box.Text = a.Split("|"c)(1)
-                                              GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.D0)})
+                                              Typed(Field(Of TextBox)(f, a.Split("|"c)(0)), a.Split("|"c)(1))
                                           Next
                                           Click(Field(Of Button)(f, "save_btn"))
                                           total = Field(Of Control)(f, "total_net_amt").Text

@@ -4,106 +4,6 @@ Imports System.Reflection
 
 Public Class PosScreenTests
 
-    ' the dialogs a test opened: a closed dialog is only hidden, and is disposed when the test ends
-    Private Shared ReadOnly dialogs As New List(Of Form)
-
-    ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
-    Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
-        f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, {Nothing, e})
-    End Sub
-
-    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
-    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f IsNot Nothing Then
-                                    tm.Stop()
-                                    dialogs.Add(f)
-                                    act(f)
-                                End If
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
-    ''' <summary>Answers each message box with OK (Yes for a yes/no box) and keeps its caption and text.</summary>
-    Private Shared Function AnswerOk(shown As List(Of String)) As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
-                                    Dim t = f.GetType()
-                                    shown.Add(f.Text & ": " & CStr(t.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-                                    Dim kind = CType(t.GetField("msgbox_buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), MessageBoxButtons)
-                                    Dim answer = If(kind = MessageBoxButtons.YesNo OrElse kind = MessageBoxButtons.YesNoCancel, "YesClick", "OkClick")
-                                    t.GetMethod(answer, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
-                                Next
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
-    ''' <summary>
-    ''' Signs in as admin through login (which opens inventory_management) and runs job on it, each message
-    ''' box answered with OK/Yes and kept in shown. The screens' clocks are DateTimePickers that Mono parses
-    ''' with the culture's own time pattern, so the job runs in a culture with a 12-hour clock.
-    ''' </summary>
-    Private Shared Sub SignedIn(shown As List(Of String), job As Action(Of inventory_management))
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        UseTestDatabase()
-        ' the program starts with login's default instance, whose user name the screens read back
-        Dim forms = GetType(login).Assembly.GetType("RALDANO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Dim f = CType(forms.GetType().GetProperty("login").GetValue(forms), login)
-        Try
-            Using AnswerOk(shown)
-                f.Show()
-                Application.DoEvents()
-                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
-                Field(Of TextBox)(f, "PasswordText").Text = ""
-                Field(Of Button)(f, "OK").PerformClick()
-                Application.DoEvents()
-                job(CType(Class_sharedData.MainForm, inventory_management))
-            End Using
-        Finally
-            ' Mono's finalizer would lay an undisposed dialog out again on its own thread after the display
-            ' is gone and end the run, so each is disposed here
-            dialogs.Distinct().ToList().ForEach(Sub(d) d.Dispose())
-            dialogs.Clear()
-            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
-    ''' <summary>A category (15 % VAT), a unit and a product with that unit, each through its own master screen.</summary>
-    Private Shared Sub NewProduct(im As inventory_management, barcode As String, cost As String, price As String)
-        Menu(im, "CategoryToolStripMenuItem1")
-        Dim cat = Opened(Of category)()
-        Field(Of TextBox)(cat, "categorynameENtxt").Text = "Cat " & barcode
-        Field(Of TextBox)(cat, "categorynameARtxt").Text = "Cat " & barcode   ' both names are checked for repeats
-        Field(Of ComboBox)(cat, "vat_cgst_comp").SelectedIndex = 1
-        Field(Of Button)(cat, "savebtn").PerformClick()
-        cat.Close()
-        Menu(im, "UnitToolStripMenuItem")
-        Dim un = Opened(Of unit_master)()
-        Field(Of TextBox)(un, "unitNameEn_txt").Text = "U" & barcode
-        Field(Of Button)(un, "savebtn").PerformClick()
-        un.Close()
-        Using OnShown(Of Product_Master)(Sub(pm)
-                                             Field(Of TextBox)(pm, "name_en_txt").Text = "Item " & barcode
-                                             Field(Of ComboBox)(pm, "categoryCombo").Text = "Cat " & barcode
-                                             Dim units = Field(Of DataGridView)(pm, "unitsGrid").Rows(0)
-                                             units.Cells("barcode").Value = barcode
-                                             units.Cells("unit").Value = "U" & barcode
-                                             units.Cells("cost").Value = cost
-                                             units.Cells("sale_price").Value = price
-                                             Field(Of Button)(pm, "savebtn").PerformClick()
-                                             pm.Close()
-                                         End Sub)
-            Menu(im, "ProductMasterToolStripMenuItem2")
-        End Using
-    End Sub
-
     ''' <summary>Opens the POS screen from its menu and scans each barcode into it.</summary>
     Private Shared Function Pos(im As inventory_management, ParamArray barcodes As String()) As sales_invoice_POS
         Menu(im, "SalesInvoicePOSToolStripMenuItem")
@@ -117,7 +17,7 @@ Public Class PosScreenTests
 
     ''' <summary>Pays the whole sale in cash in the checkout; a checkout that refuses is left through its exit.</summary>
     Private Shared Sub PayInCash(c As Checkout)
-        dialogs.Add(c)
+        Dialogs.Add(c)
         Raise(c, "cash_click_handler", EventArgs.Empty)
         Field(Of Button)(c, "checkout_save_btn").PerformClick()
         If c.Visible Then Field(Of Button)(c, "checkout_exit_btn").PerformClick()
@@ -143,7 +43,7 @@ Public Class PosScreenTests
                             pr.execon("DELETE FROM [printer_settings] WHERE [system_name] = '" & SystemInformation.ComputerName & "'")
                             no = Field(Of Control)(p, "invoicenotxt").Text
                             Using OnShown(Of Checkout)(Sub(c)
-                                                           dialogs.Add(c)
+                                                           Dialogs.Add(c)
                                                            Raise(c, "split_click_handler", EventArgs.Empty)
                                                            Dim grid = Field(Of DataGridView)(c, "paymenttypeGrid")
                                                            For Each r As DataGridViewRow In grid.Rows

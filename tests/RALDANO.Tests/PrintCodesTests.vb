@@ -44,12 +44,6 @@ Public Class PrintCodesTests
         Return page
     End Function
 
-    Private Shared Sub Exec(sql As String)
-        Dim obj As New Class1
-        Dim result As String = obj.execon(sql)
-        Assert.True(IsNumeric(result), result)
-    End Sub
-
     <Fact>
     Public Sub InvoiceQrAndBarcodeAreStoredAndReadBack()
         UseTestDatabase()

@@ -4,76 +4,20 @@ Imports System.Reflection
 
 Public Class SalesAndMastersTests
 
-    ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
-    Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
-        f.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, e})
-    End Sub
-
-    ' the dialogs a test answered: a closed dialog is only hidden, and is disposed when the test ends
-    Private Shared ReadOnly dialogs As New List(Of Form)
-
-    ''' <summary>Runs act once on the first visible screen of type T, e.g. a dialog that a click opens.</summary>
-    Private Shared Function OnShown(Of T As Form)(act As Action(Of T)) As IDisposable
-        Dim tm As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler tm.Tick, Sub()
-                                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f IsNot Nothing Then
-                                    tm.Stop()
-                                    dialogs.Add(f)
-                                    act(f)
-                                End If
-                            End Sub
-        tm.Start()
-        Return tm
-    End Function
-
     ''' <summary>Signs in as admin through login (which opens inventory_management) and runs job on it.</summary>
     Private Shared Sub SignedIn(shown As List(Of String), job As Action(Of inventory_management))
         UseTestDatabase()
         Dim f As New login()
         Try
             Using AnswerMessageBoxes(shown, DialogResult.OK)
-                f.Show()
-                Application.DoEvents()
-                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
-                Field(Of TextBox)(f, "PasswordText").Text = ""
-                Field(Of Button)(f, "OK").PerformClick()
-                Application.DoEvents()
+                SignIn(f)
                 job(CType(Class_sharedData.MainForm, inventory_management))
             End Using
         Finally
             ' closing the parent ends the process (End), so it and its login are only hidden, as in the program
             If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
-            For Each d In dialogs.Where(Function(x) Not x.IsDisposed).ToList()
-                DisposeScreen(d)
-            Next
+            DisposeDialogs()
         End Try
-    End Sub
-
-    ''' <summary>A category, a unit and a product with that unit, each through its own master screen.</summary>
-    Private Shared Sub NewProduct(im As inventory_management, barcode As String, cost As String, price As String)
-        Menu(im, "CategoryToolStripMenuItem1")
-        Dim cat = Opened(Of category)()
-        Field(Of TextBox)(cat, "categorynameENtxt").Text = "Cat " & barcode
-        Field(Of TextBox)(cat, "categorynameARtxt").Text = "فئة " & barcode
-        Field(Of ComboBox)(cat, "vat_cgst_comp").SelectedIndex = 1   ' Tax 15 %
-        Field(Of Button)(cat, "savebtn").PerformClick()
-        Menu(im, "UnitToolStripMenuItem")
-        Field(Of TextBox)(Opened(Of unit_master)(), "unitNameEn_txt").Text = "U" & barcode
-        Field(Of Button)(Opened(Of unit_master)(), "savebtn").PerformClick()
-        Using OnShown(Of Product_Master)(Sub(pm)
-                                             Field(Of TextBox)(pm, "name_en_txt").Text = "Item " & barcode
-                                             Field(Of ComboBox)(pm, "categoryCombo").Text = "Cat " & barcode
-                                             Dim units = Field(Of DataGridView)(pm, "unitsGrid").Rows(0)
-                                             units.Cells("barcode").Value = barcode
-                                             units.Cells("unit").Value = "U" & barcode
-                                             units.Cells("cost").Value = cost
-                                             units.Cells("sale_price").Value = price
-                                             Field(Of Button)(pm, "savebtn").PerformClick()
-                                             pm.Close()
-                                         End Sub)
-            Menu(im, "ProductMasterToolStripMenuItem2")
-        End Using
     End Sub
 
     ''' <summary>Opens a voucher from its menu and enters barcode as its product search box takes it.</summary>

@@ -5,22 +5,6 @@ Imports System.Reflection
 Public Class ServiceBillPdfTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    Private Shared Sub Click(f As Control, name As String)
-        Dim c = Field(Of Control)(f, name)
-        c.GetType().GetMethod("PerformClick", Type.EmptyTypes).Invoke(c, Nothing)
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>A private handler of a screen, called as its control's event calls it.</summary>
-    Private Shared Sub Raise(f As Object, handler As String, e As EventArgs)
-        f.GetType().GetMethod(handler, Flags).Invoke(f, {Nothing, e})
-    End Sub
-
-    Private Shared Sub Exec(sql As String)
-        Dim obj As New Class1
-        obj.execon(sql)
-    End Sub
-
     Private Shared Sub Menu(im As Form, item As String)
         CType(im.GetType().GetProperty(item, Flags).GetValue(im), ToolStripItem).PerformClick()
         Application.DoEvents()
@@ -39,11 +23,7 @@ Public Class ServiceBillPdfTests
         Dim f As New login()
         Try
             Using AnswerMessageBoxes(shown, DialogResult.OK)
-                f.Show()
-                Application.DoEvents()
-                Field(Of ComboBox)(f, "usernametxt1").Text = "admin"
-                Field(Of TextBox)(f, "PasswordText").Text = ""
-                Click(f, "OK")
+                SignIn(f)
                 job(Class_sharedData.MainForm)
             End Using
         Finally
@@ -103,12 +83,6 @@ Public Class ServiceBillPdfTests
                                       End Try
                                   End Sub)
     End Sub
-
-    ''' <summary>The program's default instance of a screen (My.Forms), as its buttons open it.</summary>
-    Private Shared Function Screen(Of T As Form)() As T
-        Dim forms = GetType(login).Assembly.GetType("RALDANO.My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty(GetType(T).Name, Flags).GetValue(forms), T)
-    End Function
 
     <Fact>
     Public Sub BillEntryIsSavedUnderItsNumberWithTheVatWorkedOut()
