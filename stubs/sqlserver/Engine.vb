@@ -226,13 +226,10 @@ Partial Friend Class PgSession
         Return r.Rows(0)(0)
     End Function
 
-    ' Runs one PostgreSQL statement. Inside a transaction it runs under a savepoint, so a failing statement
-    ' leaves the transaction usable, as in SQL Server.
+    ' Runs one PostgreSQL statement (see Guarded).
     Friend Function Run(sql As String, names As List(Of String), query As Boolean, Optional starTable As String = Nothing) As ResultItem
         If Trace Then Console.Error.WriteLine("[pg] " & sql)
-        Dim sp = TranCount > 0
-        If sp Then RunRaw("SAVEPOINT ss_sp")
-        Try
+        Return Guarded(Function()
             Dim item As ResultItem
             Using cmd As New NpgsqlCommand(sql, Conn, Tran)
                 cmd.CommandTimeout = 0
@@ -253,8 +250,19 @@ Partial Friend Class PgSession
                     item = New ResultItem With {.Kind = ResultKind.RowCount, .RowCount = cmd.ExecuteNonQuery()}
                 End If
             End Using
-            If sp Then RunRaw("RELEASE SAVEPOINT ss_sp")
             Return item
+        End Function)
+    End Function
+
+    ' Runs work under a savepoint while a transaction is open, so a failing statement leaves the
+    ' transaction usable, as in SQL Server; a PostgreSQL error comes back as SQL Server's.
+    Private Function Guarded(Of T)(work As Func(Of T)) As T
+        Dim sp = TranCount > 0
+        If sp Then RunRaw("SAVEPOINT ss_sp")
+        Try
+            Dim result = work()
+            If sp Then RunRaw("RELEASE SAVEPOINT ss_sp")
+            Return result
         Catch ex As PostgresException
             If sp Then
                 Try

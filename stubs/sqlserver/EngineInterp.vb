@@ -207,41 +207,39 @@ Partial Friend Class PgSession
 
     ' ---- ISqlSession entry points ----
     Public Function ExecuteBatch(sql As String, parameters As IList(Of SqlParam)) As IList(Of ResultItem) Implements ISqlSession.ExecuteBatch
-        Dim results As New List(Of ResultItem)
-        Dim fr As New Frame(Me, results)
-        Try
-            If parameters IsNot Nothing Then
-                For Each p In parameters
-                    fr.[Declare](p.Name, ParamSpec(p), p.Value)
-                Next
-            End If
-            Dim script = Parse(sql)
-            For Each b In script.Batches
-                ExecList(b.Statements, fr)
-            Next
-        Catch ex As SqlEngineException
-            results.Add(ErrorItem(ex))
-        Catch ex As BatchAbortException
-        Catch ex As Exception
-            results.Add(ErrorItem(New SqlEngineException(50000, ex.Message)))
-        Finally
-            DropFrame(fr)
-        End Try
-        Return results
+        Return InFrame(Sub(fr)
+                           If parameters IsNot Nothing Then
+                               For Each p In parameters
+                                   fr.[Declare](p.Name, ParamSpec(p), p.Value)
+                               Next
+                           End If
+                           Dim script = Parse(sql)
+                           For Each b In script.Batches
+                               ExecList(b.Statements, fr)
+                           Next
+                       End Sub)
     End Function
 
     Public Function ExecuteProc(name As String, parameters As IList(Of SqlParam)) As IList(Of ResultItem) Implements ISqlSession.ExecuteProc
+        Return InFrame(Sub(fr)
+                           Dim args As New List(Of KeyValuePair(Of String, Object))
+                           If parameters IsNot Nothing Then
+                               For Each p In parameters
+                                   args.Add(New KeyValuePair(Of String, Object)(p.Name, p.Value))
+                               Next
+                           End If
+                           Dim rv = CallProc(name, args, Nothing, fr)
+                           fr.Results.Add(New ResultItem With {.Kind = ResultKind.ReturnStatus, .ReturnValue = rv})
+                       End Sub)
+    End Function
+
+    ' Runs work in a new frame and gives back what it produced; an error ends the work, as it ends a
+    ' batch in SQL Server, and comes back as the last result.
+    Private Function InFrame(work As Action(Of Frame)) As IList(Of ResultItem)
         Dim results As New List(Of ResultItem)
         Dim fr As New Frame(Me, results)
         Try
-            Dim args As New List(Of KeyValuePair(Of String, Object))
-            If parameters IsNot Nothing Then
-                For Each p In parameters
-                    args.Add(New KeyValuePair(Of String, Object)(p.Name, p.Value))
-                Next
-            End If
-            Dim rv = CallProc(name, args, Nothing, fr)
-            results.Add(New ResultItem With {.Kind = ResultKind.ReturnStatus, .ReturnValue = rv})
+            work(fr)
         Catch ex As SqlEngineException
             results.Add(ErrorItem(ex))
         Catch ex As BatchAbortException

@@ -127,9 +127,7 @@ Partial Friend Class PgSession
     ' The PostgreSQL type names of the columns of a query, without running it.
     Private Function ProbeTypes(sql As String) As List(Of String)
         If Trace Then Console.Error.WriteLine("[pg probe] " & sql)
-        Dim sp = TranCount > 0
-        If sp Then RunRaw("SAVEPOINT ss_sp")
-        Try
+        Return Guarded(Function()
             Dim l As New List(Of String)
             Using cmd As New NpgsqlCommand(sql, Conn, Tran)
                 Using r = cmd.ExecuteReader(Data.CommandBehavior.SchemaOnly)
@@ -138,16 +136,7 @@ Partial Friend Class PgSession
                     Next
                 End Using
             End Using
-            If sp Then RunRaw("RELEASE SAVEPOINT ss_sp")
             Return l
-        Catch ex As PostgresException
-            If sp Then
-                Try
-                    RunRaw("ROLLBACK TO SAVEPOINT ss_sp")
-                Catch
-                End Try
-            End If
-            Throw MapError(ex)
-        End Try
+        End Function)
     End Function
 End Class
