@@ -7,11 +7,6 @@ Public Class AccountsAndReportsTests
     Implements IDisposable
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    Private Shared Sub Menu(im As Form, item As String)
-        CType(im.GetType().GetProperty(item, Flags).GetValue(im), ToolStripItem).PerformClick()
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function SignIn() As Form
         UseTestDatabase()
         Dim f As New login()

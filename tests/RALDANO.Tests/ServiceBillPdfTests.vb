@@ -5,11 +5,6 @@ Imports System.Reflection
 Public Class ServiceBillPdfTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    Private Shared Sub Menu(im As Form, item As String)
-        CType(im.GetType().GetProperty(item, Flags).GetValue(im), ToolStripItem).PerformClick()
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>
     ''' Signs in as admin through the program's login with this machine's theme set in Computer_settings
     ''' (the per-PC setting login reads) and runs job on the parent that login opens.
