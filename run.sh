@@ -14,7 +14,8 @@ deps() {
     command -v mono >/dev/null || need+=(mono-complete)
     command -v xvfb-run >/dev/null || need+=(xvfb xauth)
     [ -x /usr/lib/postgresql/15/bin/initdb ] || need+=(postgresql postgresql-contrib)
-    [ -e /usr/lib/x86_64-linux-gnu/gssntlmssp/gssntlmssp.so ] || need+=(gss-ntlmssp)
+    dpkg -s gss-ntlmssp >/dev/null 2>&1 || need+=(gss-ntlmssp)
+    dpkg -s cups printer-driver-cups-pdf >/dev/null 2>&1 || need+=(cups printer-driver-cups-pdf)
     if [ ${#need[@]} -gt 0 ]; then
         apt-get update -qq
         DEBIAN_FRONTEND=noninteractive apt-get install -y -qq --no-install-recommends "${need[@]}" >/dev/null
@@ -25,6 +26,13 @@ build() {
     dotnet build "$top/001_RALDANO/src/RALDANO.vbproj" -nologo -v q
     dotnet build "$top/002_activator/src/activator.vbproj" -nologo -v q
     dotnet build "$top/stubs/sqlserver/sqlserver.vbproj" -nologo -v q
+}
+
+# the printer stand-in: CUPS with a default queue PDF (cups-pdf), whose prints land as PDF files in $HOME/PDF
+printer() {
+    pgrep -x cupsd >/dev/null || /usr/sbin/cupsd
+    lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
+    lpadmin -d PDF
 }
 
 # PostgreSQL (run as the postgres user, which it requires) and the SQL Server stand-in on 127.0.0.1:1433
@@ -56,7 +64,7 @@ case "${1:-}" in
 test)
     deps; build
     dotnet build "$top/tests/RALDANO.Tests/RALDANO.Tests.vbproj" -nologo -v q
-    services
+    services; printer
     trap 'kill "$(cat "$state/sqlserver.pid" 2>/dev/null)" "$(cat "$state/xvfb.pid" 2>/dev/null)" 2>/dev/null; runuser -u postgres -- /usr/lib/postgresql/15/bin/pg_ctl -D "$state/pg" stop -m fast >/dev/null 2>&1' EXIT
     if [ -z "${DISPLAY:-}" ]; then   # a display of our own for the forms the tests open, kept up between their processes
         d=90; while [ -e "/tmp/.X$d-lock" ]; do d=$((d + 1)); done
@@ -80,7 +88,7 @@ test)
     echo "$passed passed, $failed failed"
     exit "$rc" ;;
 raldano)
-    deps; build; services
+    deps; build; services; printer
     bin="$top/001_RALDANO/src/bin/Debug/net48"; config "$bin"
     cd "$bin"
     if [ -n "${DISPLAY:-}" ]; then exec mono RALDANO.exe; else exec xvfb-run -a mono RALDANO.exe; fi ;;
