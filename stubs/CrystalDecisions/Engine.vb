@@ -1,7 +1,8 @@
 ' Stand-in for Crystal Reports' CrystalDecisions.CrystalReports.Engine namespace (ReportDocument and
 ' the collections it hands out). No .rpt layout is read: a report keeps what the program gives it
 ' (file name, parameter values, formulas, record selection, table logon, bound tables), and the
-' viewer, PrintToPrinter and Export show exactly that (see ReportOutput.vb).
+' viewer, PrintToPrinter and Export show exactly that, with the rows its selection formula names
+' when no table is bound (see ReportOutput.vb and FormulaRows.vb).
 Imports System.Data
 Imports CrystalDecisions.Shared
 
@@ -153,6 +154,8 @@ Namespace CrystalDecisions.CrystalReports.Engine
     Public Class ReportDocument
 
         ' The file name asked for; a missing file is no error here, there is no layout to read.
+        ' A loaded report has one table, named after the file, that stands for the layout's tables:
+        ' it takes the table logon the program applies to each table of the report.
         Public ReadOnly Property FileName As String = ""
         Public ReadOnly Property DataDefinition As New DataDefinition()
         Public ReadOnly Property Database As New Database()
@@ -163,6 +166,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Public Sub Load(filename As String)
             _FileName = filename
+            If Database.Tables.Count = 0 Then Database.Tables.Items.Add(New Table(IO.Path.GetFileNameWithoutExtension(ReportOutput.ReportName(Me))))
         End Sub
 
         Public Sub SetParameterValue(name As String, val As Object)

@@ -1,6 +1,8 @@
 ' Part of the Crystal Reports stand-in: turns what a ReportDocument holds (report name, parameter
-' values, formulas, selection formula, table logon, bound tables) into the lines and tables that
-' the viewer shows, PrintToPrinter prints and Export writes (PDF through iTextSharp, or text).
+' values, formulas, selection formula, table logon, bound tables, else the rows its selection
+' formula names) into the lines and tables that the viewer shows, PrintToPrinter prints and Export
+' writes (PDF through iTextSharp, or text). A table of more than WideTable columns is shown one
+' record at a time, field by field.
 Imports System.Data
 Imports System.Drawing
 Imports System.Drawing.Printing
@@ -55,6 +57,17 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Return AllTables(doc).Where(Function(t) t.Data IsNot Nothing).ToList()
         End Function
 
+        Const WideTable As Integer = 12
+
+        ' The tables bound by the program, else the table the selection formula names, read from
+        ' the database of the report's table logon (its notes are added to details).
+        Function ShownTables(doc As ReportDocument, selectionFormula As String, details As List(Of String())) As List(Of Table)
+            Dim bound = BoundTables(doc)
+            If bound.Count > 0 Then Return bound
+            Dim read = FormulaRows.Read(doc, selectionFormula, details)
+            Return If(read Is Nothing, bound, New List(Of Table) From {read})
+        End Function
+
         Function FormatValue(v As Object) As String
             If v Is Nothing OrElse TypeOf v Is DBNull Then Return ""
             If TypeOf v Is Date Then
@@ -69,13 +82,24 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Function PlainText(doc As ReportDocument, selectionFormula As String) As String
             Dim sb As New System.Text.StringBuilder()
-            For Each d In Details(doc, selectionFormula)
+            Dim info = Details(doc, selectionFormula)
+            Dim tables = ShownTables(doc, selectionFormula, info)
+            For Each d In info
                 sb.AppendLine(d(0) & ": " & d(1))
             Next
-            For Each t In BoundTables(doc)
+            For Each t In tables
                 sb.AppendLine()
                 sb.AppendLine("Table " & t.Name & " (" & t.Data.Rows.Count & " rows)")
                 Dim cols = t.Data.Columns.Cast(Of DataColumn)().ToList()
+                If cols.Count > WideTable Then
+                    For Each r As DataRow In t.Data.Rows
+                        sb.AppendLine()
+                        For Each c In cols
+                            sb.AppendLine(c.ColumnName & ": " & FormatValue(r(c)))
+                        Next
+                    Next
+                    Continue For
+                End If
                 Dim widths = cols.Select(Function(c) Math.Min(40, Math.Max(c.ColumnName.Length,
                     If(t.Data.Rows.Count = 0, 0, t.Data.Rows.Cast(Of DataRow)().Max(Function(r) FormatValue(r(c)).Length))))).ToList()
                 sb.AppendLine(String.Join(" | ", cols.Select(Function(c, i) Cell(c.ColumnName, widths(i)))))
@@ -125,8 +149,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
         End Sub
 
         Sub WritePdf(doc As ReportDocument, path As String)
-            Dim tables = BoundTables(doc)
-            Dim wide = tables.Any(Function(t) t.Data.Columns.Count > 6)
+            Dim lines = Details(doc, doc.RecordSelectionFormula)
+            Dim tables = ShownTables(doc, doc.RecordSelectionFormula, lines)
+            Dim wide = tables.Any(Function(t) t.Data.Columns.Count > 6 AndAlso t.Data.Columns.Count <= WideTable)
             Dim baseFont = PdfBaseFont()
             Dim textFont As New iTextSharp.text.Font(baseFont, 8)
             Dim titleFont As New iTextSharp.text.Font(baseFont, 12, iTextSharp.text.Font.BOLD)
@@ -137,7 +162,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 pdf.Add(New Paragraph(ReportName(doc), titleFont))
                 Dim info As New PdfPTable(2) With {.WidthPercentage = 100, .SpacingBefore = 6}
                 info.SetWidths(New Single() {1, 3})
-                For Each d In Details(doc, doc.RecordSelectionFormula).Skip(1)
+                For Each d In lines.Skip(1)
                     info.AddCell(PdfCell(d(0), textFont))
                     info.AddCell(PdfCell(d(1), textFont))
                 Next
@@ -145,6 +170,21 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 For Each t In tables
                     pdf.Add(New Paragraph("Table " & t.Name & " (" & t.Data.Rows.Count & " rows)", titleFont) With {.SpacingBefore = 10})
                     If t.Data.Columns.Count = 0 Then Continue For
+                    If t.Data.Columns.Count > WideTable Then
+                        For Each r As DataRow In t.Data.Rows
+                            Dim record As New PdfPTable(4) With {.WidthPercentage = 100, .SpacingBefore = 6}
+                            record.SetWidths(New Single() {1, 2, 1, 2})
+                            For Each c As DataColumn In t.Data.Columns
+                                Dim h = PdfCell(c.ColumnName, textFont)
+                                h.GrayFill = 0.85F
+                                record.AddCell(h)
+                                record.AddCell(PdfCell(FormatValue(r(c)), textFont))
+                            Next
+                            record.CompleteRow()
+                            pdf.Add(record)
+                        Next
+                        Continue For
+                    End If
                     Dim grid As New PdfPTable(t.Data.Columns.Count) With {.WidthPercentage = 100, .HeaderRows = 1, .SpacingBefore = 4}
                     For Each c As DataColumn In t.Data.Columns
                         Dim h = PdfCell(c.ColumnName, textFont)

@@ -1,6 +1,7 @@
 ' Stand-in for Crystal Reports' CrystalDecisions.Windows.Forms.CrystalReportViewer: a control that
 ' lists the report it is given (name, parameter values, formulas, selection formula, table logon)
-' and shows the rows of every table bound to it, one tab per table.
+' and shows the rows of every table bound to it, or of the table its selection formula names, one
+' tab per table.
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports CrystalDecisions.CrystalReports.Engine
@@ -38,14 +39,15 @@ Namespace CrystalDecisions.Windows.Forms
             End Set
         End Property
 
-        ' When set, it takes the place of the report's own RecordSelectionFormula.
+        ' When set, it takes the place of the report's own RecordSelectionFormula: the viewer gives it
+        ' to the ReportDocument it next gets as ReportSource or refreshes, so that report's print and
+        ' export carry the same filter.
         Public Property SelectionFormula As String
             Get
                 Return _selectionFormula
             End Get
             Set(value As String)
                 _selectionFormula = If(value, "")
-                ShowReport()
             End Set
         End Property
 
@@ -62,9 +64,11 @@ Namespace CrystalDecisions.Windows.Forms
                 _details.Text = ""
                 Return
             End If
-            Dim formula = If(String.IsNullOrEmpty(_selectionFormula), doc.RecordSelectionFormula, _selectionFormula)
-            _details.Text = String.Join(vbCrLf, ReportOutput.Details(doc, formula).Select(Function(d) d(0) & ": " & d(1)))
-            For Each t In ReportOutput.BoundTables(doc)
+            If Not String.IsNullOrEmpty(_selectionFormula) Then doc.RecordSelectionFormula = _selectionFormula
+            Dim details = ReportOutput.Details(doc, doc.RecordSelectionFormula)
+            Dim tables = ReportOutput.ShownTables(doc, doc.RecordSelectionFormula, details)
+            _details.Text = String.Join(vbCrLf, details.Select(Function(d) d(0) & ": " & d(1)))
+            For Each t In tables
                 Dim grid As New DataGridView() With {
                     .Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False,
                     .AllowUserToDeleteRows = False, .DataSource = t.Data}
