@@ -1,0 +1,55 @@
+' Reports whose rows the Crystal stand-in reads through the program's own selection formula (issue 14,
+' part 2), from the program's screens signed in as admin on the SQL Server stand-in.
+
+Public Class CrystalReportRowsTests
+
+    ''' <summary>Opens a sales invoice from its menu, adds barcode as the search box takes it and saves it in cash.</summary>
+    Private Shared Function SaveSale(im As inventory_management, barcode As String, pdf As Boolean) As String
+        Menu(im, "SalesInvoiceToolStripMenuItem")
+        Dim v = Opened(Of voucherForm)()
+        Field(Of TextBox)(v, "barcode_txt").Text = barcode
+        Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+        Field(Of CheckBox)(v, "save_pdf_check").Checked = pdf
+        Dim no = Field(Of Control)(v, "invoicenotxt").Text
+        Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
+            Field(Of Button)(v, "savebtn").PerformClick()
+        End Using
+        Application.DoEvents()
+        v.Close()
+        Return no
+    End Function
+
+    Private Shared Function PdfText(path As String) As String
+        Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & path & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
+    End Function
+
+    <Fact>
+    Public Sub A4InvoicePdfHoldsOnlyItsOwnInvoice()
+        Dim shown As New List(Of String)
+        Dim first As String = Nothing, second As String = Nothing, text As String = Nothing
+        ' this computer's printer settings, as the settings screen keeps them: an A4 printer
+        UseTestDatabase()
+        Exec("DELETE FROM [printer_settings] WHERE system_name = @p0", SystemInformation.ComputerName)
+        Exec("INSERT INTO [printer_settings] ([company], [branch], [system_name], [receipt_printer1], [printer_type], [printing_copy], [default_print_mode]) VALUES (1, 1, @p0, 'PDF', 'A4', '1', 'Off')", SystemInformation.ComputerName)
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "RR100", "40", "50")
+                            NewProduct(im, "RR200", "70", "80")
+                            first = SaveSale(im, "RR100", False)
+                            Dim pdf = Path.Combine(Application.StartupPath, "invoice", "Sales Invoice-" & (Val(first) + 1) & ".pdf")
+                            Directory.CreateDirectory(Path.GetDirectoryName(pdf))
+                            File.Delete(pdf)
+                            second = SaveSale(im, "RR200", True)
+                            text = PdfText(pdf)
+                        End Sub)
+        Exec("DELETE FROM [printer_settings] WHERE system_name = @p0", SystemInformation.ComputerName)
+        Assert.Equal(CStr(Val(first) + 1), second)
+        ' the second invoice's row: its number and its net amount (80 and 15 % VAT), not the first's 57.50
+        Assert.Matches("Table voucher_invoice_view \(1 rows\)", text)
+        Assert.Matches("voucher_no\s+" & second & "\s", text)
+        Assert.Contains("92.00", text)
+        Assert.DoesNotContain("57.50", text)
+    End Sub
+End Class
