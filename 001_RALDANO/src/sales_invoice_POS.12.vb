@@ -78,7 +78,7 @@ Partial Public Class sales_invoice_POS
                 If DataFetchMode = "Edit" Then
                     invoicenotxt.Text = voucherRow("voucher_no").ToString()
                     entrydate.Value = voucherRow("date")
-                    entryTime.Text = voucherRow("time").ToString()
+                    entryTime.Value = DateTime.Parse(voucherRow("time").ToString())
                 End If
 
                 If obj.dt.Columns.Contains("narration") AndAlso Not IsDBNull(voucherRow("narration")) Then

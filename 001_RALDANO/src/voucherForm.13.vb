@@ -136,7 +136,7 @@ Partial Public Class voucherForm
                 If DataFetchMode = "Edit" Then
                     invoicenotxt.Text = dataHeader("voucher_no").ToString
                     entrydate.Value = CDate(dataHeader("date"))
-                    entryTime.Text = dataHeader("time").ToString
+                    entryTime.Value = DateTime.Parse(dataHeader("time").ToString)
                 End If
                 ' Val turns an empty string, and so a NULL, into 0. It reads only the leading
                 ' number of the text.
