@@ -226,7 +226,7 @@ Public Class Checkout
                     typeName = row("payment_type_name").ToString()
                 End If
 
-                Dim rIndex As Integer = paymenttypeGrid.Rows.Add(methodId, typeName, 0)
+                Dim rIndex As Integer = paymenttypeGrid.Rows.Add(methodId, typeName, 0D)
                 ' Tag keeps the payment_type_name column. With PostgreSQL and language AR, that
                 ' column already prefers the Arabic name, so the Arabic keyword checks apply to
                 ' Tag as well.
@@ -838,12 +838,12 @@ Public Class Checkout
         Else
             ' Text in the amount column that does not parse becomes 0 instead of staying in the
             ' cell.
-            If e.ColumnIndex = 2 Then row.Cells(2).Value = 0
+            If e.ColumnIndex = 2 Then row.Cells(2).Value = 0D
         End If
 
         ' Wipe empty text fields back to zero
         If row.Cells(2).Value Is Nothing OrElse row.Cells(2).Value.ToString().Trim() = "" Then
-            row.Cells(2).Value = 0
+            row.Cells(2).Value = 0D
         End If
 
         CalculateCheckout()
@@ -1249,7 +1249,7 @@ Public Class Checkout
                         row.Cells(2).Value = 0
                     End If
                 Case "split"
-                    row.Cells(2).Value = 0
+                    row.Cells(2).Value = 0D
             End Select
         Next
 
