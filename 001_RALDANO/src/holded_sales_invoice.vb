@@ -230,7 +230,8 @@ Public Class holded_sales_invoice
 
     Private Sub DataGridView1_DoubleClick(sender As Object, e As EventArgs) Handles DataGridView1.DoubleClick
         Try
-            datafetch()
+            ' datafetch closes this form, so it runs once the grid's double-click has returned
+            BeginInvoke(New MethodInvoker(AddressOf datafetch))
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try
