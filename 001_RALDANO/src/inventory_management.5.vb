@@ -214,8 +214,8 @@ Partial Public Class inventory_management
         transaction_history_form_open()
     End Sub
     Private Sub ItemHistoryToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ItemHistoryToolStripMenuItem1.Click
-        Product_history.Show()
         Product_history.MdiParent = Me
+        Product_history.Show()
     End Sub
     Private Sub tax_master_btn_Click(sender As Object, e As EventArgs)
         VAT_master.Show()
@@ -239,8 +239,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub item_history_ac_btn_Click(sender As Object, e As EventArgs)
-        Product_history.Show()
         Product_history.MdiParent = Me
+        Product_history.Show()
     End Sub
 
     Private Sub stock_status_btn_Click(sender As Object, e As EventArgs)
