@@ -501,7 +501,9 @@ FROM FilteredData
     Private Sub PriceCheckForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Close is cancelled and the form is hidden instead, so exitbtn and the window's close box
         ' both only hide it. The same instance is shown again later with its text fields and grid
-        ' as they were left.
+        ' as they were left. A dialog (ShowDialog) closes for real: Mono enables the forms that
+        ' ShowDialog disabled only when the dialog has closed.
+        If Modal Then Exit Sub
         e.Cancel = True 'This keeps the form from closing and being disposed
         Me.Hide()
     End Sub
