@@ -251,16 +251,8 @@ Public Class login
     Private Sub PasswordText_KeyPress(sender As Object, e As KeyPressEventArgs) Handles PasswordText.KeyPress
         Try
             If (Asc(e.KeyChar) = 13) Then
-
-                If default_Db_server = selected_Db_server Then
-                    If duty.dutyshift(usernametxt1.Text, langcomb.Text) = True Then
-                        ds()
-                    Else
-                        Exit Sub
-                    End If
-                Else
-                    ds()
-                End If
+                ' the duty-shift check runs in ds() once the user's company and branch are known
+                ds()
             End If
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
@@ -352,6 +344,10 @@ Public Class login
                             ' Silent error - don't block login for image loading issues
                         End Try
                     End If
+
+                    ' Duty-shift check, now that the user's company and branch are set
+                    obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name = 'shiftSchedule'")
+                    If obj.dt.Rows.Count > 0 AndAlso Not duty.dutyshift(usernametxt1.Text, langcomb.Text) Then Exit Sub
 
                     ' Load company country
                     LoadCompanyCountry()
@@ -644,23 +640,8 @@ Public Class login
 
     Private Sub OK_Click(sender As Object, e As EventArgs) Handles OK.Click
         Try
-            ' Only handle duty shift checks for SQL Server
-            If default_Db_server = selected_Db_server Then
-                obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name = 'shiftSchedule'")
-
-                If (obj.dt.Rows.Count > 0) Then
-                    If duty.dutyshift(usernametxt1.Text, langcomb.Text) = True Then
-                        ds()
-                    Else
-                        Exit Sub
-                    End If
-                Else
-                    ds()
-                End If
-            Else
-                ' For PostgreSQL: Call ds() directly without DutyShift check
-                ds()
-            End If
+            ' the duty-shift check (SQL Server only) runs in ds() once the user's company and branch are known
+            ds()
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try
