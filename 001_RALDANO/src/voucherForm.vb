@@ -352,7 +352,7 @@ Partial Public Class voucherForm
     Public ZatcaIntegrationStatus As String
     Dim ZatcaIntegrationType As String
     Dim invoiceSubmitType As String ' for store which type(submit now/quee) choosing and should submit latterly (used in pay later case )
-    Dim zatcafunctionXmlCreation As ZatcaXmlcreation
+    Dim zatcafunctionXmlCreation As New ZatcaXmlcreation
 
     ''' <summary>
     ''' Unlike the Decimal amounts around it, itmamt is Double. A value such as 0.1 is stored only
