@@ -118,7 +118,7 @@ Partial Public Class InvoiceFormat_settings
                     INNER JOIN [voucher_type_master] B ON A.[voucher_name] = B.id
                     WHERE (B.[voucher_name_ar] = @voucher_name OR B.[voucher_name] = @voucher_name OR A.[voucher_name] = @voucher_id)
                       AND (A.[fields_ar] = @fields OR A.[fields_en] = @fields)
-                      AND " & GetCompanyBranchFilter("A"), True)
+                      AND " & GetCompanyBranchFilter("A"))
             Else
                 obj.execon("
                     UPDATE public.""invoicePrintFields"" A
@@ -127,7 +127,7 @@ Partial Public Class InvoiceFormat_settings
                     WHERE A.voucher_name = B.id 
                       AND (B.voucher_name_ar = @voucher_name OR B.voucher_name = @voucher_name OR A.voucher_name = @voucher_id)
                       AND (A.fields_ar = @fields OR A.fields_en = @fields)
-                      AND " & GetCompanyBranchFilter("A"), True)
+                      AND " & GetCompanyBranchFilter("A"))
             End If
         Next
     End Sub
