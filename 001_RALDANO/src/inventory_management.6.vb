@@ -268,6 +268,18 @@ Partial Public Class inventory_management
         Document_record.BringToFront()
     End Sub
 
+    Private Sub PaySlipToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PaySlipToolStripMenuItem.Click
+        staff_salary_slip.MdiParent = Me
+        staff_salary_slip.Show()
+        staff_salary_slip.BringToFront()
+    End Sub
+
+    Private Sub DocumentRecordToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles DocumentRecordToolStripMenuItem1.Click
+        Document_record.MdiParent = Me
+        Document_record.Show()
+        Document_record.BringToFront()
+    End Sub
+
     Private Sub PayrollHRToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PayrollHRToolStripMenuItem.Click
 
     End Sub
