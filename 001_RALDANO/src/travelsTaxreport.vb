@@ -52,10 +52,10 @@ Public Class travelsTaxreport
     ''' report carries totals for the dates now shown.
     ''' </summary>
     Private Sub getdetails()
-        ' Time of day is dropped so both bounds are midnight values; the query treats both as
-        ' inclusive.
+        ' Both bounds are inclusive: from midnight of the first day to the last second of the
+        ' last, as invoices are stored with their time of day.
         from_datefilter = fromdate1.Value.Date
-        to_datefilter = todate1.Value.Date
+        to_datefilter = todate1.Value.Date.AddDays(1).AddSeconds(-1)
 
         ' The shared command keeps parameters between calls, so they are cleared to stop a second
         ' click adding them again.
