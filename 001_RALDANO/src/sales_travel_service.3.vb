@@ -36,8 +36,8 @@ Partial Public Class sales_travel_service
         obj.cmd.Parameters.AddWithValue("@ledger_name_ar", suppliercombo.Text)
 
         obj.cmd.Parameters.AddWithValue("@username", Class_sharedData.UserId)
-        obj.cmd.Parameters.AddWithValue("@mobile", mobile_txt.Text)
-        obj.cmd.Parameters.AddWithValue("@tax_no", customer_vat_no_txt.Text)
+        obj.cmd.Parameters.AddWithValue("@mobile", Supp_tel_no_txt.Text)
+        obj.cmd.Parameters.AddWithValue("@tax_no", sup_vat_no_txt.Text)
         obj.cmd.Parameters.AddWithValue("@email", email_txt.Text)
         ' Both timestamps use the moment of saving, formatted by FormatDbDateTime.
         obj.cmd.Parameters.AddWithValue("@editeddate", ClassFormControls.FormatDbDateTime(Date.Now))
