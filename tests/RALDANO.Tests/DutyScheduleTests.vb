@@ -24,6 +24,21 @@ Public Class DutyScheduleTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Signs in as admin on a new login from the state the program starts in (no company, branch or parent
+    ''' yet) and returns the parent that sign-in opened, or Nothing when it was refused.
+    ''' </summary>
+    Private Shared Function FreshSignIn() As Form
+        Class_sharedData.company_id = 0
+        Class_sharedData.branch_id = 0
+        Class_sharedData.MainForm = Nothing
+        Using f As New login()
+            SignIn(f)
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+            Return Class_sharedData.MainForm
+        End Using
+    End Function
+
     <Fact>
     Public Sub HoursSavedOnTheScreenAreStoredAndLetTheUserInInsideThem()
         Dim shown As New List(Of String)
@@ -43,9 +58,9 @@ Public Class DutyScheduleTests
                                 DisposeScreen(f)
                             End Try
                             Assert.Equal(7, CInt(Scalar("select count(*) from shiftSchedule A inner join user_master B on A.username=B.userid where B.username='admin' and A.Aftershiftprohibited='loginblock' and A.shiftToTime='23:59:59'")))
-                            Assert.True(New Class_dutyshift().dutyshift("admin", "EN"))
+                            Assert.IsType(Of inventory_management)(FreshSignIn())
                         End Sub)
-        Assert.DoesNotContain(shown, Function(s) s.Contains("Error"))
+        Assert.DoesNotContain(shown, Function(s) s.Contains("Error") OrElse s.Contains("outside allowed shift"))
     End Sub
 
     <Fact>
@@ -53,14 +68,9 @@ Public Class DutyScheduleTests
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
                             ' today's shift is the hour that starts an hour from now, so now lies outside it
-                            Dim obj As New Class1
-                            obj.cmd.Parameters.Clear()
-                            obj.cmd.Parameters.AddWithValue("@day", Date.Today.DayOfWeek.ToString())
-                            obj.cmd.Parameters.AddWithValue("@from", Date.Now.AddHours(1).ToString("HH:mm:ss"))
-                            obj.cmd.Parameters.AddWithValue("@to", Date.Now.AddHours(2).ToString("HH:mm:ss"))
-                            Assert.Equal("1", obj.execon("insert into shiftSchedule (company, branch, username, daysEn, shiftFromTime, shiftToTime, Aftershiftprohibited) select company, branch, userid, @day, @from, @to, 'loginblock' from user_master where username='admin'"))
-                            Assert.False(New Class_dutyshift().dutyshift("admin", "EN"))
-                            Application.DoEvents()
+                            Exec("insert into shiftSchedule (company, branch, username, daysEn, shiftFromTime, shiftToTime, Aftershiftprohibited) select company, branch, userid, @p0, @p1, @p2, 'loginblock' from user_master where username='admin'",
+                                 Date.Today.DayOfWeek.ToString(), Date.Now.AddHours(1).ToString("HH:mm:ss"), Date.Now.AddHours(2).ToString("HH:mm:ss"))
+                            Assert.Null(FreshSignIn())
                         End Sub)
         Assert.Contains(shown, Function(s) s.Contains("Current time is outside allowed shift!"))
     End Sub
