@@ -466,9 +466,11 @@ Public Class VoucherReceiptPrint
         Dim pageWidth As Integer = 285   ' printable width for 80mm thermal
 
         ' --- String formats ---
-        Dim sfCenter As New StringFormat() With {.Alignment = StringAlignment.Center}
-        Dim sfLeft As New StringFormat() With {.Alignment = StringAlignment.Near}
-        Dim sfRight As New StringFormat() With {.Alignment = StringAlignment.Far}
+        ' NoClip: under Mono the print graphics places text in points but clips it to its layout
+        ' box in hundredths of an inch, which cuts boxed text away.
+        Dim sfCenter As New StringFormat() With {.Alignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoClip}
+        Dim sfLeft As New StringFormat() With {.Alignment = StringAlignment.Near, .FormatFlags = StringFormatFlags.NoClip}
+        Dim sfRight As New StringFormat() With {.Alignment = StringAlignment.Far, .FormatFlags = StringFormatFlags.NoClip}
 
         ' --- Pen & Fonts ---
         Dim borderPen As New Pen(Color.Black, 1)
@@ -696,8 +698,8 @@ Public Class VoucherReceiptPrint
             e.Graphics.DrawString("Description / البيان", fontSmallItalic, Brushes.Black, 10, y)
             y += 14
             rectF = New RectangleF(10, y, pageWidth - 20, 36)
-            ' The narration wraps within 265 px, and lines past the 36 px height are not shown.
-            e.Graphics.DrawString(narration, fontNormal, Brushes.Black, rectF)
+            ' The narration wraps within 265 px; lines past the 36 px height run on below it.
+            e.Graphics.DrawString(narration, fontNormal, Brushes.Black, rectF, sfLeft)
             y += 22
         End If
 
