@@ -977,6 +977,15 @@ Public Class Employee_salaryDetailsForm
             Using previewDlg As New PrintPreviewDialog()
                 previewDlg.Document = slipPrintDoc
                 previewDlg.WindowState = FormWindowState.Maximized
+                ' Mono's preview has a ToolBar (.NET's a ToolStrip) whose print button only logs a
+                ' line and leaves the document on the preview controller, so it prints from here.
+                For Each bar As ToolBar In previewDlg.Controls.OfType(Of ToolBar)()
+                    AddHandler bar.ButtonClick, Sub(s, ev)
+                                                    If bar.Buttons.IndexOf(ev.Button) <> 0 Then Exit Sub
+                                                    slipPrintDoc.PrintController = New StandardPrintController()
+                                                    slipPrintDoc.Print()
+                                                End Sub
+                Next
                 previewDlg.ShowDialog(Me)
             End Using
         Catch ex As Exception
@@ -1143,6 +1152,8 @@ Public Class Employee_salaryDetailsForm
 
         Dim cardRect As New RectangleF(leftX, startY, width, cardH)
 
+        ' NoClip on the boxed texts: under Mono the print graphics places text in points but clips it
+        ' to its box in hundredths of an inch, which cuts it away.
         Using cardPath As GraphicsPath = CreateRoundedRectPath(cardRect, 6),
               fillBrush As New SolidBrush(Color.FromArgb(250, 251, 253)),
               borderPen As New Pen(Color.FromArgb(203, 213, 225), 1),
@@ -1151,8 +1162,8 @@ Public Class Employee_salaryDetailsForm
               valueFont As New Font("Segoe UI", 8.75, FontStyle.Bold),
               labelBrush As New SolidBrush(Color.FromArgb(100, 116, 139)),
               valueBrush As New SolidBrush(Color.FromArgb(15, 23, 42)),
-              stringFormatLeft As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap},
-              stringFormatRight As New StringFormat() With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap}
+              stringFormatLeft As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap Or StringFormatFlags.NoClip},
+              stringFormatRight As New StringFormat() With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap Or StringFormatFlags.NoClip}
 
             g.FillPath(fillBrush, cardPath)
             g.DrawPath(borderPen, cardPath)
@@ -1328,6 +1339,8 @@ Public Class Employee_salaryDetailsForm
         Dim totalH As Single = 28
         Dim currentY As Single = startY
 
+        ' NoClip on the boxed texts: under Mono the print graphics places text in points but clips it
+        ' to its box in hundredths of an inch, which cuts it away.
         Using headerBrush As New SolidBrush(Color.FromArgb(248, 250, 252)),
               borderPen As New Pen(Color.FromArgb(203, 213, 225), 1),
               gridPen As New Pen(Color.FromArgb(226, 232, 240), 1),
@@ -1338,9 +1351,9 @@ Public Class Employee_salaryDetailsForm
               valueBrush As New SolidBrush(Color.FromArgb(30, 41, 59)),
               totalValBrush As New SolidBrush(Color.FromArgb(15, 23, 42)),
               netValBrush As New SolidBrush(totalColor),
-              centerFormat As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center},
-              leftFormat As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap},
-              rightFormat As New StringFormat() With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center}
+              centerFormat As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoClip},
+              leftFormat As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap Or StringFormatFlags.NoClip},
+              rightFormat As New StringFormat() With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoClip}
 
             g.FillRectangle(headerBrush, x, currentY, w, headerH)
             g.DrawRectangle(borderPen, x, currentY, w, headerH)
