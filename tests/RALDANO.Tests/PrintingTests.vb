@@ -1,0 +1,89 @@
+' Prints through the printer stand-in: the PDF queue (cups-pdf) chosen in Settings, each print read back from
+' the PDF file it leaves in $HOME/PDF.
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+
+Public Class PrintingTests
+
+    ''' <summary>
+    ''' The text (pdftotext -layout) of the first PDF that cups-pdf writes from since on and that holds mark;
+    ''' cups-pdf takes a few seconds, so it is waited for.
+    ''' </summary>
+    Private Shared Function PrintedPdf(since As DateTime, mark As String) As String
+        Dim folder = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        Dim seen As New HashSet(Of String)
+        For i = 1 To 60
+            If Directory.Exists(folder) Then
+                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1) AndAlso Not seen.Contains(x.FullName))
+                    Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & f.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim text = p.StandardOutput.ReadToEnd()
+                    p.WaitForExit()
+                    If text.Contains(mark) Then Return text
+                    If p.ExitCode = 0 Then seen.Add(f.FullName)
+                Next
+            End If
+            Threading.Thread.Sleep(500)
+        Next
+        Throw New Xunit.Sdk.XunitException("no PDF holding " & mark & " in " & folder)
+    End Function
+
+    <Fact>
+    Public Sub SalesReceiptPrintedToThePdfQueueHoldsTheInvoiceNumberAndItem()
+        Dim shown As New List(Of String)
+        Dim since = DateTime.Now
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            ' Settings: this PC's receipt printer is the PDF queue, 80 mm receipts
+                            Menu(im, "SettingsToolStripMenuItem")
+                            Dim st = Opened(Of Settings)()
+                            Dim printer = Field(Of ComboBox)(st, "receiptptr1")
+                            printer.SelectedIndex = printer.FindStringExact("PDF")
+                            Field(Of RadioButton)(st, "recieptprtrradi").Checked = True
+                            Field(Of Button)(st, "savebtn").PerformClick()
+                            st.Close()
+
+                            NewProduct(im, "PR501", "4", "6")
+                            Menu(im, "SalesInvoiceToolStripMenuItem")
+                            Dim v = Opened(Of voucherForm)()
+                            Field(Of TextBox)(v, "barcode_txt").Text = "PR501"
+                            Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            no = Field(Of Control)(v, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
+                                Field(Of Button)(v, "savebtn").PerformClick()
+                            End Using
+                        End Sub)
+        Dim text = PrintedPdf(since, "Item PR501")
+        Assert.Matches(New Regex("Bill No\s+:\s+" & no & "\s"), text)
+    End Sub
+
+    <Fact>
+    Public Sub PayslipPrintedFromItsPreviewHoldsTheEmployeeAndSalary()
+        Dim shown As New List(Of String)
+        Dim since = DateTime.Now
+        SignedIn(shown, Sub(im)
+                            Exec("INSERT INTO [employee_master] ([company], [branch], [fistname], [lastname], [employeeId], [basicSalary], [housingAllowance], [status]) VALUES (1, 1, N'Rana', N'Fakhoury', N'PS-8001', 4321, 700, 1)")
+                            Menu(im, "PayrollProcessingToolStripMenuItem")
+                            Dim slip = Opened(Of Employee_salary_slipForm)()
+                            Field(Of ComboBox)(slip, "employee_comb").SelectedValue = CInt(Scalar("SELECT [Id] FROM [employee_master] WHERE [employeeId] = 'PS-8001'"))
+                            Field(Of Button)(slip, "savebtn").PerformClick()
+                            slip.Close()
+
+                            Menu(im, "EmployeeSalaryToolStripMenuItem")
+                            Dim grid = Field(Of DataGridView)(Opened(Of Employee_salaryDetailsForm)(), "records_Gridview")
+                            Dim col = grid.Columns("Actions").Index
+                            ' the print button, the second of the three 26 x 24 buttons centred in the row's Actions cell
+                            Dim cell = grid.GetCellDisplayRectangle(col, 0, False)
+                            Dim x = (cell.Width - 86) \ 2 + 30 + 5, y = (cell.Height - 24) \ 2 + 5
+                            Using OnShown(Of PrintPreviewDialog)(Sub(p)
+                                                                     ' the preview's own print button, the first of its toolbar
+                                                                     Dim bar = p.Controls.OfType(Of ToolBar)().First()
+                                                                     GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
+                                                                     p.Close()
+                                                                 End Sub)
+                                Raise(grid.FindForm(), "records_Gridview_CellMouseClick", New DataGridViewCellMouseEventArgs(col, 0, x, y, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)))
+                            End Using
+                        End Sub)
+        Dim text = PrintedPdf(since, "Rana Fakhoury")
+        Assert.Contains("4,321.00", text)
+    End Sub
+End Class
