@@ -109,6 +109,7 @@ Friend Class TableMeta
     Public Identity As String                                                           ' identity column or Nothing
     Public Columns As New List(Of String)                                               ' in order
     Public Spelling As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) ' column -> SQL Server spelling
+    Public Computed As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)         ' computed (generated) columns
 End Class
 
 Partial Friend Class PgSession
@@ -298,7 +299,7 @@ Partial Friend Class PgSession
         If Not temp AndAlso Engine.TableCache.TryGetValue(key, m) Then Return m
         m = New TableMeta()
         Dim reg = If(quotedTable.StartsWith("""ss_") OrElse quotedTable.Contains("."), quotedTable, "public." & quotedTable)
-        Using cmd As New NpgsqlCommand("SELECT attname::text, format_type(atttypid, atttypmod), attidentity::text, attnum, coalesce(nullif(split_part(col_description(attrelid, attnum), '|', 1), ''), attname::text) FROM pg_attribute WHERE attrelid = to_regclass(" & PgWriter.Lit(reg) & ") AND attnum > 0 AND NOT attisdropped ORDER BY attnum", Conn, Tran)
+        Using cmd As New NpgsqlCommand("SELECT attname::text, format_type(atttypid, atttypmod), attidentity::text, attnum, coalesce(nullif(split_part(col_description(attrelid, attnum), '|', 1), ''), attname::text), attgenerated::text FROM pg_attribute WHERE attrelid = to_regclass(" & PgWriter.Lit(reg) & ") AND attnum > 0 AND NOT attisdropped ORDER BY attnum", Conn, Tran)
             Using r = cmd.ExecuteReader()
                 Dim pos = 0
                 While r.Read()
@@ -310,6 +311,7 @@ Partial Friend Class PgSession
                     m.Types("#" & pos) = t
                     pos += 1
                     If r.GetString(2) <> "" Then m.Identity = r.GetString(0)
+                    If r.GetString(5) <> "" Then m.Computed.Add(r.GetString(0))
                 End While
             End Using
         End Using

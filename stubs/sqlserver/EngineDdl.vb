@@ -214,7 +214,11 @@ Partial Friend Class PgSession
         Dim name = cd.ColumnIdentifier.Value
         Dim spec As String, pg As String
         If cd.DataType Is Nothing Then
+            ' a computed column that names another column takes its type; any other is numeric
+            Dim ref = cd.ComputedColumnExpression
+            While TypeOf ref Is ParenthesisExpression : ref = CType(ref, ParenthesisExpression).Expression : End While
             spec = "" : pg = "numeric"
+            If TypeOf ref Is ColumnReferenceExpression AndAlso tn IsNot Nothing Then pg = TableInfo(tn).Types.GetValueOrDefault(CType(ref, ColumnReferenceExpression).MultiPartIdentifier.Identifiers.Last().Value, pg)
         Else
             spec = PgWriter.SqlTypeSpec(cd.DataType) : pg = PgWriter.PgTypeOf(spec)
         End If

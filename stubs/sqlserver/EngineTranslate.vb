@@ -815,9 +815,9 @@ Friend Class PgWriter
         Dim s = "INSERT INTO " & tgt
         If i.Columns.Count = 0 AndAlso UpdatedTable IsNot Nothing AndAlso Not TypeOf i.InsertSource Is ValuesInsertSource OrElse
            i.Columns.Count = 0 AndAlso UpdatedTable IsNot Nothing AndAlso Not CType(i.InsertSource, ValuesInsertSource).IsDefaultValues Then
-            ' without a column list SQL Server fills every column but the identity
+            ' without a column list SQL Server fills every column but the identity and the computed ones
             Dim meta = vars.Session.TableInfo(UpdatedTable)
-            If meta.Identity IsNot Nothing Then InsertColumns = meta.Columns.Where(Function(c) c <> meta.Identity).ToList()
+            If meta.Identity IsNot Nothing OrElse meta.Computed.Count > 0 Then InsertColumns = meta.Columns.Where(Function(c) c <> meta.Identity AndAlso Not meta.Computed.Contains(c)).ToList()
         End If
         If InsertColumns.Count > 0 Then s &= " (" & String.Join(", ", InsertColumns.Select(Function(c) Q(c))) & ")"
         Dim src = i.InsertSource
