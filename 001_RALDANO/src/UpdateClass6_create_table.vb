@@ -91,6 +91,7 @@ Partial Public Class UpdateClass6_create_table
         delivery_channel_master()
         device_settings()
         document_master()
+        create_document_master()
         employee_department_master()
         employee_designation_master()
         employee_working_location_master()
@@ -239,6 +240,14 @@ Partial Public Class UpdateClass6_create_table
         voucher_payment_details()
         voucher_QRcode_view()
         voucher_transaction_view()
+        cash_in_hand_view()
+        stock_account_view()
+        item_expire_view()
+        item_exipre_view_search()
+        product_master_view()
+        account_process_invoice_numbers()
+        account_process_sales_invoice()
+        account_process_purchase_invoice()
 
         ' Runs only after every table above has been attempted. Moving these calls earlier would
         ' make the inserts and procedures run against missing tables on a new database.
