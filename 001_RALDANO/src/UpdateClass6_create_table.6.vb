@@ -365,7 +365,8 @@ CREATE TABLE [dbo].[Stock_Maintanance](
 
         Else
             ' time(0) keeps whole seconds only. transfer_no is the key and is not an identity, so
-            ' the caller chooses it.
+            ' the caller chooses it. username is the signed-in user's name that the stock transfer
+            ' screen saves.
             strSQL = "
 CREATE TABLE [dbo].[stock_tranfer_invoice](
 	[transfer_no] [int] NOT NULL,
@@ -378,7 +379,7 @@ CREATE TABLE [dbo].[stock_tranfer_invoice](
 	[Gross_amt] [decimal](18, 2) NULL,
 	[Vat_amt] [decimal](18, 2) NULL,
 	[net_amt] [decimal](18, 2) NULL,
-	[username] [int] NULL,
+	[username] [nvarchar](50) NULL,
 	[Branch] [int] NULL,
  CONSTRAINT [PK_stock_tranfer_invoice] PRIMARY KEY CLUSTERED 
 (
