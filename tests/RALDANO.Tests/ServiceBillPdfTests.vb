@@ -31,9 +31,10 @@ Public Class ServiceBillPdfTests
     End Sub
 
     ''' <summary>
-    ''' The screen saves a ticket's customer in customer_master and lists open jobs joined to it, a table
-    ''' that this version no longer creates (customers are ledgers), so the front desk save is refused and
-    ''' the service centre list stays empty; the service note of the ticket is still exported to PDF.
+    ''' The screen saves a ticket's customer in customer_master and lists open jobs joined to it. That is
+    ''' the view of the Sundry Debtors ledgers, so a name that is no customer yet gets the next Customer_id,
+    ''' which the screen's insert into the view cannot add; the ticket is saved under that id, and its
+    ''' service note is exported to PDF.
     ''' </summary>
     <Fact>
     Public Sub RepairTicketGetsItsNumberAndItsServiceNoteIsExportedToPdf()
@@ -57,8 +58,7 @@ Public Class ServiceBillPdfTests
                                           Field(Of Control)(cs, "received_by_comp").Text = "admin"
                                           Field(Of Control)(cs, "assigned_comp").Text = "admin"
                                           Click(cs, "add_btn1")
-                                          Assert.Contains("Connection Error !!: Error: System.Data: There is no row at position 0.", shown)
-                                          Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [services_front_desk] WHERE [sn] = 'SN-3310-77'")))
+                                          Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [services_front_desk] WHERE [sn] = 'SN-3310-77'")))
 
                                           ' the service note of the ticket, saved as PDF
                                           Field(Of CheckBox)(cs, "Printcheck").Checked = False
