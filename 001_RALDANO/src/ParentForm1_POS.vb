@@ -659,8 +659,8 @@ Public Class ParentForm1_POS
                                                   ' window is closed first.
                                                   formOpen(accountLedgerreportForm)
                                               Case 14
-                                                  TableMaster.Show()
                                                   TableMaster.MdiParent = Me
+                                                  TableMaster.Show()
                                               Case 15
                                                   paymentType.Show()
                                                   paymentType.MdiParent = Me
@@ -783,8 +783,8 @@ Public Class ParentForm1_POS
 
 
                                               Case 2
-                                                  ItemGroupMaster.Show()
                                                   ItemGroupMaster.MdiParent = Me
+                                                  ItemGroupMaster.Show()
 
                                               Case 3
                                                   Item_Modifiers.Show()
