@@ -418,6 +418,19 @@ Public Class ClassPrintMenuList
                     printPrevDlg.PrintPreviewControl.Zoom = 1.0
 
                     ' Replace print button with printer selection
+                    Dim printWithChoice As EventHandler = Sub(s, ev)
+                                                              Using printDlg As New PrintDialog()
+                                                                  printDlg.Document = pd
+                                                                  printDlg.UseEXDialog = True
+                                                                  If printDlg.ShowDialog(printPrevDlg) = DialogResult.OK Then
+                                                                      PrinterName = pd.PrinterSettings.PrinterName
+                                                                      ' This prints the same document again. BeginPrint
+                                                                      ' resets the page state, so the output starts at
+                                                                      ' page 1 and not where the preview stopped.
+                                                                      pd.Print()
+                                                                  End If
+                                                              End Using
+                                                          End Sub
                     For Each ctrl As Control In printPrevDlg.Controls
                         Dim ts As ToolStrip = TryCast(ctrl, ToolStrip)
                         If ts IsNot Nothing AndAlso ts.Items.Count > 0 Then
@@ -427,21 +440,23 @@ Public Class ClassPrintMenuList
                                 .DisplayStyle = ToolStripItemDisplayStyle.Image,
                                 .ToolTipText = "Print (Select Printer)"
                             }
-                            AddHandler customPrintButton.Click, Sub(s, ev)
-                                                                    Using printDlg As New PrintDialog()
-                                                                        printDlg.Document = pd
-                                                                        printDlg.UseEXDialog = True
-                                                                        If printDlg.ShowDialog(printPrevDlg) = DialogResult.OK Then
-                                                                            PrinterName = pd.PrinterSettings.PrinterName
-                                                                            ' This prints the same document again. BeginPrint
-                                                                            ' resets the page state, so the output starts at
-                                                                            ' page 1 and not where the preview stopped.
-                                                                            pd.Print()
-                                                                        End If
-                                                                    End Using
-                                                                End Sub
+                            AddHandler customPrintButton.Click, printWithChoice
                             ts.Items.RemoveAt(0)
                             ts.Items.Insert(0, customPrintButton)
+                            Exit For
+                        End If
+                        ' Mono's preview has a ToolBar instead, whose own print button prints
+                        ' nothing; its first button gets the same printer choice. That preview
+                        ' also leaves its preview controller on the document, so the print
+                        ' goes through the standard one.
+                        Dim tb As ToolBar = TryCast(ctrl, ToolBar)
+                        If tb IsNot Nothing AndAlso tb.Buttons.Count > 0 Then
+                            AddHandler tb.ButtonClick, Sub(s, ev)
+                                                           If ev.Button Is tb.Buttons(0) Then
+                                                               pd.PrintController = New StandardPrintController()
+                                                               printWithChoice(s, ev)
+                                                           End If
+                                                       End Sub
                             Exit For
                         End If
                     Next
@@ -524,13 +539,14 @@ Public Class ClassPrintMenuList
               penLine As New Pen(Color.Black, 1.0F),
               penLight As New Pen(Color.LightGray, 0.8F)
 
-            ' String formats
-            Dim sfCenter As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
-            Dim sfLeft As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center}
-            Dim sfRight As New StringFormat() With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center}
+            ' String formats. NoClip: Mono's printer graphics clip text to a wrongly scaled
+            ' layout rectangle and drop it, which leaves the printed page without its rows.
+            Dim sfCenter As New StringFormat(StringFormatFlags.NoClip) With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+            Dim sfLeft As New StringFormat(StringFormatFlags.NoClip) With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center}
+            Dim sfRight As New StringFormat(StringFormatFlags.NoClip) With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center}
             ' Names too long for the column end in an ellipsis instead of wrapping, so every row
             ' keeps its fixed height.
-            Dim sfDynamicAlign As New StringFormat() With {.Alignment = If(isArabic, StringAlignment.Far, StringAlignment.Near), .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter}
+            Dim sfDynamicAlign As New StringFormat(StringFormatFlags.NoClip) With {.Alignment = If(isArabic, StringAlignment.Far, StringAlignment.Near), .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter}
 
             ' ----------------------------------------
             '  Draw header (logo + company info + menu title)
@@ -590,7 +606,7 @@ Public Class ClassPrintMenuList
                 If drawGroupHeaderPending Then
                     Dim grpTitle As String = FormatBilingualText(grp.GroupNameEn, grp.GroupNameAr, isArabic)
                     g.FillRectangle(brushGroupBg, New Rectangle(marginLeft, marginTop, width, groupHeaderRowH))
-                    Dim sfGroupText As New StringFormat() With {
+                    Dim sfGroupText As New StringFormat(StringFormatFlags.NoClip) With {
                         .Alignment = If(isArabic, StringAlignment.Far, StringAlignment.Near),
                         .LineAlignment = StringAlignment.Center,
                         .Trimming = StringTrimming.EllipsisCharacter
