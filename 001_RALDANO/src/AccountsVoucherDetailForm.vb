@@ -115,8 +115,8 @@ Public Class AccountsVoucherDetailForm
         ' Closing the default instance first means the next reference creates a fresh form. Any
         ' voucher already open there is discarded.
         AccountsVoucherForm.Close()
-        AccountsVoucherForm.Show()
         AccountsVoucherForm.MdiParent = MainFormShared
+        AccountsVoucherForm.Show()
     End Sub
 
     Private Sub clientData()
@@ -479,8 +479,8 @@ Public Class AccountsVoucherDetailForm
                         ' without a message.
                         If records_Gridview.Rows(e.RowIndex).Cells("entry_type").Value = "Multi Entry" Then
                             AccountsVoucherForm.Close()
-                            AccountsVoucherForm.Show()
                             AccountsVoucherForm.MdiParent = MainFormShared
+                            AccountsVoucherForm.Show()
                             AccountsVoucherForm.vouchernotxt.Text = records_Gridview.Rows(e.RowIndex).Cells("voucher no").Value
                             AccountsVoucherForm.edit()
                         End If

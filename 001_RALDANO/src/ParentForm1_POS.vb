@@ -615,17 +615,17 @@ Public Class ParentForm1_POS
                                                   ClientDetailForm.Location = New Point(50, 80)
                                                   ClientDetailForm.Show()
                                               Case 3
-                                                  Product_Master.Show()
                                                   Product_Master.MdiParent = Me
+                                                  Product_Master.Show()
                                               Case 4
-                                                  category.Show()
                                                   category.MdiParent = Me
+                                                  category.Show()
                                               Case 5
-                                                  unit_master.Show()
                                                   unit_master.MdiParent = Me
+                                                  unit_master.Show()
                                               Case 6
-                                                  user_master.Show()
                                                   user_master.MdiParent = Me
+                                                  user_master.Show()
                                               Case 7
                                                   ClientDetailForm.Close()
                                                   ClientDetailForm.ParentGroup_String = "Bank Accounts"
@@ -662,8 +662,8 @@ Public Class ParentForm1_POS
                                                   TableMaster.MdiParent = Me
                                                   TableMaster.Show()
                                               Case 15
-                                                  paymentType.Show()
                                                   paymentType.MdiParent = Me
+                                                  paymentType.Show()
                                           End Select
                                       End Sub
             Next
@@ -787,12 +787,12 @@ Public Class ParentForm1_POS
                                                   ItemGroupMaster.Show()
 
                                               Case 3
-                                                  Item_Modifiers.Show()
                                                   Item_Modifiers.MdiParent = Me
+                                                  Item_Modifiers.Show()
 
                                               Case 4
-                                                  Item_ModifierGroup.Show()
                                                   Item_ModifierGroup.MdiParent = Me
+                                                  Item_ModifierGroup.Show()
 
                                               Case 5
                                                   food_delivery_channel_Form.MdiParent = Me
@@ -1073,11 +1073,11 @@ Public Class ParentForm1_POS
                                                   shiftDuty.Show()
 
                                               Case 8
-                                                  Work_schedule.Show()
                                                   Work_schedule.MdiParent = Me
+                                                  Work_schedule.Show()
                                               Case 9
-                                                  token_master.Show()
                                                   token_master.MdiParent = Me
+                                                  token_master.Show()
 
                                           End Select
                                       End Sub
@@ -1201,8 +1201,8 @@ Public Class ParentForm1_POS
                                           hidden_panel()
                                           Select Case buttonIndex
                                               Case 1
-                                                  daybook.Show()
                                                   daybook.MdiParent = Me
+                                                  daybook.Show()
                                               Case 2
                                                   ' Sales and credit-note reports use
                                                   ' foudcourt_voucher_reports; the other voucher
@@ -1229,40 +1229,40 @@ Public Class ParentForm1_POS
                                               Case 12
                                                   voucherreportformOpen("Opening Stock")
                                               Case 13
-                                                  Profit_rpt.Show()
                                                   Profit_rpt.MdiParent = Me
+                                                  Profit_rpt.Show()
                                               Case 14
-                                                  vat_details.Show()
                                                   vat_details.MdiParent = Me
+                                                  vat_details.Show()
                                               Case 15
                                                   ' Payment, receipt and expense reports share
                                                   ' ReportAccountVoucher, which is closed before
                                                   ' ParentVoucher is changed.
                                                   ReportAccountVoucher.Close()
                                                   ReportAccountVoucher.ParentVoucher = "Payment"
-                                                  ReportAccountVoucher.Show()
                                                   ReportAccountVoucher.MdiParent = Me
+                                                  ReportAccountVoucher.Show()
                                               Case 16
                                                   ReportAccountVoucher.Close()
                                                   ReportAccountVoucher.ParentVoucher = "Receipt"
-                                                  ReportAccountVoucher.Show()
                                                   ReportAccountVoucher.MdiParent = Me
+                                                  ReportAccountVoucher.Show()
                                               Case 17
                                                   ReportAccountVoucher.Close()
                                                   ReportAccountVoucher.ParentVoucher = "Expenses"
-                                                  ReportAccountVoucher.Show()
                                                   ReportAccountVoucher.MdiParent = Me
+                                                  ReportAccountVoucher.Show()
 
                                               Case 18
-                                                  ExpiryDateRpt.Show()
                                                   ExpiryDateRpt.MdiParent = Me
+                                                  ExpiryDateRpt.Show()
                                               Case 19
                                                   ' This report opens in the separate report window,
                                                   ' not as an MDI child.
                                                   categoryRpt()
                                               Case 20
-                                                  product_master_rpt.Show()
                                                   product_master_rpt.MdiParent = Me
+                                                  product_master_rpt.Show()
                                               Case 21
                                                   ' Customer and supplier listings share one report,
                                                   ' filtered by account group.
@@ -1270,18 +1270,18 @@ Public Class ParentForm1_POS
                                               Case 22
                                                   ShowClientDetailsReport("Sundry Creditors")
                                               Case 23
-                                                  Stock_report.Show()
                                                   Stock_report.MdiParent = Me
+                                                  Stock_report.Show()
                                               Case 24
 
-                                                  counterOpeningBalance.Show()
                                                   counterOpeningBalance.MdiParent = Me
+                                                  counterOpeningBalance.Show()
                                               Case 25
-                                                  TaxReportForm.Show()
                                                   TaxReportForm.MdiParent = Me
+                                                  TaxReportForm.Show()
                                               Case 26
-                                                  DueReport.Show()
                                                   DueReport.MdiParent = Me
+                                                  DueReport.Show()
                                               Case 27
                                                   ReportLedger.MdiParent = Me
                                                   ReportLedger.Show()
@@ -1297,11 +1297,11 @@ Public Class ParentForm1_POS
                                                   Client_account_ledger.MdiParent = Me
                                                   Client_account_ledger.Show()
                                               Case 29
-                                                  Trial_Balance_Report.Show()
                                                   Trial_Balance_Report.MdiParent = Me
+                                                  Trial_Balance_Report.Show()
                                               Case 30
-                                                  Trading_and_Profit_and_Loss_Account_rpt.Show()
                                                   Trading_and_Profit_and_Loss_Account_rpt.MdiParent = Me
+                                                  Trading_and_Profit_and_Loss_Account_rpt.Show()
                                               Case 31
                                                   Income_and_Expenditure_Form.MdiParent = Me
                                                   Income_and_Expenditure_Form.Show()
@@ -1312,8 +1312,8 @@ Public Class ParentForm1_POS
                                                   CashFlowReport.BringToFront()
 
                                               Case 33
-                                                  BalanceSheet_report.Show()
                                                   BalanceSheet_report.MdiParent = Me
+                                                  BalanceSheet_report.Show()
 
                                           End Select
                                       End Sub
@@ -1677,24 +1677,24 @@ Public Class ParentForm1_POS
                                           hidden_panel()
                                           Select Case buttonIndex
                                               Case 1
-                                                  CompanyProfile.Show()
                                                   CompanyProfile.MdiParent = Me
+                                                  CompanyProfile.Show()
                                                   mainBtn_panel.Visible = False
                                               Case 2
-                                                  zatcaIntegration.Show()
                                                   zatcaIntegration.MdiParent = Me
+                                                  zatcaIntegration.Show()
                                                   mainBtn_panel.Visible = False
                                               Case 3
                                                   VoucherSettings.MdiParent = Me
                                                   VoucherSettings.Show()
                                                   mainBtn_panel.Visible = False
                                               Case 4
-                                                  Settings.Show()
                                                   Settings.MdiParent = Me
+                                                  Settings.Show()
                                                   mainBtn_panel.Visible = False
                                               Case 5
-                                                  InvoiceFormat_settings.Show()
                                                   InvoiceFormat_settings.MdiParent = Me
+                                                  InvoiceFormat_settings.Show()
                                                   mainBtn_panel.Visible = False
                                               Case 6
                                                   TermsAndConditionsForm.MdiParent = Me

@@ -319,8 +319,8 @@ Partial Public Class ParentForm2
             obj.gettable("SELECT [alert_appear] FROM [settings] WHERE " + GetCompanyBranchFilter(""))
             If obj.dt.Rows.Count > 0 Then
                 If obj.dt.Rows(0)(0).ToString = "Yes" Then
-                    expire_alert.Show()
                     expire_alert.MdiParent = Me
+                    expire_alert.Show()
                 End If
 
             End If

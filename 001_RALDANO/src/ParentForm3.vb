@@ -287,8 +287,8 @@ Public Class ParentForm3
             If obj.dt.Rows.Count > 0 Then
                 ' The expiry alert opens as an MDI child only when alert_appear is exactly Yes.
                 If obj.dt.Rows(0)(0).ToString = "Yes" Then
-                    expire_alert.Show()
                     expire_alert.MdiParent = Me
+                    expire_alert.Show()
                 End If
             End If
             ' set mdi form back ground color

@@ -988,8 +988,8 @@ Public Class Warehouse_transfer
             Project_items.Button2.Visible = False
             Project_items.Button3.Visible = False
             Project_items.save_btn.Visible = False
-            Project_items.Show()
             Project_items.MdiParent = inventory_management
+            Project_items.Show()
         End If
     End Sub
 

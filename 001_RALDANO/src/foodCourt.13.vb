@@ -113,8 +113,8 @@ Partial Public Class foodCourt
     End Sub
 
     Private Sub new_customer_btn_Click(sender As Object, e As EventArgs) Handles new_customer_btn.Click
-        accountLedgerForm.Show()
         accountLedgerForm.MdiParent = MainFormShared
+        accountLedgerForm.Show()
         ' The parent group follows Parent_Voucher and is locked, so a customer added from here
         ' always lands in creditors or debtors. The label is Arabic only when language is "AR".
         If Class_sharedData.parentVouchers_for_Sundry_Creditors.Contains(Parent_Voucher) Then

@@ -70,8 +70,8 @@ Partial Public Class inventory_management
             obj.gettable("select [alert_appear],accounts_type,[accounts_keeping_status]  FROM [settings] where " & GetCompanyBranchFilter(""))
             If obj.dt.Rows.Count > 0 Then
                 If obj.dt.Rows(0).Item(0).ToString() = "Yes" Then
-                    expire_alert.Show()
                     expire_alert.MdiParent = Me
+                    expire_alert.Show()
                 Else
 
                 End If
@@ -347,13 +347,13 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub DateClosingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DateClosingToolStripMenuItem.Click
-        Daily_Closing.Show()
         Daily_Closing.MdiParent = Me
+        Daily_Closing.Show()
     End Sub
 
     Private Sub FinancialYearClosingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FinancialYearClosingToolStripMenuItem.Click
-        Financial_Year_Closing.Show()
         Financial_Year_Closing.MdiParent = Me
+        Financial_Year_Closing.Show()
     End Sub
 
     Private Sub SupplierMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SupplierMasterToolStripMenuItem.Click
@@ -390,8 +390,8 @@ Partial Public Class inventory_management
 
     Private Sub ProductMasterToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ProductMasterToolStripMenuItem1.Click
         Try
-            product_master_rpt.Show()
             product_master_rpt.MdiParent = Me
+            product_master_rpt.Show()
 
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, vbOKOnly, "Connection Error !!")
@@ -502,8 +502,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub StockAdjustmentToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StockAdjustmentToolStripMenuItem.Click
-        Stock_Maintanance.Show()
         Stock_Maintanance.MdiParent = Me
+        Stock_Maintanance.Show()
     End Sub
 
     Private Sub DamageToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles DamageToolStripMenuItem1.Click
@@ -516,8 +516,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub RegisterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegisterToolStripMenuItem.Click
-        Registration.Show()
         Registration.MdiParent = Me
+        Registration.Show()
     End Sub
 
     Private Sub PurchaseReturnToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PurchaseReturnToolStripMenuItem.Click

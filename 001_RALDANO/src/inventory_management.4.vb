@@ -36,8 +36,8 @@ Partial Public Class inventory_management
         voucherreportformOpen("Credit Note")
     End Sub
     Private Sub AboutUsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutUsToolStripMenuItem.Click
-        AboutBox1.Show()
         AboutBox1.MdiParent = Me
+        AboutBox1.Show()
     End Sub
     Private Sub PurchaseDetailsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PurchaseDetailsToolStripMenuItem.Click
         voucherreportformOpen("Purchase Invoice")
@@ -46,16 +46,16 @@ Partial Public Class inventory_management
         voucherreportformOpen("Sales Invoice")
     End Sub
     Private Sub StockDetailsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StockDetailsToolStripMenuItem.Click
-        Stock_report.Show()
         Stock_report.MdiParent = Me
+        Stock_report.Show()
     End Sub
     Private Sub ItemExpireDetailsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ItemExpireDetailsToolStripMenuItem.Click
-        Expire_rpt.Show()
         Expire_rpt.MdiParent = Me
+        Expire_rpt.Show()
     End Sub
     Private Sub BarcodePrintToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        Barcode_print.Show()
         Barcode_print.MdiParent = Me
+        Barcode_print.Show()
     End Sub
     Private Sub CustomerMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CustomerMasterToolStripMenuItem.Click
         ' The shared group is set to "Sundry Debtors" before the client form is opened with it.
@@ -80,8 +80,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub category_m_btn_Click(sender As Object, e As EventArgs) Handles category_m_btn.Click
-        category.Show()
         category.MdiParent = Me
+        category.Show()
         masterFlowLayoutPanel.Visible = False
     End Sub
 
@@ -96,8 +96,8 @@ Partial Public Class inventory_management
         accountLedgerForm.ShowDialog()
     End Sub
     Private Sub VATToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles VATToolStripMenuItem1.Click
-        Vat_calc.Show()
         Vat_calc.MdiParent = Me
+        Vat_calc.Show()
     End Sub
     Private Sub QuotationToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles QuotationToolStripMenuItem1.Click
         ' ParentVoucher is set before either window is opened.
@@ -127,13 +127,13 @@ Partial Public Class inventory_management
         Stock_status.Show()
     End Sub
     Private Sub BarcodeMergeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BarcodeMergeToolStripMenuItem.Click
-        Barcode_merge.Show()
         Barcode_merge.MdiParent = Me
+        Barcode_merge.Show()
     End Sub
 
     Private Sub StockMovementDetailsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StockMovementDetailsToolStripMenuItem.Click
-        stock_movement.Show()
         stock_movement.MdiParent = Me
+        stock_movement.Show()
     End Sub
     Private Sub AccountsToolStripMenuItem_DropDownClosed(sender As Object, e As EventArgs) Handles AccountsToolStripMenuItem.DropDownClosed
         AccountsToolStripMenuItem.ForeColor = Color.White
@@ -143,20 +143,20 @@ Partial Public Class inventory_management
         ReportsToolStripMenuItem.ForeColor = Color.White
     End Sub
     Private Sub AccountsLockToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AccountsLockToolStripMenuItem.Click
-        Accounts_lock.Show()
         Accounts_lock.MdiParent = Me
+        Accounts_lock.Show()
     End Sub
     Private Sub DeletesSalesInvoiceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeletesSalesInvoiceToolStripMenuItem.Click
-        Deleted_sales_invoice_rpt.Show()
         Deleted_sales_invoice_rpt.MdiParent = Me
+        Deleted_sales_invoice_rpt.Show()
         ' One report window serves both deleted sales and deleted purchases. Setting the mode
         ' after Show also switches a window that is already open.
         Deleted_sales_invoice_rpt.invoice_mode.Text = "Sales"
     End Sub
 
     Private Sub DeletedPurchaseInvoiceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeletedPurchaseInvoiceToolStripMenuItem.Click
-        Deleted_sales_invoice_rpt.Show()
         Deleted_sales_invoice_rpt.MdiParent = Me
+        Deleted_sales_invoice_rpt.Show()
         ' Same window as the deleted sales report, switched to purchase mode.
         Deleted_sales_invoice_rpt.invoice_mode.Text = "Purchase"
     End Sub
@@ -200,38 +200,38 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub StockTransferToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StockTransferToolStripMenuItem.Click
-        Stock_transfer.Show()
         Stock_transfer.MdiParent = Me
+        Stock_transfer.Show()
     End Sub
 
     Private Sub AccountTypeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AccountTypeToolStripMenuItem.Click
-        Accounts_type.Show()
         Accounts_type.MdiParent = Me
+        Accounts_type.Show()
     End Sub
 
     Private Sub LateBillingToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        late_billing.Show()
         late_billing.MdiParent = Me
+        late_billing.Show()
     End Sub
 
     Private Sub BillEntryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BillEntryToolStripMenuItem.Click
-        bill_entry.Show()
         bill_entry.MdiParent = Me
+        bill_entry.Show()
     End Sub
 
     Private Sub AccountProcessingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AccountProcessingToolStripMenuItem.Click
-        account_processing.Show()
         account_processing.MdiParent = Me
+        account_processing.Show()
     End Sub
 
     Private Sub DayBookToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles DayBookToolStripMenuItem2.Click
-        daybook.Show()
         daybook.MdiParent = Me
+        daybook.Show()
     End Sub
 
     Private Sub StockAccountToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StockAccountToolStripMenuItem.Click
-        stock_account.Show()
         stock_account.MdiParent = Me
+        stock_account.Show()
     End Sub
     ''' <summary>
     ''' Closes any live voucher window, places a new one inside the primary screen's working area
@@ -338,8 +338,8 @@ Partial Public Class inventory_management
         masterFlowLayoutPanel.Visible = True
     End Sub
     Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles ToolStripButton6.Click
-        Barcode_print.Show()
         Barcode_print.MdiParent = Me
+        Barcode_print.Show()
     End Sub
 
     ''' <summary>
@@ -449,35 +449,35 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub ToolStripButton7_Click(sender As Object, e As EventArgs) Handles ToolStripButton7.Click
-        TaxReportForm.Show()
         TaxReportForm.MdiParent = Me
+        TaxReportForm.Show()
     End Sub
 
     Private Sub ToolStripButton8_Click(sender As Object, e As EventArgs) Handles ToolStripButton8.Click
-        daybook.Show()
         daybook.MdiParent = Me
+        daybook.Show()
     End Sub
 
     Private Sub GoodsTransferToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GoodsTransferToolStripMenuItem.Click
-        Warehouse_transfer.Show()
         Warehouse_transfer.MdiParent = Me
+        Warehouse_transfer.Show()
     End Sub
 
     Private Sub GoodsTransferDetailsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GoodsTransferDetailsToolStripMenuItem.Click
-        goods_transfer_rpt.Show()
         goods_transfer_rpt.MdiParent = Me
+        goods_transfer_rpt.Show()
     End Sub
 
     Private Sub ToolStripButton10_Click(sender As Object, e As EventArgs) Handles ToolStripButton10.Click
-        Warehouse_transfer.Show()
         Warehouse_transfer.MdiParent = Me
+        Warehouse_transfer.Show()
     End Sub
 
     Private Sub ProjectItemsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProjectItemsToolStripMenuItem.Click
         ' project is set to 1 before the window is shown.
         project = 1
-        Project_items.Show()
         Project_items.MdiParent = Me
+        Project_items.Show()
     End Sub
 
     Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
@@ -521,8 +521,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub ToolStripButton13_Click(sender As Object, e As EventArgs) Handles ToolStripButton13.Click
-        Warehouse_transfer_return.Show()
         Warehouse_transfer_return.MdiParent = Me
+        Warehouse_transfer_return.Show()
     End Sub
 
     Private Sub ItemExpireStockToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ItemExpireStockToolStripMenuItem.Click
@@ -547,18 +547,18 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub EditedSalesInvoiceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditedSalesInvoiceToolStripMenuItem.Click
-        edited_invoice_rpt.Show()
         edited_invoice_rpt.MdiParent = Me
+        edited_invoice_rpt.Show()
     End Sub
 
     Private Sub DiscountMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DiscountMasterToolStripMenuItem.Click
-        discount_master.Show()
         discount_master.MdiParent = Me
+        discount_master.Show()
     End Sub
 
     Private Sub VatReportToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        vat_details.Show()
         vat_details.MdiParent = Me
+        vat_details.Show()
     End Sub
 
     Private Sub TransactionHistoryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransactionHistoryToolStripMenuItem.Click
@@ -567,32 +567,32 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub TransactionDeleteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransactionDeleteToolStripMenuItem.Click
-        transaction_delete.Show()
         transaction_delete.MdiParent = Me
+        transaction_delete.Show()
     End Sub
 
     Private Sub LocationMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LocationMasterToolStripMenuItem.Click
-        location_master.Show()
         location_master.MdiParent = Me
+        location_master.Show()
     End Sub
 
     Private Sub ProductLocationFinderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProductLocationFinderToolStripMenuItem.Click
-        location_finder.Show()
         location_finder.MdiParent = Me
+        location_finder.Show()
     End Sub
 
     Private Sub CashInHandToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CashInHandToolStripMenuItem.Click
-        Cash_in_hand.Show()
         Cash_in_hand.MdiParent = Me
+        Cash_in_hand.Show()
     End Sub
 
     Private Sub StaffMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StaffMasterToolStripMenuItem.Click
-        Employee_masterForm.Show()
         Employee_masterForm.MdiParent = Me
+        Employee_masterForm.Show()
     End Sub
 
     Private Sub BackupToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BackupToolStripMenuItem.Click
-        ' Here MdiParent is set before Show, unlike most handlers in this form.
+        ' MdiParent is set before Show, as in the other handlers of this form.
         backup.MdiParent = Me
         backup.Show()
     End Sub

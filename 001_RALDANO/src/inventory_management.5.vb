@@ -39,12 +39,12 @@ Partial Public Class inventory_management
         If Class_sharedData.Shoptype = "Vegitables" Then sales_POS_form_open() Else Voucherform_open()
     End Sub
     Private Sub goods_transfer_btn_Click(sender As Object, e As EventArgs)
-        Warehouse_transfer.Show()
         Warehouse_transfer.MdiParent = Me
+        Warehouse_transfer.Show()
     End Sub
     Private Sub goods_transfer_return_btn_Click(sender As Object, e As EventArgs)
-        Warehouse_transfer_return.Show()
         Warehouse_transfer_return.MdiParent = Me
+        Warehouse_transfer_return.Show()
     End Sub
 
     ''' <summary>
@@ -68,77 +68,77 @@ Partial Public Class inventory_management
     ''' with its state kept, and the screen is then placed inside this window.
     ''' </summary>
     Private Sub product_master_btn_Click(sender As Object, e As EventArgs)
-        Product_Master.Show()
         Product_Master.MdiParent = Me
+        Product_Master.Show()
     End Sub
     Private Sub category_master_btn_Click(sender As Object, e As EventArgs)
-        category.Show()
         category.MdiParent = Me
+        category.Show()
     End Sub
     Private Sub unit_master_btn_Click(sender As Object, e As EventArgs)
-        unit_master.Show()
         unit_master.MdiParent = Me
+        unit_master.Show()
     End Sub
     Private Sub RouteMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RouteMasterToolStripMenuItem.Click
 
     End Sub
     Private Sub warehouse_master_btn_Click(sender As Object, e As EventArgs)
-        werehouse.Show()
         werehouse.MdiParent = Me
+        werehouse.Show()
     End Sub
     Private Sub user_master_btn_Click(sender As Object, e As EventArgs)
-        user_master.Show()
         user_master.MdiParent = Me
+        user_master.Show()
     End Sub
     Private Sub account_type_btn_Click(sender As Object, e As EventArgs)
-        Accounts_type.Show()
         Accounts_type.MdiParent = Me
+        Accounts_type.Show()
     End Sub
     Private Sub project_items_btn_Click(sender As Object, e As EventArgs)
         ' project is a String, so this stores the text "1".
         project = 1
-        Project_items.Show()
         Project_items.MdiParent = Me
+        Project_items.Show()
     End Sub
     Private Sub location_master_btn_Click(sender As Object, e As EventArgs)
-        location_master.Show()
         location_master.MdiParent = Me
+        location_master.Show()
     End Sub
     Private Sub stock_adjust_btn_Click(sender As Object, e As EventArgs)
-        Stock_Maintanance.Show()
         Stock_Maintanance.MdiParent = Me
+        Stock_Maintanance.Show()
     End Sub
     Private Sub date_closing_btn_Click(sender As Object, e As EventArgs)
-        Daily_Closing.Show()
         Daily_Closing.MdiParent = Me
+        Daily_Closing.Show()
     End Sub
     Private Sub barcode_merge_btn_Click(sender As Object, e As EventArgs)
-        Barcode_merge.Show()
         Barcode_merge.MdiParent = Me
+        Barcode_merge.Show()
     End Sub
     Private Sub sku_upc_conv_btn_Click(sender As Object, e As EventArgs)
-        barcode_converter.Show()
         barcode_converter.MdiParent = Me
+        barcode_converter.Show()
     End Sub
     Private Sub accounts_lock_btn_Click(sender As Object, e As EventArgs)
-        Accounts_lock.Show()
         Accounts_lock.MdiParent = Me
+        Accounts_lock.Show()
     End Sub
     Private Sub bill_entry_btn_Click(sender As Object, e As EventArgs)
-        bill_entry.Show()
         bill_entry.MdiParent = Me
+        bill_entry.Show()
     End Sub
     Private Sub product_location_btn_Click(sender As Object, e As EventArgs)
-        location_finder.Show()
         location_finder.MdiParent = Me
+        location_finder.Show()
     End Sub
     Private Sub barcode_printing_btn_Click(sender As Object, e As EventArgs)
-        Barcode_print.Show()
         Barcode_print.MdiParent = Me
+        Barcode_print.Show()
     End Sub
     Private Sub product_master_addition_btn_Click(sender As Object, e As EventArgs)
-        Product_Master.Show()
         Product_Master.MdiParent = Me
+        Product_Master.Show()
     End Sub
     ''' <summary>
     ''' Gives the stock screen a fresh instance, sized to nearly fill the primary screen's working
@@ -218,24 +218,24 @@ Partial Public Class inventory_management
         Product_history.Show()
     End Sub
     Private Sub tax_master_btn_Click(sender As Object, e As EventArgs)
-        VAT_master.Show()
         VAT_master.MdiParent = Me
+        VAT_master.Show()
     End Sub
     Private Sub vat_ledger_btn_Click(sender As Object, e As EventArgs)
-        Vat_calc.Show()
         Vat_calc.MdiParent = Me
+        Vat_calc.Show()
     End Sub
     Private Sub stock_ac_btn_Click(sender As Object, e As EventArgs)
-        stock_account.Show()
         stock_account.MdiParent = Me
+        stock_account.Show()
     End Sub
 
     Private Sub capital_ac_btn_Click(sender As Object, e As EventArgs)
 
     End Sub
     Private Sub client_ac_btn_Click(sender As Object, e As EventArgs)
-        Client_account_ledger.Show()
         Client_account_ledger.MdiParent = Me
+        Client_account_ledger.Show()
     End Sub
 
     Private Sub item_history_ac_btn_Click(sender As Object, e As EventArgs)
@@ -276,17 +276,17 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub CategoryToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles CategoryToolStripMenuItem1.Click
-        category.Show()
         category.MdiParent = Me
+        category.Show()
     End Sub
 
     Private Sub UnitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UnitToolStripMenuItem.Click
-        unit_master.Show()
         unit_master.MdiParent = Me
+        unit_master.Show()
     End Sub
     Private Sub StoreToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StoreToolStripMenuItem.Click
-        werehouse.Show()
         werehouse.MdiParent = Me
+        werehouse.Show()
     End Sub
 
     Private Sub InventoryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InventoryToolStripMenuItem.Click
@@ -319,8 +319,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub SettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SettingsToolStripMenuItem.Click
-        Settings.Show()
         Settings.MdiParent = Me
+        Settings.Show()
     End Sub
 
     Private Sub NatureOfAccountsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NatureOfAccountsToolStripMenuItem.Click
@@ -349,8 +349,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub ZatcaSettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ZatcaSettingsToolStripMenuItem.Click
-        zatcaIntegration.Show()
         zatcaIntegration.MdiParent = Me
+        zatcaIntegration.Show()
     End Sub
 
     ''' <summary>
@@ -406,8 +406,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub CompanyProfileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CompanyProfileToolStripMenuItem.Click
-        CompanyProfile.Show()
         CompanyProfile.MdiParent = Me
+        CompanyProfile.Show()
     End Sub
 
     ''' <summary>
@@ -525,48 +525,48 @@ Partial Public Class inventory_management
         ReportAccountVoucher.Close()
         ' Same report form as the Payment and Expenses items; only this value differs.
         ReportAccountVoucher.ParentVoucher = "Receipt"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
     End Sub
 
     Private Sub PaymentReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PaymentReportToolStripMenuItem.Click
         ReportAccountVoucher.Close()
         ReportAccountVoucher.ParentVoucher = "Payment"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
     End Sub
 
     Private Sub ExpensesReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExpensesReportToolStripMenuItem.Click
         ReportAccountVoucher.Close()
         ReportAccountVoucher.ParentVoucher = "Expenses"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
     End Sub
 
     Private Sub TransactionReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransactionReportToolStripMenuItem.Click
-        vat_details.Show()
         vat_details.MdiParent = Me
+        vat_details.Show()
 
     End Sub
 
     Private Sub DayBookToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles DayBookToolStripMenuItem3.Click
-        daybook.Show()
         daybook.MdiParent = Me
+        daybook.Show()
     End Sub
 
     Private Sub VatReportToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles VatReportToolStripMenuItem.Click
-        TaxReportForm.Show()
         TaxReportForm.MdiParent = Me
+        TaxReportForm.Show()
     End Sub
 
     Private Sub ProfitReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProfitReportToolStripMenuItem.Click
-        Profit_rpt.Show()
         Profit_rpt.MdiParent = Me
+        Profit_rpt.Show()
     End Sub
 
     Private Sub updationbtn_Click(sender As Object, e As EventArgs) Handles updationbtn.Click
-        AboutBox1.Show()
         AboutBox1.MdiParent = Me
+        AboutBox1.Show()
     End Sub
 
     Private Sub ZatcaReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ZatcaReportToolStripMenuItem.Click
@@ -581,8 +581,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub ExpireDateReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExpireDateReportToolStripMenuItem.Click
-        ExpiryDateRpt.Show()
         ExpiryDateRpt.MdiParent = Me
+        ExpiryDateRpt.Show()
     End Sub
 
     Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click
@@ -605,8 +605,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub expirealertmainBtn_Click(sender As Object, e As EventArgs) Handles expirealertmainBtn.Click
-        ExpiryDateRpt.Show()
         ExpiryDateRpt.MdiParent = Me
+        ExpiryDateRpt.Show()
     End Sub
 
     Private Sub customerMasterBtn_Click(sender As Object, e As EventArgs) Handles customerMasterBtn.Click

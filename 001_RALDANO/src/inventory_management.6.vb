@@ -38,20 +38,20 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub ClientsMergeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ClientsMergeToolStripMenuItem.Click
-        ClientMergeForm.Show()
         ClientMergeForm.MdiParent = Me
+        ClientMergeForm.Show()
     End Sub
 
     Private Sub ToolStripButton4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton4.Click
         ' The toolbar button and the Counter Register menu item open the same
         ' counterOpeningBalance instance.
-        counterOpeningBalance.Show()
         counterOpeningBalance.MdiParent = Me
+        counterOpeningBalance.Show()
     End Sub
 
     Private Sub UserManagementToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UserManagementToolStripMenuItem1.Click
-        user_master.Show()
         user_master.MdiParent = Me
+        user_master.Show()
     End Sub
 
     Private Sub UserPermisionToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UserPermisionToolStripMenuItem.Click
@@ -74,13 +74,13 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub UserDutyScheduleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UserDutyScheduleToolStripMenuItem.Click
-        shiftDuty.Show()
         shiftDuty.MdiParent = Me
+        shiftDuty.Show()
     End Sub
 
     Private Sub CounterRegisterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CounterRegisterToolStripMenuItem.Click
-        counterOpeningBalance.Show()
         counterOpeningBalance.MdiParent = Me
+        counterOpeningBalance.Show()
     End Sub
 
     Private Sub pricecheckIcon_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pricecheckIcon.Click
@@ -94,37 +94,37 @@ Partial Public Class inventory_management
         End Using
     End Sub
     Private Sub PaymentTypeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PaymentTypeToolStripMenuItem.Click
-        paymentType.Show()
         paymentType.MdiParent = Me
+        paymentType.Show()
     End Sub
 
     Private Sub TrialBalanceReportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TrialBalanceReportToolStripMenuItem.Click
-        Trial_Balance_Report.Show()
         Trial_Balance_Report.MdiParent = Me
+        Trial_Balance_Report.Show()
     End Sub
 
     Private Sub DueReportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DueReportToolStripMenuItem.Click
-        DueReport.Show()
         DueReport.MdiParent = Me
+        DueReport.Show()
     End Sub
 
     Private Sub TradingPLAccountReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TradingPLAccountReportToolStripMenuItem.Click
-        Trading_and_Profit_and_Loss_Account_rpt.Show()
         Trading_and_Profit_and_Loss_Account_rpt.MdiParent = Me
+        Trading_and_Profit_and_Loss_Account_rpt.Show()
     End Sub
     Private Sub TaxPercentageMasterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TaxPercentageMasterToolStripMenuItem.Click
-        VAT_master.Show()
         VAT_master.MdiParent = Me
+        VAT_master.Show()
     End Sub
 
     Private Sub InvoicePrintFormatToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InvoicePrintFormatToolStripMenuItem.Click
-        InvoiceFormat_settings.Show()
         InvoiceFormat_settings.MdiParent = Me
+        InvoiceFormat_settings.Show()
     End Sub
 
     Private Sub BaseUnitChangeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BaseUnitChangeToolStripMenuItem.Click
-        barcode_converter.Show()
         barcode_converter.MdiParent = Me
+        barcode_converter.Show()
     End Sub
 
     Private Sub ProductBulkUpdationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProductBulkUpdationToolStripMenuItem.Click
@@ -148,8 +148,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub PaymentTermsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PaymentTermsToolStripMenuItem.Click
-        PaymentTermsForm.Show()
         PaymentTermsForm.MdiParent = Me
+        PaymentTermsForm.Show()
     End Sub
 
     Private Sub ClientStatementToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClientStatementToolStripMenuItem.Click
@@ -169,8 +169,8 @@ Partial Public Class inventory_management
     End Sub
 
     Private Sub BalanceSheetToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BalanceSheetToolStripMenuItem1.Click
-        BalanceSheet_report.Show()
         BalanceSheet_report.MdiParent = Me
+        BalanceSheet_report.Show()
     End Sub
 
     Private Sub CashFlowReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CashFlowReportToolStripMenuItem.Click

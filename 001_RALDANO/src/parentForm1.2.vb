@@ -242,8 +242,8 @@ Partial Public Class parentForm1
                     Else
                         If login.product_master_f2 = "Deny" Or login.product_master_f2 = "Read" Then
                         Else
-                            Product_Master.Show()
                             Product_Master.MdiParent = Me
+                            Product_Master.Show()
                         End If
                     End If
                     Return True ' Indicate that the key press was processed
@@ -325,8 +325,8 @@ Partial Public Class parentForm1
             obj.gettable("SELECT [alert_appear], accounts_type, [accounts_keeping_status] FROM [settings] WHERE " & GetCompanyBranchFilter())
             If obj.dt.Rows.Count > 0 Then
                 If obj.dt.Rows(0).Item(0).ToString = "Yes" Then
-                    expire_alert.Show()
                     expire_alert.MdiParent = Me
+                    expire_alert.Show()
                 Else
                 End If
 

@@ -285,13 +285,13 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub categorymasterbtn_Click(sender As Object, e As EventArgs) Handles categorymasterbtn.Click
-        category.Show()
         category.MdiParent = Me
+        category.Show()
     End Sub
 
     Private Sub unitmasterbtn_Click(sender As Object, e As EventArgs) Handles unitmasterbtn.Click
-        unit_master.Show()
         unit_master.MdiParent = Me
+        unit_master.Show()
     End Sub
 
     Private Sub stockbtn_Click(sender As Object, e As EventArgs) Handles stockbtn.Click
@@ -365,8 +365,8 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub zatcasettingsbtn_Click(sender As Object, e As EventArgs) Handles zatcasettingsbtn.Click
-        zatcaIntegration.Show()
         zatcaIntegration.MdiParent = Me
+        zatcaIntegration.Show()
 
     End Sub
 
@@ -378,14 +378,14 @@ Partial Public Class parentForm1
 
     Private Sub settingsbtn_Click(sender As Object, e As EventArgs) Handles settingsbtn.Click
 
-        Settings.Show()
         Settings.MdiParent = Me
+        Settings.Show()
     End Sub
 
     Private Sub usermangementbtn_Click(sender As Object, e As EventArgs) Handles usermangementbtn.Click
 
-        user_master.Show()
         user_master.MdiParent = Me
+        user_master.Show()
     End Sub
 
     Private Sub usersecuritybtn_Click(sender As Object, e As EventArgs) Handles usersecuritybtn.Click
@@ -410,27 +410,27 @@ Partial Public Class parentForm1
 
     Private Sub barcodeprintbtn_Click(sender As Object, e As EventArgs) Handles barcodeprintbtn.Click
 
-        Barcode_print.Show()
         Barcode_print.MdiParent = Me
+        Barcode_print.Show()
 
     End Sub
 
     Private Sub barcodemergebtn_Click(sender As Object, e As EventArgs) Handles barcodemergebtn.Click
 
-        Barcode_merge.Show()
         Barcode_merge.MdiParent = Me
+        Barcode_merge.Show()
 
     End Sub
 
     Private Sub skutoupcconverterbtn_Click(sender As Object, e As EventArgs) Handles skutoupcconverterbtn.Click
-        barcode_converter.Show()
         barcode_converter.MdiParent = Me
+        barcode_converter.Show()
 
     End Sub
 
     Private Sub productlocationfinderbtn_Click(sender As Object, e As EventArgs) Handles productlocationfinderbtn.Click
-        location_finder.Show()
         location_finder.MdiParent = Me
+        location_finder.Show()
 
     End Sub
 
@@ -458,8 +458,8 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub stockadjustmentbtn_Click(sender As Object, e As EventArgs) Handles stockadjustmentbtn.Click
-        Stock_Maintanance.Show()
         Stock_Maintanance.MdiParent = Me
+        Stock_Maintanance.Show()
     End Sub
 
     Private Sub zatcainvoicesubmissionbtn_Click(sender As Object, e As EventArgs) Handles zatcainvoicesubmissionbtn.Click
@@ -480,15 +480,15 @@ Partial Public Class parentForm1
 
     Private Sub daybookbtn_Click(sender As Object, e As EventArgs) Handles daybookbtn.Click
 
-        daybook.Show()
         daybook.MdiParent = Me
+        daybook.Show()
 
     End Sub
 
     Private Sub taxreportbtn_Click(sender As Object, e As EventArgs) Handles taxreportbtn.Click
 
-        TaxReportForm.Show()
         TaxReportForm.MdiParent = Me
+        TaxReportForm.Show()
     End Sub
 
     Private Sub paymentVoucherBtn_Click(sender As Object, e As EventArgs) Handles paymentVoucherBtn.Click
@@ -556,15 +556,15 @@ Partial Public Class parentForm1
 
     Private Sub CompanyProfileBtn_Click(sender As Object, e As EventArgs) Handles CompanyProfileBtn.Click
 
-        CompanyProfile.Show()
         CompanyProfile.MdiParent = Me
+        CompanyProfile.Show()
 
     End Sub
 
     Private Sub invoiceFormatBtn_Click(sender As Object, e As EventArgs) Handles invoiceFormatBtn.Click
 
-        InvoiceFormat_settings.Show()
         InvoiceFormat_settings.MdiParent = Me
+        InvoiceFormat_settings.Show()
     End Sub
 
     Private Sub ledgerReportBtn_Click(sender As Object, e As EventArgs) Handles ledgerReportBtn.Click
@@ -575,8 +575,8 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub masterrptBtn_Click(sender As Object, e As EventArgs) Handles masterrptBtn.Click
-        product_master_rpt.Show()
         product_master_rpt.MdiParent = Me
+        product_master_rpt.Show()
     End Sub
 
     Private Sub customerrpt_btn_Click(sender As Object, e As EventArgs) Handles customerrpt_btn.Click
@@ -643,8 +643,8 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub stockRpt_btn_Click(sender As Object, e As EventArgs) Handles stockRpt_btn.Click
-        Stock_report.Show()
         Stock_report.MdiParent = Me
+        Stock_report.Show()
     End Sub
 
     Private Sub category_rpt_btn_Click(sender As Object, e As EventArgs) Handles category_rpt_btn.Click
@@ -682,8 +682,8 @@ Partial Public Class parentForm1
         ' ParentVoucher is set on the fresh instance after Close and before Show, so it is in
         ' place when the form loads.
         ReportAccountVoucher.ParentVoucher = "Receipt"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
 
 
     End Sub
@@ -691,22 +691,22 @@ Partial Public Class parentForm1
     Private Sub payment_report_btn_Click(sender As Object, e As EventArgs) Handles payment_report_btn.Click
         ReportAccountVoucher.Close()
         ReportAccountVoucher.ParentVoucher = "Payment"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
 
     End Sub
 
     Private Sub expenses_report_btn_Click(sender As Object, e As EventArgs) Handles expenses_report_btn.Click
         ReportAccountVoucher.Close()
         ReportAccountVoucher.ParentVoucher = "Expenses"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
 
     End Sub
 
     Private Sub TransactionReport_btn_Click(sender As Object, e As EventArgs) Handles TransactionReport_btn.Click
-        vat_details.Show()
         vat_details.MdiParent = Me
+        vat_details.Show()
 
     End Sub
 
@@ -715,7 +715,7 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub proft_rpt_btn_Click(sender As Object, e As EventArgs) Handles proft_rpt_btn.Click
-        Profit_rpt.Show()
         Profit_rpt.MdiParent = Me
+        Profit_rpt.Show()
     End Sub
 End Class

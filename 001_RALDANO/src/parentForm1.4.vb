@@ -4,8 +4,8 @@ Partial Public Class parentForm1
     Inherits System.Windows.Forms.Form
 
     Private Sub GunaButton1_Click(sender As Object, e As EventArgs) Handles updateBtn.Click
-        AboutBox1.Show()
         AboutBox1.MdiParent = Me
+        AboutBox1.Show()
     End Sub
     ''' <summary>
     ''' End stops the process at once: other open forms get no closing events and pending Finally
@@ -88,8 +88,8 @@ Partial Public Class parentForm1
 
     Private Sub expireMainBtn_Click(sender As Object, e As EventArgs) Handles expireMainBtn.Click
 
-        ExpiryDateRpt.Show()
         ExpiryDateRpt.MdiParent = Me
+        ExpiryDateRpt.Show()
     End Sub
 
     Private Sub customerstatementBtn_Click(sender As Object, e As EventArgs) Handles customerstatementBtn.Click
@@ -109,28 +109,28 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub seviceBtn_Click(sender As Object, e As EventArgs) Handles seviceBtn.Click
-        customer_services.Show()
         customer_services.MdiParent = Me
+        customer_services.Show()
     End Sub
 
     Private Sub ComplaintMasterBtn_Click(sender As Object, e As EventArgs) Handles ComplaintMasterBtn.Click
-        Complaint_master.Show()
         Complaint_master.MdiParent = Me
+        Complaint_master.Show()
     End Sub
 
     Private Sub ClientsMergeBtn_Click(sender As Object, e As EventArgs) Handles ClientsMergeBtn.Click
-        ClientMergeForm.Show()
         ClientMergeForm.MdiParent = Me
+        ClientMergeForm.Show()
     End Sub
 
     Private Sub counterregisterBtn_Click(sender As Object, e As EventArgs) Handles counterregisterBtn.Click
-        counterOpeningBalance.Show()
         counterOpeningBalance.MdiParent = Me
+        counterOpeningBalance.Show()
     End Sub
 
     Private Sub dutyschedulebtn_Click(sender As Object, e As EventArgs) Handles dutyschedulebtn.Click
-        shiftDuty.Show()
         shiftDuty.MdiParent = Me
+        shiftDuty.Show()
     End Sub
 
     Private Sub minimize_btn_Click(sender As Object, e As EventArgs) Handles minimize_btn.Click
@@ -138,13 +138,13 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub TrialBalanceRpt_btn_Click(sender As Object, e As EventArgs) Handles TrialBalanceRpt_btn.Click
-        Trial_Balance_Report.Show()
         Trial_Balance_Report.MdiParent = Me
+        Trial_Balance_Report.Show()
     End Sub
 
     Private Sub duereportBtn_Click(sender As Object, e As EventArgs) Handles duereportBtn.Click
-        DueReport.Show()
         DueReport.MdiParent = Me
+        DueReport.Show()
     End Sub
 
     Private Sub ProductBulkUpdationBtn_Click(sender As Object, e As EventArgs) Handles ProductBulkUpdationBtn.Click
@@ -153,13 +153,13 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub PaymentMasterNtn_Click(sender As Object, e As EventArgs) Handles PaymentMasterNtn.Click
-        paymentType.Show()
         paymentType.MdiParent = Me
+        paymentType.Show()
     End Sub
 
     Private Sub tax_masterBtm_Click(sender As Object, e As EventArgs) Handles tax_masterBtm.Click
-        VAT_master.Show()
         VAT_master.MdiParent = Me
+        VAT_master.Show()
     End Sub
 
     Private Sub SubCategyBtn_Click(sender As Object, e As EventArgs) Handles SubCategyBtn.Click
@@ -178,13 +178,13 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub PaymentTermsBtn_Click(sender As Object, e As EventArgs) Handles PaymentTermsBtn.Click
-        PaymentTermsForm.Show()
         PaymentTermsForm.MdiParent = Me
+        PaymentTermsForm.Show()
     End Sub
 
     Private Sub TradingBtn_Click(sender As Object, e As EventArgs) Handles TradingBtn.Click
-        Trading_and_Profit_and_Loss_Account_rpt.Show()
         Trading_and_Profit_and_Loss_Account_rpt.MdiParent = Me
+        Trading_and_Profit_and_Loss_Account_rpt.Show()
     End Sub
 
     Private Sub IncAndExpBtn_Click(sender As Object, e As EventArgs) Handles IncAndExpBtn.Click
@@ -200,8 +200,8 @@ Partial Public Class parentForm1
     End Sub
 
     Private Sub BalanceSheetBtn_Click(sender As Object, e As EventArgs) Handles BalanceSheetBtn.Click
-        BalanceSheet_report.Show()
         BalanceSheet_report.MdiParent = Me
+        BalanceSheet_report.Show()
     End Sub
 
 #Region "Payroll Processing & HR Forms"

@@ -350,18 +350,18 @@ Public Class parentForm_travels
 
     End Sub
     Private Sub CompanyProfileBtn_Click(sender As Object, e As EventArgs) Handles CompanyProfileBtn.Click
-        CompanyProfile.Show()
         CompanyProfile.MdiParent = Me
+        CompanyProfile.Show()
 
     End Sub
     Private Sub settingsbtn_Click(sender As Object, e As EventArgs) Handles settingsbtn.Click
-        Settings.Show()
         Settings.MdiParent = Me
+        Settings.Show()
 
     End Sub
     Private Sub updateBtn_Click(sender As Object, e As EventArgs) Handles updateBtn.Click
-        AboutBox1.Show()
         AboutBox1.MdiParent = Me
+        AboutBox1.Show()
 
     End Sub
     Private Sub parentclosebtn_Click(sender As Object, e As EventArgs) Handles parentclosebtn.Click
@@ -395,8 +395,8 @@ Public Class parentForm_travels
 
     End Sub
     Private Sub salesBtn_Click(sender As Object, e As EventArgs) Handles salesBtn.Click
-        sales_report_travels.Show()
         sales_report_travels.MdiParent = Me
+        sales_report_travels.Show()
 
     End Sub
     Private Sub receipt_report_btn_Click(sender As Object, e As EventArgs) Handles receipt_report_btn.Click
@@ -404,29 +404,29 @@ Public Class parentForm_travels
         ' voucher type changes and is shown again.
         ReportAccountVoucher.Close()
         ReportAccountVoucher.ParentVoucher = "Receipt"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
     End Sub
     Private Sub payment_report_btn_Click(sender As Object, e As EventArgs) Handles payment_report_btn.Click
         ReportAccountVoucher.Close()
         ReportAccountVoucher.ParentVoucher = "Payment"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
     End Sub
     Private Sub expenses_report_btn_Click(sender As Object, e As EventArgs) Handles expenses_report_btn.Click
         ReportAccountVoucher.Close()
         ReportAccountVoucher.ParentVoucher = "Expenses"
-        ReportAccountVoucher.Show()
         ReportAccountVoucher.MdiParent = Me
+        ReportAccountVoucher.Show()
     End Sub
     Private Sub usermangementbtn_Click(sender As Object, e As EventArgs) Handles usermangementbtn.Click
-        user_master.Show()
         user_master.MdiParent = Me
+        user_master.Show()
 
     End Sub
     Private Sub taxreportbtn_Click(sender As Object, e As EventArgs) Handles taxreportbtn.Click
-        travelsTaxreport.Show()
         travelsTaxreport.MdiParent = Me
+        travelsTaxreport.Show()
 
     End Sub
 

@@ -678,8 +678,8 @@ Partial Public Class sales_invoice_POS
 
             ' Opens the held-invoice list inside the main MDI window. formName tells that list
             ' which form opened it.
-            holded_sales_invoice.Show()
             holded_sales_invoice.MdiParent = MainFormShared
+            holded_sales_invoice.Show()
             holded_sales_invoice.formName = NameOfForm
         Catch ex As Exception
             Dim msg As String

@@ -341,8 +341,8 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
     End Sub
 
     Private Sub new_supplier_btn_Click(sender As Object, e As EventArgs) Handles new_supplier_btn.Click
-        accountLedgerForm.Show()
         accountLedgerForm.MdiParent = MainFormShared
+        accountLedgerForm.Show()
         If language = "AR" Then
 
             ' The parent group is fixed and locked, so a ledger added from here is created under
@@ -357,8 +357,8 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        accountLedgerForm.Show()
         accountLedgerForm.MdiParent = MainFormShared
+        accountLedgerForm.Show()
         If language = "AR" Then
 
             ' Same as the supplier button, but the group is fixed to debtors for a new customer.
