@@ -108,8 +108,8 @@ Public Class ReportLedger
         ' obj.cmd is shared with masterData. Its old parameters are removed before @FromDate and
         ' @ToDate are added.
         obj.cmd.Parameters.Clear()
-        from_datefilter = ClassFormControls.FormatDisplayDate(fromdate.Value)
-        to_datefilter = ClassFormControls.FormatDisplayDate(todate.Value)
+        from_datefilter = fromdate.Value.Date
+        to_datefilter = todate.Value.Date
         obj.cmd.Parameters.AddWithValue("@FromDate", from_datefilter)
         obj.cmd.Parameters.AddWithValue("@ToDate", to_datefilter)
 
