@@ -617,6 +617,19 @@ Public Class ClassPrintFoodcourtReport
                     ' The first toolbar item of the preview is replaced by a button that opens the
                     ' printer dialog before printing. This lets the user pick a printer other than
                     ' the one the preview was rendered with.
+                    Dim printWithSetup As EventHandler = Sub(s, ev)
+                                                             Using setupDlg As New PrintDialog()
+                                                                 setupDlg.Document = doc
+                                                                 setupDlg.UseEXDialog = True
+                                                                 If setupDlg.ShowDialog(ppd) = DialogResult.OK Then
+                                                                     PrinterName = doc.PrinterSettings.PrinterName
+                                                                     ' This prints the same document, so
+                                                                     ' PrintDocument_BeginPrint resets paging before the
+                                                                     ' pages are rendered again.
+                                                                     doc.Print()
+                                                                 End If
+                                                             End Using
+                                                         End Sub
                     For Each c As Control In ppd.Controls
                         Dim ts As ToolStrip = TryCast(c, ToolStrip)
                         If ts IsNot Nothing AndAlso ts.Items.Count > 0 Then
@@ -626,21 +639,21 @@ Public Class ClassPrintFoodcourtReport
                                 .DisplayStyle = ToolStripItemDisplayStyle.Image,
                                 .ToolTipText = "Print (Select Printer)"
                             }
-                            AddHandler setupBtn.Click, Sub(s, ev)
-                                                           Using setupDlg As New PrintDialog()
-                                                               setupDlg.Document = doc
-                                                               setupDlg.UseEXDialog = True
-                                                               If setupDlg.ShowDialog(ppd) = DialogResult.OK Then
-                                                                   PrinterName = doc.PrinterSettings.PrinterName
-                                                                   ' This prints the same document, so
-                                                                   ' PrintDocument_BeginPrint resets paging before the
-                                                                   ' pages are rendered again.
-                                                                   doc.Print()
-                                                               End If
-                                                           End Using
-                                                       End Sub
+                            AddHandler setupBtn.Click, printWithSetup
                             ts.Items.RemoveAt(0)
                             ts.Items.Insert(0, setupBtn)
+                            Exit For
+                        End If
+                        ' Mono's preview has a ToolBar instead, whose own Print button only writes "do
+                        ' print here", and it leaves the document on its preview controller. Its
+                        ' first button gets the same printer dialog and prints to the printer.
+                        Dim tb As ToolBar = TryCast(c, ToolBar)
+                        If tb IsNot Nothing AndAlso tb.Buttons.Count > 0 Then
+                            AddHandler tb.ButtonClick, Sub(s, ev)
+                                                           If ev.Button IsNot tb.Buttons(0) Then Return
+                                                           doc.PrintController = New StandardPrintController()
+                                                           printWithSetup(s, ev)
+                                                       End Sub
                             Exit For
                         End If
                     Next
