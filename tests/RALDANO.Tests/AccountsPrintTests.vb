@@ -1,0 +1,170 @@
+' The ledger report's print without Crystal, the VAT calculation's receipt print and the restaurant sales
+' report's print (issue 18 §2-4) through the program's own screens, signed in as admin on the SQL Server
+' stand-in. The prints go to the PDF printer (CUPS queue PDF, files in $HOME/PDF) and are read with pdftotext.
+Imports System.Reflection
+
+Public Class AccountsPrintTests
+
+    ''' <summary>
+    ''' Signs in as admin with the shop type in settings (which login reads to choose the parent) and runs job
+    ''' on the parent login opens; the shop type goes back to Super Market afterwards.
+    ''' </summary>
+    Private Shared Sub SignedIn(shopType As String, shown As List(Of String), job As Action(Of Form))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        UseTestDatabase()
+        Exec("UPDATE [settings] SET [shop_type] = @p0", shopType)
+        Dim f As New login()
+        Try
+            Using AnswerMessageBoxes(shown, DialogResult.OK)
+                SignIn(f)
+                job(Class_sharedData.MainForm)
+            End Using
+        Finally
+            Exec("UPDATE [settings] SET [shop_type] = 'Super Market'")
+            ' closing the parent ends the process (End), so it is only hidden, as in the program
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+            f.Hide()
+            DisposeDialogs()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ''' <summary>Presses the Print button of a print preview: under Mono the first button of its ToolBar.</summary>
+    Private Shared Sub PressPrint(ppd As PrintPreviewDialog)
+        Dim tb = ppd.Controls.OfType(Of ToolBar)().First()
+        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
+    End Sub
+
+    ''' <summary>
+    ''' The text of the first PDF written since the given time that holds mark ("" when none comes), with
+    ''' ligatures such as "ffi" spelt out.
+    ''' </summary>
+    Private Shared Function Printed(since As DateTime, mark As String) As String
+        Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        For i = 1 To 60
+            For Each pdf In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTimeUtc >= since)
+                Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim text = p.StandardOutput.ReadToEnd().Normalize(System.Text.NormalizationForm.FormKC)
+                    p.WaitForExit()
+                    If text.Contains(mark) Then Return text
+                End Using
+            Next
+            Threading.Thread.Sleep(500)
+        Next
+        Return ""
+    End Function
+
+    <Fact>
+    Public Sub LedgerReportIsPreviewedAndPrintedWithTheLedgersMovements()
+        Dim shown As New List(Of String)
+        Dim since = DateTime.UtcNow.AddSeconds(-1)
+        SignedIn("Restaurant", shown, Sub(pf)
+                                          ' ACCOUNTS > EXPENSES: office rent paid in cash
+                                          Click(pf, "AccountsMainBtn")
+                                          Click(pf, "dynamicTest1Btn4")
+                                          Click(Screen(Of AccountsVoucherDetailForm)(), "new_btn")
+                                          Dim v = Screen(Of AccountsVoucherForm)()
+                                          Dim mode = Field(Of ComboBox)(v, "paymentTypeCombo")
+                                          mode.SelectedIndex = mode.FindStringExact("Cash A/c")
+                                          Field(Of ComboBox)(v, "ledgerListcombo").SelectedValue = CInt(Scalar("SELECT id FROM account_ledger WHERE ledger_name = 'Office Rent'"))
+                                          Field(Of TextBox)(v, "amountTxt").Text = "125.50"
+                                          Click(v, "addbtn")
+                                          Field(Of RichTextBox)(v, "narrationTxt").Text = "rent T8"
+                                          Click(v, "save_btn")
+                                          DisposeScreen(v)
+                                          Click(Screen(Of AccountsVoucherDetailForm)(), "exitbtn")
+
+                                          ' REPORTS > LEDGER REPORT for Office Rent, previewed and printed from the preview
+                                          Click(pf, "ReportsMainBtn")
+                                          Click(pf, "dynamicReportsBtn27")
+                                          Dim r = Screen(Of ReportLedger)()
+                                          Field(Of ComboBox)(r, "ledgercombobox").Text = "Office Rent"
+                                          Using OnShown(Of PrintPreviewDialog)(Sub(ppd)
+                                                                                   Try
+                                                                                       PressPrint(ppd)
+                                                                                   Finally
+                                                                                       ppd.Close()
+                                                                                   End Try
+                                                                               End Sub)
+                                              Click(r, "searchBtn")
+                                          End Using
+                                          DisposeScreen(r)
+                                      End Sub)
+        Assert.DoesNotContain(shown, Function(m) m.Contains("Conversion from string"))
+        Dim text = Printed(since, "Ledger : Office Rent")
+        Assert.Contains("Cash A/c", text)
+        Assert.Contains("rent T8", text)
+        Assert.Contains("Expenses", text)
+    End Sub
+
+    <Fact>
+    Public Sub VatCalculationReceiptIsPrintedOnTheReceiptPrinter()
+        Dim shown As New List(Of String)
+        Dim since = DateTime.UtcNow.AddSeconds(-1)
+        Dim from As String = Nothing
+        UseTestDatabase()
+        ' the receipt printer of this computer, as Settings' printer page saves it
+        Exec("DELETE FROM [printer_settings] WHERE [system_name] = @p0", SystemInformation.ComputerName)
+        Exec("INSERT INTO [printer_settings] ([company], [branch], [system_name], [receipt_printer1], [Printer_type]) VALUES (1, 1, @p0, 'PDF', 'Receipt 80mm')", SystemInformation.ComputerName)
+        Screens.SignedIn(shown, Sub(im)
+                                    Menu(im, "VATToolStripMenuItem1")
+                                    Dim v = Screen(Of Vat_calc)()
+                                    Assert.True(Field(Of RadioButton)(v, "receipt_rad").Checked)
+                                    from = Field(Of Control)(v, "fromdate1").Text
+                                    Click(v, "printbtn")
+                                    DisposeScreen(v)
+                                End Sub)
+        Dim text = Printed(since, "From: " & from)
+        Assert.Contains("SALES", text)
+        Assert.Contains("PURCHASE", text)
+        Assert.Contains("SUMMARY", text)
+    End Sub
+
+    <Fact>
+    Public Sub RestaurantSalesReportIsPrintedFromItsPreview()
+        Dim shown As New List(Of String)
+        ' a sale on the sales invoice screen, which the restaurant's sales report reads with the food court's
+        Screens.SignedIn(shown, Sub(im)
+                                    NewProduct(im, "FC818", "5", "20")
+                                    Menu(im, "SalesInvoiceToolStripMenuItem")
+                                    Dim s = Opened(Of voucherForm)()
+                                    Field(Of TextBox)(s, "barcode_txt").Text = "FC818"
+                                    Raise(s, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                                    Field(Of CheckBox)(s, "Printcheck").Checked = False
+                                    Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
+                                        Field(Of Button)(s, "savebtn").PerformClick()
+                                    End Using
+                                    DisposeScreen(s)
+                                End Sub)
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [voucher_invoice_view] WHERE [voucherName] = 'Sales Invoice' AND [net_amt] = 23")))
+
+        Dim since = DateTime.UtcNow.AddSeconds(-1)
+        ' the preview's print asks for a printer first; OK takes the PDF printer it offers
+        Dim answer As New System.Windows.Forms.Timer With {.Interval = 150}
+        AddHandler answer.Tick, Sub()
+                                    Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm" AndAlso x.Text = "Print")
+                                    If d Is Nothing Then Return
+                                    answer.Stop()
+                                    Screens.Controls(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                End Sub
+        SignedIn("Restaurant", shown, Sub(pf)
+                                          ' REPORTS > SALES REPORT, searched for today and printed from its preview
+                                          Click(pf, "ReportsMainBtn")
+                                          Click(pf, "dynamicReportsBtn2")
+                                          Dim r = Screen(Of foudcourt_voucher_reports)()
+                                          Using OnShown(Of PrintPreviewDialog)(Sub(ppd)
+                                                                                   answer.Start()
+                                                                                   Try
+                                                                                       PressPrint(ppd)
+                                                                                   Finally
+                                                                                       ppd.Close()
+                                                                                   End Try
+                                                                               End Sub)
+                                              Click(r, "searchBtn")
+                                          End Using
+                                          DisposeScreen(r)
+                                      End Sub)
+        Assert.Contains("Sales Invoice", Printed(since, "Sales Invoice"))
+    End Sub
+End Class
