@@ -108,8 +108,8 @@ Public Class ReportLedger
         ' obj.cmd is shared with masterData. Its old parameters are removed before @FromDate and
         ' @ToDate are added.
         obj.cmd.Parameters.Clear()
-        from_datefilter = ClassFormControls.FormatDisplayDate(fromdate.Value)
-        to_datefilter = ClassFormControls.FormatDisplayDate(todate.Value)
+        from_datefilter = fromdate.Value.Date
+        to_datefilter = todate.Value.Date
         obj.cmd.Parameters.AddWithValue("@FromDate", from_datefilter)
         obj.cmd.Parameters.AddWithValue("@ToDate", to_datefilter)
 
@@ -619,6 +619,16 @@ FROM FilteredData
         ClassFormControls.ApplyDateFormat(todate, "date")
         LoadPermission()
         masterData()
+        ' Mono's preview has a ToolBar whose own Print button only writes "do print here", and
+        ' it leaves the document on its preview controller. Its first button prints the document
+        ' to the printer, as the preview's Print button does on Windows.
+        For Each tb In PrintPreviewDialog1.Controls.OfType(Of ToolBar)()
+            AddHandler tb.ButtonClick, Sub(s, ev)
+                                           If ev.Button IsNot tb.Buttons(0) Then Return
+                                           PrintDocument1.PrintController = New StandardPrintController()
+                                           PrintDocument1.Print()
+                                       End Sub
+        Next
     End Sub
     Private Sub masterData()
         If language = "AR" Then
