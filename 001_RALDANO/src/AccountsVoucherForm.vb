@@ -137,6 +137,7 @@ Public Class AccountsVoucherForm
         ' with it.
         tableName_fetch()
         printer_settings()
+        ClassFormControls.HookMonoPreviewPrint(PrintPreviewDialog1, Sub() PrintPreviewDialog1.Document.Print())
     End Sub
 
     Private Sub tableName_fetch()

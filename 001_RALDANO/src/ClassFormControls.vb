@@ -1,3 +1,4 @@
+Imports System.Drawing.Printing
 Imports System.Globalization
 Imports System.Windows.Forms
 
@@ -263,4 +264,20 @@ Public Class ClassFormControls
             Return False
         End Using
     End Function
+
+    ''' <summary>
+    ''' For Mono's print preview, whose ToolBar Print button only writes "do print here" and leaves
+    ''' the document on the preview controller: its first button sets the document's controller back
+    ''' to a StandardPrintController and runs printAction. Does nothing on Windows, where the preview
+    ''' has a ToolStrip and no ToolBar.
+    ''' </summary>
+    Public Shared Sub HookMonoPreviewPrint(ByVal dlg As PrintPreviewDialog, ByVal printAction As Action)
+        For Each bar As ToolBar In dlg.Controls.OfType(Of ToolBar)()
+            AddHandler bar.ButtonClick, Sub(s, ev)
+                                            If bar.Buttons.IndexOf(ev.Button) <> 0 Then Exit Sub
+                                            dlg.Document.PrintController = New StandardPrintController()
+                                            printAction()
+                                        End Sub
+        Next
+    End Sub
 End Class

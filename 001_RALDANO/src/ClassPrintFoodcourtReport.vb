@@ -644,19 +644,9 @@ Public Class ClassPrintFoodcourtReport
                             ts.Items.Insert(0, setupBtn)
                             Exit For
                         End If
-                        ' Mono's preview has a ToolBar instead, whose own Print button only writes "do
-                        ' print here", and it leaves the document on its preview controller. Its
-                        ' first button gets the same printer dialog and prints to the printer.
-                        Dim tb As ToolBar = TryCast(c, ToolBar)
-                        If tb IsNot Nothing AndAlso tb.Buttons.Count > 0 Then
-                            AddHandler tb.ButtonClick, Sub(s, ev)
-                                                           If ev.Button IsNot tb.Buttons(0) Then Return
-                                                           doc.PrintController = New StandardPrintController()
-                                                           printWithSetup(s, ev)
-                                                       End Sub
-                            Exit For
-                        End If
                     Next
+                    ' Mono's preview has a ToolBar instead; its first button gets the same printer dialog.
+                    ClassFormControls.HookMonoPreviewPrint(ppd, Sub() printWithSetup(ppd, EventArgs.Empty))
                     ppd.ShowDialog(OwnerForm)
                 End Using
             Else

@@ -445,21 +445,9 @@ Public Class ClassPrintMenuList
                             ts.Items.Insert(0, customPrintButton)
                             Exit For
                         End If
-                        ' Mono's preview has a ToolBar instead, whose own print button prints
-                        ' nothing; its first button gets the same printer choice. That preview
-                        ' also leaves its preview controller on the document, so the print
-                        ' goes through the standard one.
-                        Dim tb As ToolBar = TryCast(ctrl, ToolBar)
-                        If tb IsNot Nothing AndAlso tb.Buttons.Count > 0 Then
-                            AddHandler tb.ButtonClick, Sub(s, ev)
-                                                           If ev.Button Is tb.Buttons(0) Then
-                                                               pd.PrintController = New StandardPrintController()
-                                                               printWithChoice(s, ev)
-                                                           End If
-                                                       End Sub
-                            Exit For
-                        End If
                     Next
+                    ' Mono's preview has a ToolBar instead; its first button gets the same printer choice.
+                    ClassFormControls.HookMonoPreviewPrint(printPrevDlg, Sub() printWithChoice(printPrevDlg, EventArgs.Empty))
                     printPrevDlg.ShowDialog(OwnerForm)
                 End Using
             Else

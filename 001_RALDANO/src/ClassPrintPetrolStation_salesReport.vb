@@ -450,6 +450,7 @@ Public Class ClassPrintPetrolStation_salesReport
                             toolStrip.Items.RemoveAt(0) : toolStrip.Items.Insert(0, newPrintBtn) : Exit For
                         End If
                     Next
+                    ClassFormControls.HookMonoPreviewPrint(previewDialog, Sub() printDoc.Print())
                     previewDialog.ShowDialog(OwnerForm)
                 End Using
             Else

@@ -295,6 +295,7 @@ Partial Public Class Client_account_ledger
                 Using preview As New PrintPreviewDialog()
                     preview.Document = pd
                     preview.WindowState = FormWindowState.Maximized
+                    ClassFormControls.HookMonoPreviewPrint(preview, Sub() pd.Print())
                     preview.ShowDialog(Me)
                 End Using
             End If

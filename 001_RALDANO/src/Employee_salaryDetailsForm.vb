@@ -977,15 +977,7 @@ Public Class Employee_salaryDetailsForm
             Using previewDlg As New PrintPreviewDialog()
                 previewDlg.Document = slipPrintDoc
                 previewDlg.WindowState = FormWindowState.Maximized
-                ' Mono's preview has a ToolBar (.NET's a ToolStrip) whose print button only logs a
-                ' line and leaves the document on the preview controller, so it prints from here.
-                For Each bar As ToolBar In previewDlg.Controls.OfType(Of ToolBar)()
-                    AddHandler bar.ButtonClick, Sub(s, ev)
-                                                    If bar.Buttons.IndexOf(ev.Button) <> 0 Then Exit Sub
-                                                    slipPrintDoc.PrintController = New StandardPrintController()
-                                                    slipPrintDoc.Print()
-                                                End Sub
-                Next
+                ClassFormControls.HookMonoPreviewPrint(previewDlg, Sub() slipPrintDoc.Print())
                 previewDlg.ShowDialog(Me)
             End Using
         Catch ex As Exception

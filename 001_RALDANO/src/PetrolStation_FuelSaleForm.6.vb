@@ -54,6 +54,7 @@ Partial Public Class PetrolStation_FuelSaleForm
                 Using ppd As New PrintPreviewDialog()
                     ppd.Document = FuelReceiptPrintDoc
                     ppd.WindowState = FormWindowState.Maximized
+                    ClassFormControls.HookMonoPreviewPrint(ppd, Sub() FuelReceiptPrintDoc.Print())
                     ppd.ShowDialog(Me)
                 End Using
             End If

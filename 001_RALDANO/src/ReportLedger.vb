@@ -619,16 +619,7 @@ FROM FilteredData
         ClassFormControls.ApplyDateFormat(todate, "date")
         LoadPermission()
         masterData()
-        ' Mono's preview has a ToolBar whose own Print button only writes "do print here", and
-        ' it leaves the document on its preview controller. Its first button prints the document
-        ' to the printer, as the preview's Print button does on Windows.
-        For Each tb In PrintPreviewDialog1.Controls.OfType(Of ToolBar)()
-            AddHandler tb.ButtonClick, Sub(s, ev)
-                                           If ev.Button IsNot tb.Buttons(0) Then Return
-                                           PrintDocument1.PrintController = New StandardPrintController()
-                                           PrintDocument1.Print()
-                                       End Sub
-        Next
+        ClassFormControls.HookMonoPreviewPrint(PrintPreviewDialog1, Sub() PrintDocument1.Print())
     End Sub
     Private Sub masterData()
         If language = "AR" Then
