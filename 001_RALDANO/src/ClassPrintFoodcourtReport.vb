@@ -724,8 +724,10 @@ Public Class ClassPrintFoodcourtReport
                       penThin As New Pen(Color.Gray, 0.7F)
 
                     Dim sfCenter As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
-                    Dim sfNear As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter}
-                    Dim sfFar As New StringFormat() With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter}
+                    ' NoClip on the row and total formats: under Mono the print graphics places text in points
+                    ' but clips it to its layout box in hundredths of an inch, which cuts boxed text away.
+                    Dim sfNear As New StringFormat() With {.Alignment = StringAlignment.Near, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoClip}
+                    Dim sfFar As New StringFormat() With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoClip}
 
                     Dim y As Integer = top
 

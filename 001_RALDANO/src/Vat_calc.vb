@@ -386,7 +386,8 @@ Public Class Vat_calc
             ' however long y grows.
             Class_sharedData.ApplyReceiptScale(e)
             Dim y As Integer = 10 ' Starting Y
-            Dim centerFormat As New StringFormat() With {.Alignment = StringAlignment.Center}
+            ' NoClip, as in DrawReceiptRow: Mono's print graphics would clip the centred texts away.
+            Dim centerFormat As New StringFormat() With {.Alignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoClip}
 
             ' Receipt 80mm → Printable ≈ 72mm ≈ 270-280 px
             Dim receiptFontTitle As New Font("Arial", 12, FontStyle.Bold)
@@ -568,8 +569,10 @@ Public Class Vat_calc
     Private Sub DrawReceiptRow(e As Printing.PrintPageEventArgs, label As String, value As String,
                                font As Font, brush As Brush, x As Integer, ByRef y As Integer,
                                width As Integer, isArabic As Boolean)
-        Dim leftFormat As New StringFormat() With {.Alignment = StringAlignment.Near}
-        Dim rightFormat As New StringFormat() With {.Alignment = StringAlignment.Far}
+        ' NoClip: under Mono the print graphics places text in points but clips it to its layout
+        ' box in hundredths of an inch, which cuts boxed text away.
+        Dim leftFormat As New StringFormat() With {.Alignment = StringAlignment.Near, .FormatFlags = StringFormatFlags.NoClip}
+        Dim rightFormat As New StringFormat() With {.Alignment = StringAlignment.Far, .FormatFlags = StringFormatFlags.NoClip}
 
         ' Measure Label Height
         Dim labelHeight As SizeF = e.Graphics.MeasureString(label, font, width - 80)
@@ -579,7 +582,7 @@ Public Class Vat_calc
             ' Right aligned for Arabic
             e.Graphics.DrawString(label, font, brush, New RectangleF(x + 80, y, width - 80, labelHeight.Height), rightFormat)
             ' The value rectangle takes its height from the measured label, so a long value that
-            ' needs more lines is clipped.
+            ' needs more lines runs on below it.
             e.Graphics.DrawString(value, font, brush, New RectangleF(x, y, 80, labelHeight.Height), leftFormat)
         Else
             ' English: left aligned
