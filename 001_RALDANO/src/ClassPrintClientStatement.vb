@@ -528,9 +528,11 @@ Public Class ClassPrintClientStatement
         Dim sc As Single = Class_sharedData.ApplyReceiptScale(e)
         Dim y As Integer = 8
 
-        Dim centerFmt As New StringFormat() With {.Alignment = StringAlignment.Center}
-        Dim leftFmt As New StringFormat() With {.Alignment = StringAlignment.Near}
-        Dim rightFmt As New StringFormat() With {.Alignment = StringAlignment.Far}
+        ' NoClip: under Mono the print graphics places text in points but clips it to its layout
+        ' box in hundredths of an inch, which cuts boxed text away.
+        Dim centerFmt As New StringFormat() With {.Alignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoClip}
+        Dim leftFmt As New StringFormat() With {.Alignment = StringAlignment.Near, .FormatFlags = StringFormatFlags.NoClip}
+        Dim rightFmt As New StringFormat() With {.Alignment = StringAlignment.Far, .FormatFlags = StringFormatFlags.NoClip}
 
         Dim solidPen As New Pen(Color.Black, 1.0F)
         Dim lightPen As New Pen(Color.LightGray, 1.0F)
