@@ -491,9 +491,11 @@ Public Class ClassPrintPetrolStation_salesReport
         Dim fontLabel = New Font("Segoe UI", 8.5F, FontStyle.Bold)
         Dim fontBody = New Font("Segoe UI", 8, FontStyle.Regular)
         Dim fontBold = New Font("Segoe UI", 8, FontStyle.Bold)
-        Dim sfC = New StringFormat() With {.Alignment = StringAlignment.Center}
-        Dim sfL = New StringFormat() With {.Alignment = StringAlignment.Near}
-        Dim sfR = New StringFormat() With {.Alignment = StringAlignment.Far}
+        ' NoClip: under Mono the print graphics places text in points but clips it to its layout
+        ' box in hundredths of an inch, which cuts boxed text away.
+        Dim sfC = New StringFormat() With {.Alignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoClip}
+        Dim sfL = New StringFormat() With {.Alignment = StringAlignment.Near, .FormatFlags = StringFormatFlags.NoClip}
+        Dim sfR = New StringFormat() With {.Alignment = StringAlignment.Far, .FormatFlags = StringFormatFlags.NoClip}
 
         ' ====== HEADER — page 1 only ======
         If currentPage = 1 Then
