@@ -1,6 +1,6 @@
 ' The ledger report's print without Crystal, the VAT calculation's receipt print and the restaurant sales
-' report's print (issue 18 §2-4) through the program's own screens, signed in as admin on the SQL Server
-' stand-in. The prints go to the PDF printer (CUPS queue PDF, files in $HOME/PDF) and are read with pdftotext.
+' report's print (issue 18 §2-4), and a voucher reprinted from the client statement's print preview, through
+' the program's own screens, signed in as admin on the SQL Server stand-in. The prints go to the PDF printer (CUPS queue PDF, files in $HOME/PDF) and are read with pdftotext.
 Imports System.Reflection
 
 Public Class AccountsPrintTests
@@ -119,6 +119,9 @@ Public Class AccountsPrintTests
         Assert.Contains("SALES", text)
         Assert.Contains("PURCHASE", text)
         Assert.Contains("SUMMARY", text)
+        ' the amount rows, which Mono's print graphics clipped away
+        Assert.Matches("Sales Amount +[\d,]+\.\d\d", text)
+        Assert.Matches("NET TAX PAYABLE +-?[\d,]+\.\d\d", text)
     End Sub
 
     <Fact>
@@ -165,6 +168,61 @@ Public Class AccountsPrintTests
                                           End Using
                                           DisposeScreen(r)
                                       End Sub)
-        Assert.Contains("Sales Invoice", Printed(since, "Sales Invoice"))
+        ' the sale's row: gross 20.00, no discount, VAT 3.00 (its net column lies past the 80 mm page under Mono)
+        Assert.Matches("20\.00 +0\.00 +3\.00", Printed(since, "Sales Invoice"))
+    End Sub
+
+    <Fact>
+    Public Sub StatementVoucherIsReprintedFromItsPreview()
+        Dim shown As New List(Of String)
+        Dim since = DateTime.UtcNow.AddSeconds(-1)
+        Dim name = "Stmt Customer " & (DateTime.Now.Ticks Mod 100000)
+        Screens.SignedIn(shown, Sub(im)
+                                    ' MASTER > CUSTOMER MASTER > New: a new customer
+                                    Using fill = OnShown(Of accountLedgerForm)(Sub(l)
+                                                                                   Field(Of TextBox)(l, "ledger_name_txt").Text = name
+                                                                                   Click(l, "savebtn")
+                                                                                   l.Close()
+                                                                               End Sub),
+                                          press = OnShown(Of ClientDetailForm)(Sub(d)
+                                                                                   Click(d, "newbtn")
+                                                                                   d.Close()
+                                                                               End Sub)
+                                        Menu(im, "CustomerMasterToolStripMenuItem")
+                                    End Using
+                                    Dim id = CInt(Scalar("SELECT id FROM account_ledger WHERE ledger_name = N'" & name & "'"))
+                                    ' VOUCHERS > RECEIPT VOUCHER: the customer pays in cash
+                                    Menu(im, "ReceiptVoucherToolStripMenuItem")
+                                    Click(Screen(Of AccountsVoucherDetailForm)(), "new_btn")
+                                    Dim v = Screen(Of AccountsVoucherForm)()
+                                    Dim mode = Field(Of ComboBox)(v, "paymentTypeCombo")
+                                    mode.SelectedIndex = mode.FindStringExact("Cash A/c")
+                                    Field(Of ComboBox)(v, "ledgerListcombo").SelectedValue = id
+                                    Field(Of TextBox)(v, "amountTxt").Text = "412.35"
+                                    Click(v, "addbtn")
+                                    Click(v, "save_btn")
+                                    DisposeScreen(v)
+                                    ' FINANCE > CLIENT STATEMENT: the receipt's row printed through its preview
+                                    Menu(im, "ClientStatementToolStripMenuItem")
+                                    Dim c = Screen(Of Client_account_ledger)()
+                                    Field(Of TextBox)(c, "ledgerIdtxt").Text = CStr(id)
+                                    Raise(c, "ledgerIdtxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                                    Field(Of CheckBox)(c, "printDisplaycheck").Checked = True
+                                    Dim grid = Field(Of DataGridView)(c, "DataGridView1")
+                                    Dim row = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Column3").Value) = "Receipt")
+                                    Using OnShown(Of PrintPreviewDialog)(Sub(ppd)
+                                                                             Try
+                                                                                 PressPrint(ppd)
+                                                                             Finally
+                                                                                 ppd.Close()
+                                                                             End Try
+                                                                         End Sub)
+                                        Raise(c, "DataGridView1_CellContentClick", New DataGridViewCellEventArgs(grid.Columns("Printbtn").Index, row.Index))
+                                    End Using
+                                    DisposeScreen(c)
+                                End Sub)
+        Dim text = Printed(since, name)
+        Assert.Contains("RECEIPT VOUCHER", text)
+        Assert.Contains("412.35", text)
     End Sub
 End Class
