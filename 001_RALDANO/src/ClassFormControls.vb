@@ -1,4 +1,3 @@
-Imports System.Drawing.Printing
 Imports System.Globalization
 Imports System.Windows.Forms
 
@@ -275,7 +274,7 @@ Public Class ClassFormControls
         For Each bar As ToolBar In dlg.Controls.OfType(Of ToolBar)()
             AddHandler bar.ButtonClick, Sub(s, ev)
                                             If bar.Buttons.IndexOf(ev.Button) <> 0 Then Exit Sub
-                                            dlg.Document.PrintController = New StandardPrintController()
+                                            dlg.Document.PrintController = New Printing.StandardPrintController()
                                             printAction()
                                         End Sub
         Next
