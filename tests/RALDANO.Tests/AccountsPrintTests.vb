@@ -36,25 +36,6 @@ Public Class AccountsPrintTests
         GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
     End Sub
 
-    ''' <summary>
-    ''' The text of the first PDF written since the given time that holds mark ("" when none comes), with
-    ''' ligatures such as "ffi" spelt out.
-    ''' </summary>
-    Private Shared Function Printed(since As DateTime, mark As String) As String
-        Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        For i = 1 To 60
-            For Each pdf In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTimeUtc >= since)
-                Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    Dim text = p.StandardOutput.ReadToEnd().Normalize(System.Text.NormalizationForm.FormKC)
-                    p.WaitForExit()
-                    If text.Contains(mark) Then Return text
-                End Using
-            Next
-            Threading.Thread.Sleep(500)
-        Next
-        Return ""
-    End Function
-
     <Fact>
     Public Sub LedgerReportIsPreviewedAndPrintedWithTheLedgersMovements()
         Dim shown As New List(Of String)
@@ -92,7 +73,7 @@ Public Class AccountsPrintTests
                                           DisposeScreen(r)
                                       End Sub)
         Assert.DoesNotContain(shown, Function(m) m.Contains("Conversion from string"))
-        Dim text = Printed(since, "Ledger : Office Rent")
+        Dim text = PrintedPdf(since, "Ledger : Office Rent")
         Assert.Contains("Cash A/c", text)
         Assert.Contains("rent T8", text)
         Assert.Contains("Expenses", text)
@@ -115,7 +96,7 @@ Public Class AccountsPrintTests
                                     Click(v, "printbtn")
                                     DisposeScreen(v)
                                 End Sub)
-        Dim text = Printed(since, "From: " & from)
+        Dim text = PrintedPdf(since, "From: " & from)
         Assert.Contains("SALES", text)
         Assert.Contains("PURCHASE", text)
         Assert.Contains("SUMMARY", text)
@@ -169,7 +150,7 @@ Public Class AccountsPrintTests
                                           DisposeScreen(r)
                                       End Sub)
         ' the sale's row: gross 20.00, no discount, VAT 3.00 (its net column lies past the 80 mm page under Mono)
-        Assert.Matches("20\.00 +0\.00 +3\.00", Printed(since, "Sales Invoice"))
+        Assert.Matches("20\.00 +0\.00 +3\.00", PrintedPdf(since, "Sales Invoice"))
     End Sub
 
     <Fact>
@@ -221,7 +202,7 @@ Public Class AccountsPrintTests
                                     End Using
                                     DisposeScreen(c)
                                 End Sub)
-        Dim text = Printed(since, name)
+        Dim text = PrintedPdf(since, name)
         Assert.Contains("RECEIPT VOUCHER", text)
         Assert.Contains("412.35", text)
     End Sub

@@ -10,29 +10,6 @@ Public Class CreatedViewsTests
         Exec("UPDATE [coulmn_visible_master] SET visible_Status = 'Yes' WHERE column_name = 'Expiry Date'")
     End Sub
 
-    ''' <summary>Opens a voucher from its menu and adds barcode with qty as its entry fields take them.</summary>
-    Private Shared Function Voucher(im As inventory_management, menuName As String, barcode As String, qty As String) As voucherForm
-        Menu(im, menuName)
-        Dim v = Opened(Of voucherForm)()
-        Field(Of TextBox)(v, "barcode_txt").Text = barcode
-        Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
-        If qty IsNot Nothing Then
-            Field(Of TextBox)(v, "qtytxt").Text = qty
-            Raise(v, "addbtn_Click", EventArgs.Empty)
-        End If
-        Return v
-    End Function
-
-    ''' <summary>Saves the voucher, paying in cash in the checkout; its number.</summary>
-    Private Shared Function Save(v As voucherForm) As String
-        Dim no = Field(Of Control)(v, "invoicenotxt").Text
-        Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
-            Field(Of Button)(v, "savebtn").PerformClick()
-        End Using
-        Application.DoEvents()
-        Return no
-    End Function
-
     <Fact>
     Public Sub CashInHandListsTheCashMovementsAndTheirBalance()
         Dim shown As New List(Of String)

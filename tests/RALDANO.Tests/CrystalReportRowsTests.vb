@@ -5,25 +5,11 @@ Public Class CrystalReportRowsTests
 
     ''' <summary>Opens a sales invoice from its menu, adds barcode as the search box takes it and saves it in cash.</summary>
     Private Shared Function SaveSale(im As inventory_management, barcode As String, pdf As Boolean) As String
-        Menu(im, "SalesInvoiceToolStripMenuItem")
-        Dim v = Opened(Of voucherForm)()
-        Field(Of TextBox)(v, "barcode_txt").Text = barcode
-        Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+        Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", barcode, Nothing)
         Field(Of CheckBox)(v, "save_pdf_check").Checked = pdf
-        Dim no = Field(Of Control)(v, "invoicenotxt").Text
-        Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
-            Field(Of Button)(v, "savebtn").PerformClick()
-        End Using
-        Application.DoEvents()
+        Dim no = Save(v)
         v.Close()
         Return no
-    End Function
-
-    Private Shared Function PdfText(path As String) As String
-        Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & path & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim text = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return text
     End Function
 
     <Fact>

@@ -4,16 +4,6 @@ Imports System.Reflection
 
 Public Class PosPetrolTravelTests
 
-    ''' <summary>A click on a button, or on a card or label as the mouse gives it.</summary>
-    Private Shared Sub Click(c As Control)
-        If TypeOf c Is Button Then
-            CType(c, Button).PerformClick()
-        Else
-            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-        End If
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>The button whose caption (its first line) is text.</summary>
     Private Shared Function ButtonText(root As Control, text As String) As Control
         Return Controls(root).OfType(Of Button)().First(Function(b) b.Text.Split(ChrW(13), ChrW(10))(0).Trim() = text)

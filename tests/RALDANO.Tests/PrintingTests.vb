@@ -5,28 +5,6 @@ Imports System.Text.RegularExpressions
 
 Public Class PrintingTests
 
-    ''' <summary>
-    ''' The text (pdftotext -layout) of the first PDF that cups-pdf writes from since on and that holds mark;
-    ''' cups-pdf takes a few seconds, so it is waited for.
-    ''' </summary>
-    Private Shared Function PrintedPdf(since As DateTime, mark As String) As String
-        Dim folder = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Dim seen As New HashSet(Of String)
-        For i = 1 To 60
-            If Directory.Exists(folder) Then
-                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since.AddSeconds(-1) AndAlso Not seen.Contains(x.FullName))
-                    Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & f.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    Dim text = p.StandardOutput.ReadToEnd()
-                    p.WaitForExit()
-                    If text.Contains(mark) Then Return text
-                    If p.ExitCode = 0 Then seen.Add(f.FullName)
-                Next
-            End If
-            Threading.Thread.Sleep(500)
-        Next
-        Throw New Xunit.Sdk.XunitException("no PDF holding " & mark & " in " & folder)
-    End Function
-
     <Fact>
     Public Sub SalesReceiptPrintedToThePdfQueueHoldsTheInvoiceNumberAndItem()
         Dim shown As New List(Of String)
@@ -43,14 +21,7 @@ Public Class PrintingTests
                             st.Close()
 
                             NewProduct(im, "PR501", "4", "6")
-                            Menu(im, "SalesInvoiceToolStripMenuItem")
-                            Dim v = Opened(Of voucherForm)()
-                            Field(Of TextBox)(v, "barcode_txt").Text = "PR501"
-                            Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
-                            no = Field(Of Control)(v, "invoicenotxt").Text
-                            Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
-                                Field(Of Button)(v, "savebtn").PerformClick()
-                            End Using
+                            no = Save(Voucher(im, "SalesInvoiceToolStripMenuItem", "PR501", Nothing))
                         End Sub)
         Dim text = PrintedPdf(since, "Item PR501")
         Assert.Matches(New Regex("Bill No\s+:\s+" & no & "\s"), text)

@@ -5,16 +5,6 @@ Imports System.Reflection
 
 Public Class RestaurantScreenTests
 
-    ''' <summary>A click on a button, or on a card or label as the mouse gives it.</summary>
-    Private Shared Sub Click(c As Control)
-        If TypeOf c Is Button Then
-            CType(c, Button).PerformClick()
-        Else
-            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-        End If
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>The control is shown, enabled and lies inside each of its containers up to the form.</summary>
     Private Shared Sub Reachable(form As Form, c As Control)
         Assert.True(c.Visible AndAlso c.Enabled, c.Name & " hidden or disabled")
@@ -24,23 +14,6 @@ Public Class RestaurantScreenTests
             x = x.Parent
         End While
     End Sub
-
-    ''' <summary>Text of the first PDF that cups-pdf writes after since holding text, or Nothing.</summary>
-    Private Shared Function PrintedPdf(since As DateTime, text As String) As String
-        Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        For i = 1 To 60
-            If Directory.Exists(folder) Then
-                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= since AndAlso x.Length > 0)
-                    Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", """" & f.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    Dim body = p.StandardOutput.ReadToEnd()
-                    p.WaitForExit()
-                    If body.Contains(text) Then Return body
-                Next
-            End If
-            Threading.Thread.Sleep(500)
-        Next
-        Return Nothing
-    End Function
 
     ''' <summary>
     ''' Kitchen printer PDF in Settings, two item groups routed to it with an item each, then the sale

@@ -20,30 +20,6 @@ Public Class SalesAndMastersTests
         End Try
     End Sub
 
-    ''' <summary>Opens a voucher from its menu and enters barcode as its product search box takes it.</summary>
-    Private Shared Function Voucher(im As inventory_management, menuName As String, barcode As String, qty As String) As voucherForm
-        Menu(im, menuName)
-        Dim v = Opened(Of voucherForm)()
-        Field(Of TextBox)(v, "barcode_txt").Text = barcode
-        Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
-        If qty IsNot Nothing Then
-            ' the full search box fills the entry fields; the quantity is typed and the line added
-            Field(Of TextBox)(v, "qtytxt").Text = qty
-            Raise(v, "addbtn_Click", EventArgs.Empty)
-        End If
-        Return v
-    End Function
-
-    ''' <summary>Saves the voucher, paying in cash in the checkout where the voucher asks for it.</summary>
-    Private Shared Function Save(v As voucherForm) As String
-        Dim no = Field(Of Control)(v, "invoicenotxt").Text
-        Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
-            Field(Of Button)(v, "savebtn").PerformClick()
-        End Using
-        Application.DoEvents()
-        Return no
-    End Function
-
     Private Shared Function Stock(barcode As String, column As String) As Decimal
         Return CDec(Scalar("SELECT [" & column & "] FROM [STOCK] WHERE [barcode] = '" & barcode & "'"))
     End Function

@@ -7,15 +7,6 @@ Public Class SalesScreenTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
 
-    ''' <summary>Opens the sales invoice from its menu and scans barcode into it.</summary>
-    Private Shared Function Invoice(im As inventory_management, barcode As String) As voucherForm
-        Menu(im, "SalesInvoiceToolStripMenuItem")
-        Dim v = Opened(Of voucherForm)()
-        Field(Of TextBox)(v, "barcode_txt").Text = barcode
-        Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
-        Return v
-    End Function
-
     ''' <summary>Types text into the amount cell of a payment row as the grid's own editing box takes it.</summary>
     Private Shared Sub TypeAmount(grid As DataGridView, row As Integer, text As String)
         grid.CurrentCell = grid.Rows(row).Cells(2)
@@ -31,11 +22,8 @@ Public Class SalesScreenTests
         Dim no As String = Nothing
         SignedIn(shown, Sub(im)
                             NewProduct(im, "ST100", "20", "32")
-                            Dim v = Invoice(im, "ST100")
-                            no = Field(Of Control)(v, "invoicenotxt").Text
-                            Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
-                                Field(Of Button)(v, "savebtn").PerformClick()
-                            End Using
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "ST100", Nothing)
+                            no = Save(v)
                             ' the time as the database keeps it, late in the day
                             Exec("UPDATE [Sales_invoice] SET [time] = @p0 WHERE voucher_no = @p1", "23:58:11", no)
                             Click(v, "backbtn")
@@ -56,7 +44,7 @@ Public Class SalesScreenTests
         Dim no As String = Nothing
         SignedIn(shown, Sub(im)
                             NewProduct(im, "ST200", "20", "32")
-                            Dim v = Invoice(im, "ST200")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "ST200", Nothing)
                             no = Field(Of Control)(v, "invoicenotxt").Text
                             Using OnShown(Of Checkout)(Sub(c)
                                                            Clicked(Field(Of Control)(c, "split_Label_1"))
@@ -81,7 +69,7 @@ Public Class SalesScreenTests
         Dim enabled As Boolean
         SignedIn(shown, Sub(im)
                             NewProduct(im, "ST300", "20", "32")
-                            Dim v = Invoice(im, "ST300")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "ST300", Nothing)
                             Click(v, "holdbtn")
                             Click(v, "recallbtn")
                             Dim h = Opened(Of holded_sales_invoice)()
@@ -104,7 +92,7 @@ Public Class SalesScreenTests
         Dim rows As String = Nothing
         SignedIn(shown, Sub(im)
                             NewProduct(im, "ST400", "20", "32")
-                            Dim v = Invoice(im, "ST400")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "ST400", Nothing)
                             Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
                                 Field(Of Button)(v, "savebtn").PerformClick()
                             End Using

@@ -178,4 +178,65 @@ Public Module Screens
             Menu(im, "ProductMasterToolStripMenuItem2")
         End Using
     End Sub
+
+    ''' <summary>A click on a button, or on a card or label as the mouse gives it.</summary>
+    Public Sub Click(c As Control)
+        If TypeOf c Is Button Then
+            CType(c, Button).PerformClick()
+        Else
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Opens a voucher from its menu and enters barcode as its product search box takes it.</summary>
+    Public Function Voucher(im As inventory_management, menuName As String, barcode As String, qty As String) As voucherForm
+        Menu(im, menuName)
+        Dim v = Opened(Of voucherForm)()
+        Field(Of TextBox)(v, "barcode_txt").Text = barcode
+        Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+        If qty IsNot Nothing Then
+            ' the full search box fills the entry fields; the quantity is typed and the line added
+            Field(Of TextBox)(v, "qtytxt").Text = qty
+            Raise(v, "addbtn_Click", EventArgs.Empty)
+        End If
+        Return v
+    End Function
+
+    ''' <summary>Saves the voucher, paying in cash in the checkout where the voucher asks for it.</summary>
+    Public Function Save(v As voucherForm) As String
+        Dim no = Field(Of Control)(v, "invoicenotxt").Text
+        Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
+            Field(Of Button)(v, "savebtn").PerformClick()
+        End Using
+        Application.DoEvents()
+        Return no
+    End Function
+
+    ''' <summary>The text of a PDF file (pdftotext -layout), ligatures such as "ffi" spelt out.</summary>
+    Public Function PdfText(path As String) As String
+        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & path & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim text = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return text.Normalize(System.Text.NormalizationForm.FormKC)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The text of the first PDF that the printer stand-in (cups-pdf, $HOME/PDF) writes from since on and
+    ''' that holds mark, or Nothing when none comes; cups-pdf takes a few seconds, so it is waited for.
+    ''' </summary>
+    Public Function PrintedPdf(since As DateTime, mark As String) As String
+        Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        For i = 1 To 60
+            If Directory.Exists(folder) Then
+                For Each f In New DirectoryInfo(folder).GetFiles("*.pdf").Where(Function(x) x.LastWriteTimeUtc >= since.ToUniversalTime().AddSeconds(-1))
+                    Dim text = PdfText(f.FullName)
+                    If text.Contains(mark) Then Return text
+                Next
+            End If
+            Threading.Thread.Sleep(500)
+        Next
+        Return Nothing
+    End Function
 End Module

@@ -125,15 +125,7 @@ Public Class SignInHrZatcaTests
                                 Field(Of Button)(z, "onboardbtn").PerformClick()
                                 z.Close()
                                 NewProduct(im, "ZT16", "40", "100")
-                                Menu(im, "SalesInvoiceToolStripMenuItem")
-                                Dim v = Opened(Of voucherForm)()
-                                Field(Of TextBox)(v, "barcode_txt").Text = "ZT16"
-                                Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
-                                no = Field(Of Control)(v, "invoicenotxt").Text
-                                Using OnShown(Of Checkout)(Sub(c) Field(Of Button)(c, "checkout_save_btn").PerformClick())
-                                    Field(Of Button)(v, "savebtn").PerformClick()
-                                End Using
-                                Application.DoEvents()
+                                no = Save(Voucher(im, "SalesInvoiceToolStripMenuItem", "ZT16", Nothing))
                             End Sub)
             Dim hash = CStr(Scalar("SELECT [invHash] FROM [pihTable] WHERE [voucher_no] = '" & no & "' AND [status] = 'PASSED'"))
             Assert.False(String.IsNullOrEmpty(hash))
