@@ -266,7 +266,7 @@ Public Class Stock_report
             If below_min_qty_check.Checked Then
                 ' Items with no minimum, or a minimum of 0, never count as low. The comparison is
                 ' inclusive: with min 5, a stock of 5 is listed and 6 is not.
-                conditions.Add("((not isnull({stock_rpt.min_stock}) and {stock_rpt.min_stock} > 0) and {stock_rpt.CurrentStock} <= {stock_rpt.min_stock})")
+                conditions.Add("((not isnull({stock_rpt.min_stock}) and {stock_rpt.min_stock} > 0) and {stock_rpt.TotalStock} <= {stock_rpt.min_stock})")
             End If
 
             If stockDependsOnOpeningStockAndPurchases Then
