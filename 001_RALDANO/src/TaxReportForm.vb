@@ -1128,8 +1128,10 @@ Public Class TaxReportForm
         ' Values get a fixed 80-unit column and the label gets the remaining width, where it may
         ' wrap. In Arabic the layout is mirrored: the value sits on the left and the label is
         ' right-aligned on the right.
-        Dim leftFmt As New StringFormat() With {.Alignment = StringAlignment.Near}
-        Dim rightFmt As New StringFormat() With {.Alignment = StringAlignment.Far}
+        ' NoClip: under Mono the print graphics places text in points but clips it to its layout
+        ' box in hundredths of an inch, which cuts boxed text away.
+        Dim leftFmt As New StringFormat() With {.Alignment = StringAlignment.Near, .FormatFlags = StringFormatFlags.NoClip}
+        Dim rightFmt As New StringFormat() With {.Alignment = StringAlignment.Far, .FormatFlags = StringFormatFlags.NoClip}
         ' The label's measured height sets the row height. y is ByRef and advances by that height
         ' plus 3; for example, a label 14.2 units high moves y by 17.
         Dim sz As SizeF = e.Graphics.MeasureString(label, font, width - 80)
