@@ -96,13 +96,57 @@ Public Class AccountsPrintTests
                                     Click(v, "printbtn")
                                     DisposeScreen(v)
                                 End Sub)
-        Dim text = PrintedPdf(since, "From: " & from)
+        ' its title: the VAT report's receipt carries the same dates
+        Dim text = PrintedPdf(since, "VAT CALCULATIONS")
+        Assert.Contains("From: " & from, text)
         Assert.Contains("SALES", text)
         Assert.Contains("PURCHASE", text)
         Assert.Contains("SUMMARY", text)
         ' the amount rows, which Mono's print graphics clipped away
         Assert.Matches("Sales Amount +[\d,]+\.\d\d", text)
         Assert.Matches("NET TAX PAYABLE +-?[\d,]+\.\d\d", text)
+    End Sub
+
+    <Fact>
+    Public Sub VatReportReceiptIsPrintedWithItsAmounts()
+        Dim shown As New List(Of String)
+        Dim since = DateTime.UtcNow.AddSeconds(-1)
+        Dim from As String = Nothing
+        Dim amounts As New List(Of String)
+        UseTestDatabase()
+        ' the receipt printer of this computer, as Settings' printer page saves it
+        Exec("DELETE FROM [printer_settings] WHERE [system_name] = @p0", SystemInformation.ComputerName)
+        Exec("INSERT INTO [printer_settings] ([company], [branch], [system_name], [receipt_printer1], [Printer_type]) VALUES (1, 1, @p0, 'PDF', 'Receipt 80mm')", SystemInformation.ComputerName)
+        Screens.SignedIn(shown, Sub(im)
+                                    ' a purchase and a sale of today
+                                    NewProduct(im, "VR421", "10", "40")
+                                    Save(Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "VR421", "5"))
+                                    Opened(Of voucherForm)().Close()
+                                    Dim s = Voucher(im, "SalesInvoiceToolStripMenuItem", "VR421", Nothing)
+                                    Field(Of CheckBox)(s, "Printcheck").Checked = False
+                                    Save(s)
+                                    s.Close()
+                                    ' FINANCIAL REPORTS > VAT REPORT for today, printed on the receipt printer
+                                    Menu(im, "VatReportToolStripMenuItem")
+                                    Dim t = Screen(Of TaxReportForm)()
+                                    from = Field(Of Control)(t, "fromdate1").Text
+                                    Click(t, "printbtn")
+                                    ' the sales and purchase amounts and their tax, as the screen shows them
+                                    For Each g In {"OutputTax_Gridview", "InputTax_Gridview"}
+                                        Dim row = Field(Of DataGridView)(t, g).Rows(0)
+                                        amounts.Add(CDec(row.Cells(2).Value).ToString("0.00"))
+                                        amounts.Add(CDec(row.Cells(3).Value).ToString("0.00"))
+                                    Next
+                                    DisposeScreen(t)
+                                End Sub)
+        Assert.NotEqual("0.00", amounts(0))
+        Assert.NotEqual("0.00", amounts(2))
+        Dim text = PrintedPdf(since, "VAT REPORT")
+        Assert.Contains("From: " & from, text)
+        Dim labels = {"Sales Amount", "Sales Tax", "Purchase Amount", "Purchase Tax"}
+        For i = 0 To 3
+            Assert.Matches(labels(i) & " +" & amounts(i).Replace(".", "\."), text)
+        Next
     End Sub
 
     <Fact>

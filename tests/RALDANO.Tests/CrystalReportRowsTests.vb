@@ -38,4 +38,30 @@ Public Class CrystalReportRowsTests
         Assert.Contains("92.00", text)
         Assert.DoesNotContain("57.50", text)
     End Sub
+
+    <Fact>
+    Public Sub BelowMinimumStockReportListsOnlyTheItemsBelowTheirMinimum()
+        Dim shown As New List(Of String)
+        Dim listed As String() = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "SM050", "4", "5")
+                            NewProduct(im, "SM100", "4", "5")
+                            ' the minimum stocks, as the product master keeps them
+                            Exec("UPDATE [Product_master] SET [min_stock] = 50 WHERE [ProductId] = (SELECT [ProductId] FROM [product_items] WHERE [barcode] = 'SM050')")
+                            Exec("UPDATE [Product_master] SET [min_stock] = 100 WHERE [ProductId] = (SELECT [ProductId] FROM [product_items] WHERE [barcode] = 'SM100')")
+                            Save(Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "SM050", "25"))
+                            Opened(Of voucherForm)().Close()
+                            Save(Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "SM100", "300"))
+                            Opened(Of voucherForm)().Close()
+                            ' REPORTS > STOCK DETAILS, below minimum only
+                            Menu(im, "StockDetailsToolStripMenuItem")
+                            Dim s = Screen(Of Stock_report)()
+                            Field(Of CheckBox)(s, "below_min_qty_check").Checked = True
+                            Click(s, "searchBtn")
+                            Dim grid = Controls(Field(Of Control)(Screen(Of report)(), "CrystalReportViewer1")).OfType(Of DataGridView)().Single()
+                            listed = CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("barcode"))).ToArray()
+                            DisposeScreen(s)
+                        End Sub)
+        Assert.Equal({"SM050"}, listed)
+    End Sub
 End Class
