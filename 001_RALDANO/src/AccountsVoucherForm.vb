@@ -1188,7 +1188,7 @@ Public Class AccountsVoucherForm
                 vouchernotxt.Text = row("voucher_no").ToString()
 
                 If row("date") IsNot DBNull.Value Then entrydate.Value = row("date")
-                entryTime.Text = row("time").ToString()
+                entryTime.Value = DateTime.Parse(row("time").ToString())
                 narrationTxt.Text = row("narration").ToString()
             End If
 

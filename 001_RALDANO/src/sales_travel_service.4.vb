@@ -241,7 +241,7 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
                 Dim supplier As String = obj.dt.Rows(0).Item(4).ToString()
 
                 Agent_no_txt.Text = obj.dt.Rows(0).Item(5).ToString()
-                issuing_date_picker.Text = obj.dt.Rows(0).Item(6).ToString()
+                issuing_date_picker.Value = CDate(obj.dt.Rows(0).Item(6))
                 travel_from_comb.Text = obj.dt.Rows(0).Item(7).ToString()
                 travel_to_comb.Text = obj.dt.Rows(0).Item(8).ToString()
                 ticket_no_txt.Text = obj.dt.Rows(0).Item(9).ToString()

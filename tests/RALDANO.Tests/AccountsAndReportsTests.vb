@@ -107,6 +107,28 @@ Public Class AccountsAndReportsTests
         Dim rows = Field(Of DataGridView)(Screen(Of AccountsVoucherDetailForm)(), "records_Gridview").Rows.Cast(Of DataGridViewRow)().
             Where(Function(r) CStr(r.Cells("voucher no").Value) = no).Select(Function(r) r.Cells("ledger_name").Value & " " & r.Cells("debit_amount").Value & "/" & r.Cells("credit_amount").Value)
         Assert.Equal({"Receipt Customer 0.00/250.75", "Cash A/c 250.75/0.00"}, rows.ToArray())
+        ' the list's Edit reopens it with its row; saved again with the print preview ticked, it is reprinted
+        Dim list = Screen(Of AccountsVoucherDetailForm)()
+        Dim grid = Field(Of DataGridView)(list, "records_Gridview")
+        Dim since = DateTime.UtcNow.AddSeconds(-1)
+        Dim shown As New List(Of String)
+        Using AnswerMessageBoxes(shown, DialogResult.OK)
+            Raise(list, "records_Gridview_CellContentClick", New DataGridViewCellEventArgs(grid.Columns("btn").Index, grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("voucher no").Value) = no).Index))
+            Dim v = Screen(Of AccountsVoucherForm)()
+            Dim row = Field(Of DataGridView)(v, "records_Gridview").Rows(0)
+            Assert.Equal("Receipt Customer (Customer) 0.00/250.75", row.Cells(2).Value & " " & row.Cells(6).Value & "/" & row.Cells(7).Value)
+            Field(Of CheckBox)(v, "printDisplaycheck").Checked = True
+            Using OnShown(Of PrintPreviewDialog)(Sub(ppd)
+                                                     Dim tb = ppd.Controls.OfType(Of ToolBar)().First()
+                                                     GetType(ToolBar).GetMethod("OnButtonClick", Flags).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
+                                                     ppd.Close()
+                                                 End Sub)
+                Click(v, "save_btn")
+            End Using
+            DisposeScreen(v)
+        End Using
+        Assert.Equal({Class_MessageHelper.SaveMessage}, shown.Select(Function(m) m.Substring(m.IndexOf(": ") + 2)).ToArray())
+        Assert.Contains("*** 250.75", PrintedPdf(since, "Receipt Customer"))
     End Sub
 
     <Fact>

@@ -278,4 +278,38 @@ Public Class PosPetrolTravelTests
         ' the invoice's QR code is stored for the printed invoice
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [inv_QR_code] WHERE [voucher_no] = '" & inv & "'")))
     End Sub
+
+    ''' <summary>A saved travel invoice reopened through Edit shows its ticket row, and a click on the row loads the ticket (its issuing date, departure and arrival times).</summary>
+    <Fact>
+    Public Sub SavedTravelInvoiceIsReopenedWithItsTicket()
+        Dim row As String = Nothing, ticket As String = Nothing
+        SignedIn("Travels", "theme1", Sub(p)
+                                          Click(Field(Of Button)(p, "saleButton"))
+                                          Dim f = Opened(Of sales_travel_service)()
+                                          Dim inv = Field(Of TextBox)(f, "invoicenotxt").Text
+                                          Field(Of ComboBox)(f, "suppliercombo").Text = "Saudia TR2"
+                                          Field(Of ComboBox)(f, "travel_from_comb").Text = "RUH"
+                                          Field(Of ComboBox)(f, "travel_to_comb").Text = "DXB"
+                                          Field(Of TextBox)(f, "ticket_no_txt").Text = "065-TR2"
+                                          Field(Of ComboBox)(f, "Passenger_name_txt").Text = "Khalid TR2"
+                                          Field(Of DateTimePicker)(f, "departure_date").Checked = True
+                                          Field(Of DateTimePicker)(f, "arival_date").Checked = True
+                                          For Each a In {"airline_gross_amt|400", "airlines_tax_amt|50", "service_amt_txt|100"}
+                                              Typed(Field(Of TextBox)(f, a.Split("|"c)(0)), a.Split("|"c)(1))
+                                          Next
+                                          Click(Field(Of Button)(f, "save_btn"))
+                                          Click(Field(Of Button)(f, "savebtn"))
+                                          ' Edit: the invoice number typed and OK pressed
+                                          Click(Field(Of Button)(f, "edit"))
+                                          Field(Of TextBox)(f, "Edittxt").Text = inv
+                                          Click(Field(Of Button)(f, "Okbtnpanel"))
+                                          Dim grid = Field(Of DataGridView)(f, "DataGridView1")
+                                          row = String.Join(" ", grid.Rows(0).Cells.Cast(Of DataGridViewCell)().Take(9).Select(Function(c) c.Value))
+                                          Raise(f, "DataGridView1_CellClick", New DataGridViewCellEventArgs(0, 0))
+                                          ticket = Field(Of Control)(f, "ticket_no_txt").Text & " " & Field(Of Control)(f, "travel_to_comb").Text & " " & Field(Of Control)(f, "net_amt_txt").Text
+                                          f.Close()
+                                      End Sub)
+        Assert.Equal("Saudia TR2 Khalid TR2 RUH DXB 065-TR2  550.00 15.00 565.00", row)
+        Assert.Equal("065-TR2 DXB 565.00", ticket)
+    End Sub
 End Class
