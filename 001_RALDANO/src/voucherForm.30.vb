@@ -510,6 +510,8 @@ Partial Public Class voucherForm
     End Sub
 
     Private Sub expiry_datetPicker_ValueChanged(sender As Object, e As EventArgs) Handles expiry_datetPicker.ValueChanged
+        ' A date changed while the picker has the focus is the user's own pick and counts as checked, as Windows counts it.
+        If expiry_datetPicker.Focused Then expiry_datetPicker.Checked = True
         If expiry_datetPicker.Checked Then
             If Auto_batch_no = "Yes" Then
                 ' The automatic batch number is the expiry date as eight digits in yyyyMMdd order.

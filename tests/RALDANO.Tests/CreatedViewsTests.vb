@@ -78,6 +78,32 @@ Public Class CreatedViewsTests
     End Sub
 
     <Fact>
+    Public Sub ExpiryAlertListsTheItemsBoughtWithDatesPickedOnTheExpiryPicker()
+        Dim shown As New List(Of String)
+        Dim listed As String() = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "EP500", "40", "50")
+                            NewProduct(im, "EP600", "30", "45")
+                            Menu(im, "PurchaseInvoiceToolStripMenuItem2")
+                            Dim v = Opened(Of voucherForm)()
+                            Dim picker = Field(Of DateTimePicker)(v, "expiry_datetPicker")
+                            For Each line In {("EP500", 31), ("EP600", 36)}
+                                Field(Of TextBox)(v, "barcode_txt").Text = line.Item1
+                                Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                                ' a date picked on the picker reaches it under Mono as a change of its value while it has the focus
+                                Assert.True(picker.Focus())
+                                picker.Value = Today.AddDays(line.Item2)
+                                Field(Of TextBox)(v, "qtytxt").Text = "4"
+                                Raise(v, "addbtn_Click", EventArgs.Empty)
+                            Next
+                            Save(v)
+                            Menu(im, "ItemExpireStockToolStripMenuItem")
+                            listed = Field(Of DataGridView)(Opened(Of expire_alert)(), "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Convert.ToString(r.Cells("barcode").Value).StartsWith("EP")).Select(Function(r) CStr(r.Cells("barcode").Value) & " " & CStr(r.Cells("expire_date").Value)).ToArray()
+                        End Sub)
+        Assert.Equal({"EP500 " & ClassFormControls.FormatDate(Today.AddDays(31)), "EP600 " & ClassFormControls.FormatDate(Today.AddDays(36))}, listed)
+    End Sub
+
+    <Fact>
     Public Sub DocumentSavedInTheRegisterIsListed()
         Dim shown As New List(Of String)
         Dim listed As String() = Nothing
