@@ -396,7 +396,7 @@ Public Class ReturnForm
                 ' 3 and returned 3 shows "Qty Exceeded" and adds nothing.
                 If DataGridView2.CurrentRow.Cells(4).Value > DataGridView2.CurrentRow.Cells(13).Value Then
 
-                    If formName = "POSInvoice" Then
+                    If formName = "POS_Invoice" Then
 
 
                         insert_to_Credit_note_POS()
@@ -811,12 +811,12 @@ Public Class ReturnForm
                         Dim total As Decimal = Format(Val(amount_before_vat), "0.00")
                         ' Arguments follow sales_invoice_POS.DataGridView1's column order, and the
                         ' new row always starts at qty 1.
-                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, total, "X", DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(8).Value, DataGridView2.CurrentRow.Cells(10).Value, DataGridView2.CurrentRow.Cells(1).Value)
+                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, 0, 0, 0, 0, 0, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
 
                     Else
                         vat_amt = Val(amount_before_vat) * Val(DataGridView2.CurrentRow.Cells(9).Value) / 100
                         Dim total As Decimal = Format(Val(amount_before_vat + vat_amt), "0.00")
-                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, total, "X", DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(8).Value, DataGridView2.CurrentRow.Cells(10).Value, DataGridView2.CurrentRow.Cells(1).Value)
+                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, 0, 0, 0, 0, 0, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
                     End If
                 End If
 

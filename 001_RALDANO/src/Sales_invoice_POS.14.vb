@@ -170,6 +170,7 @@ Partial Public Class sales_invoice_POS
         Dim frm As New ReturnForm()
         frm.formName = NameOfForm
         frm.origin_voucherNo = origin_invoice_no.Text
+        frm.inclusiveTaxPrice = inclusiveTaxPrice_checkbox.Checked
         frm.Owner = Me
         If sales_return_duration_str < 1 Then
             frm.ShowDialog()
