@@ -770,12 +770,12 @@ Public Class ReturnForm
                             ' added on top. Amounts use three decimals and totals two, whatever
                             ' DecimalPoint is.
                             If sales_invoice_POS.tax_status = "Item_Incl_tax" Then
-                                row.Cells("tax_amount").Value = Format(Val(row.Cells("Amount").Value) * Val(row.Cells("vatpercentage").Value) / (100 + Val(row.Cells("vatpercentage").Value)), "0.000")
+                                row.Cells("vat_cgst_amount").Value = Format(Val(row.Cells("Amount").Value) * Val(row.Cells("vat_cgst_rate").Value) / (100 + Val(row.Cells("vat_cgst_rate").Value)), "0.000")
                                 row.Cells("Item_total").Value = Format(Val(row.Cells("Amount").Value), "0.00")
                             Else
-                                vat_amt = Val(row.Cells("Amount").Value) * Val(row.Cells("vatpercentage").Value) / 100
-                                row.Cells("tax_amount").Value = vat_amt
-                                row.Cells("Item_total").Value = Format(Val(row.Cells("Amount").Value + row.Cells("tax_amount").Value), "0.00")
+                                vat_amt = Val(row.Cells("Amount").Value) * Val(row.Cells("vat_cgst_rate").Value) / 100
+                                row.Cells("vat_cgst_amount").Value = vat_amt
+                                row.Cells("Item_total").Value = Format(Val(row.Cells("Amount").Value + row.Cells("vat_cgst_amount").Value), "0.00")
                             End If
 
                         Else

@@ -110,7 +110,7 @@ Public Class PosScreenTests
         SignedIn(shown, Sub(im)
                             NewProduct(im, "PR310", "40", "50")
                             NewProduct(im, "PR320", "20", "30")
-                            Dim p = Pos(im, "PR310", "PR320")
+                            Dim p = Pos(im, "PR310", "PR310", "PR320")
                             Dim sold = Field(Of Control)(p, "invoicenotxt").Text
                             Using OnShown(Of Checkout)(AddressOf PayInCash)
                                 Field(Of Button)(p, "savebtn").PerformClick()
@@ -121,9 +121,9 @@ Public Class PosScreenTests
                             no = Field(Of Control)(r, "invoicenotxt").Text
                             Field(Of TextBox)(r, "origin_invoice_no").Text = sold
                             Using OnShown(Of ReturnForm)(Sub(rf)
-                                                             ' a click on a line's "+" cell makes it the current cell and raises CellContentClick
+                                                             ' the line sold twice is taken by two clicks; a click on a line's "+" cell makes it the current cell and raises CellContentClick
                                                              Dim g = Field(Of DataGridView)(rf, "DataGridView2")
-                                                             For i = 0 To 1
+                                                             For Each i In {0, 0, 1}
                                                                  g.CurrentCell = g.Rows(i).Cells(14)
                                                                  Raise(rf, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, i))
                                                              Next
@@ -139,7 +139,8 @@ Public Class PosScreenTests
                         End Sub)
         Dim obj As New Class1
         obj.gettable("SELECT q.[barcode], t.[qty], t.[amount] FROM [Sales_transaction_return] t INNER JOIN [product_master_quick_search] q ON q.itemId = t.itemId WHERE t.voucher_no = '" & no & "' ORDER BY q.[barcode]")
-        Assert.Equal("PR310 1 50.00; PR320 1 30.00", String.Join("; ", obj.dt.Rows.Cast(Of DataRow)().Select(Function(x) x(0).ToString() & " " & Format(x(1), "0") & " " & Format(x(2), "0.00"))))
+        Assert.DoesNotContain(shown, Function(m) m.StartsWith("Connection Error"))
+        Assert.Equal("PR310 2 100.00; PR320 1 30.00", String.Join("; ", obj.dt.Rows.Cast(Of DataRow)().Select(Function(x) x(0).ToString() & " " & Format(x(1), "0") & " " & Format(x(2), "0.00"))))
     End Sub
 
     <Fact>
