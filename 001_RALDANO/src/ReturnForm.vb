@@ -396,7 +396,7 @@ Public Class ReturnForm
                 ' 3 and returned 3 shows "Qty Exceeded" and adds nothing.
                 If DataGridView2.CurrentRow.Cells(4).Value > DataGridView2.CurrentRow.Cells(13).Value Then
 
-                    If formName = "POSInvoice" Then
+                    If formName = "POS_Invoice" Then
 
 
                         insert_to_Credit_note_POS()
@@ -770,12 +770,12 @@ Public Class ReturnForm
                             ' added on top. Amounts use three decimals and totals two, whatever
                             ' DecimalPoint is.
                             If sales_invoice_POS.tax_status = "Item_Incl_tax" Then
-                                row.Cells("tax_amount").Value = Format(Val(row.Cells("Amount").Value) * Val(row.Cells("vatpercentage").Value) / (100 + Val(row.Cells("vatpercentage").Value)), "0.000")
+                                row.Cells("vat_cgst_amount").Value = Format(Val(row.Cells("Amount").Value) * Val(row.Cells("vat_cgst_rate").Value) / (100 + Val(row.Cells("vat_cgst_rate").Value)), "0.000")
                                 row.Cells("Item_total").Value = Format(Val(row.Cells("Amount").Value), "0.00")
                             Else
-                                vat_amt = Val(row.Cells("Amount").Value) * Val(row.Cells("vatpercentage").Value) / 100
-                                row.Cells("tax_amount").Value = vat_amt
-                                row.Cells("Item_total").Value = Format(Val(row.Cells("Amount").Value + row.Cells("tax_amount").Value), "0.00")
+                                vat_amt = Val(row.Cells("Amount").Value) * Val(row.Cells("vat_cgst_rate").Value) / 100
+                                row.Cells("vat_cgst_amount").Value = vat_amt
+                                row.Cells("Item_total").Value = Format(Val(row.Cells("Amount").Value + row.Cells("vat_cgst_amount").Value), "0.00")
                             End If
 
                         Else
@@ -811,12 +811,12 @@ Public Class ReturnForm
                         Dim total As Decimal = Format(Val(amount_before_vat), "0.00")
                         ' Arguments follow sales_invoice_POS.DataGridView1's column order, and the
                         ' new row always starts at qty 1.
-                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, total, "X", DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(8).Value, DataGridView2.CurrentRow.Cells(10).Value, DataGridView2.CurrentRow.Cells(1).Value)
+                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, 0, 0, 0, 0, 0, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
 
                     Else
                         vat_amt = Val(amount_before_vat) * Val(DataGridView2.CurrentRow.Cells(9).Value) / 100
                         Dim total As Decimal = Format(Val(amount_before_vat + vat_amt), "0.00")
-                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, total, "X", DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(8).Value, DataGridView2.CurrentRow.Cells(10).Value, DataGridView2.CurrentRow.Cells(1).Value)
+                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, 0, 0, 0, 0, 0, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
                     End If
                 End If
 
