@@ -119,8 +119,7 @@ Public Class AccountsAndReportsTests
             Assert.Equal("Receipt Customer (Customer) 0.00/250.75", row.Cells(2).Value & " " & row.Cells(6).Value & "/" & row.Cells(7).Value)
             Field(Of CheckBox)(v, "printDisplaycheck").Checked = True
             Using OnShown(Of PrintPreviewDialog)(Sub(ppd)
-                                                     Dim tb = ppd.Controls.OfType(Of ToolBar)().First()
-                                                     GetType(ToolBar).GetMethod("OnButtonClick", Flags).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
+                                                     PressPrint(ppd)
                                                      ppd.Close()
                                                  End Sub)
                 Click(v, "save_btn")

@@ -1,7 +1,6 @@
 ' The ledger report's print without Crystal, the VAT calculation's receipt print and the restaurant sales
 ' report's print (issue 18 §2-4), and a voucher reprinted from the client statement's print preview, through
 ' the program's own screens, signed in as admin on the SQL Server stand-in. The prints go to the PDF printer (CUPS queue PDF, files in $HOME/PDF) and are read with pdftotext.
-Imports System.Reflection
 
 Public Class AccountsPrintTests
 
@@ -28,12 +27,6 @@ Public Class AccountsPrintTests
             DisposeDialogs()
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
-    End Sub
-
-    ''' <summary>Presses the Print button of a print preview: under Mono the first button of its ToolBar.</summary>
-    Private Shared Sub PressPrint(ppd As PrintPreviewDialog)
-        Dim tb = ppd.Controls.OfType(Of ToolBar)().First()
-        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
     End Sub
 
     <Fact>

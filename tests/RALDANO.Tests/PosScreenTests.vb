@@ -23,6 +23,36 @@ Public Class PosScreenTests
         If c.Visible Then Field(Of Button)(c, "checkout_exit_btn").PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' Sells the barcodes on the POS screen in cash, then returns that sale on the POS return screen, its lines
+    ''' taken in the return form by take; gives the return's number.
+    ''' </summary>
+    Private Shared Function SoldAndReturned(im As inventory_management, take As Action(Of ReturnForm), ParamArray barcodes As String()) As String
+        Dim p = Pos(im, barcodes)
+        Dim sold = Field(Of Control)(p, "invoicenotxt").Text
+        Using OnShown(Of Checkout)(AddressOf PayInCash)
+            Field(Of Button)(p, "savebtn").PerformClick()
+        End Using
+        ' the POS return button of the parent window opens the same screen as a credit note
+        Class_sharedData.ParentVoucher = "Credit Note"
+        im.sales_POS_form_open()
+        Dim r = Opened(Of sales_invoice_POS)()
+        Dim no = Field(Of Control)(r, "invoicenotxt").Text
+        Field(Of TextBox)(r, "origin_invoice_no").Text = sold
+        Using OnShown(Of ReturnForm)(Sub(rf)
+                                         take(rf)
+                                         Field(Of Button)(rf, "OK").PerformClick()
+                                     End Sub)
+            Raise(r, "returnVoucherFindBtn_Click", EventArgs.Empty)
+        End Using
+        Using OnShown(Of Checkout)(AddressOf PayInCash)
+            Field(Of Button)(r, "savebtn").PerformClick()
+        End Using
+        Application.DoEvents()
+        DisposeScreen(r)
+        Return no
+    End Function
+
     Private Shared Function Journal(voucherType As Integer, no As String) As String
         Dim obj As New Class1
         obj.gettable("SELECT l.ledger_name, j.accountsMode, j.debit_amount, j.credit_amount FROM [journal_entry] j INNER JOIN [account_ledger] l ON l.id = j.ledger_name WHERE j.voucher_type = " & voucherType & " AND j.voucher_no = '" & no & "' ORDER BY l.ledger_name, j.accountsMode, j.debit_amount, j.credit_amount")
@@ -75,28 +105,7 @@ Public Class PosScreenTests
         Dim no As String = Nothing
         SignedIn(shown, Sub(im)
                             NewProduct(im, "PS300", "40", "50")
-                            Dim p = Pos(im, "PS300")
-                            Dim sold = Field(Of Control)(p, "invoicenotxt").Text
-                            Using OnShown(Of Checkout)(AddressOf PayInCash)
-                                Field(Of Button)(p, "savebtn").PerformClick()
-                            End Using
-                            ' the POS return button of the parent window opens the same screen as a credit note
-                            Class_sharedData.ParentVoucher = "Credit Note"
-                            im.sales_POS_form_open()
-                            Dim r = Opened(Of sales_invoice_POS)()
-                            no = Field(Of Control)(r, "invoicenotxt").Text
-                            Field(Of TextBox)(r, "origin_invoice_no").Text = sold
-                            Using OnShown(Of ReturnForm)(Sub(rf)
-                                                             Field(Of Button)(rf, "add_all_btn").PerformClick()
-                                                             Field(Of Button)(rf, "OK").PerformClick()
-                                                         End Sub)
-                                Raise(r, "returnVoucherFindBtn_Click", EventArgs.Empty)
-                            End Using
-                            Using OnShown(Of Checkout)(AddressOf PayInCash)
-                                Field(Of Button)(r, "savebtn").PerformClick()
-                            End Using
-                            Application.DoEvents()
-                            DisposeScreen(r)
+                            no = SoldAndReturned(im, Sub(rf) Field(Of Button)(rf, "add_all_btn").PerformClick(), "PS300")
                         End Sub)
         Assert.Equal("Cash A/c Cr 0.00/7.50; Cash A/c Cr 0.00/50.00; Output Tax Dr 7.50/0.00; Sales Return Dr 50.00/0.00", Journal(3, no))
         Assert.Equal(1D, CDec(Scalar("SELECT [SalesReturnQty] FROM [STOCK] WHERE [barcode] = 'PS300'")))
@@ -110,32 +119,14 @@ Public Class PosScreenTests
         SignedIn(shown, Sub(im)
                             NewProduct(im, "PR310", "40", "50")
                             NewProduct(im, "PR320", "20", "30")
-                            Dim p = Pos(im, "PR310", "PR310", "PR320")
-                            Dim sold = Field(Of Control)(p, "invoicenotxt").Text
-                            Using OnShown(Of Checkout)(AddressOf PayInCash)
-                                Field(Of Button)(p, "savebtn").PerformClick()
-                            End Using
-                            Class_sharedData.ParentVoucher = "Credit Note"
-                            im.sales_POS_form_open()
-                            Dim r = Opened(Of sales_invoice_POS)()
-                            no = Field(Of Control)(r, "invoicenotxt").Text
-                            Field(Of TextBox)(r, "origin_invoice_no").Text = sold
-                            Using OnShown(Of ReturnForm)(Sub(rf)
-                                                             ' the line sold twice is taken by two clicks; a click on a line's "+" cell makes it the current cell and raises CellContentClick
-                                                             Dim g = Field(Of DataGridView)(rf, "DataGridView2")
-                                                             For Each i In {0, 0, 1}
-                                                                 g.CurrentCell = g.Rows(i).Cells(14)
-                                                                 Raise(rf, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, i))
-                                                             Next
-                                                             Field(Of Button)(rf, "OK").PerformClick()
-                                                         End Sub)
-                                Raise(r, "returnVoucherFindBtn_Click", EventArgs.Empty)
-                            End Using
-                            Using OnShown(Of Checkout)(AddressOf PayInCash)
-                                Field(Of Button)(r, "savebtn").PerformClick()
-                            End Using
-                            Application.DoEvents()
-                            DisposeScreen(r)
+                            no = SoldAndReturned(im, Sub(rf)
+                                                         ' the line sold twice is taken by two clicks; a click on a line's "+" cell makes it the current cell and raises CellContentClick
+                                                         Dim g = Field(Of DataGridView)(rf, "DataGridView2")
+                                                         For Each i In {0, 0, 1}
+                                                             g.CurrentCell = g.Rows(i).Cells(14)
+                                                             Raise(rf, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, i))
+                                                         Next
+                                                     End Sub, "PR310", "PR310", "PR320")
                         End Sub)
         Dim obj As New Class1
         obj.gettable("SELECT q.[barcode], t.[qty], t.[amount] FROM [Sales_transaction_return] t INNER JOIN [product_master_quick_search] q ON q.itemId = t.itemId WHERE t.voucher_no = '" & no & "' ORDER BY q.[barcode]")

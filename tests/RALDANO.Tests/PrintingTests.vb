@@ -1,6 +1,5 @@
 ' Prints through the printer stand-in: the PDF queue (cups-pdf) chosen in Settings, each print read back from
 ' the PDF file it leaves in $HOME/PDF.
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 
 Public Class PrintingTests
@@ -46,9 +45,7 @@ Public Class PrintingTests
                             Dim cell = grid.GetCellDisplayRectangle(col, 0, False)
                             Dim x = (cell.Width - 86) \ 2 + 30 + 5, y = (cell.Height - 24) \ 2 + 5
                             Using OnShown(Of PrintPreviewDialog)(Sub(p)
-                                                                     ' the preview's own print button, the first of its toolbar
-                                                                     Dim bar = p.Controls.OfType(Of ToolBar)().First()
-                                                                     GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(bar, {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
+                                                                     PressPrint(p)
                                                                      p.Close()
                                                                  End Sub)
                                 Raise(grid.FindForm(), "records_Gridview_CellMouseClick", New DataGridViewCellMouseEventArgs(col, 0, x, y, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)))

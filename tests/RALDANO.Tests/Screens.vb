@@ -213,6 +213,12 @@ Public Module Screens
         Return no
     End Function
 
+    ''' <summary>Presses the Print button of a print preview: under Mono the first button of its ToolBar.</summary>
+    Public Sub PressPrint(ppd As PrintPreviewDialog)
+        Dim tb = ppd.Controls.OfType(Of ToolBar)().First()
+        GetType(ToolBar).GetMethod("OnButtonClick", Flags).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
+    End Sub
+
     ''' <summary>The text of a PDF file (pdftotext -layout), ligatures such as "ffi" spelt out.</summary>
     Public Function PdfText(path As String) As String
         Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & path & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
