@@ -163,6 +163,7 @@ Partial Public Class sales_invoice_POS
             default_tax_perce = CInt(obj.dt.Rows(0)(9).ToString)
             country = obj.dt.Rows(0)(10).ToString
             vat_apply_type = obj.dt.Rows(0)(11).ToString
+            tax_status = vat_apply_type
             ' Column 16 is read twice. CInt rounds a fractional period (2.5 becomes 2, 3.5 becomes
             ' 4), while the Decimal copy on the next line keeps 2.5.
             hours = CInt(obj.dt.Rows(0)(16).ToString)

@@ -100,6 +100,34 @@ Public Class PosScreenTests
     End Sub
 
     <Fact>
+    Public Sub PosSaleWithVatNoneInSettingsChargesNoVat()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        Dim vat As String = Nothing
+        Try
+            SignedIn(shown, Sub(im)
+                                ' the Settings screen stores its VAT radio None as 'None'
+                                Exec("UPDATE [settings] SET [Vat_apply_type] = @p0", "None")
+                                NewProduct(im, "PV250", "40", "100")
+                                Dim p = Pos(im, "PV250")
+                                no = Field(Of Control)(p, "invoicenotxt").Text
+                                vat = Field(Of Control)(p, "vattext").Text
+                                Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                    Field(Of Button)(p, "savebtn").PerformClick()
+                                End Using
+                                Application.DoEvents()
+                                DisposeScreen(p)
+                            End Sub)
+        Finally
+            Exec("UPDATE [settings] SET [Vat_apply_type] = @p0", "Item")
+        End Try
+        Assert.Equal("0.00", vat)
+        Dim obj As New Class1
+        obj.gettable("SELECT [vat_cgst_amount], [net_amt] FROM [sales_invoice] WHERE [voucher_no] = '" & no & "'")
+        Assert.Equal("0.00/100.00", Format(obj.dt.Rows(0)(0), "0.00") & "/" & Format(obj.dt.Rows(0)(1), "0.00"))
+    End Sub
+
+    <Fact>
     Public Sub PosReturnOfASaleBringsTheStockBack()
         Dim shown As New List(Of String)
         Dim no As String = Nothing
