@@ -4,36 +4,11 @@
 
 Public Class AccountsPrintTests
 
-    ''' <summary>
-    ''' Signs in as admin with the shop type in settings (which login reads to choose the parent) and runs job
-    ''' on the parent login opens; the shop type goes back to Super Market afterwards.
-    ''' </summary>
-    Private Shared Sub SignedIn(shopType As String, shown As List(Of String), job As Action(Of Form))
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        UseTestDatabase()
-        Exec("UPDATE [settings] SET [shop_type] = @p0", shopType)
-        Dim f As New login()
-        Try
-            Using AnswerMessageBoxes(shown, DialogResult.OK)
-                SignIn(f)
-                job(Class_sharedData.MainForm)
-            End Using
-        Finally
-            Exec("UPDATE [settings] SET [shop_type] = 'Super Market'")
-            ' closing the parent ends the process (End), so it is only hidden, as in the program
-            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
-            f.Hide()
-            DisposeDialogs()
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
     <Fact>
     Public Sub LedgerReportIsPreviewedAndPrintedWithTheLedgersMovements()
         Dim shown As New List(Of String)
         Dim since = DateTime.UtcNow.AddSeconds(-1)
-        SignedIn("Restaurant", shown, Sub(pf)
+        SignedIn("Restaurant", "theme1", shown, Sub(pf)
                                           ' ACCOUNTS > EXPENSES: office rent paid in cash
                                           Click(pf, "AccountsMainBtn")
                                           Click(pf, "dynamicTest1Btn4")
@@ -81,7 +56,7 @@ Public Class AccountsPrintTests
         ' the receipt printer of this computer, as Settings' printer page saves it
         Exec("DELETE FROM [printer_settings] WHERE [system_name] = @p0", SystemInformation.ComputerName)
         Exec("INSERT INTO [printer_settings] ([company], [branch], [system_name], [receipt_printer1], [Printer_type]) VALUES (1, 1, @p0, 'PDF', 'Receipt 80mm')", SystemInformation.ComputerName)
-        Screens.SignedIn(shown, Sub(im)
+        SignedIn(shown, Sub(im)
                                     Menu(im, "VATToolStripMenuItem1")
                                     Dim v = Screen(Of Vat_calc)()
                                     Assert.True(Field(Of RadioButton)(v, "receipt_rad").Checked)
@@ -110,7 +85,7 @@ Public Class AccountsPrintTests
         ' the receipt printer of this computer, as Settings' printer page saves it
         Exec("DELETE FROM [printer_settings] WHERE [system_name] = @p0", SystemInformation.ComputerName)
         Exec("INSERT INTO [printer_settings] ([company], [branch], [system_name], [receipt_printer1], [Printer_type]) VALUES (1, 1, @p0, 'PDF', 'Receipt 80mm')", SystemInformation.ComputerName)
-        Screens.SignedIn(shown, Sub(im)
+        SignedIn(shown, Sub(im)
                                     ' a purchase and a sale of today
                                     NewProduct(im, "VR421", "10", "40")
                                     Save(Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "VR421", "5"))
@@ -146,7 +121,7 @@ Public Class AccountsPrintTests
     Public Sub RestaurantSalesReportIsPrintedFromItsPreview()
         Dim shown As New List(Of String)
         ' a sale on the sales invoice screen, which the restaurant's sales report reads with the food court's
-        Screens.SignedIn(shown, Sub(im)
+        SignedIn(shown, Sub(im)
                                     NewProduct(im, "FC818", "5", "20")
                                     Menu(im, "SalesInvoiceToolStripMenuItem")
                                     Dim s = Opened(Of voucherForm)()
@@ -169,7 +144,7 @@ Public Class AccountsPrintTests
                                     answer.Stop()
                                     Screens.Controls(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                                 End Sub
-        SignedIn("Restaurant", shown, Sub(pf)
+        SignedIn("Restaurant", "theme1", shown, Sub(pf)
                                           ' REPORTS > SALES REPORT, searched for today and printed from its preview
                                           Click(pf, "ReportsMainBtn")
                                           Click(pf, "dynamicReportsBtn2")
@@ -195,7 +170,7 @@ Public Class AccountsPrintTests
         Dim shown As New List(Of String)
         Dim since = DateTime.UtcNow.AddSeconds(-1)
         Dim name = "Stmt Customer " & (DateTime.Now.Ticks Mod 100000)
-        Screens.SignedIn(shown, Sub(im)
+        SignedIn(shown, Sub(im)
                                     ' MASTER > CUSTOMER MASTER > New: a new customer
                                     Using fill = OnShown(Of accountLedgerForm)(Sub(l)
                                                                                    Field(Of TextBox)(l, "ledger_name_txt").Text = name

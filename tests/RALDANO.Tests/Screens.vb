@@ -150,6 +150,34 @@ Public Module Screens
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Signs in as admin through a new login with the shop type in settings and this computer's theme in
+    ''' Computer_settings (both of which login reads to choose the parent) and runs job on the parent it opens,
+    ''' each message box answered with OK and kept in shown. Both settings go back to Super Market and theme1.
+    ''' </summary>
+    Public Sub SignedIn(shopType As String, theme As String, shown As List(Of String), job As Action(Of Form))
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        UseTestDatabase()
+        Exec("UPDATE [settings] SET [shop_type] = @p0", shopType)
+        Exec("UPDATE [Computer_settings] SET [Themes] = @p0 WHERE [system_name] = @p1", theme, SystemInformation.ComputerName)
+        Dim f As New login()
+        Try
+            Using AnswerMessageBoxes(shown, DialogResult.OK)
+                SignIn(f)
+                job(Class_sharedData.MainForm)
+            End Using
+        Finally
+            Exec("UPDATE [settings] SET [shop_type] = @p0", "Super Market")
+            Exec("UPDATE [Computer_settings] SET [Themes] = @p0 WHERE [system_name] = @p1", "theme1", SystemInformation.ComputerName)
+            ' closing the parent ends the process (End), so it is only hidden, as in the program
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+            f.Hide()
+            DisposeDialogs()
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     ''' <summary>A category (15 % VAT), a unit and a product with that unit, each through its own master screen.</summary>
     Public Sub NewProduct(im As inventory_management, barcode As String, cost As String, price As String)
         Menu(im, "CategoryToolStripMenuItem1")

@@ -6,31 +6,6 @@ Public Class ServiceBillPdfTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
 
     ''' <summary>
-    ''' Signs in as admin through the program's login with this machine's theme set in Computer_settings
-    ''' (the per-PC setting login reads) and runs job on the parent that login opens.
-    ''' </summary>
-    Private Shared Sub SignedIn(theme As String, shown As List(Of String), job As Action(Of Form))
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
-        UseTestDatabase()
-        Dim pc = SystemInformation.ComputerName.Replace("'", "''")
-        Exec("UPDATE [Computer_settings] SET [Themes] = '" & theme & "' WHERE [system_name] = N'" & pc & "'")
-        Dim f As New login()
-        Try
-            Using AnswerMessageBoxes(shown, DialogResult.OK)
-                SignIn(f)
-                job(Class_sharedData.MainForm)
-            End Using
-        Finally
-            Exec("UPDATE [Computer_settings] SET [Themes] = 'theme1' WHERE [system_name] = N'" & pc & "'")
-            ' closing the parent ends the process (End), so it is only hidden, as in the program
-            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
-            f.Hide()
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
-    ''' <summary>
     ''' The screen saves a ticket's customer in customer_master and lists open jobs joined to it. That is
     ''' the view of the Sundry Debtors ledgers, so a name that is no customer yet gets the next Customer_id,
     ''' which the screen's insert into the view cannot add; the ticket is saved under that id, and its
@@ -39,7 +14,7 @@ Public Class ServiceBillPdfTests
     <Fact>
     Public Sub RepairTicketGetsItsNumberAndItsServiceNoteIsExportedToPdf()
         Dim shown As New List(Of String)
-        SignedIn("theme2", shown, Sub(pf)
+        SignedIn("Super Market", "theme2", shown, Sub(pf)
                                       Assert.IsType(Of parentForm1)(pf)
                                       ' parentForm1's Load always takes away the tab page that holds the service button
                                       ' (SetTabControl), so its click handler is run as the button would run it
@@ -82,7 +57,7 @@ Public Class ServiceBillPdfTests
     <Fact>
     Public Sub BillEntryIsSavedUnderItsNumberWithTheVatWorkedOut()
         Dim shown As New List(Of String)
-        SignedIn("theme1", shown, Sub(im)
+        SignedIn("Super Market", "theme1", shown, Sub(im)
                                       Menu(im, "BillEntryToolStripMenuItem")
                                       Dim b = Application.OpenForms.OfType(Of bill_entry)().Last()
                                       Try
@@ -127,7 +102,7 @@ Public Class ServiceBillPdfTests
         Dim csv = Path.Combine(Path.GetTempPath(), "jobsvc_purchase_GS-1001.csv")
         SupplierPdf(pdf)
         File.Delete(csv)
-        SignedIn("theme1", shown, Sub(im)
+        SignedIn("Super Market", "theme1", shown, Sub(im)
                                       Menu(im, "PDFPurchaseInvoiceImportToolStripMenuItem")
                                       Dim p = Application.OpenForms.OfType(Of Pdf_Purchase_invoice_Form)().Last()
                                       Try
