@@ -208,6 +208,7 @@ Public Class AccountsVoucherDetailForm
 
         obj.cmd.Parameters.AddWithValue("@fromDate", fromDateValue)
         obj.cmd.Parameters.AddWithValue("@toDate", toDateValue)
+        obj.cmd.Parameters.AddWithValue("@voucherType", If(String.IsNullOrEmpty(parentvoucherId), CObj(DBNull.Value), parentvoucherId))
 
         Dim ledgerNameExpr As String = If(language = "AR", "b.[ledger_name_ar]", "b.[ledger_name]")
         Dim oppLedgerNameExpr As String = If(language = "AR", "b_opp.[ledger_name_ar]", "b_opp.[ledger_name]")
@@ -217,7 +218,7 @@ Public Class AccountsVoucherDetailForm
             A.[credit_amount], ISNULL(A.[total], 0) AS [total], [notes], [entry_type],c.account_group_name, c_opp.account_group_name as opp_account_group_name, {oppLedgerNameExpr} as opp_ledger_name,
             ISNULL(A.[voucher_type], 0) AS [voucher_type], ISNULL(A.[entry_from], 0) AS [entry_from] 
             FROM [{InvoiceTableName}] A left outer join [account_ledger] B on a.ledger_name=b.id left outer join account_group C on c.id=b.parent_group left outer join [account_ledger] b_opp on a.opposit_ledger_name=b_opp.id left outer join account_group c_opp on c_opp.id=b_opp.parent_group 
-            where voucher_type ={parentvoucherId} and A.[date] >= @fromDate AND A.[date] <= @toDate and {GetCompanyBranchFilter("a")}
+            where voucher_type = @voucherType and A.[date] >= @fromDate AND A.[date] <= @toDate and {GetCompanyBranchFilter("a")}
             "
 
         Dim additionalConditions As New List(Of String)()
