@@ -150,7 +150,7 @@ Public Class AccountsVoucherForm
     ''' the debit total (Panel6) and row 1 the credit total (Panel7).
     ''' </summary>
     Private Sub layoutColums()
-        If Parent_Voucher = "Receipt" Or Parent_Voucher = "Contra" Or Parent_Voucher = "Journal" Then
+        If Parent_Voucher = "Receipt" Or Parent_Voucher = "Contra" Then
             'hide the debit total row
             If summaryLayout.RowCount > 0 Then
                 summaryLayout.RowStyles(0).SizeType = SizeType.Absolute
@@ -909,15 +909,15 @@ Public Class AccountsVoucherForm
     Private Function get_ledger_Name(targetLedgerName As String) As String
         ' Find the ledger id by English or Arabic name
         Dim read1 As New Class1
-        ' Returns the ledger id as text, not a name. It returns "0" when no ledger matches, so it
-        ' never returns an empty string, and the callers' IsNullOrEmpty checks always pass.
+        ' Returns the ledger id as text, not a name. It returns an empty string when no ledger
+        ' matches, so the callers' IsNullOrEmpty checks skip the tax entries.
         read1.gettable("SELECT [id] FROM [account_ledger] WHERE ([ledger_name] = " & "N'" & targetLedgerName & "' OR [ledger_name_ar] = N'" & targetLedgerName & "') and " & GetCompanyBranchFilter(""))
 
         If read1.dt.Rows.Count > 0 AndAlso Not IsDBNull(read1.dt.Rows(0)(0)) Then
             Return read1.dt.Rows(0)("id").ToString()
         End If
 
-        Return "0"
+        Return ""
     End Function
 
     ''' <summary>
@@ -1759,7 +1759,7 @@ Public Class AccountsVoucherForm
                     ElseIf Parent_Voucher = "Payment" Or Parent_Voucher = "Expenses" Then
                         amountTxt.Text = records_Gridview.Rows(e.RowIndex).Cells("debitamount").Value.ToString()
                     Else
-                        amountTxt.Text = records_Gridview.Rows(e.RowIndex).Cells("creditamount").Value.ToString()
+                        amountTxt.Text = records_Gridview.Rows(e.RowIndex).Cells("debitamount").Value.ToString()
                     End If
 
                     ' Restore VAT/CGST percentage and total for Expenses form (amount is already set above)
