@@ -31,7 +31,7 @@ Public Class Accounts_lock
 
     Private Sub Accounts_lock_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         obj.gettable("SELECT accounts_lock_date FROM [settings]")
-        If obj.dt.Rows.Count > 0 Then
+        If obj.dt.Rows.Count > 0 AndAlso obj.dt.Rows(0).Item(0).ToString <> "" Then
             DateTimePicker1.Value = obj.dt.Rows(0).Item(0).ToString
         End If
     End Sub
