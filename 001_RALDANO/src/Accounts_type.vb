@@ -33,15 +33,12 @@ Public Class Accounts_type
                 If a = MsgBoxResult.Ok Then
                     obj.cmd.Parameters.Clear()
                     obj.cmd.Parameters.AddWithValue("@id", ID_txt.Text)
-                    ' A replace deletes the row and inserts it again with the same id.
-                    obj.execon("delete accounts_type_master WHERE id=@id")
-                    obj.cmd.Parameters.Clear()
-                    obj.cmd.Parameters.AddWithValue("@id", ID_txt.Text)
                     obj.cmd.Parameters.AddWithValue("@acc_type_en", accounts_type_EN.Text)
                     obj.cmd.Parameters.AddWithValue("@acc_type_ar", accounts_type_AR.Text)
+                    ' A replace deletes the row and inserts it again with the same id, in one transaction.
                     ' The insert gives no column list, so the table's column order must be id,
                     ' English name, Arabic name.
-                    obj.execon("insert into accounts_type_master values (@id,@acc_type_en,@acc_type_ar)")
+                    obj.execon("SET XACT_ABORT ON; BEGIN TRANSACTION; delete accounts_type_master WHERE id=@id; insert into accounts_type_master values (@id,@acc_type_en,@acc_type_ar); COMMIT TRANSACTION;")
                     clear()
                     ID_txt.Text = ""
                     Me.ActiveControl = ID_txt
@@ -111,8 +108,8 @@ Public Class Accounts_type
 
     Private Sub deletebtn_Click(sender As Object, e As EventArgs) Handles deletebtn.Click
         Try
-            ' The id is checked as text, and only the exact text "1" is blocked.
-            If ID_txt.Text = "1" Then
+            ' The id is checked as a number, so forms such as "01" are blocked too.
+            If Val(ID_txt.Text) = 1 Then
                 MessageBox.Show("Primary Accounts Type can't delete..!!")
             Else
                 obj.cmd.Parameters.Clear()
