@@ -14,6 +14,7 @@ Public Class BalanceSheet_report
     Private FyEndDate As Date = Date.MinValue
     Private FyIsClosed As Boolean = False
     Private FyLabel As String = ""
+    Private lastLoadError As Exception = Nothing
 
 #Region "Company Branch Filter"
     Public ReadOnly Property DataSharing() As String
@@ -749,10 +750,12 @@ Public Class BalanceSheet_report
                 Dim updater As New UpdateClass9StoreProceedures()
                 updater.sp_Balance_Sheet()
                 updater.sp_Balance_Sheet_Summary()
+                lastLoadError = Nothing
                 dt = GetBalanceSheetData(fromdate.Value, todate.Value, cId, bId, -1D)
             End If
 
             PopulateGrid(dt)
+            If dt Is Nothing AndAlso lastLoadError IsNot Nothing Then Throw lastLoadError
 
         Catch ex As Exception
             MessageBox.Show("Error loading Balance Sheet report: " & ex.Message,
@@ -813,6 +816,7 @@ Public Class BalanceSheet_report
                         "ملف تقرير الميزانية العمومية غير موجود في: " & rptPath,
                         "Balance Sheet report template not found at: " & rptPath)
                     MessageBox.Show(errMsg, "Report File Missing", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    reportDoc.Dispose()
                     Exit Sub
                 End If
             End If
@@ -821,7 +825,13 @@ Public Class BalanceSheet_report
             ClassCrystalReport.ApplyReportLogon(reportDoc)
 
             ' Clears the viewer's previous source before the new one is attached.
+            Dim oldDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument =
+                TryCast(My.Forms.report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             My.Forms.report.CrystalReportViewer1.ReportSource = Nothing
+            If oldDoc IsNot Nothing AndAlso oldDoc IsNot reportDoc Then
+                oldDoc.Close()
+                oldDoc.Dispose()
+            End If
 
             ' Re-read at print time so the report uses the current shared financial year, which
             ' may differ from the one used for the on-screen load.
@@ -924,6 +934,7 @@ Public Class BalanceSheet_report
             obj.cmd.Parameters.AddWithValue("@financialYear", If(FinancialYearId > 0, CType(FinancialYearId, Object), DBNull.Value))
             Return obj.gettablestore("sp_Balance_Sheet")
         Catch ex As Exception
+            lastLoadError = ex
             Return Nothing
         End Try
     End Function

@@ -152,6 +152,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
 
     Public Class ReportDocument
+        Implements IDisposable
 
         ' The file name asked for; a missing file is no error here, there is no layout to read.
         ' A loaded report has one table, named after the file, that stands for the layout's tables:
@@ -208,6 +209,16 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Else
                 IO.File.WriteAllText(dest.DiskFileName, ReportOutput.PlainText(Me, RecordSelectionFormula), System.Text.Encoding.UTF8)
             End If
+        End Sub
+
+        ' Unloads the report: its file and the tables with their logons and data are let go.
+        Public Sub Close()
+            _FileName = ""
+            Database.Tables.Items.Clear()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
     End Class
 
