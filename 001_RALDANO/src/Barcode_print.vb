@@ -377,7 +377,7 @@ Public Class Barcode_print
                 CurrentStock = Val(obj.dt.Rows(0)(0).ToString())
             End If
 
-            If conversion = 1 Then
+            If conversion = 1 OrElse conversion = 0 Then
                 stock_lbl.Text = CurrentStock
             Else
                 ' Splits base units into whole packs and leftover units. For example, 25 units at
