@@ -41,7 +41,7 @@ Public Class BranchListForm
             Dim cp As New ClassPermission
             userPermission = cp.GetPermission("Branch Master")
             If String.IsNullOrEmpty(userPermission) Then userPermission = cp.GetPermission("Branch Profile")
-            If String.IsNullOrEmpty(userPermission) Then userPermission = "full permission"
+            If String.IsNullOrEmpty(userPermission) Then userPermission = "deny"
 
             Select Case userPermission
                 Case "deny", "read"
@@ -52,8 +52,8 @@ Public Class BranchListForm
                     new_btn.Enabled = True
             End Select
         Catch ex As Exception
-            userPermission = "full permission"
-            new_btn.Enabled = True
+            userPermission = "deny"
+            new_btn.Enabled = False
         End Try
     End Sub
 
