@@ -132,7 +132,7 @@ Public Class BrandForm
                 ' COALESCE turns the empty-table NULL into 0, so the next id is 1 here as well.
                 obj.gettable("SELECT COALESCE(MAX(id), 0) FROM public.brand_master WHERE " & GetCompanyBranchFilter())
             End If
-            ' Every fallback gives id 1: no row, NULL, empty text, or an exception in the Catch.
+            ' Every fallback gives id 1: no row, NULL or empty text. An exception leaves id 0.
             ' If the value does not parse, maxId stays 0, which also gives 1.
             If obj.dt.Rows.Count > 0 AndAlso Not IsDBNull(obj.dt.Rows(0)(0)) AndAlso obj.dt.Rows(0)(0).ToString() <> "" Then
                 Dim maxId As Long = 0
@@ -142,7 +142,8 @@ Public Class BrandForm
                 id_number = 1
             End If
         Catch ex As Exception
-            id_number = 1
+            id_number = 0
+            MsgBox("Error loading next id: " & ex.Message, , "Data Fetch Error")
         End Try
     End Sub
 
@@ -413,10 +414,11 @@ Public Class BrandForm
                 End If
 
                 Try
-                    Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), id_number)
+                    Dim deleteId As Integer
+                    Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
                     If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                         obj.cmd.Parameters.Clear()
-                        obj.cmd.Parameters.AddWithValue("@id", id_number)
+                        obj.cmd.Parameters.AddWithValue("@id", deleteId)
                         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                             obj.execon("DELETE FROM [Brand_master] WHERE id = @id AND " & GetCompanyBranchFilter())
                         Else
