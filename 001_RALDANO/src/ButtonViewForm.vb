@@ -441,7 +441,7 @@ Public Class ButtonViewForm
         panel_size_str = itemPanel.Width
         If language = "AR" Then
             margin_left = 10
-            margin_right = panel_size_str
+            margin_right = panel_size_str - item_width - 5
         Else
 
             margin_left = 10
@@ -450,6 +450,9 @@ Public Class ButtonViewForm
         End If
 
         ' Tiles of the previously chosen category are removed before the new query runs.
+        For k As Integer = itemPanel.Controls.Count - 1 To 0 Step -1
+            DisposeItemTile(itemPanel.Controls(k))
+        Next
         itemPanel.Controls.Clear() ' remove existing buttons
         itemPanel.HorizontalScroll.Enabled = False ' Disable horizontal scroll
         itemPanel.HorizontalScroll.Visible = False ' Disable horizontal scrollbar visibility
@@ -535,11 +538,11 @@ Public Class ButtonViewForm
                 Dim gap As Integer = 10
                 If language = "AR" Then
                     ' Arabic layout steps x leftwards by tile width plus margin. It starts a new
-                    ' row back at the panel width when too little room is left.
+                    ' row back at the right edge when too little room is left.
                     If ((margin_right - item_width - (margin + item_width)) <= 5) Then
                         ' A new row moves down by one tile height plus the 10 pixel gap.
                         margin_left = margin_left + (item_hieght + gap)
-                        margin_right = panel_size_str
+                        margin_right = panel_size_str - item_width - 5
                     Else
                         margin_right = margin_right - (item_width + margin)
                     End If
@@ -579,11 +582,14 @@ Public Class ButtonViewForm
 
                     Try
                         Dim photoAsBytes() As Byte = CType(obj.dt.Rows(i)(5), Byte())
-                        Dim data As New MemoryStream(photoAsBytes)
-                        ' The thumbnail is always 103x60, whatever size pc has. A blob that is not
-                        ' a readable image leaves pc.Image as Nothing, and the tile is still
-                        ' shown.
-                        pc.Image = System.Drawing.Image.FromStream(data).GetThumbnailImage(103, 60, Nothing, IntPtr.Zero)
+                        Using data As New MemoryStream(photoAsBytes)
+                            ' The thumbnail is always 103x60, whatever size pc has. A blob that is not
+                            ' a readable image leaves pc.Image as Nothing, and the tile is still
+                            ' shown.
+                            Using fullImage As System.Drawing.Image = System.Drawing.Image.FromStream(data)
+                                pc.Image = fullImage.GetThumbnailImage(103, 60, Nothing, IntPtr.Zero)
+                            End Using
+                        End Using
                     Catch ex As Exception
                     End Try
 
@@ -643,6 +649,22 @@ Public Class ButtonViewForm
             Next
         End If
 
+    End Sub
+    Private Sub DisposeItemTile(ctrl As Control)
+        For k As Integer = ctrl.Controls.Count - 1 To 0 Step -1
+            DisposeItemTile(ctrl.Controls(k))
+        Next
+        If TypeOf ctrl Is Guna.UI.WinForms.GunaPictureBox Then
+            Dim pic As Guna.UI.WinForms.GunaPictureBox = DirectCast(ctrl, Guna.UI.WinForms.GunaPictureBox)
+            If pic.Image IsNot Nothing Then
+                Dim img As Image = pic.Image
+                pic.Image = Nothing
+                img.Dispose()
+            End If
+        End If
+        Dim ownFont As Font = If(ctrl.Font IsNot itemPanel.Font, ctrl.Font, Nothing)
+        ctrl.Dispose()
+        If ownFont IsNot Nothing Then ownFont.Dispose()
     End Sub
     ' Event handler that works for any of our item buttons
     Private Sub DynamicItem_Click(sender As Object, e As EventArgs)
