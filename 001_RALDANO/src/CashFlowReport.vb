@@ -15,6 +15,7 @@ Public Class CashFlowReport
     Dim FyEndDate As Date = Date.MinValue
     Dim FyIsClosed As Boolean = False
     Dim FyLabel As String = ""
+    Dim cashFlowLoadError As Exception = Nothing
 
     Public ReadOnly Property DataSharing As String
         Get
@@ -524,6 +525,9 @@ Public Class CashFlowReport
             End If
 
             PopulateGrid(dt)
+            If dt Is Nothing AndAlso cashFlowLoadError IsNot Nothing Then
+                MessageBox.Show("Error loading Cash Flow report: " & cashFlowLoadError.Message, "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
 
         Catch ex As Exception
             MessageBox.Show("Error loading Cash Flow report: " & ex.Message, "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -553,8 +557,9 @@ Public Class CashFlowReport
     End Sub
 
     Public Sub reportshow()
+        Dim report As ReportDocument = Nothing
         Try
-            Dim report As New ReportDocument
+            report = New ReportDocument
             Dim crystalreportpath As String = ""
 
             If language = "AR" Then
@@ -577,13 +582,19 @@ Public Class CashFlowReport
                                            "ملف تقرير التدفق النقدي غير موجود في: " & crystalreportpath,
                                            "Cash Flow report template not found at: " & crystalreportpath)
                     MessageBox.Show(msg, "Report File Missing", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    report.Dispose()
                     Return
                 End If
             End If
 
             report.Load(crystalreportpath)
             ClassCrystalReport.ApplyReportLogon(report)
+            Dim previousReport As ReportDocument = TryCast(My.Forms.report.CrystalReportViewer1.ReportSource, ReportDocument)
             My.Forms.report.CrystalReportViewer1.ReportSource = Nothing
+            If previousReport IsNot Nothing AndAlso previousReport IsNot report Then
+                previousReport.Close()
+                previousReport.Dispose()
+            End If
             ' The financial year is read again at print time, so the report uses the current
             ' shared value rather than the one read at load.
             FinancialYearId = CInt(Val(Class_sharedData.financialYear))
@@ -615,6 +626,10 @@ Public Class CashFlowReport
             My.Forms.report.BringToFront()
 
         Catch ex As Exception
+            If report IsNot Nothing AndAlso report IsNot My.Forms.report.CrystalReportViewer1.ReportSource Then
+                report.Close()
+                report.Dispose()
+            End If
             MessageBox.Show("Error opening Cash Flow report: " & ex.Message, "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -656,6 +671,7 @@ Public Class CashFlowReport
                              Optional compId As Integer = 1,
                              Optional brId As Integer = 1) As DataTable
         Try
+            cashFlowLoadError = Nothing
             ' obj.cmd is reused across calls, so its parameters are cleared first. Otherwise those
             ' from an earlier call would still be attached.
             obj.cmd.Parameters.Clear()
@@ -675,6 +691,7 @@ Public Class CashFlowReport
             Return obj.gettablestore("sp_Cash_Flow_Report")
 
         Catch ex As Exception
+            cashFlowLoadError = ex
             Return Nothing
         End Try
     End Function
