@@ -23,7 +23,7 @@ Public Class Cash_in_hand
                     Dim str_date = obj.dt.Rows(i)(5).ToString
                     Dim str_dt = CDate(str_date)
                     str_dt.ToShortDateString()
-                    .Rows.Add(obj.dt.Rows(i)(0).ToString, obj.dt.Rows(i)(1).ToString, trx_owner_name, obj.dt.Rows(i)(5).ToString, obj.dt.Rows(i)(4).ToString)
+                    .Rows.Add(obj.dt.Rows(i)(0).ToString, obj.dt.Rows(i)(1).ToString, trx_owner_name, str_dt.ToShortDateString(), obj.dt.Rows(i)(4).ToString)
                     .Rows(i).Height = 40
                     .CurrentRow.Selected = False
                     Dim total As Integer = .RowCount - 1
