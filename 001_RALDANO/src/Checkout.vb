@@ -445,6 +445,7 @@ Public Class Checkout
                 cashTotal = 0D
                 amtReceived_txt.Text = "0.00"
                 lastSelectedMethod = "online"
+                CalculateCheckout()
                 Exit Sub
             End If
         End If
