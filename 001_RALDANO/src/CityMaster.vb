@@ -260,9 +260,9 @@ Public Class CityMaster
             ElseIf records_Gridview.Columns(e.ColumnIndex).Name = "delBtn" Then
                 ' Perform actions for the delBtn
                 Try
-                    id_number = CInt(records_Gridview.Rows(e.RowIndex).Cells("ID").Value)
+                    Dim delete_id As String = CInt(records_Gridview.Rows(e.RowIndex).Cells("ID").Value)
                     Dim tableName As String = "cityMaster"
-                    ClassDelete.DelData(tableName, id_number)
+                    ClassDelete.DelData(tableName, delete_id)
 
                     ' The grid is reloaded after the delete so the removed row disappears.
                     Me.datafetch()
