@@ -15,8 +15,13 @@ Public Class Class1
                 st = "server=" + ClassDatabaseCredentials.serverName + ";integrated security=true;" +
                         "database=" + ClassDatabaseCredentials.DatabaseName + ";Max Pool Size=500;"
             Else
-                st = "server=" + ClassDatabaseCredentials.serverName + ";uid=" + ClassDatabaseCredentials.DbUserName + ";pwd=" + ClassDatabaseCredentials.DbPassword + ";" +
-                        "database=" + ClassDatabaseCredentials.DatabaseName + ";Max Pool Size=500;"
+                Dim csb As New SqlConnectionStringBuilder()
+                csb.DataSource = ClassDatabaseCredentials.serverName
+                csb.UserID = ClassDatabaseCredentials.DbUserName
+                csb.Password = ClassDatabaseCredentials.DbPassword
+                csb.InitialCatalog = ClassDatabaseCredentials.DatabaseName
+                csb.MaxPoolSize = 500
+                st = csb.ConnectionString
             End If
 
             con = New SqlConnection(st)
@@ -38,13 +43,13 @@ Public Class Class1
     Public Function getconn() As SqlConnection
         Try
 
-            ' If Open fails, the connection is returned unopened and the error appears when the
-            ' command runs.
+            ' If Open fails, the error is passed on to the caller.
             If con IsNot Nothing AndAlso Not con.State = ConnectionState.Open Then
                 con.Open()
             End If
 
         Catch ex As Exception
+            Throw
         End Try
         cmd.Connection = con
         Return con
