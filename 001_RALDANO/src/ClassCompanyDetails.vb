@@ -154,7 +154,9 @@ Public Class ClassCompanyDetails
                     ' The cast requires the logo column to hold binary data.
                     Dim bytearr() As Byte = CType(dr("logo"), Byte())
                     Using ms As New IO.MemoryStream(bytearr)
-                        Me.Logo = Image.FromStream(ms)
+                        Using img As Image = Image.FromStream(ms)
+                            Me.Logo = New Bitmap(img)
+                        End Using
                     End Using
                 Else
                     Me.Logo = Nothing
@@ -166,8 +168,7 @@ Public Class ClassCompanyDetails
                 ' their case.
                 Dim qry As String = "SELECT company_name_ar, company_name_en, COALESCE(tin, '') AS tax_no, COALESCE(""commercialRegisterNo"", '') AS cr_no, COALESCE(license_no, '') AS license_no, COALESCE(mobile, '') AS mobile_no, COALESCE(""Telephone"", '') AS lan_no, COALESCE(district, '') AS district, COALESCE(district_ar, '') AS district_ar, COALESCE(""StreetName"", '') AS street_name, COALESCE(""StreetName_ar"", '') AS street_name_ar, COALESCE(""Additional_StreetName"", '') AS add_street_name, COALESCE(""Additional_StreetName_ar"", '') AS add_street_name_ar, COALESCE(building_no, '') AS building_no, COALESCE(""PlotIdentification"", '') AS plot_id, COALESCE(pincode, '') AS pincode FROM public.company_profile WHERE id = " & companyId
                 obj.gettable(qry)
-                ' An id with no row still falls through to the cache below, so later loads of that
-                ' id return empty fields.
+                ' With no row, Load ends before caching, so a later call queries again.
                 If Not obj.dt Is Nothing AndAlso obj.dt.Rows.Count > 0 Then
                     Dim dr As DataRow = obj.dt.Rows(0)
 
@@ -199,6 +200,8 @@ Public Class ClassCompanyDetails
                     Me.AdditionalStreetName = If(IsDBNull(dr("add_street_name")), "", dr("add_street_name").ToString())
 
                     Me.AdditionalStreetNameAR = If(IsDBNull(dr("add_street_name_ar")), "", dr("add_street_name_ar").ToString())
+                Else
+                    Exit Sub
                 End If
 
             End If
