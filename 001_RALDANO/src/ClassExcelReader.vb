@@ -386,7 +386,12 @@ Public Class ClassExcelReader
         Try
             Dim xdoc As XDocument = XDocument.Load(filePath)
             ' Row and Cell are matched by local name only, so any namespace prefix is accepted.
-            Dim rowsList = xdoc.Descendants().Where(Function(e) String.Equals(e.Name.LocalName, "Row", StringComparison.OrdinalIgnoreCase)).ToList()
+            ' Rows come from the first Worksheet that has any, or from the whole document when
+            ' there is no Worksheet element.
+            Dim isRow As Func(Of XElement, Boolean) = Function(e) String.Equals(e.Name.LocalName, "Row", StringComparison.OrdinalIgnoreCase)
+            Dim rowScope As XContainer = xdoc.Descendants().FirstOrDefault(Function(e) String.Equals(e.Name.LocalName, "Worksheet", StringComparison.OrdinalIgnoreCase) AndAlso e.Descendants().Any(isRow))
+            If rowScope Is Nothing Then rowScope = xdoc
+            Dim rowsList = rowScope.Descendants().Where(isRow).ToList()
             If rowsList.Count = 0 Then Return Nothing
 
             Dim allRows As New List(Of Dictionary(Of Integer, String))()
@@ -490,9 +495,8 @@ Public Class ClassExcelReader
             ' The text is decoded as UTF-8 unless a byte order mark says otherwise; a charset
             ' declared in the page is not read.
             Dim html As String = System.IO.File.ReadAllText(filePath, System.Text.Encoding.UTF8)
-            ' Only lowercase <table or <tr passes this check, while the patterns below match
-            ' either case.
-            If Not html.Contains("<table") AndAlso Not html.Contains("<tr") Then
+            ' This check and the patterns below match <table and <tr in either case.
+            If html.IndexOf("<table", StringComparison.OrdinalIgnoreCase) < 0 AndAlso html.IndexOf("<tr", StringComparison.OrdinalIgnoreCase) < 0 Then
                 Return Nothing
             End If
 
@@ -792,8 +796,9 @@ Public Class ClassExcelReader
 
     ''' <summary>
     ''' Walks the BIFF record stream once and builds a grid of text values keyed by row and column.
-    ''' Only the shared-string, inline-string, number, RK, MULRK and formula records produce cells;
-    ''' every other record is skipped by its length.
+    ''' Only the shared-string, inline-string, number, RK, MULRK, formula and formula-string records
+    ''' produce cells; every other record is skipped by its length. The walk stops at the end of
+    ''' the first sheet that holds cells.
     ''' </summary>
     Private Shared Function DecodeBiff8Stream(bytes As Byte()) As DataTable
         Try
@@ -801,6 +806,8 @@ Public Class ClassExcelReader
             Dim sheetData As New Dictionary(Of Integer, Dictionary(Of Integer, String))() ' sheet row -> column index -> value
             Dim maxColIdxF As Integer = -1
             Dim maxRowIdxF As Integer = -1
+            Dim pendingStrRow As Integer = -1
+            Dim pendingStrCol As Integer = -1
 
             Dim pos As Integer = 0
             ' Each record is a two-byte opcode and a two-byte body length followed by the body.
@@ -823,10 +830,12 @@ Public Class ClassExcelReader
                                 ' bytes in.
                                 Dim uniqueCount As Integer = BitConverter.ToInt32(bytes, pos + 4)
                                 Dim pOffset As Integer = pos + 8
+                                Dim segEnd As Integer = pos + recLen
 
                                 Dim loadedCount As Integer = 0
-                                While pOffset < pos + recLen AndAlso loadedCount < uniqueCount
-                                    If pOffset + 3 > pos + recLen Then Exit While
+                                While loadedCount < uniqueCount
+                                    If pOffset >= segEnd AndAlso Not NextSstContinue(bytes, pOffset, segEnd) Then Exit While
+                                    If pOffset + 3 > segEnd Then Exit While
                                     ' Each string starts with a 16-bit character count and an
                                     ' option byte. Bit 0 selects UTF-16 over 8-bit characters. Bit
                                     ' 3 adds a 2-byte rich-text run count and bit 2 adds a 4-byte
@@ -839,25 +848,48 @@ Public Class ClassExcelReader
                                     Dim hasExt As Boolean = (flags And 4) <> 0
                                     Dim hasRich As Boolean = (flags And 8) <> 0
 
+                                    Dim richRuns As Integer = 0
+                                    Dim extSize As Integer = 0
                                     If hasRich Then
-                                        If pOffset + 2 <= pos + recLen Then pOffset += 2
+                                        If pOffset + 2 <= segEnd Then richRuns = BitConverter.ToUInt16(bytes, pOffset) : pOffset += 2
                                     End If
                                     If hasExt Then
-                                        If pOffset + 4 <= pos + recLen Then pOffset += 4
+                                        If pOffset + 4 <= segEnd Then extSize = BitConverter.ToInt32(bytes, pOffset) : pOffset += 4
                                     End If
 
                                     ' The count is in characters, so 5 UTF-16 characters take 10
                                     ' bytes and 5 8-bit characters take 5. 8-bit strings are
-                                    ' decoded with the system code page.
-                                    Dim bytesToRead As Integer = strLen * If(isHighByte, 2, 1)
-                                    If pOffset + bytesToRead <= bytes.Length Then
-                                        Dim sVal As String = If(isHighByte, Encoding.Unicode.GetString(bytes, pOffset, bytesToRead), Encoding.Default.GetString(bytes, pOffset, bytesToRead))
-                                        sharedStrings.Add(sVal)
-                                        pOffset += bytesToRead
-                                        loadedCount += 1
-                                    Else
-                                        Exit While
-                                    End If
+                                    ' decoded with the system code page. Characters that run into
+                                    ' a CONTINUE record resume after its option byte, whose bit 0
+                                    ' gives the width from there on.
+                                    Dim charsLeft As Integer = strLen
+                                    Dim sb As New StringBuilder()
+                                    While charsLeft > 0
+                                        If pOffset >= segEnd Then
+                                            If Not NextSstContinue(bytes, pOffset, segEnd) OrElse pOffset >= segEnd Then Exit While
+                                            isHighByte = (bytes(pOffset) And 1) <> 0
+                                            pOffset += 1
+                                        End If
+                                        Dim width As Integer = If(isHighByte, 2, 1)
+                                        Dim chunk As Integer = Math.Min(charsLeft, (segEnd - pOffset) \ width)
+                                        If chunk <= 0 Then Exit While
+                                        sb.Append(If(isHighByte, Encoding.Unicode.GetString(bytes, pOffset, chunk * 2), Encoding.Default.GetString(bytes, pOffset, chunk)))
+                                        pOffset += chunk * width
+                                        charsLeft -= chunk
+                                    End While
+                                    If charsLeft > 0 Then Exit While
+                                    sharedStrings.Add(sb.ToString())
+                                    loadedCount += 1
+
+                                    ' Rich-text runs take 4 bytes each and are followed by the
+                                    ' extension data; both come after the characters.
+                                    Dim toSkip As Long = CLng(richRuns) * 4 + extSize
+                                    While toSkip > 0
+                                        If pOffset >= segEnd AndAlso Not NextSstContinue(bytes, pOffset, segEnd) Then Exit While
+                                        Dim stepLen As Integer = CInt(Math.Min(toSkip, CLng(segEnd - pOffset)))
+                                        pOffset += stepLen
+                                        toSkip -= stepLen
+                                    End While
                                 End While
                             End If
                         Catch
@@ -967,16 +999,51 @@ Public Class ClassExcelReader
                         If recLen >= 14 Then
                             Dim r As Integer = BitConverter.ToUInt16(bytes, pos)
                             Dim c As Integer = BitConverter.ToUInt16(bytes, pos + 2)
-                            ' Only the 8 bytes at offset 6 are read, as a double; the formula
-                            ' itself is not evaluated.
-                            Dim numVal As Double = BitConverter.ToDouble(bytes, pos + 6)
+                            ' The cached result at offset 6 is read; the formula itself is not
+                            ' evaluated. When bytes 12-13 are FFFF, byte 6 gives the result
+                            ' type: 0 text (held in the STRING record that follows), 1 boolean,
+                            ' 2 error, 3 empty text. Otherwise the 8 bytes are a double.
+                            Dim cellText As String
+                            If BitConverter.ToUInt16(bytes, pos + 12) = &HFFFF Then
+                                Select Case bytes(pos + 6)
+                                    Case 0
+                                        cellText = ""
+                                        pendingStrRow = r
+                                        pendingStrCol = c
+                                    Case 1
+                                        cellText = If(bytes(pos + 8) <> 0, "TRUE", "FALSE")
+                                    Case 2
+                                        cellText = BiffErrorText(bytes(pos + 8))
+                                    Case Else
+                                        cellText = ""
+                                End Select
+                            Else
+                                Dim numVal As Double = BitConverter.ToDouble(bytes, pos + 6)
+                                cellText = numVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                            End If
 
                             If Not sheetData.ContainsKey(r) Then sheetData(r) = New Dictionary(Of Integer, String)()
-                            sheetData(r)(c) = numVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
+                            sheetData(r)(c) = cellText
 
                             If c > maxColIdxF Then maxColIdxF = c
                             If r > maxRowIdxF Then maxRowIdxF = r
                         End If
+
+                    Case &H207 ' STRING (text result of the preceding formula)
+                        If pendingStrRow >= 0 AndAlso recLen >= 3 Then
+                            Dim strLen As UShort = BitConverter.ToUInt16(bytes, pos)
+                            Dim isHighByte As Boolean = (bytes(pos + 2) And 1) <> 0
+                            Dim bytesToRead As Integer = strLen * If(isHighByte, 2, 1)
+                            If pos + 3 + bytesToRead <= pos + recLen Then
+                                sheetData(pendingStrRow)(pendingStrCol) = If(isHighByte, Encoding.Unicode.GetString(bytes, pos + 3, bytesToRead), Encoding.Default.GetString(bytes, pos + 3, bytesToRead))
+                            End If
+                        End If
+                        pendingStrRow = -1
+
+                    Case &HA ' EOF
+                        ' The workbook globals end before any cell record, so the first EOF
+                        ' after cells closes the first sheet that holds data.
+                        If sheetData.Count > 0 Then Exit While
                 End Select
 
                 pos += recLen
@@ -1036,6 +1103,42 @@ Public Class ClassExcelReader
     End Function
 
     ''' <summary>
+    ''' Moves to the body of the CONTINUE record that starts at segEnd, if there is one.
+    ''' </summary>
+    Private Shared Function NextSstContinue(bytes As Byte(), ByRef pOffset As Integer, ByRef segEnd As Integer) As Boolean
+        If segEnd + 4 > bytes.Length OrElse BitConverter.ToUInt16(bytes, segEnd) <> &H3C Then Return False
+        Dim contLen As Integer = BitConverter.ToUInt16(bytes, segEnd + 2)
+        If segEnd + 4 + contLen > bytes.Length Then Return False
+        pOffset = segEnd + 4
+        segEnd = pOffset + contLen
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Gives the display text of a BIFF error code.
+    ''' </summary>
+    Private Shared Function BiffErrorText(ByVal code As Byte) As String
+        Select Case code
+            Case &H0
+                Return "#NULL!"
+            Case &H7
+                Return "#DIV/0!"
+            Case &HF
+                Return "#VALUE!"
+            Case &H17
+                Return "#REF!"
+            Case &H1D
+                Return "#NAME?"
+            Case &H24
+                Return "#NUM!"
+            Case &H2A
+                Return "#N/A"
+            Case Else
+                Return ""
+        End Select
+    End Function
+
+    ''' <summary>
     ''' Unpacks a 32-bit RK value. Bit 0 means divide by 100. Bit 1 means the upper 30 bits are a
     ''' signed integer; otherwise they are the high 30 bits of a double whose remaining bits are
     ''' zero.
@@ -1070,7 +1173,7 @@ Public Class ClassExcelReader
         Try
             ' Encodings are tried in order, and the first one that yields a data row wins. An
             ' attempt that throws or gives no rows moves on to the next.
-            Dim encodings As System.Text.Encoding() = {New UTF8Encoding(True), System.Text.Encoding.UTF8, System.Text.Encoding.Default}
+            Dim encodings As System.Text.Encoding() = {New UTF8Encoding(True, True), New UTF8Encoding(False, True), System.Text.Encoding.Default}
 
             For Each enc As System.Text.Encoding In encodings
                 Try
