@@ -806,8 +806,8 @@ SELECT CASE WHEN OBJECT_ID('dbo.opening_stock', 'U') IS NOT NULL
         ' Header total: each product of quantity and cost is rounded to 5 places, then the sum is
         ' rounded again. Example: 2 units at 1.5 plus 3 units at 0.25 give 3.75.
         For Each row As DataRow In dtClosingStock.Rows
-            Dim qty As Decimal = Convert.ToDecimal(row("CurrentStock"))
-            Dim cost As Decimal = Convert.ToDecimal(row("UnitCost"))
+            Dim qty As Decimal = Math.Round(Convert.ToDecimal(row("CurrentStock")), 3)
+            Dim cost As Decimal = Math.Round(Convert.ToDecimal(row("UnitCost")), 5)
             If qty > 0D Then
                 totalAmount += Math.Round(qty * cost, 5)
             End If
