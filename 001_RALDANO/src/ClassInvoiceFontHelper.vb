@@ -201,7 +201,9 @@ Public Class ClassInvoiceFontHelper
                                    Optional voucherType As Object = Nothing) As Font
         ' The brush is discarded, so any colour from the settings is lost through this overload.
         Dim dummyBrush As Drawing.Brush = Brushes.Black
-        Return GetFont(fieldName, companyId, branchId, defaultFontFamily, defaultSize, defaultStyle, dummyBrush, voucherType)
+        Dim result As Font = GetFont(fieldName, companyId, branchId, defaultFontFamily, defaultSize, defaultStyle, dummyBrush, voucherType)
+        If dummyBrush IsNot Brushes.Black Then dummyBrush.Dispose()
+        Return result
     End Function
 
 End Class
