@@ -101,7 +101,7 @@ Public Class ClassInvoicePrintFields
         ''' </summary>
         Public Sub invoicePrintingFields(ByVal Parent_Voucher As String)
             ' Any failure (query error, missing connection, a Nothing voucher name on the
-            ' PostgreSQL path) is swallowed here, leaving the properties as far as the loop got:
+            ' PostgreSQL path) is passed on to the caller, leaving the properties as far as the loop got:
             ' unchanged, or only partly filled.
             Try
                 ' An empty CompanyId means the shared login data has not been read yet. Reloading
@@ -212,7 +212,7 @@ Public Class ClassInvoicePrintFields
                     End If
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
         End Sub
 
