@@ -124,6 +124,7 @@ Public Class ClassJournalEntries
     Dim AccountVoucherTableName As String
 
     Dim new_accountNumber As String
+    Dim new_accountCounter As String
     Dim entry_type_str As String = ""
     Dim sl_no_str As String = ""
 
@@ -308,6 +309,7 @@ GROUP BY
             ' A copy is needed because later calls inside the loop reload obj.dt and would replace
             ' the rows being walked.
             Dim dt As DataTable = obj.dt.Copy()
+            new_accountNumber = ""
 
             ' Each row holds one payment type of the invoice, with its payment lines summed. A
             ' "Credit" type uses the client ledger as its payment ledger.
@@ -413,7 +415,7 @@ GROUP BY
                 If payment_type_Name <> "Credit" AndAlso clientLedger_name <> "" AndAlso clientLedger_name <> "Cash A/c" Then
                     ' One voucher number is drawn per invoice and shared by all of its payment
                     ' rows. The stored counter is updated at once.
-                    If bt = 0 Then
+                    If String.IsNullOrEmpty(new_accountNumber) Then
                         accountsVoucherNewnumber()
                         updateInv_no()
                     End If
@@ -426,7 +428,7 @@ GROUP BY
                         account_vouchertype = Val(obj.dt.Rows(0)(0).ToString())
                     End If
 
-                    entry_type_str = "Multi Entry"
+                    entrytype = "Multi Entry"
                     time_str = new_time_str
                     sl_no_str = 1
 
@@ -610,17 +612,18 @@ GROUP BY
     Public Sub accountsVoucherNewnumber()
 
         obj.gettable("SELECT  [voucher_prefix], [voucher_no_start] FROM [voucher_type_master] where  " & GetCompanyBranchFilter() & "  and voucher_name  = N'" & AccountVoucherName & "'  ")
-        new_accountNumber = obj.dt.Rows(0)(0).ToString() & (Val(obj.dt.Rows(0)(1).ToString()) + 1)
+        new_accountCounter = CStr(Val(obj.dt.Rows(0)(1).ToString()) + 1)
+        new_accountNumber = obj.dt.Rows(0)(0).ToString() & new_accountCounter
     End Sub
 
     ''' <summary>
-    ''' Writes the generated number into voucher_no_start, which accountsVoucherNewnumber reads as
+    ''' Writes the numeric part of the generated number into voucher_no_start, which accountsVoucherNewnumber reads as
     ''' the last used number.
     ''' </summary>
     Private Sub updateInv_no()
         obj.cmd.Parameters.Clear()
 
-        obj.cmd.Parameters.AddWithValue("@voucherNumber", new_accountNumber)
+        obj.cmd.Parameters.AddWithValue("@voucherNumber", new_accountCounter)
 
         obj.execon("update [voucher_type_master] set [voucher_no_start] = @voucherNumber  where  " & GetCompanyBranchFilter() & "  and voucher_name  = N'" & AccountVoucherName & "'  ")
     End Sub
