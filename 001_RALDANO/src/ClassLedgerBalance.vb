@@ -64,16 +64,22 @@ Public Class ClassLedgerBalance
     ''' </summary>
     Private Sub ApplyBalanceFromRow(row As DataRow)
         openingAccoutsMode = row.Item(0).ToString
-        ledgeropeningBalance = Val(row.Item(1).ToString)
-        ledgerDebit = Val(row.Item(2).ToString)
-        ledgerCredit = Val(row.Item(3).ToString)
+        ledgeropeningBalance = ParseAmount(row.Item(1).ToString)
+        ledgerDebit = ParseAmount(row.Item(2).ToString)
+        ledgerCredit = ParseAmount(row.Item(3).ToString)
         ledgerGroup = row.Item(4).ToString
         If Class_sharedData.ledger_for_debit.Contains(ledgerGroup) Then
-            ledgerBalance = Format(Val(ledgeropeningBalance) + Val(ledgerDebit) - Val(ledgerCredit), "0.00")
+            ledgerBalance = Format(ledgeropeningBalance + ledgerDebit - ledgerCredit, "0.00")
         Else
-            ledgerBalance = Format(Val(ledgeropeningBalance) + Val(ledgerCredit) - Val(ledgerDebit), "0.00")
+            ledgerBalance = Format(ledgeropeningBalance + ledgerCredit - ledgerDebit, "0.00")
         End If
     End Sub
+
+    Private Shared Function ParseAmount(text As String) As Decimal
+        Dim result As Decimal
+        Decimal.TryParse(text, Globalization.NumberStyles.Any, Globalization.CultureInfo.CurrentCulture, result)
+        Return result
+    End Function
 
     ''' <summary>
     ''' The result is left in ledgerBalance and never thrown. Empty, whitespace, non-numeric or
