@@ -53,7 +53,9 @@ Public Class ClassPageHeader
         ' Shrinks by one point per step and stops at 10 points even if the text still overflows.
         ' For example, the 16-point Arabic font takes at most six steps.
         While size.Width > maxWidth AndAlso currentFont.Size > 10
-            currentFont = New Font(currentFont.FontFamily, currentFont.Size - 1, currentFont.Style)
+            Dim nextFont As New Font(currentFont.FontFamily, currentFont.Size - 1, currentFont.Style)
+            If currentFont IsNot baseFont Then currentFont.Dispose()
+            currentFont = nextFont
             size = e.Graphics.MeasureString(text, currentFont)
         End While
 
@@ -98,12 +100,13 @@ Public Class ClassPageHeader
             Try
                 Dim imgData As Byte() = row("logo")
                 Using ms As New System.IO.MemoryStream(imgData)
-                    Dim logoImg As Image = Image.FromStream(ms)
+                    Using logoImg As Image = Image.FromStream(ms)
                     ' The logo is scaled to 100 by 100 and centred at x = (790 - 100) / 2 = 345.
                     Dim logoWidth As Integer = labelheaderColonSpacing
                     Dim logoHeight As Integer = labelheaderColonSpacing
                     Dim xPos As Integer = CInt((pageWidth - logoWidth) / 2)
                     e.Graphics.DrawImage(logoImg, xPos, y, logoWidth, logoHeight)
+                    End Using
                 End Using
             Catch ex As Exception
                 ' On a bad image, a placeholder is drawn and y advances 25. A drawn logo adds only
@@ -124,6 +127,8 @@ Public Class ClassPageHeader
         Dim arFont = GetAutoFontSize(e, companyNameAR, maxHeaderWidth, arabicFont)
         e.Graphics.DrawString(companyNameEN, enFont, brush, margin, y)
         RightAlignText(e, companyNameAR, y, arFont)
+        If enFont IsNot boldFont Then enFont.Dispose()
+        If arFont IsNot arabicFont Then arFont.Dispose()
         y += headergap
 
         ' --- Print District / City (District ➤ City) ---
