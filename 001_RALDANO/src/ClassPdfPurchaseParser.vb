@@ -235,7 +235,7 @@ Public Class ClassPdfPurchaseParser
             ' The row is taken when either check holds within a tolerance of max(1, 5% of the line
             ' total). For example, a line total of 200.00 gives 10.00, and a line total of 10.00
             ' gives 1. The second check is net + VAT ≈ line total.
-            If qty > 0 AndAlso (Math.Abs((qty * unitPrice) - netAmt + vatAmt - lineTotal) <= Math.Max(1D, lineTotal * 0.05D) OrElse Not Math.Abs(netAmt + vatAmt - lineTotal) > Math.Max(1D, lineTotal * 0.05D)) Then
+            If qty > 0 AndAlso (Math.Abs((qty * unitPrice) - netAmt) <= Math.Max(1D, lineTotal * 0.05D) OrElse Not Math.Abs(netAmt + vatAmt - lineTotal) > Math.Max(1D, lineTotal * 0.05D)) Then
                 Dim it As New ParsedPurchaseItem()
                 it.LineNo = lineNo
                 it.ItemCode = itemCode
@@ -353,9 +353,10 @@ Public Class ClassPdfPurchaseParser
         Dim invEl = doc.Root
         If invEl Is Nothing Then Return result
 
-        ' The invoice number is the first ID anywhere under the root, so element order decides
-        ' which ID is used.
-        result.InvoiceNumber = GetXmlElementValue(invEl, "ID")
+        ' The invoice number is the ID that is a direct child of the root, so IDs nested in
+        ' extensions are not used.
+        Dim idEl = invEl.Elements().FirstOrDefault(Function(x) x.Name.LocalName = "ID")
+        result.InvoiceNumber = If(idEl IsNot Nothing, idEl.Value.Trim(), "")
         Dim issue = GetXmlElementValue(invEl, "IssueDate")
         Dim dtParsed As Date
         If Date.TryParse(issue, CultureInfo.InvariantCulture, DateTimeStyles.None, dtParsed) Then
@@ -846,6 +847,7 @@ Public Class ClassPdfPurchaseParser
                 ' ── Operator / keyword ──
                 Dim ns As Integer = i
                 While i < len AndAlso Not Char.IsWhiteSpace(content(i)) AndAlso content(i) <> "("c AndAlso content(i) <> "["c AndAlso content(i) <> "/"c AndAlso content(i) <> "<"c : i += 1 : End While
+                If i = ns Then i += 1
                 Dim tok = content.Substring(ns, i - ns)
                 Select Case tok
                     Case "BT"
@@ -1090,6 +1092,10 @@ Public Class ClassPdfPurchaseParser
                 End Try
             Next
         Catch
+        Finally
+            For Each b As Bitmap In bmpList
+                b.Dispose()
+            Next
         End Try
         Return sb.ToString().Trim()
     End Function
@@ -1125,7 +1131,9 @@ Public Class ClassPdfPurchaseParser
                 If prefix.IndexOf("/DCTDecode", StringComparison.OrdinalIgnoreCase) >= 0 Then ' JPEG compressed image
                     Try
                         Using st As New IO.MemoryStream(imgBytes)
-                            result.Add(New Bitmap(st))
+                            Using src As New Bitmap(st)
+                                result.Add(New Bitmap(src))
+                            End Using
                         End Using
                     Catch
                     End Try
@@ -1325,13 +1333,20 @@ Public Class ClassPdfPurchaseParser
             }
 
             Using proc As Process = Process.Start(psi)
-                ' Standard output is read to the end before waiting, so the script cannot block on
-                ' a full output pipe. When no OCR engine exists for the user's languages, the
+                ' Both output streams are read in the background, so the script cannot block on
+                ' a full pipe. When no OCR engine exists for the user's languages, the
                 ' result is empty.
-                Dim output As String = proc.StandardOutput.ReadToEnd()
-                ' The wait lasts at most 30 seconds, and the output read so far is returned either
-                ' way.
-                proc.WaitForExit(30000)
+                Dim outputTask = proc.StandardOutput.ReadToEndAsync()
+                Dim errorTask = proc.StandardError.ReadToEndAsync()
+                ' The wait lasts at most 30 seconds; a script still running then is stopped, and
+                ' the output read so far is returned either way.
+                If Not proc.WaitForExit(30000) Then
+                    Try
+                        proc.Kill()
+                    Catch
+                    End Try
+                End If
+                Dim output As String = outputTask.Result
                 Return output
             End Using
 
