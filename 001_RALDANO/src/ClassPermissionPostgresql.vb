@@ -80,7 +80,7 @@ Public Class ClassPermissionPostgresql
             Case "sales_return", "credit_note" : Return "sales_return"
             Case "purchase_invoice", "purchase" : Return "purchase_invoice"
             Case "purchase_order" : Return "purchase_order"
-            ' The mapped value has no underscores, so only codenames containing the exact run
+            ' The mapped value has no underscores, so only codenames whose model part is exactly
             ' "debitnoteinvoice" match through @model.
             Case "debit_note" : Return "debitnoteinvoice"
             Case "payment", "payment_voucher" : Return "payments_voucher"
@@ -189,12 +189,12 @@ Public Class ClassPermissionPostgresql
             Dim screenClean As String = screenName.Trim().ToLower().Replace(" ", "_")
 
             ' This is the union of rights granted through the user's groups and rights granted to
-            ' the user directly, with duplicates removed. A permission matches when its codename
-            ' contains the mapped model, or when its name or codename contains the normalised
-            ' screen name. The match is a substring match, so for "Sales Order" the pattern
-            ' '%sales_order%' picks up add_sales_order and change_sales_order. In a PostgreSQL
-            ' LIKE pattern, "_" matches any single character, so the underscores in @model and
-            ' @screenClean are not literal.
+            ' the user directly, with duplicates removed. A permission matches when its codename,
+            ' without the add_, change_, delete_ or view_ prefix, equals the mapped model or the
+            ' normalised screen name, or when its name, without the leading "can <action> " and
+            ' with spaces as underscores, equals the normalised screen name. The match is exact,
+            ' so for "Sales Order" only codenames such as add_sales_order and change_sales_order
+            ' match.
             Dim permCmdText As String = "
                 SELECT DISTINCT LOWER(P.codename) AS codename
                 FROM auth_permission P
@@ -203,9 +203,8 @@ Public Class ClassPermissionPostgresql
                 INNER JOIN users_customuser U ON UCG.customuser_id = U.id
                 WHERE (U.id = @userIntId OR LOWER(U.username) = LOWER(@username))
                   AND (
-                      P.codename LIKE '%' || @model || '%'
-                      OR LOWER(P.name) LIKE '%' || @screenClean || '%'
-                      OR LOWER(P.codename) LIKE '%' || @screenClean || '%'
+                      REGEXP_REPLACE(LOWER(P.codename), '^(add|change|delete|view)_', '') IN (@model, @screenClean)
+                      OR REPLACE(REGEXP_REPLACE(LOWER(P.name), '^can [a-z]+ ', ''), ' ', '_') = @screenClean
                   )
                 UNION
                 SELECT DISTINCT LOWER(P.codename) AS codename
@@ -214,9 +213,8 @@ Public Class ClassPermissionPostgresql
                 INNER JOIN users_customuser U ON UUP.customuser_id = U.id
                 WHERE (U.id = @userIntId OR LOWER(U.username) = LOWER(@username))
                   AND (
-                      P.codename LIKE '%' || @model || '%'
-                      OR LOWER(P.name) LIKE '%' || @screenClean || '%'
-                      OR LOWER(P.codename) LIKE '%' || @screenClean || '%'
+                      REGEXP_REPLACE(LOWER(P.codename), '^(add|change|delete|view)_', '') IN (@model, @screenClean)
+                      OR REPLACE(REGEXP_REPLACE(LOWER(P.name), '^can [a-z]+ ', ''), ' ', '_') = @screenClean
                   )"
 
             obj.cmd.Parameters.Clear()
@@ -230,9 +228,7 @@ Public Class ClassPermissionPostgresql
 
             Dim permDt = obj.gettable(permCmdText)
 
-            ' Every codename returned counts toward the one result for this screen, including
-            ' codenames from other models that matched only by substring. For example, screen
-            ' "Sales" searches '%sales%', which also matches view_sales_order.
+            ' Every codename returned counts toward the one result for this screen.
             If permDt.Rows.Count > 0 Then
                 Dim hasDelete As Boolean = False
                 Dim hasChange As Boolean = False
@@ -270,6 +266,7 @@ Public Class ClassPermissionPostgresql
 
         Catch ex As Exception
             myPermission = "deny"
+            Return myPermission
         End Try
 
         ' Store result in cache
@@ -288,8 +285,8 @@ Public Class ClassPermissionPostgresql
 
         ' Sales
         perm = GetPermission("Sales")
-        ' "Sales" is a separate cache entry from "Sales Invoice". Its screen name "sales" also
-        ' matches any codename containing "sales", so the result can differ from the Sales Invoice
+        ' "Sales" is a separate cache entry from "Sales Invoice". Its screen name "sales" is also
+        ' matched exactly against codenames, so the result can differ from the Sales Invoice
         ' check.
         If perm = "deny" Then
             If form.saleButton IsNot Nothing Then form.saleButton.Enabled = False
