@@ -35,6 +35,8 @@ Public Class ClassPetrolStationJournalEntries
     Dim account_vouchertype As Integer = 0
     Dim AccountVoucherTableName As String = ""
     Dim new_accountNumber As String = ""
+    Dim new_accountStart As String = ""
+    Dim lastInsertFailed As Boolean = False
     Dim new_time_str As Date
     Dim client_id As String = ""
     Dim client_name As String = ""
@@ -269,6 +271,7 @@ Public Class ClassPetrolStationJournalEntries
                     ' swapped.
                     SetVoucherState(accountsModeDr, jounalDebitLedgerName2, jounalCreditLedgerName2, netPayableAmount, 0, "main", new_accountNumber)
                     AccountvoucherEntryFuntion()
+                    If lastInsertFailed Then Exit For
                     SetVoucherState(accountsModeCr, jounalCreditLedgerName2, jounalDebitLedgerName2, 0, netPayableAmount, "sub", new_accountNumber)
                     AccountvoucherEntryFuntion()
                 End If
@@ -377,26 +380,29 @@ Public Class ClassPetrolStationJournalEntries
     End Sub
     Public Sub accountsVoucherNewnumber()
         new_accountNumber = ""
+        new_accountStart = ""
         obj.gettable("SELECT [voucher_prefix], [voucher_no_start] FROM [voucher_type_master] where " & GetCompanyBranchFilter("") & " and voucher_name = N'" & AccountVoucherName & "' ")
         If obj.dt.Rows.Count > 0 Then
             ' The number is the prefix plus the stored start plus one. Example: prefix "RV" and
             ' start 41 give "RV42". A non-numeric start counts as 0 under Val.
-            new_accountNumber = obj.dt.Rows(0)(0).ToString() & (Val(obj.dt.Rows(0)(1).ToString()) + 1).ToString()
+            new_accountStart = (Val(obj.dt.Rows(0)(1).ToString()) + 1).ToString()
+            new_accountNumber = obj.dt.Rows(0)(0).ToString() & new_accountStart
         End If
     End Sub
     Private Sub updateInv_no()
         obj.cmd.Parameters.Clear()
-        obj.cmd.Parameters.AddWithValue("@voucherNumber", new_accountNumber)
+        obj.cmd.Parameters.AddWithValue("@voucherNumber", new_accountStart)
         obj.execon("update [voucher_type_master] set [voucher_no_start] = @voucherNumber where " & GetCompanyBranchFilter("") & " and voucher_name = N'" & AccountVoucherName & "' ")
     End Sub
     ''' <summary>
-    ''' Errors are shown and swallowed, so a failed "main" insert does not stop the "sub" insert or
-    ''' the rest of the loop.
+    ''' Errors are shown and swallowed; a failure is recorded in lastInsertFailed, and JournalEntry
+    ''' stops before the "sub" insert when the "main" insert failed.
     ''' </summary>
     Sub AccountvoucherEntryFuntion()
+        lastInsertFailed = False
         Try
             journalInsertParameters()
-            obj.execon("
+            Dim res As String = obj.execon("
             INSERT INTO [" & AccountVoucherTableName & "]
             (
                 [company], [branch], [voucher_no], [date], [time], [ledger_name], [opposit_ledger_name],
@@ -414,7 +420,13 @@ Public Class ClassPetrolStationJournalEntries
                 @entry_from, @entry_from_no, @ledgerType, @financial_year, @entryDate, @edit_date,
                 @vat_cgst_rate, @vat_cgst_amount, @total
             )")
+            ' execon returns the error text instead of throwing.
+            If Not IsNumeric(res) Then
+                lastInsertFailed = True
+                MsgBox("Error: " & res, MsgBoxStyle.OkOnly, "Connection Error !!")
+            End If
         Catch ex As Exception
+            lastInsertFailed = True
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub
