@@ -92,9 +92,10 @@ Public Class ClassPrintA4Invoice
     End Sub
 
     Public Sub A4_InvoicePrint()
+    Dim report As ReportDocument = Nothing
     Try
         If String.IsNullOrEmpty(CompanyId) Then InitializeSharedData()
-        Dim report As New ReportDocument
+        report = New ReportDocument
         Dim tablelogioninfos As New TableLogOnInfos
         Dim tablelogoninfo As New TableLogOnInfo
         Dim connectioninfo As New ConnectionInfo
@@ -240,7 +241,12 @@ Public Class ClassPrintA4Invoice
         Dim current_balance As Decimal = previous_balance + creditAmount  ' Plus credit amount
 
         ' Initialize report before setting formula fields
+        Dim previousReport As ReportDocument = TryCast(My.Forms.report.CrystalReportViewer1.ReportSource, ReportDocument)
         My.Forms.report.CrystalReportViewer1.ReportSource = Nothing
+        If previousReport IsNot Nothing Then
+            previousReport.Close()
+            previousReport.Dispose()
+        End If
 
         ' Pass values to Crystal Reports
         SetFormulaField(report, "pricewithTax_status", "'" & invoiceprint.pricewithTax_status & "'")
@@ -357,6 +363,12 @@ Public Class ClassPrintA4Invoice
         ' Any failure in loading, printing or exporting ends here with a message and is not
         ' rethrown.
         MsgBox("Error in A4_InvoicePrint: " & ex.Message)
+    Finally
+        ' The report the viewer holds stays open; it is closed when the next report replaces it.
+        If report IsNot Nothing AndAlso report IsNot My.Forms.report.CrystalReportViewer1.ReportSource Then
+            report.Close()
+            report.Dispose()
+        End If
     End Try
 End Sub
 
