@@ -275,10 +275,12 @@ Public Class ClassPrintClientStatement
 
     ''' <summary>
     ''' Single quotes in the id are doubled. When no row is found or the query fails, ClientNameEn
-    ''' and ClientNameAr keep their previous values.
+    ''' and ClientNameAr are left empty.
     ''' </summary>
     Private Sub FetchClientNames(id As String)
         If String.IsNullOrWhiteSpace(id) Then Exit Sub
+        ClientNameEn = ""
+        ClientNameAr = ""
         Try
             Dim cls As New Class1
             cls.gettable(
@@ -378,7 +380,9 @@ Public Class ClassPrintClientStatement
                         Try
                             Dim logoBytes() As Byte = DirectCast(r("logo"), Byte())
                             Using ms As New IO.MemoryStream(logoBytes)
-                                CompanyLogo = Image.FromStream(ms)
+                                Using img As Image = Image.FromStream(ms)
+                                    CompanyLogo = New Bitmap(img)
+                                End Using
                             End Using
                         Catch
                         End Try
@@ -412,7 +416,9 @@ Public Class ClassPrintClientStatement
                         Try
                             Dim logoBytes() As Byte = DirectCast(r("logo"), Byte())
                             Using ms As New IO.MemoryStream(logoBytes)
-                                CompanyLogo = Image.FromStream(ms)
+                                Using img As Image = Image.FromStream(ms)
+                                    CompanyLogo = New Bitmap(img)
+                                End Using
                             End Using
                         Catch
                         End Try
@@ -854,6 +860,7 @@ Public Class ClassPrintClientStatement
                 ' This exits without drawing the footer and without resetting currentItemIndex, so
                 ' the next PrintPage call continues with this same item.
                 currentPage += 1
+                DisposeAll(centerFmt, leftFmt, rightFmt, solidPen, lightPen, thickPen, fontCompany, fontCompanyEn, fontTitle, fontTitleEn, fontNormal, fontNormalBold, fontBold, fontSmall, fontTblRow, fontTblRowBold, fontLabel, fontLabelBold, fontNetBalance)
                 Exit Sub
             End If
 
@@ -862,7 +869,9 @@ Public Class ClassPrintClientStatement
             ' Opening and old-balance rows are shaded, have no date, and let the text span the
             ' date and particulars columns. In Arabic that span is 234+45−146 = 133 wide.
             If item.RowType = "Opening" OrElse item.RowType = "Old" Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(248, 250, 252)), 4, y, tableFullWidth, rowH)
+                Using shadeBrush As New SolidBrush(Color.FromArgb(248, 250, 252))
+                    e.Graphics.FillRectangle(shadeBrush, 4, y, tableFullWidth, rowH)
+                End Using
 
                 If isArabic Then
                     Dim paibW = colDateX + colDateW - colPartX
@@ -933,7 +942,9 @@ Public Class ClassPrintClientStatement
         y += 4
 
         Dim netBoxRect As New Rectangle(4, y, tableFullWidth, 32)
-        e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(243, 244, 246)), netBoxRect)
+        Using netBrush As New SolidBrush(Color.FromArgb(243, 244, 246))
+            e.Graphics.FillRectangle(netBrush, netBoxRect)
+        End Using
         e.Graphics.DrawRectangle(thickPen, netBoxRect)
 
         If isArabic Then
@@ -997,6 +1008,13 @@ Public Class ClassPrintClientStatement
 
         currentItemIndex = 0
         currentPage = 1
+        DisposeAll(centerFmt, leftFmt, rightFmt, solidPen, lightPen, thickPen, fontCompany, fontCompanyEn, fontTitle, fontTitleEn, fontNormal, fontNormalBold, fontBold, fontSmall, fontTblRow, fontTblRowBold, fontLabel, fontLabelBold, fontNetBalance)
+    End Sub
+
+    Private Shared Sub DisposeAll(ParamArray items As IDisposable())
+        For Each d As IDisposable In items
+            If d IsNot Nothing Then d.Dispose()
+        Next
     End Sub
 
 End Class
