@@ -486,7 +486,10 @@ Public Class ClassPrintFoodcourtReciept
             ' currency symbol image
             imgPath = Path.Combine(Application.StartupPath, "sr_symbol.png")
             If File.Exists(imgPath) Then
-                currency_symbol = Image.FromFile(imgPath)
+                If currency_symbol IsNot Nothing Then currency_symbol.Dispose()
+                Using symbolFile As Image = Image.FromFile(imgPath)
+                    currency_symbol = New Bitmap(symbolFile)
+                End Using
             End If
 
             Dim y As Integer = 0
@@ -533,6 +536,7 @@ Public Class ClassPrintFoodcourtReciept
             Dim vat_amount As Decimal
             Dim Net_Total As Decimal
 
+            pbQrCodeImg.Image = Nothing
             ' Draw Invoice no
             obj.gettable($"SELECT A.[voucher_no], A.[invoice_type], b.id as clientId, 
                  B.[ledger_name],B.[ledger_name_ar],B.tax_no, CONVERT(VARCHAR(10), A.[date] , 103) AS invoice_date, A.[time], 
@@ -997,6 +1001,7 @@ Public Class ClassPrintFoodcourtReciept
                     dotted = New System.Drawing.Pen(System.Drawing.Color.Black, 1)
                     dotted.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
                     e.Graphics.DrawLine(dotted, 5, y, 297, y)
+                    dotted.Dispose()
 
                 Next
             End If
