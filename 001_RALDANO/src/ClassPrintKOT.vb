@@ -353,6 +353,14 @@ Public Class ClassPrintKOT
 
         Return newFont
     End Function
+
+    Private pageFonts As New System.Collections.Generic.List(Of Font)
+
+    Private Function PageFont(familyName As String, emSize As Single, style As FontStyle) As Font
+        Dim f As New Font(familyName, emSize, style)
+        pageFonts.Add(f)
+        Return f
+    End Function
     ''' <summary>
     ''' Draws the whole ticket for VoucherNo on one page. Every call reloads the company data,
     ''' settings and column positions. e.HasMorePages is never set, so each call yields a single
@@ -536,21 +544,21 @@ Public Class ClassPrintKOT
                     logo_margin = logo_margin + 20
                 End If
                 If Len(shop_type_AR) > 0 Then
-                    e.Graphics.DrawString(shop_type_AR, New Font("arial", 10, FontStyle.Regular), Brushes.Black, rectff_shop_category_ar, sf)
+                    e.Graphics.DrawString(shop_type_AR, PageFont("arial", 10, FontStyle.Regular), Brushes.Black, rectff_shop_category_ar, sf)
                 End If
                 If shop_type_AR = shop_type_EN Then
                 Else
                     If Len(shop_type_EN) > 0 Then
-                        e.Graphics.DrawString(shop_type_EN, New Font("arial", 10, FontStyle.Regular), Brushes.Black, rectff_shop_category, sf)
+                        e.Graphics.DrawString(shop_type_EN, PageFont("arial", 10, FontStyle.Regular), Brushes.Black, rectff_shop_category, sf)
                     End If
                 End If
 
                 If Len(district_ar) > 0 Then
                     ' The district line is prefixed with the city, for example "City -- District".
-                    e.Graphics.DrawString(cityName_ar & " -- " & district_ar, New Font("arial", 10, FontStyle.Regular), Brushes.Black, rectff_district_ar, sf)
+                    e.Graphics.DrawString(cityName_ar & " -- " & district_ar, PageFont("arial", 10, FontStyle.Regular), Brushes.Black, rectff_district_ar, sf)
                 End If
                 If Len(district) > 0 Then
-                    e.Graphics.DrawString(cityName & " -- " & district, New Font("arial", 10, FontStyle.Regular), Brushes.Black, rectf_district, sf)
+                    e.Graphics.DrawString(cityName & " -- " & district, PageFont("arial", 10, FontStyle.Regular), Brushes.Black, rectf_district, sf)
                 End If
 
                 ' The CR row is always printed, even when CR_No is empty. Label layout used
@@ -558,20 +566,20 @@ Public Class ClassPrintKOT
                 ' Arabic label right-to-left ending at 285.
                 headerY = logo_margin
                 rectf_cr_no = New RectangleF(0, headerY, 297, 0)
-                e.Graphics.DrawString(CR_No, New Font("arial", 9, FontStyle.Regular), Brushes.Black, rectf_cr_no, sf)
-                e.Graphics.DrawString("CR No", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
-                e.Graphics.DrawString("السجل التجاري", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
+                e.Graphics.DrawString(CR_No, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, rectf_cr_no, sf)
+                e.Graphics.DrawString("CR No", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
+                e.Graphics.DrawString("السجل التجاري", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
+                e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
+                e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
 
                 If Len(vat_no_str) > 0 Then
                     headerY = headerY + 20
                     rect_vat_no = New RectangleF(0, headerY, 297, 0)
-                    e.Graphics.DrawString(vat_no_str, New Font("arial", 10, FontStyle.Regular), Brushes.Black, rect_vat_no, sf)
-                    e.Graphics.DrawString("VAT No", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
-                    e.Graphics.DrawString("الرقم الضريبي", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
-                    e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
-                    e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
+                    e.Graphics.DrawString(vat_no_str, PageFont("arial", 10, FontStyle.Regular), Brushes.Black, rect_vat_no, sf)
+                    e.Graphics.DrawString("VAT No", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
+                    e.Graphics.DrawString("الرقم الضريبي", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
+                    e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
+                    e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
                 End If
 
                 sub_total = Val(obj.dt.Rows(0)("sub_total").ToString)
@@ -584,30 +592,30 @@ Public Class ClassPrintKOT
             ''invoice number
             headerY = headerY + 20
             rect_invoice_no = New RectangleF(0, headerY, 297, 0)
-            e.Graphics.DrawString(VoucherNo, New Font("arial", 13, FontStyle.Bold), Brushes.Black, rect_invoice_no, sf)
-            e.Graphics.DrawString("Bill No", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 1, headerY)
-            e.Graphics.DrawString("رقم الفاتوره", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 285, headerY, rtlAlign)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
+            e.Graphics.DrawString(VoucherNo, PageFont("arial", 13, FontStyle.Bold), Brushes.Black, rect_invoice_no, sf)
+            e.Graphics.DrawString("Bill No", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 1, headerY)
+            e.Graphics.DrawString("رقم الفاتوره", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 285, headerY, rtlAlign)
+            e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
+            e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
 
             ''invoice date
             headerY = headerY + 20
             rectf_invoice_date = New RectangleF(0, headerY, 297, 0)
-            e.Graphics.DrawString(invoice_date, New Font("arial", 9, FontStyle.Regular), Brushes.Black, rectf_invoice_date, sf)
-            e.Graphics.DrawString("Date", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
-            e.Graphics.DrawString("تاريخ", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
+            e.Graphics.DrawString(invoice_date, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, rectf_invoice_date, sf)
+            e.Graphics.DrawString("Date", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
+            e.Graphics.DrawString("تاريخ", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
+            e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
+            e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
 
             'mobile no
             If invoiceprint.MobileNoCompany_status = "Yes" Then
                 headerY = headerY + 20
                 rectf_invoice_date = New RectangleF(0, headerY, 297, 0)
-                e.Graphics.DrawString(mobile_No, New Font("arial", 9, FontStyle.Regular), Brushes.Black, rectf_invoice_date, sf)
-                e.Graphics.DrawString("Mobile", New Font("arial", 10, FontStyle.Regular), Brushes.Black, 1, headerY)
-                e.Graphics.DrawString("هاتف", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
+                e.Graphics.DrawString(mobile_No, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, rectf_invoice_date, sf)
+                e.Graphics.DrawString("Mobile", PageFont("arial", 10, FontStyle.Regular), Brushes.Black, 1, headerY)
+                e.Graphics.DrawString("هاتف", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
+                e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
+                e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
             End If
 
 
@@ -638,29 +646,29 @@ Public Class ClassPrintKOT
                 customer_name_ar = New RectangleF(0, headerY, 297, 0)
                 ' En
                 If invoiceprint.Both_headerLabel_status = "Yes" Then
-                    e.Graphics.DrawString("Customer", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
-                    e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
-                    e.Graphics.DrawString(customer11, New Font("arial", 9, FontStyle.Regular), Brushes.Black, customer_name_ar, sf)
+                    e.Graphics.DrawString("Customer", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
+                    e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
+                    e.Graphics.DrawString(customer11, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, customer_name_ar, sf)
                 Else
-                    e.Graphics.DrawString(customer11, New Font("arial", 9, FontStyle.Regular), Brushes.Black, 230, headerY, rtlAlign)
+                    e.Graphics.DrawString(customer11, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 230, headerY, rtlAlign)
                 End If
 
-                e.Graphics.DrawString("زبون", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 240, headerY)
+                e.Graphics.DrawString("زبون", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
+                e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 240, headerY)
 
                 If Len(customerVat) > 0 Then
                     'en
                     headerY = headerY + (marginY1 + 20)
                     customer_vat_no = New RectangleF(0, headerY, 297, 0)
-                    e.Graphics.DrawString(customerVat, New Font("arial", 9, FontStyle.Regular), Brushes.Black, customer_vat_no, sf)
+                    e.Graphics.DrawString(customerVat, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, customer_vat_no, sf)
 
                     ''''''on account vat no'''''
                     If invoiceprint.Both_headerLabel_status = "Yes" Then
-                        e.Graphics.DrawString("Vat No", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
-                        e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
+                        e.Graphics.DrawString("Vat No", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
+                        e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
                     End If
-                    e.Graphics.DrawString("الرقم الضريبي", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
-                    e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
+                    e.Graphics.DrawString("الرقم الضريبي", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
+                    e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 215, headerY)
                 End If
 
             End If
@@ -734,7 +742,7 @@ Public Class ClassPrintKOT
 
                     ''wrap mode
                     If Len(customer) >= 40 * 2 + 1 Then
-                        customer_sl_no = customer.Substring(0, 40) & vbCrLf & customer.Substring(40, customer.Length - 40) & vbCrLf & customer.Substring(80, customer.Length - 80)
+                        customer_sl_no = customer.Substring(0, 40) & vbCrLf & customer.Substring(40, 40) & vbCrLf & customer.Substring(80, customer.Length - 80)
                         customerMargin = 20
                     ElseIf Len(customer) >= 40 + 1 Then
                         customer_sl_no = customer.Substring(0, 40) & vbCrLf & customer.Substring(40, customer.Length - 40)
@@ -785,7 +793,7 @@ Public Class ClassPrintKOT
 
                                     ''line cutoff
                                     If line_cuttoff_ar = "Single Line" Then
-                                        e.Graphics.DrawString(customer1_sl_no, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
+                                        e.Graphics.DrawString(customer1, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
                                         yPosition = yPosition + itemRowHeight
                                     Else
                                         e.Graphics.DrawString(customer1_sl_no, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
@@ -882,6 +890,7 @@ Public Class ClassPrintKOT
                     Dim pen1 As New Pen(Color.Black, 1)
                     pen1.DashStyle = Drawing2D.DashStyle.Dash
                     e.Graphics.DrawLine(pen1, 5, yPosition, 297, yPosition)
+                    pen1.Dispose()
                 Next
             End If
 
@@ -889,27 +898,32 @@ Public Class ClassPrintKOT
             'KOT NO
             e.Graphics.DrawLine(Pens.Black, 5, yPosition, 297, yPosition)
             yPosition = yPosition + 10
-            e.Graphics.DrawString("Sales Man / موظف المبيعات", New Font("arial", 8, FontStyle.Regular), Brushes.Black, 160, yPosition)
+            e.Graphics.DrawString("Sales Man / موظف المبيعات", PageFont("arial", 8, FontStyle.Regular), Brushes.Black, 160, yPosition)
             yPosition = yPosition + 10
-            e.Graphics.DrawString(user, New Font("arial", 8, FontStyle.Regular), Brushes.Black, 175, yPosition)
+            e.Graphics.DrawString(user, PageFont("arial", 8, FontStyle.Regular), Brushes.Black, 175, yPosition)
 
             yPosition = yPosition + 10
             ' The token is printed at 26 pt, so the next line moves down 40 instead of 10.
-            e.Graphics.DrawString(tokenNo, New Font("arial", 26, FontStyle.Regular), Brushes.Black, 175, yPosition)
+            e.Graphics.DrawString(tokenNo, PageFont("arial", 26, FontStyle.Regular), Brushes.Black, 175, yPosition)
             yPosition = yPosition + 40
-            e.Graphics.DrawString(serveType, New Font("arial", 12, FontStyle.Bold), Brushes.Black, 175, yPosition)
+            e.Graphics.DrawString(serveType, PageFont("arial", 12, FontStyle.Bold), Brushes.Black, 175, yPosition)
 
             ' Val gives 0 for an empty, "0" or non-numeric TableNo, and then no table line is
             ' printed. A value like "12A" gives 12 and is printed as it stands.
             If Val(TableNo) > 0 Then
                 yPosition = yPosition + 20
-                e.Graphics.DrawString(TableNo & "   " & "الطاولة", New Font("arial", 14, FontStyle.Regular), Brushes.Black, 175, yPosition)
+                e.Graphics.DrawString(TableNo & "   " & "الطاولة", PageFont("arial", 14, FontStyle.Regular), Brushes.Black, 175, yPosition)
             End If
 
         Catch ex As Exception
             ' Any failure, including database or conversion errors, shows this box. The page keeps
             ' whatever was drawn before the error.
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
+        Finally
+            For Each pf As Font In pageFonts
+                pf.Dispose()
+            Next
+            pageFonts.Clear()
         End Try
     End Sub
 End Class
