@@ -162,7 +162,9 @@ Public Class ClassPrintMenuList
                     If CompanyLogo Is Nothing AndAlso row("logo") IsNot DBNull.Value Then
                         Dim logoBytes As Byte() = CType(row("logo"), Byte())
                         Using ms As New IO.MemoryStream(logoBytes)
-                            CompanyLogo = Image.FromStream(ms)
+                            Using img As Image = Image.FromStream(ms)
+                                CompanyLogo = New Bitmap(img)
+                            End Using
                         End Using
                     End If
                 End If
@@ -578,7 +580,7 @@ Public Class ClassPrintMenuList
                 ' Row definitions (compact)
                 Dim groupHeaderRowH As Integer = If(use50mm, 17, 20)
                 Dim tableHeaderRowH As Integer = If(use50mm, 14, 16)
-                Dim firstRowH As Integer = If(use50mm, 17, 20)
+                Dim firstRowH As Integer = If(use50mm, 24, 28)
 
                 ' Check if we can fit at least the group header, table header and one row
                 If drawGroupHeaderPending AndAlso (marginTop + groupHeaderRowH + tableHeaderRowH + firstRowH > pageHeightLimit) Then
