@@ -55,6 +55,7 @@ Public Class ClassPrintReceipt
     Private itemheaderfont As New Font("Arial", 9, FontStyle.Bold)
     Private brush As New SolidBrush(Color.Black)
     Private boldFont As New Font("Arial", 14, FontStyle.Bold)
+    Private summaryMarkFont As New Font("arial", 9, FontStyle.Bold)
     Private sf As New StringFormat()
     Public pageWidth As Integer = 297
 
@@ -590,16 +591,16 @@ Public Class ClassPrintReceipt
             ' The 95 floor keeps the symbol to the right of the colon at 90.
             DrawSummaryAmount(e, amountText, amountFont, Brushes.Black, 175, y, rightFormat, 95.0F)
             e.Graphics.DrawString(labelEn, labelEnFont, Brushes.Black, 1, y)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 90, y)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 185, y)
-            e.Graphics.DrawString(labelAr, New Font("arial", 9, FontStyle.Bold), Brushes.Black, 285, y, rightFormat)
+            e.Graphics.DrawString(":", summaryMarkFont, Brushes.Black, 90, y)
+            e.Graphics.DrawString(":", summaryMarkFont, Brushes.Black, 185, y)
+            e.Graphics.DrawString(labelAr, summaryMarkFont, Brushes.Black, 285, y, rightFormat)
         ElseIf language = "AR" Then
             DrawSummaryAmount(e, amountText, amountFont, Brushes.Black, 165, y, rightFormat, 5.0F)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 185, y)
-            e.Graphics.DrawString(labelAr, New Font("arial", 9, FontStyle.Bold), Brushes.Black, 285, y, rightFormat)
+            e.Graphics.DrawString(":", summaryMarkFont, Brushes.Black, 185, y)
+            e.Graphics.DrawString(labelAr, summaryMarkFont, Brushes.Black, 285, y, rightFormat)
         Else
             e.Graphics.DrawString(labelEn, labelEnFont, Brushes.Black, 1, y)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 115, y)
+            e.Graphics.DrawString(":", summaryMarkFont, Brushes.Black, 115, y)
             ' The 125 floor keeps the symbol to the right of the colon at 115.
             DrawSummaryAmount(e, amountText, amountFont, Brushes.Black, 285, y, rightFormat, 125.0F)
         End If
@@ -630,7 +631,10 @@ Public Class ClassPrintReceipt
             ' Check if the file exists
             If System.IO.File.Exists(imgPath) Then
                 ' Load the image
-                currency_symbol = System.Drawing.Image.FromFile(imgPath)
+                If currency_symbol IsNot Nothing Then currency_symbol.Dispose()
+                Using img As Image = System.Drawing.Image.FromFile(imgPath)
+                    currency_symbol = New Bitmap(img)
+                End Using
 
             End If
 
@@ -722,6 +726,8 @@ Public Class ClassPrintReceipt
             Dim gross_amt As Decimal = 0
             Dim vat_amt As Decimal = 0
             Dim net_amt As Decimal = 0
+            pbQrCodeImg.Image = Nothing
+            Barcode_pic.Image = Nothing
 
 
             ' CONVERT style 103 returns the date as dd/mm/yyyy text. The inner join to
@@ -1260,7 +1266,7 @@ Public Class ClassPrintReceipt
 
                                 If line_cuttoff_ar = "Single Line" Then
                                     'the content show will be like this
-                                    e.Graphics.DrawString(item_name_secondary_wrapped, columnHeaderBaseFont, brushb, margin_product_name, y_offset_width, textAlign)
+                                    e.Graphics.DrawString(item_name_secondary, columnHeaderBaseFont, brushb, margin_product_name, y_offset_width, textAlign)
                                     y_offset_width = y_offset_width + columnHeaderRowHeight
                                 Else
                                     'this style is for wrap , the condition are applied to show the receipt properly(from above)
@@ -1271,11 +1277,11 @@ Public Class ClassPrintReceipt
                             End If
                         End If
                     End If
-                    ' This checks whether the price has more than three decimals. For example,
+                    ' This checks whether the price has more than two decimals. For example,
                     ' 12.5 gives a difference of 0 and prints "12.50", while 12.3456 gives
-                    ' 12.3456 - 12.346 and prints "12.346". An empty or non-numeric price
+                    ' 12.3456 - 12.35 and prints "12.346". An empty or non-numeric price
                     ' makes CDbl throw, which ends the page through the outer Catch.
-                    Dim difference As Decimal = CDbl(obj.dt.Rows(i)("price").ToString) - CDbl(Format(Val(obj.dt.Rows(i)("price").ToString), "0.000"))
+                    Dim difference As Decimal = CDbl(obj.dt.Rows(i)("price").ToString) - CDbl(Format(Val(obj.dt.Rows(i)("price").ToString), "0.00"))
 
                     If difference = 0 Then
                         price = Format(Val(obj.dt.Rows(i)("price").ToString), "0.00")
@@ -1372,9 +1378,10 @@ Public Class ClassPrintReceipt
                     ' Each item ends with a dashed rule one row height below its last drawn
                     ' line.
                     y_offset_width = y_offset_width + columnHeaderRowHeight
-                    Dim pen As Pen = New Pen(Color.Black, 1)
-                    pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-                    e.Graphics.DrawLine(pen, 5, y_offset_width, 297, y_offset_width)
+                    Using pen As Pen = New Pen(Color.Black, 1)
+                        pen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
+                        e.Graphics.DrawLine(pen, 5, y_offset_width, 297, y_offset_width)
+                    End Using
                 Next
             End If
             '===== instruction rect close
@@ -1784,7 +1791,9 @@ Public Class ClassPrintReceipt
                 Dim imageWidth1 As Integer = 150
                 ' Integer division centres the 150 px wide image across the page width.
                 Dim x As Integer = (printableHeight1 - imageWidth1) \ 2
-                e.Graphics.DrawImage(Barcode_pic.Image, x, y_offset_width, 150, 30)
+                If Barcode_pic.Image IsNot Nothing Then
+                    e.Graphics.DrawImage(Barcode_pic.Image, x, y_offset_width, 150, 30)
+                End If
             End If
 
         Catch ex As Exception
