@@ -142,9 +142,8 @@ Public Class ClassPrintReceipt_PetrolStation
 
                 ' Val reads the leading numeric part of the text, so a non-numeric value gives 0.
                 invoiceTotal = Val(saleRow("net_amt").ToString())
-                ' Only vat_cgst_amount goes into the QR code. The printed VAT adds sgst, igst and
-                ' cess as well.
-                vatAmount = Val(saleRow("vat_cgst_amount").ToString())
+                ' The QR VAT adds cgst, sgst, igst and cess, the same as the printed VAT.
+                vatAmount = Val(saleRow("vat_cgst_amount").ToString()) + Val(saleRow("sgst_amount").ToString()) + Val(saleRow("igst_amount").ToString()) + Val(saleRow("cess_amount").ToString())
             Else
                 invoiceDateStr = Date.Now.ToString("yyyy-MM-ddTHH:mm:ssZ")
             End If
@@ -320,7 +319,10 @@ Public Class ClassPrintReceipt_PetrolStation
             Dim amiPath As String = Path.Combine(Application.StartupPath, "sr_symbol.png")
             ' This is loaded on every call. A missing file leaves any symbol loaded earlier in
             ' place.
-            If File.Exists(amiPath) Then currency_symbol = Image.FromFile(amiPath)
+            If File.Exists(amiPath) Then
+                If currency_symbol IsNot Nothing Then currency_symbol.Dispose()
+                currency_symbol = Image.FromFile(amiPath)
+            End If
 
             ' ── Main query ────────────────────────────────────────────────────────────
             obj.gettable(
