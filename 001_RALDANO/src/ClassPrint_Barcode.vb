@@ -95,7 +95,11 @@ Public Class ClassPrint_Barcode
             End If
             imgPath = Path.Combine(Application.StartupPath, "sr_symbol.png")
             If File.Exists(imgPath) Then
-                currency_symbol = Image.FromFile(imgPath)
+                If currency_symbol IsNot Nothing Then currency_symbol.Dispose()
+                currency_symbol = Nothing
+                Using symbolImage As Image = Image.FromFile(imgPath)
+                    currency_symbol = New Bitmap(symbolImage)
+                End Using
             End If
 
             obj.gettable("select company_name_length,company_name_Language FROM [settings] where " & GetCompanyBranchFilter(""))
@@ -293,6 +297,8 @@ Public Class ClassPrint_Barcode
                     Else
                         obj.gettable("SELECT [barcode],[product_name_en],sale_price,VAT_CGST_Rate,itemId from product_master_quick_search where barcode = '" & barcodeNumber.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
                     End If
+                Else
+                    obj.dt.Clear()
                 End If
             End If
 
@@ -372,7 +378,7 @@ Public Class ClassPrint_Barcode
                     price_value = Format(Val(total_price), "0.00")
                 End If
 
-                Dim price_font_bold As New Font("arial", price_font, FontStyle.Bold)
+                Using price_font_bold As New Font("arial", price_font, FontStyle.Bold), comp_name_font_bold As New Font("arial", comp_name_font, FontStyle.Bold), barcode_no_font_bold As New Font("arial", barcode_no_font, FontStyle.Bold), product_name_font_bold As New Font("arial", product_name_font, FontStyle.Bold)
                 Dim priceSize As SizeF = e.Graphics.MeasureString(price_value, price_font_bold)
 
                 ' Calculate center position for UAE symbol
@@ -389,25 +395,7 @@ Public Class ClassPrint_Barcode
                         ' horizontally across the full page width.
                         sf.Alignment = StringAlignment.Center
 
-                        e.Graphics.DrawString(compname, New Font("arial", comp_name_font, FontStyle.Bold), Brushes.Black, companyNameRect, sf)
-
-                        ' Draw the price if either price option is selected
-                        If (pricecombo_Checked = True) OrElse (price_with_vat_Checked = True) Then
-                            e.Graphics.DrawString(price_value, New Font("arial", price_font, FontStyle.Bold), Brushes.Black, priceRect, sf)
-                        End If
-                        ' Draw the UAE currency symbol if it's loaded
-                        If currency_symbol IsNot Nothing And ((pricecombo_Checked = True) OrElse (price_with_vat_Checked = True)) Then e.Graphics.DrawImage(currency_symbol, uaeSymbolRect)
-                        e.Graphics.DrawString(obj.dt.Rows(0)(0).ToString(), New Font("arial", barcode_no_font, FontStyle.Bold), Brushes.Black, barcodeNumberRect, sf)
-                        e.Graphics.DrawString(productname, New Font("arial", product_name_font, FontStyle.Bold), Brushes.Black, productNameRect, sf)
-                        If expire_date_check_Checked Then e.Graphics.DrawString(expire_date_text, New Font("arial", expire_font, FontStyle.Bold), Brushes.Black, expire_RECT, sf)
-
-                    End Using
-
-                Else
-                    Using brush As New SolidBrush(Color.Black)
-                        sf.Alignment = StringAlignment.Center
-
-                        e.Graphics.DrawString(compname, New Font("arial", comp_name_font, FontStyle.Bold), Brushes.Black, companyNameRect, sf)
+                        e.Graphics.DrawString(compname, comp_name_font_bold, Brushes.Black, companyNameRect, sf)
 
                         ' Draw the price if either price option is selected
                         If (pricecombo_Checked = True) OrElse (price_with_vat_Checked = True) Then
@@ -415,14 +403,41 @@ Public Class ClassPrint_Barcode
                         End If
                         ' Draw the UAE currency symbol if it's loaded
                         If currency_symbol IsNot Nothing And ((pricecombo_Checked = True) OrElse (price_with_vat_Checked = True)) Then e.Graphics.DrawImage(currency_symbol, uaeSymbolRect)
-                        e.Graphics.DrawString(obj.dt.Rows(0)(0).ToString(), New Font("arial", barcode_no_font, FontStyle.Bold), Brushes.Black, barcodeNumberRect, sf)
-                        e.Graphics.DrawString(productname, New Font("arial", product_name_font, FontStyle.Bold), Brushes.Black, productNameRect, sf)
-                        If expire_date_check_Checked Then e.Graphics.DrawString(expire_date_text, New Font("arial", expire_font, FontStyle.Bold), Brushes.Black, expire_RECT, sf)
+                        e.Graphics.DrawString(obj.dt.Rows(0)(0).ToString(), barcode_no_font_bold, Brushes.Black, barcodeNumberRect, sf)
+                        e.Graphics.DrawString(productname, product_name_font_bold, Brushes.Black, productNameRect, sf)
+                        If expire_date_check_Checked Then
+                            Using expire_font_bold As New Font("arial", expire_font, FontStyle.Bold)
+                                e.Graphics.DrawString(expire_date_text, expire_font_bold, Brushes.Black, expire_RECT, sf)
+                            End Using
+                        End If
+
+                    End Using
+
+                Else
+                    Using brush As New SolidBrush(Color.Black)
+                        sf.Alignment = StringAlignment.Center
+
+                        e.Graphics.DrawString(compname, comp_name_font_bold, Brushes.Black, companyNameRect, sf)
+
+                        ' Draw the price if either price option is selected
+                        If (pricecombo_Checked = True) OrElse (price_with_vat_Checked = True) Then
+                            e.Graphics.DrawString(price_value, price_font_bold, Brushes.Black, priceRect, sf)
+                        End If
+                        ' Draw the UAE currency symbol if it's loaded
+                        If currency_symbol IsNot Nothing And ((pricecombo_Checked = True) OrElse (price_with_vat_Checked = True)) Then e.Graphics.DrawImage(currency_symbol, uaeSymbolRect)
+                        e.Graphics.DrawString(obj.dt.Rows(0)(0).ToString(), barcode_no_font_bold, Brushes.Black, barcodeNumberRect, sf)
+                        e.Graphics.DrawString(productname, product_name_font_bold, Brushes.Black, productNameRect, sf)
+                        If expire_date_check_Checked Then
+                            Using expire_font_bold As New Font("arial", expire_font, FontStyle.Bold)
+                                e.Graphics.DrawString(expire_date_text, expire_font_bold, Brushes.Black, expire_RECT, sf)
+                            End Using
+                        End If
 
                         e.HasMorePages = False ' If you don't want any more pages, set this
                     End Using
 
                 End If
+                End Using
 
                 Dim barcode_location_Point As Single
                 ' Text is drawn before this switch, so the text rectangles and locations are in
