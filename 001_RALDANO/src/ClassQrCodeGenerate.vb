@@ -122,7 +122,7 @@ Public Class ClassQrCodeGenerate
                 Using qrCodeImage1 As Image = New Bitmap(qrCodeImage)
                     Using qrCodeStream As New MemoryStream()
                         qrCodeImage1.Save(qrCodeStream, ImageFormat.Png)
-                        dbObj.cmd.Parameters.AddWithValue("@image", SqlDbType.VarBinary).Value = qrCodeStream.GetBuffer()
+                        dbObj.cmd.Parameters.AddWithValue("@image", SqlDbType.VarBinary).Value = qrCodeStream.ToArray()
                     End Using
                 End Using
 
@@ -134,7 +134,7 @@ Public Class ClassQrCodeGenerate
                 Using barcodeImage1 As Image = New Bitmap(barcodeImage)
                     Using barcodeStream As New MemoryStream()
                         barcodeImage1.Save(barcodeStream, ImageFormat.Png)
-                        dbObj.cmd.Parameters.AddWithValue("@Barcode_pic", SqlDbType.VarBinary).Value = barcodeStream.GetBuffer()
+                        dbObj.cmd.Parameters.AddWithValue("@Barcode_pic", SqlDbType.VarBinary).Value = barcodeStream.ToArray()
                     End Using
                 End Using
                 ' Check if companyId and branchId are numeric before inserting
@@ -185,13 +185,13 @@ Public Class ClassQrCodeGenerate
                     ' The table name is placed directly into the SQL, so invoiceQRTableName must
                     ' be a bare table name.
                     dbObj.execon($"insert into [{invoiceQRTableName}] ([voucher_no], [QR_code], [serial_no], [inv_barcode], [company], [branch], [voucher_type_id]) values (@inv_no, @image, @SL_no, @Barcode_pic, @company, @branch, @voucher_type_id)")
-                Catch ex As Exception
+                Catch ex As SqlException When ex.Number = 207
                     ' If columns don't exist (database hasn't been migrated), insert without company, branch, and voucher_type_id
                     dbObj.cmd.Parameters.Clear()
                     Using qrCodeImage1 As Image = New Bitmap(qrCodeImage)
                         Using qrCodeStream As New MemoryStream()
                             qrCodeImage1.Save(qrCodeStream, ImageFormat.Png)
-                            dbObj.cmd.Parameters.AddWithValue("@image", SqlDbType.VarBinary).Value = qrCodeStream.GetBuffer()
+                            dbObj.cmd.Parameters.AddWithValue("@image", SqlDbType.VarBinary).Value = qrCodeStream.ToArray()
                         End Using
                     End Using
 
@@ -202,7 +202,7 @@ Public Class ClassQrCodeGenerate
                     Using barcodeImage1 As Image = New Bitmap(barcodeImage)
                         Using barcodeStream As New MemoryStream()
                             barcodeImage1.Save(barcodeStream, ImageFormat.Png)
-                            dbObj.cmd.Parameters.AddWithValue("@Barcode_pic", SqlDbType.VarBinary).Value = barcodeStream.GetBuffer()
+                            dbObj.cmd.Parameters.AddWithValue("@Barcode_pic", SqlDbType.VarBinary).Value = barcodeStream.ToArray()
                         End Using
                     End Using
                     ' This retry writes only the four base columns.
