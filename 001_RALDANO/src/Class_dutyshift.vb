@@ -88,7 +88,7 @@ Public Class Class_dutyshift
             If afterShiftProhibited = "loginblock" Then
                 ' Only time of day is compared, inclusive at both ends. For 09:00-17:00, 17:00:00
                 ' is allowed and 17:00:01 is refused.
-                If currentDateTime.TimeOfDay >= shiftFromTime.TimeOfDay AndAlso currentDateTime.TimeOfDay <= shiftToTime.TimeOfDay Then
+                If (shiftFromTime.TimeOfDay <= shiftToTime.TimeOfDay AndAlso currentDateTime.TimeOfDay >= shiftFromTime.TimeOfDay AndAlso currentDateTime.TimeOfDay <= shiftToTime.TimeOfDay) OrElse (shiftFromTime.TimeOfDay > shiftToTime.TimeOfDay AndAlso (currentDateTime.TimeOfDay >= shiftFromTime.TimeOfDay OrElse currentDateTime.TimeOfDay <= shiftToTime.TimeOfDay)) Then
                     Return True
                 Else
                     ' language is the value cached by InitializeSharedData, not re-read on each
