@@ -48,7 +48,8 @@ Public Class Class_postgresqlConnection
         If con Is Nothing Then InitConnection()
         ' An open connection is reused as is. This keeps a command on the same connection as its
         ' transaction.
-        If con.State = ConnectionState.Closed OrElse con.State = ConnectionState.Broken Then
+        If con.State = ConnectionState.Broken Then con.Close()
+        If con.State = ConnectionState.Closed Then
             con.Open()
         End If
         cmd.Connection = con
