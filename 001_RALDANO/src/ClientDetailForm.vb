@@ -144,6 +144,7 @@ INNER JOIN [account_group] B
         ' Execute query and update DataGridView
         obj.gettable(qr)
         clientDataGrid.Rows.Clear()
+        clientDataGrid.Visible = True
 
         ' With no rows the grid is already empty from the Clear above, because the rows are added
         ' directly and not bound.
@@ -245,14 +246,14 @@ INNER JOIN [account_group] B
         InitializeSharedData()
         Parent_Voucher = Class_sharedData.ParentVoucher
         Headerlabel.Text = clientMode_String
-        ' This first fetch runs before statusCombo is set to "Active", so it uses whatever text
-        ' the combo holds at load. Only the texts "Active" and "Inactive" add a status filter.
+        ' statusCombo is set to "Active" before the first fetch, so the first list shows active
+        ' clients only. Only the texts "Active" and "Inactive" add a status filter.
+        statusCombo.Text = "Active"
         datafetch()
         ' Until this runs, userPermission is "", so edit and delete are refused. An unrecognized
         ' permission value leaves newbtn as the designer set it.
         LoadPermission()
         Me.ActiveControl = clientnameTxt
-        statusCombo.Text = "Active"
     End Sub
     Private self_id_number As String = ""
     Public ParentGroup_String As String
@@ -524,7 +525,7 @@ INNER JOIN [account_group] B
 
                     e.SuppressKeyPress = True ' Prevent key sound
                 Case Keys.Escape
-                    ' Nothing in this class makes the grid visible again.
+                    ' The next search makes the grid visible again.
                     clientDataGrid.Visible = False
                     e.SuppressKeyPress = True ' Prevent key sound
                     e.Handled = True
