@@ -285,7 +285,7 @@ Public Class ClientMergeForm
     Private Sub merge_btn_Click(sender As Object, e As EventArgs) Handles merge_btn.Click
         If String.IsNullOrWhiteSpace(originLedgerIdTxt.Text) Then
             MsgBox("Pls enter a valid Ledger ID")
-        ElseIf records_Gridview.SelectedRows.Count < 1 Then
+        ElseIf selectedRecordGrid.Rows.Count - If(selectedRecordGrid.AllowUserToAddRows, 1, 0) < 1 Then
             MsgBox("Select Ledger name to Merge")
         Else
             Try
