@@ -464,6 +464,7 @@ Partial Public Class Client_account_ledger
             itemgrid.Visible = False
             datafetch()
         Catch ex As Exception
+            MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
