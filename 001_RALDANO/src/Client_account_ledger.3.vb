@@ -214,6 +214,7 @@ Partial Public Class Client_account_ledger
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' This sits in Finally so the SuspendLayout call above is always balanced, even when
             ' the load throws.
@@ -430,7 +431,8 @@ Partial Public Class Client_account_ledger
                 mobile_no_txt.Text = ob.dt.Rows(0)("Mob_no").ToString()
             End If
         Catch ex As Exception
-            ' Catch silently
+            ' Show the error to the user
+            MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
