@@ -63,6 +63,8 @@ Partial Class Client_account_ledger
                     ' This prints one uncollated copy; start and end pages of 0 print the whole
                     ' report.
                     cryRpt.PrintToPrinter(1, False, 0, 0)
+                    cryRpt.Close()
+                    cryRpt.Dispose()
                 Catch exPrint As Exception
                     ' A failed direct print falls back to a preview of the same loaded document,
                     ' so nothing is lost.
@@ -168,6 +170,7 @@ Partial Class Client_account_ledger
 
 
         Catch Exception As Exception
+            MessageBox.Show("Error: " & Exception.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -181,6 +184,7 @@ Partial Class Client_account_ledger
 
 
         Catch Exception As Exception
+            MessageBox.Show("Error: " & Exception.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
