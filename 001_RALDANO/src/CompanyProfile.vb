@@ -279,6 +279,8 @@ SELECT TOP 1000 [id]
         End If
         If obj.dt.Rows.Count > 0 Then
             obj.cmd.Parameters.AddWithValue("@country", obj.dt.Rows(0)(0).ToString())
+        Else
+            obj.cmd.Parameters.AddWithValue("@country", DBNull.Value)
         End If
 
         If language = "AR" Then
@@ -331,9 +333,9 @@ SELECT TOP 1000 [id]
         End If
 
 
-        ' @id is 1. The UPDATE writes the row with id 1, and the branch statements link to company
-        ' 1.
-        obj.cmd.Parameters.AddWithValue("@id", 1)
+        ' @id is CompanyId. The UPDATE writes the current company's row, and the branch statements
+        ' link to that company.
+        obj.cmd.Parameters.AddWithValue("@id", CompanyId)
         obj.cmd.Parameters.AddWithValue("@comp_nameEN", comptxtEN.Text)
         obj.cmd.Parameters.AddWithValue("@comp_nameAR", comptxtAR.Text)
         obj.cmd.Parameters.AddWithValue("@general_EN", general_EN.Text)
@@ -593,7 +595,10 @@ VALUES
             If (ofd.ShowDialog = DialogResult.OK) Then
 
                 ' FromFile keeps the file locked until the image is disposed.
-                PictureBox1.Image = Image.FromFile(ofd.FileName)
+                Dim newImg As Image = Image.FromFile(ofd.FileName)
+                Dim oldImg As Image = PictureBox1.Image
+                PictureBox1.Image = newImg
+                If oldImg IsNot Nothing Then oldImg.Dispose()
 
 
             End If
