@@ -135,9 +135,7 @@ Public Class Complaint_master
         obj.cmd.Parameters.Clear()
         Class_clearText.ClearTextBoxes(Me)
         obj.cmd.Parameters.Clear()
-        If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-            obj.gettable("SELECT  complaint_name  FROM [complaint_master]  WHERE id='" & id_number & "'")
-        End If
+        obj.gettable("SELECT  complaint_name  FROM [complaint_master]  WHERE id='" & id_number & "'")
         If obj.dt.Rows.Count > 0 Then
             complaint_name_txt.Text = obj.dt.Rows(0)(0).ToString
         Else
@@ -147,9 +145,7 @@ Public Class Complaint_master
         End If
     End Sub
     Private Sub new_code()
-        If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-            obj.gettable("SELECT max(cast(id as INT))  FROM complaint_master")
-        End If
+        obj.gettable("SELECT max(cast(id as INT))  FROM complaint_master")
         ' Max over an empty table returns NULL, so numbering starts at 1.
         If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
             id_number = 1
