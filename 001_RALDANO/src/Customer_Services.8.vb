@@ -22,12 +22,14 @@ Partial Public Class customer_services
         obj.cmd.Parameters.AddWithValue("@sn_txt1", sn5_txt.Text)
         obj.cmd.Parameters.AddWithValue("@job_status_comb", status5_comb.Text)
         ' Barcode and price come from the product master by English name, and both parameters are
-        ' added only when a row matches.
+        ' NULL when no row matches.
         obj.gettable("SELECT barcode,sku_selling_price FROM [Product_master] WHERE product_name_EN= N'" + sql_literal(accessories_comb.Text) + "'")
         If obj.dt.Rows.Count > 0 Then
             obj.cmd.Parameters.AddWithValue("@barcode", obj.dt.Rows(0)(0).ToString())
             obj.cmd.Parameters.AddWithValue("@price", obj.dt.Rows(0)(1).ToString())
         Else
+            obj.cmd.Parameters.AddWithValue("@barcode", DBNull.Value)
+            obj.cmd.Parameters.AddWithValue("@price", DBNull.Value)
         End If
         If warranty5_yes_rad.Checked Then
             obj.cmd.Parameters.AddWithValue("@warranty", "Yes")
@@ -43,12 +45,16 @@ Partial Public Class customer_services
         obj.gettable("select  userID from [user_master] where Username =N'" + sql_literal(tech_name5_txt.Text) + "' ")
         If obj.dt.Rows.Count > 0 Then
             obj.cmd.Parameters.AddWithValue("@tech_name", obj.dt.Rows(0)(0).ToString())
+        Else
+            obj.cmd.Parameters.AddWithValue("@tech_name", DBNull.Value)
         End If
 
         ' The handover user is the signed-in user shown in inventory_management's status label.
         obj.gettable("select  userID from [user_master] where Username =N'" + sql_literal(inventory_management.ToolStripStatusLabel3.Text) + "' ")
         If obj.dt.Rows.Count > 0 Then
             obj.cmd.Parameters.AddWithValue("@handover1_txt", obj.dt.Rows(0)(0).ToString())
+        Else
+            obj.cmd.Parameters.AddWithValue("@handover1_txt", DBNull.Value)
         End If
 
         obj.gettable("SELECT job_no FROM [service_center] WHERE job_no='" + sql_literal(job_no5_txt.Text) + "'")
@@ -57,11 +63,9 @@ Partial Public Class customer_services
 
                 ' Saving an existing job number replaces its row by deleting it and reinserting
                 ' the form's values, so the job keeps its number.
-                obj.execon("delete [service_center] WHERE job_no=@job_no_txt")
-
                 ' The insert names no columns, so the parameters must stay in the service_center
                 ' column order; @job_done carries the chosen accessory text.
-                obj.execon("insert into service_center values (@job_no_txt,@ticket_no_txt,@item_no,@catogory_comp1,@brand_comp1,@product_name_comp1,@model_txt1,@sn_txt1,@barcode,@job_done,@price,@warranty,@warranty_end_date,@job_date,@tech_comts_rich,@job_status_comb,@tech_name,@handover1_txt)")
+                obj.execon("SET XACT_ABORT ON; BEGIN TRAN; delete [service_center] WHERE job_no=@job_no_txt; insert into service_center values (@job_no_txt,@ticket_no_txt,@item_no,@catogory_comp1,@brand_comp1,@product_name_comp1,@model_txt1,@sn_txt1,@barcode,@job_done,@price,@warranty,@warranty_end_date,@job_date,@tech_comts_rich,@job_status_comb,@tech_name,@handover1_txt); COMMIT TRAN;")
 
                 obj.gettable("SELECT MAX(job_no) FROM service_center")
 
