@@ -34,6 +34,10 @@ Public Class Document_record
     ''' 0 means the next save inserts; a positive value is the Id that save10 updates instead.
     ''' </summary>
     Dim editingDocId As Integer = 0
+    ''' <summary>
+    ''' Id of the row whose attachment downLoadFile opens; 0 falls back to owner and number.
+    ''' </summary>
+    Dim viewDocId As Integer = 0
 
     ''' <summary>
     ''' Every query in this form appends this with "AND", so it must return a complete boolean SQL
@@ -205,6 +209,8 @@ Public Class Document_record
                 Exit Sub
             End If
 
+            ' The chosen file is read first, so an unreadable file leaves the existing row in place.
+            If Not String.IsNullOrEmpty(selectedPath) Then ReadFile(selectedPath)
             obj.cmd.Parameters.Clear()
             ' empId is 0 for company documents, which matches rows whose employee_id is NULL.
             obj.cmd.Parameters.AddWithValue("@employee_id", empId)
@@ -583,6 +589,7 @@ Public Class Document_record
 
             If e.ColumnIndex = 7 OrElse DataGridView1.Columns(e.ColumnIndex).Name = "btnView" Then
                 If String.IsNullOrEmpty(fileName) Then Return
+                viewDocId = docId
                 downLoadFile(employeeId, docNo, fileName, fileExt)
             ElseIf e.ColumnIndex = 8 OrElse DataGridView1.Columns(e.ColumnIndex).Name = "btnDelete" Then
                 Dim deleteMessage As String = If(inventory_management.ToolStripStatusLabel5.Text = "AR", "هل تريد حذف هذا الملف", "Do you Want Remove This Document")
@@ -655,16 +662,22 @@ Public Class Document_record
     End Sub
 
     ''' <summary>
-    ''' The file is found by owner and number, not by Id, and the first matching row in scope is
-    ''' used.
+    ''' The file is found by the row Id when known, otherwise by owner and number, and the first
+    ''' matching row in scope is used.
     ''' </summary>
     Private Sub downLoadFile(ByVal docOwnerId As Integer, ByVal docNo As String, ByVal sFileName As String, ByVal sFileExtension As String)
         Try
 
             obj.cmd.Parameters.Clear()
-            obj.cmd.Parameters.AddWithValue("@employee_id", docOwnerId)
-            obj.cmd.Parameters.AddWithValue("@doc_no", docNo)
-            Dim dt1 As DataTable = obj.gettable("SELECT TOP 1 [ImageData] FROM [document_record] WHERE ISNULL([employee_id], 0) = @employee_id AND [number] = @doc_no AND " & GetCompanyBranchFilter(""))
+            Dim dt1 As DataTable
+            If viewDocId > 0 Then
+                obj.cmd.Parameters.AddWithValue("@id", viewDocId)
+                dt1 = obj.gettable("SELECT TOP 1 [ImageData] FROM [document_record] WHERE [Id] = @id AND " & GetCompanyBranchFilter(""))
+            Else
+                obj.cmd.Parameters.AddWithValue("@employee_id", docOwnerId)
+                obj.cmd.Parameters.AddWithValue("@doc_no", docNo)
+                dt1 = obj.gettable("SELECT TOP 1 [ImageData] FROM [document_record] WHERE ISNULL([employee_id], 0) = @employee_id AND [number] = @doc_no AND " & GetCompanyBranchFilter(""))
+            End If
             If dt1 Is Nothing OrElse dt1.Rows.Count = 0 OrElse IsDBNull(dt1.Rows(0)("ImageData")) Then
                 MessageBox.Show("No file data found.")
                 Return
@@ -885,6 +898,6 @@ Public Class Document_record
 
     End Sub
 
-    Private Declare Function ShellEx Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+    Private Declare Unicode Function ShellEx Lib "shell32.dll" Alias "ShellExecuteW" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
 End Class
