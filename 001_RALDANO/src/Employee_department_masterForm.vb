@@ -74,7 +74,9 @@ Public Class Employee_department_masterForm
                 savebtn.Enabled = True
             End If
         Catch ex As Exception
-            savebtn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False
+            MsgBox("Error loading permissions: " & ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
