@@ -73,7 +73,8 @@ Public Class Employee_designation_masterForm
                     savebtn.Enabled = True
             End Select
         Catch ex As Exception
-            savebtn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False
         End Try
     End Sub
 
