@@ -145,9 +145,10 @@ Public Class Employee_leaveForm
                     quickReject_btn.Enabled = True
             End Select
         Catch ex As Exception
-            savebtn.Enabled = True
-            quickApprove_btn.Enabled = True
-            quickReject_btn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False
+            quickApprove_btn.Enabled = False
+            quickReject_btn.Enabled = False
         End Try
     End Sub
 
