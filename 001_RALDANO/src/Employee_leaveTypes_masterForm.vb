@@ -78,7 +78,8 @@ Public Class Employee_leaveTypes_masterForm
                     savebtn.Enabled = True
             End Select
         Catch ex As Exception
-            savebtn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False
         End Try
     End Sub
 
