@@ -665,6 +665,16 @@ Public Class Employee_loanForm
 
             obj.cmd.Parameters.Clear()
             obj.cmd.Parameters.AddWithValue("@id", loanRowId)
+            Dim balDt As DataTable = obj.gettable("SELECT ([loan_amount] - [total_repaid]) AS [bal] FROM [employee_loan] WHERE [Id] = @id AND " & GetCompanyBranchFilter(""))
+            If Not balDt Is Nothing AndAlso balDt.Rows.Count > 0 AndAlso Not IsDBNull(balDt.Rows(0)("bal")) Then
+                If repayAmount > Convert.ToDecimal(balDt.Rows(0)("bal")) Then
+                    MessageBox.Show(If(language = "AR", "مبلغ السداد يتجاوز الرصيد المتبقي!", "Repayment amount exceeds the remaining balance!"), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Return
+                End If
+            End If
+
+            obj.cmd.Parameters.Clear()
+            obj.cmd.Parameters.AddWithValue("@id", loanRowId)
             obj.cmd.Parameters.AddWithValue("@repayAmt", repayAmount)
             obj.cmd.Parameters.AddWithValue("@user", UserId)
 
