@@ -349,8 +349,8 @@ Public Class Employee_salaryDetailsForm
                 "ISNULL(NULLIF(d.[department_name_en], ''), ISNULL(d.[department_name_ar], ''))")
 
             ' A blank slip number is shown as "PS-", the year, the two-digit month, "-" and the
-            ' last three digits of the Id. Year 2024, month 3 and Id 7 give PS-202403-007; Id 1234
-            ' gives PS-202403-234, because RIGHT keeps only three characters. PeriodText and
+            ' Id padded to at least three digits. Year 2024, month 3 and Id 7 give PS-202403-007;
+            ' Id 1234 gives PS-202403-1234, matching the printed slip. PeriodText and
             ' Actions are empty placeholder columns: PeriodText is filled below in the chosen
             ' culture, and Actions exists only so the grid creates a column for the painted
             ' buttons. AllowancesTotal is gross minus basic, so a gross of 6,500 and a basic of
@@ -358,7 +358,7 @@ Public Class Employee_salaryDetailsForm
             ' both the grid and the totals.
             Dim cmdstr As String =
                 "SELECT " &
-                "ISNULL(NULLIF(LTRIM(RTRIM(sl.[slip_number])), ''), 'PS-' + CAST(sl.[year] AS VARCHAR) + RIGHT('0' + CAST(sl.[month] AS VARCHAR), 2) + '-' + RIGHT('000' + CAST(sl.[Id] AS VARCHAR), 3)) AS [PayslipNo], " &
+                "ISNULL(NULLIF(LTRIM(RTRIM(sl.[slip_number])), ''), 'PS-' + CAST(sl.[year] AS VARCHAR) + RIGHT('0' + CAST(sl.[month] AS VARCHAR), 2) + '-' + CASE WHEN sl.[Id] < 1000 THEN RIGHT('000' + CAST(sl.[Id] AS VARCHAR), 3) ELSE CAST(sl.[Id] AS VARCHAR) END) AS [PayslipNo], " &
                 employeeNameExpr & " AS [EmployeeName], " &
                 "'' AS [PeriodText], " &
                 "ISNULL(sl.[basic_salary], 0) AS [BasicSalary], " &
