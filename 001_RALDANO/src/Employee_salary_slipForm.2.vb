@@ -196,7 +196,8 @@ Partial Public Class Employee_salary_slipForm
                 savebtn.Enabled = True : batchGenerate_btn.Enabled = True : markPaid_btn.Enabled = True
             End If
         Catch ex As Exception
-            savebtn.Enabled = True : batchGenerate_btn.Enabled = True : markPaid_btn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False : batchGenerate_btn.Enabled = False : markPaid_btn.Enabled = False
         End Try
     End Sub
 
@@ -525,7 +526,8 @@ Partial Public Class Employee_salary_slipForm
                 End If
             End If
         Catch ex As Exception
-            ' Silently return what was found so far
+            ' Warn the user, then return what was found so far
+            MsgBox("Error calculating loan deduction: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
         Return Math.Round(totalDeduction, 2)
     End Function
