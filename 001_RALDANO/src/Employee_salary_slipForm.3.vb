@@ -6,7 +6,7 @@ Partial Public Class Employee_salary_slipForm
     ''' </summary>
     Private Sub AdjustEmployeeLoanRepayment(empId As Integer, deltaRepaid As Decimal)
         ' Zero, negative employee ids and a zero delta are no-ops. Any exception below is
-        ' swallowed, so the rest of the delta is dropped and the caller gets no signal.
+        ' passed on to the caller; loans already updated before it stay updated.
         If empId <= 0 OrElse deltaRepaid = 0D Then Return
         Try
             Dim obj As New Class1()
@@ -92,6 +92,7 @@ Partial Public Class Employee_salary_slipForm
                 End If
             End If
         Catch
+            Throw
         End Try
     End Sub
 
@@ -99,7 +100,7 @@ Partial Public Class Employee_salary_slipForm
     ''' Approved leave whose period overlaps the processing month, clipped to that month.
     ''' </summary>
     Private Function GetApprovedLeaveDaysInMonth(empId As Integer, targetYear As Integer, targetMonth As Integer) As Decimal
-        ' If an exception occurs mid-loop, the function returns the days already summed, not zero.
+        ' If an exception occurs, it is passed on to the caller rather than returning a partial sum.
         GetApprovedLeaveDaysInMonth = 0D
         Try
             Dim mStart As New DateTime(targetYear, targetMonth, 1)
@@ -133,6 +134,7 @@ Partial Public Class Employee_salary_slipForm
                 GetApprovedLeaveDaysInMonth += CDec((ed - sd).TotalDays + 1)
             Next
         Catch
+            Throw
         End Try
     End Function
 
