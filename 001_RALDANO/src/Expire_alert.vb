@@ -119,7 +119,7 @@ Public Class expire_alert
 
 
             If System.Threading.Thread.CurrentThread.CurrentCulture.TwoLetterISOLanguageName = "ar" Then
-                to_date_str = En_date.ToString("yyyy-MM-dd", ar_cultur)
+                to_date_str = En_date
             Else
                 to_date_str = En_date.ToString("yyyy-MM-dd", en_cultur)
 
