@@ -1,5 +1,6 @@
 Public Class ExpiryDateRpt
     Dim obj As New Class1
+    Private lastReport As CrystalDecisions.CrystalReports.Engine.ReportDocument
 
     Public ReadOnly Property DataSharing As String
         Get
@@ -84,6 +85,11 @@ Public Class ExpiryDateRpt
 
             ' Show the report
             report.CrystalReportViewer1.ReportSource = Nothing
+            If lastReport IsNot Nothing Then
+                lastReport.Close()
+                lastReport.Dispose()
+            End If
+            lastReport = rptobj
             ' These parameters take the pickers' display text, while the selection formula uses
             ' their Value.
             rptobj.SetParameterValue("fromdate", fromdate.Text)
