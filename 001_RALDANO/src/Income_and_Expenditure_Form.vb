@@ -29,6 +29,9 @@ Public Class Income_and_Expenditure_Form
     ' report data (filled once and reused for grid/report)
     Private dtReport As DataTable = Nothing
 
+    ' report document currently shown by this screen in the viewer
+    Private lastReportDoc As ReportDocument = Nothing
+
     ''' <summary>
     ''' Shared session values are read once here and read again in Load, so values changed between
     ''' construction and display are still picked up.
@@ -647,6 +650,7 @@ Public Class Income_and_Expenditure_Form
     ''' This repeats the date check from LoadReportData; keep the two checks in step.
     ''' </summary>
     Sub reportshow()
+        Dim crp As ReportDocument = Nothing
         Try
             ' Validate date range: From Date must not be later than To Date
             If fromdate.Value.Date > todate.Value.Date Then
@@ -658,7 +662,7 @@ Public Class Income_and_Expenditure_Form
                 Exit Sub
             End If
 
-            Dim crp As New ReportDocument()
+            crp = New ReportDocument()
             ' The template for the current language is tried first, then the other language's
             ' file. Only if both are missing does a message appear.
             Dim tempRpt As String = If(language = "AR", "Income_and_Expenditure_Report_ar.rpt", "Income_and_Expenditure_Report_en.rpt")
@@ -683,6 +687,11 @@ Public Class Income_and_Expenditure_Form
             crp.Load(fullTempRpt)
             ClassCrystalReport.ApplyReportLogon(crp)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If lastReportDoc IsNot Nothing Then
+                lastReportDoc.Close()
+                lastReportDoc.Dispose()
+                lastReportDoc = Nothing
+            End If
             ' The financial year is re-read when printing, so the report uses the current session
             ' value.
             FinancialYearId = CInt(Val(Class_sharedData.financialYear))
@@ -704,6 +713,7 @@ Public Class Income_and_Expenditure_Form
             report.CrystalReportViewer1.SelectionFormula = ""
             report.CrystalReportViewer1.RefreshReport()
             report.CrystalReportViewer1.ReportSource = crp
+            lastReportDoc = crp
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.EnableDrillDown = False
             report.Show()
@@ -711,6 +721,11 @@ Public Class Income_and_Expenditure_Form
         Catch ex As Exception
             MessageBox.Show("Error opening Income & Expenditure report: " & ex.Message,
                 "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If crp IsNot Nothing AndAlso crp IsNot lastReportDoc Then
+                crp.Close()
+                crp.Dispose()
+            End If
         End Try
     End Sub
 
