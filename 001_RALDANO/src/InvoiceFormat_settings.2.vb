@@ -274,6 +274,7 @@ Partial Public Class InvoiceFormat_settings
             Next
 
         Catch ex As Exception
+            MsgBox("Error: " + ex.Source + ": " + ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub
 
