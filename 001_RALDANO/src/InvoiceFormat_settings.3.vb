@@ -85,7 +85,7 @@ Partial Public Class InvoiceFormat_settings
                 End If
             End If
         Catch ex As Exception
-            ' Silent
+            MessageBox.Show("Error loading print fields: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
