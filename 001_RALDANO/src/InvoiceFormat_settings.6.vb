@@ -50,9 +50,9 @@ Partial Class InvoiceFormat_settings
                 Dim fontName As String = If(row.Cells("fontCol").Value Is Nothing, "Arial", row.Cells("fontCol").Value.ToString().Trim())
                 Dim fontSize As Integer = 10
                 If row.Cells("fontSizeCol").Value IsNot Nothing Then
-                    ' If parsing fails, TryParse sets fontSize to 0, not 10; for example, "12pt"
-                    ' saves 0.
-                    Integer.TryParse(row.Cells("fontSizeCol").Value.ToString(), fontSize)
+                    ' If parsing fails, TryParse sets fontSize to 0, so the default 10 is restored;
+                    ' for example, "12pt" saves 10.
+                    If Not Integer.TryParse(row.Cells("fontSizeCol").Value.ToString(), fontSize) Then fontSize = 10
                 End If
                 Dim fontStyle As String = If(row.Cells("fontStyleCol").Value Is Nothing, "Regular", row.Cells("fontStyleCol").Value.ToString().Trim())
                 Dim fontColor As String = If(row.Cells("fontColorCol").Value Is Nothing, "Black", row.Cells("fontColorCol").Value.ToString().Trim())
