@@ -1,4 +1,5 @@
 Imports System.Drawing.Text
+Imports System.Collections.Generic
 
 Partial Public Class InvoiceFormat_settings
     Inherits System.Windows.Forms.Form
@@ -92,11 +93,7 @@ Partial Public Class InvoiceFormat_settings
                     End Select
 
                     ' Update the preview cell style to show the settings with fallback
-                    Try
-                        e.CellStyle.Font = New Font(fontName, fontSize, fontStyle)
-                    Catch
-                        e.CellStyle.Font = New Font("Arial", fontSize, fontStyle) ' Fallback to Arial if font not found
-                    End Try
+                    e.CellStyle.Font = GetPreviewFont(fontName, fontSize, fontStyle)
 
                     ' Set colors with validation
                     Dim foreColor As String = If(row.Cells("fontColorCol").Value IsNot Nothing, row.Cells("fontColorCol").Value.ToString(), "Black")
@@ -123,13 +120,36 @@ Partial Public Class InvoiceFormat_settings
         Catch ex As Exception
         End Try
     End Sub
+    Private ReadOnly previewFontCache As New Dictionary(Of String, Font)
+
+    Private Function GetPreviewFont(fontName As String, fontSize As Single, style As FontStyle) As Font
+        Dim key As String = fontName & "|" & fontSize.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & CInt(style).ToString()
+        Dim cached As Font = Nothing
+        If Not previewFontCache.TryGetValue(key, cached) Then
+            Try
+                cached = New Font(fontName, fontSize, style)
+            Catch
+                cached = New Font("Arial", fontSize, style) ' Fallback to Arial if font not found
+            End Try
+            previewFontCache(key) = cached
+        End If
+        Return cached
+    End Function
+
+    Private Sub InvoiceFormat_settings_PreviewFontsClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        For Each cachedFont As Font In previewFontCache.Values
+            cachedFont.Dispose()
+        Next
+        previewFontCache.Clear()
+    End Sub
+
     Private Sub InvoiceFontSettingsGrid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles InvoiceFontSettingsGrid.CellContentClick
         Try
             If (e.RowIndex >= 0) AndAlso (e.ColumnIndex >= 0) Then
                 Select Case InvoiceFontSettingsGrid.Columns(e.ColumnIndex).Name
 
                     Case "delBtn"
-                        If userPermission <> "full permission" AndAlso userPermission <> "deny" AndAlso userPermission <> "" Then
+                        If userPermission <> "full permission" AndAlso userPermission <> "" Then
                             MessageBox.Show(Class_MessageHelper.DeleteNotAllowdMessage)
                         Else
                             Dim row As Object = InvoiceFontSettingsGrid.Rows(e.RowIndex)
