@@ -438,6 +438,7 @@ Public Class ItemGroupMaster
                         Exit Sub
                     End If
                     Try
+                        Dim previousId As String = id_number
                         id_number = records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString()
                         If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
 
@@ -453,6 +454,7 @@ Public Class ItemGroupMaster
                             obj.gettable(commandSearch)
 
                             If obj.dt.Rows.Count > 0 Then
+                                id_number = previousId
                                 If language = "AR" Then
                                     MessageBox.Show("أول تغيير للعناصر من تحت هذه المجموعة")
                                 Else
@@ -473,6 +475,8 @@ Public Class ItemGroupMaster
                             ' at the deleted row.
                             clear()
                             datafetch()
+                        Else
+                            id_number = previousId
                         End If
                     Catch ex As Exception
                         MessageBox.Show($"Error: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -490,7 +494,7 @@ Public Class ItemGroupMaster
         Dim commandSea As String = ""
 
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-            ' The indexes used below (1, 2, 4, 6, 7) follow this column order. Reordering the
+            ' The indexes used below (1, 2, 4, 5, 6, 7) follow this column order. Reordering the
             ' SELECT shifts which field each value fills.
             commandSea = "SELECT a.[id], a.[Group_name_en], a.[Group_name_ar], a.[vat_cgst_tax_id], b.tax_name, b.[tax_percentage], a.[button_position], a.Printer FROM [Item_group_master] a LEFT OUTER JOIN [tax_master] b ON a.[vat_cgst_tax_id] = b.id WHERE a.id='" + id_number + "' AND " & GetCompanyBranchFilter("a")
         Else
@@ -506,6 +510,7 @@ Public Class ItemGroupMaster
             group_name_ar.Text = If(IsDBNull(obj.dt.Rows(0)(2)), "", obj.dt.Rows(0)(2).ToString())
             button_position.Text = If(IsDBNull(obj.dt.Rows(0)(6)), "", obj.dt.Rows(0)(6).ToString())
             printer_name_comb.Text = If(IsDBNull(obj.dt.Rows(0)(7)), "", obj.dt.Rows(0)(7).ToString())
+            vat_cgstPercentage.Text = If(IsDBNull(obj.dt.Rows(0)(5)), "", obj.dt.Rows(0)(5).ToString())
             ' Populate combo boxes and set selected values
             vat_cgst_comp.Text = If(IsDBNull(obj.dt.Rows(0)(4)), "", obj.dt.Rows(0)(4).ToString())
         Else
