@@ -13,6 +13,10 @@ Public Class ParentForm1_POS
     Private ArabicInput As InputLanguage
     Private EnglishInput As InputLanguage
 
+    ' Menu button fonts by size, and each menu button's own image before the circle replaced it.
+    Private menuButtonFonts As New Dictionary(Of Single, Font)
+    Private originalButtonImages As New Dictionary(Of Guna.UI.WinForms.GunaButton, Image)
+
     ' Shared data fields
     Private UserId As String
     Private username As String
@@ -84,8 +88,8 @@ Public Class ParentForm1_POS
         ' Re-style on window resize
         AddHandler FlowLayoutPanel4.SizeChanged, Sub(s, ea)
                                                      ' Every size change of the panel repeats the whole
-                                                     ' pass, recomputing heights and building a new font
-                                                     ' and new circle bitmaps for each visible button.
+                                                     ' pass, recomputing heights and building new circle
+                                                     ' bitmaps for each visible button.
                                                      StyleFlowLayoutButtons(FlowLayoutPanel4)
                                                  End Sub
     End Sub
@@ -198,8 +202,12 @@ Public Class ParentForm1_POS
 
         ' Font size
         Dim fontSize As Single = If(uniformButtonHeight >= 52, 9.5F, If(uniformButtonHeight >= 46, 9.0F, 8.5F))
-        ' One Font object is built per pass and shared by every button styled in that pass.
-        Dim buttonFont As New Font("Segoe UI", fontSize, FontStyle.Bold)
+        ' One Font object is built per size and shared by every button styled at that size.
+        Dim buttonFont As Font = Nothing
+        If Not menuButtonFonts.TryGetValue(fontSize, buttonFont) Then
+            buttonFont = New Font("Segoe UI", fontSize, FontStyle.Bold)
+            menuButtonFonts(fontSize) = buttonFont
+        End If
 
         ' The circle is 14 px shorter than the button, held to 28..40. A 56 px button gets 40; a
         ' 42 px button gets 28.
@@ -275,7 +283,12 @@ Public Class ParentForm1_POS
         btn.ForeColor = Color.FromArgb(44, 53, 64)
 
         ' --- Draw circular icon with button-specific color ---
-        Dim originalImage As Image = btn.Image
+        Dim originalImage As Image = Nothing
+        If Not originalButtonImages.TryGetValue(btn, originalImage) Then
+            originalImage = btn.Image
+            originalButtonImages(btn) = originalImage
+        End If
+        Dim previousImage As Image = btn.Image
         ' The bitmap is circleSize square and becomes the button image, shown at its own size
         ' through ImageSize below.
         Dim circleBitmap As New Bitmap(circleSize, circleSize)
@@ -293,15 +306,16 @@ Public Class ParentForm1_POS
 
             ' Draw white icon inside circle
             If originalImage IsNot Nothing Then
-                Dim whiteImage As Image = MakeImageWhite(originalImage)
+                Using whiteImage As Image = MakeImageWhite(originalImage)
 
-                ' The icon is fixed at 22 px and centred: (40 - 22) \ 2 = 9 px inset in a 40 px
-                ' circle, 11 px in a 44 px one.
-                Dim iconSize As Integer = 22
-                Dim iconX As Integer = (circleSize - iconSize) \ 2
-                Dim iconY As Integer = (circleSize - iconSize) \ 2
+                    ' The icon is fixed at 22 px and centred: (40 - 22) \ 2 = 9 px inset in a 40 px
+                    ' circle, 11 px in a 44 px one.
+                    Dim iconSize As Integer = 22
+                    Dim iconX As Integer = (circleSize - iconSize) \ 2
+                    Dim iconY As Integer = (circleSize - iconSize) \ 2
 
-                g.DrawImage(whiteImage, New Rectangle(iconX, iconY, iconSize, iconSize))
+                    g.DrawImage(whiteImage, New Rectangle(iconX, iconY, iconSize, iconSize))
+                End Using
 
             ElseIf text.Length > 0 Then
                 ' No image - draw first letter
@@ -323,6 +337,9 @@ Public Class ParentForm1_POS
         End Using
 
         btn.Image = circleBitmap
+        If previousImage IsNot Nothing AndAlso previousImage IsNot originalImage Then
+            previousImage.Dispose()
+        End If
         btn.ImageSize = New Size(circleSize, circleSize)
 
         If isArabic Then
@@ -655,8 +672,8 @@ Public Class ParentForm1_POS
                                                   natureOfAccountsForm.MdiParent = Me
                                                   natureOfAccountsForm.Show()
                                               Case 13
-                                                  ' This goes through formOpen, so every open child
-                                                  ' window is closed first.
+                                                  ' This goes through formOpen, so every other open
+                                                  ' child window is closed first.
                                                   formOpen(accountLedgerreportForm)
                                               Case 14
                                                   TableMaster.MdiParent = Me
@@ -1366,7 +1383,7 @@ Public Class ParentForm1_POS
     End Sub
     ''' <summary>
     ''' Opens formName as the only child window. It hides the section panels and the main menu
-    ''' panel, closes every MDI child, then sizes and shows the form.
+    ''' panel, closes every other MDI child, then sizes and shows the form.
     ''' </summary>
     Public Sub formOpen(formName As Form)
         hidden_panel()
@@ -1382,7 +1399,7 @@ Public Class ParentForm1_POS
         For Each ChildForm As Form In Me.MdiChildren
             ' MdiChildren returns an array, so closing children inside the loop does not disturb
             ' the iteration.
-            ChildForm.Close()
+            If ChildForm IsNot formName Then ChildForm.Close()
         Next
 
         ' Reset window state and use manual positioning
@@ -1523,8 +1540,8 @@ Public Class ParentForm1_POS
     Private Sub SalesReturnBtn_Click(sender As Object, e As EventArgs) Handles SalesReturnBtn.Click
         hidden_panel()
         Class_sharedData.ParentVoucher = "Credit Note"
-        foodCourt.BackColor = Color.Teal
         foodCourtform_open()
+        foodCourt.BackColor = Color.Teal
         mainBtn_panel.Visible = False
 
     End Sub
