@@ -343,12 +343,13 @@ Partial Public Class ParentForm2
             End Using
 
             If originalImage IsNot Nothing Then
-                Dim whiteImage As Image = MakeImageWhite(originalImage)
-                Dim iconSize As Integer = 20
-                ' Centres the 20 px icon. Example: circleSize 36 gives x = y = 8.
-                Dim x As Integer = (circleSize - iconSize) \ 2
-                Dim y As Integer = (circleSize - iconSize) \ 2
-                g.DrawImage(whiteImage, New Rectangle(x, y, iconSize, iconSize))
+                Using whiteImage As Image = MakeImageWhite(originalImage)
+                    Dim iconSize As Integer = 20
+                    ' Centres the 20 px icon. Example: circleSize 36 gives x = y = 8.
+                    Dim x As Integer = (circleSize - iconSize) \ 2
+                    Dim y As Integer = (circleSize - iconSize) \ 2
+                    g.DrawImage(whiteImage, New Rectangle(x, y, iconSize, iconSize))
+                End Using
             ElseIf text.Trim().Length > 0 Then
                 Dim firstLetter As String = text.Trim().Substring(0, 1).ToUpper()
                 Using f As New Font("Segoe UI", 11.0F, FontStyle.Bold)
@@ -384,11 +385,12 @@ Partial Public Class ParentForm2
                     New Single() {0, 0, 0, 1, 0},
                     New Single() {1, 1, 1, 0, 1}
                 })
-                Dim ia As New ImageAttributes()
-                ia.SetColorMatrix(cm)
-                g.DrawImage(original, New Rectangle(0, 0, original.Width, original.Height),
-                       0, 0, original.Width, original.Height,
-                       GraphicsUnit.Pixel, ia)
+                Using ia As New ImageAttributes()
+                    ia.SetColorMatrix(cm)
+                    g.DrawImage(original, New Rectangle(0, 0, original.Width, original.Height),
+                           0, 0, original.Width, original.Height,
+                           GraphicsUnit.Pixel, ia)
+                End Using
             End Using
             Return bmp
         End If
