@@ -152,7 +152,7 @@ Partial Public Class ParentForm2
 
         For Each childForm As Form In Me.MdiChildren
             ' Only one working form stays open alongside the dashboard.
-            If Not TypeOf childForm Is DashBoard Then childForm.Close()
+            If Not TypeOf childForm Is DashBoard AndAlso childForm IsNot formName Then childForm.Close()
         Next
 
         With formName
