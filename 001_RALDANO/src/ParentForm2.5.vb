@@ -8,6 +8,16 @@ Imports System.ComponentModel
 Partial Public Class ParentForm2
     Inherits System.Windows.Forms.Form
 
+    Private shownReport As ReportDocument
+
+    Private Sub ReleaseShownReport()
+        If shownReport Is Nothing Then Return
+        If report.CrystalReportViewer1.ReportSource Is shownReport Then report.CrystalReportViewer1.ReportSource = Nothing
+        shownReport.Close()
+        shownReport.Dispose()
+        shownReport = Nothing
+    End Sub
+
     ''' <summary>
     ''' The report for one account group (customers or suppliers) is shown in the report viewer, in
     ''' the current language and limited to the current company, and to the branch too when data is
@@ -37,7 +47,9 @@ Partial Public Class ParentForm2
             ' The viewer is detached from whatever report it showed before, so the new document is
             ' the only source once it is assigned below.
             report.CrystalReportViewer1.ReportSource = Nothing
+            ReleaseShownReport()
             Dim ObjRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            shownReport = ObjRpt
             ' Only "AR" picks the Arabic layout. Any other value, including an unset language,
             ' falls through to English.
             If language = "AR" Then
@@ -48,6 +60,7 @@ Partial Public Class ParentForm2
             End If
 
             ApplyReportLogon(ObjRpt)
+            ObjRpt.RecordSelectionFormula = selectionFormula
             ' The same group name is passed twice: once in the selection formula and once as the
             ' "parentGroup" report parameter. The .rpt layouts expect a parameter with exactly
             ' this name.
@@ -68,7 +81,9 @@ Partial Public Class ParentForm2
     Private Sub categoryRpt()
         HideSubPanel()
         Try
+            ReleaseShownReport()
             Dim ObjRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+            shownReport = ObjRpt
             ObjRpt.Load(Application.StartupPath + "\reports\Category.rpt")
             ApplyReportLogon(ObjRpt)
             report.CrystalReportViewer1.ReportSource = ObjRpt
