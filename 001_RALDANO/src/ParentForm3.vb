@@ -61,6 +61,8 @@ Public Class ParentForm3
     ''' </summary>
     Dim dashboardMainBtn As Guna.UI.WinForms.GunaButton
 
+    Private currentReport As ReportDocument
+
     Public Sub New()
 
         ' This call is required by the designer.
@@ -213,11 +215,14 @@ Public Class ParentForm3
             ' consumed and child forms never receive it. If an exception is caught, the function
             ' ends with VB's default return of False.
             Select Case keyData
-                ' F1 opens the sales invoice whenever it is pressed.
+                ' F1 opens the sales invoice unless its permission is denied.
                 Case Keys.F1
                     ' Sales invoice
-                    Class_sharedData.ParentVoucher = "Sales Invoice"
-                    Voucherform_open()
+                    Dim objPermission As New ClassPermission()
+                    If objPermission.GetPermission("Sales Invoice") <> "deny" Then
+                        Class_sharedData.ParentVoucher = "Sales Invoice"
+                        Voucherform_open()
+                    End If
                     Return True
 
                 Case Keys.F4
@@ -605,6 +610,7 @@ Public Class ParentForm3
     Private Sub PopulateSubPanel(titles As Dictionary(Of String, String()), colors As Color(), clickHandler As Action(Of Integer))
         If subBtnPanelLayoutPanel Is Nothing Then Return
 
+        DisposeSubButtons()
         subBtnPanelLayoutPanel.Controls.Clear()
         subBtnPanelLayoutPanel.Visible = True
         subBtnPanelLayoutPanel.BringToFront()
@@ -655,6 +661,20 @@ Public Class ParentForm3
                                          subBtnPanelLayoutPanel.Visible = False
                                          clickHandler.Invoke(i)
                                      End Sub
+        Next
+    End Sub
+
+    Private Sub DisposeSubButtons()
+        Dim oldControls(subBtnPanelLayoutPanel.Controls.Count - 1) As Control
+        subBtnPanelLayoutPanel.Controls.CopyTo(oldControls, 0)
+        For Each ctl As Control In oldControls
+            Dim oldBtn = TryCast(ctl, Guna.UI.WinForms.GunaButton)
+            If oldBtn Is Nothing OrElse Not oldBtn.Name.StartsWith("subBtn_") Then Continue For
+            Dim img As Image = oldBtn.Image
+            Dim fnt As Font = oldBtn.Font
+            oldBtn.Dispose()
+            If img IsNot Nothing Then img.Dispose()
+            fnt.Dispose()
         Next
     End Sub
 
@@ -817,7 +837,9 @@ Public Class ParentForm3
             ' The previous report is cleared from the viewer before the new one is loaded. The
             ' file name follows the display language.
             report.CrystalReportViewer1.ReportSource = Nothing
+            ReleaseCurrentReport()
             Dim cryRpt As New ReportDocument
+            currentReport = cryRpt
 
             If language = "AR" Then
                 cryRpt.Load(Application.StartupPath & "\reports\client_details_Ar.rpt")
@@ -838,10 +860,20 @@ Public Class ParentForm3
         End Try
     End Sub
 
+    Private Sub ReleaseCurrentReport()
+        If currentReport Is Nothing Then Return
+        report.CrystalReportViewer1.ReportSource = Nothing
+        currentReport.Close()
+        currentReport.Dispose()
+        currentReport = Nothing
+    End Sub
+
     Private Sub categoryRpt()
         HideSubPanel()
         Try
+            ReleaseCurrentReport()
             Dim cryRpt As New ReportDocument
+            currentReport = cryRpt
             Dim crtableLogoninfos As New TableLogOnInfos
             Dim crtableLogoninfo As New TableLogOnInfo
             Dim crConnectionInfo As New ConnectionInfo
