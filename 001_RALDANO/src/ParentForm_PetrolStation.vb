@@ -148,7 +148,21 @@ Public Class ParentForm_PetrolStation
     Private Sub PopulateSubPanel(ByVal titles As Dictionary(Of String, String()), ByVal colors As Color(), ByVal clickHandler As Action(Of Integer))
         EnsureSubBtnPanel()
         subBtnPanelLayoutPanel.SuspendLayout()
+        Dim oldTiles(subBtnPanelLayoutPanel.Controls.Count - 1) As Control
+        subBtnPanelLayoutPanel.Controls.CopyTo(oldTiles, 0)
         subBtnPanelLayoutPanel.Controls.Clear()
+        For Each oldTile As Control In oldTiles
+            Dim oldBtn As Guna.UI.WinForms.GunaButton = TryCast(oldTile, Guna.UI.WinForms.GunaButton)
+            If oldBtn IsNot Nothing Then
+                Dim oldImage As Image = oldBtn.Image
+                Dim oldFont As Font = oldBtn.Font
+                oldBtn.Dispose()
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+                If oldFont IsNot Nothing Then oldFont.Dispose()
+            Else
+                oldTile.Dispose()
+            End If
+        Next
         ' RightToLeft mirrors the LeftToRight flow, so Arabic tiles start from the right edge.
         subBtnPanelLayoutPanel.RightToLeft = If(language = "AR", RightToLeft.Yes, RightToLeft.No)
         subBtnPanelLayoutPanel.FlowDirection = FlowDirection.LeftToRight
