@@ -149,7 +149,7 @@ Public Class PaymentTermsForm
         creditDaysTxt.Text = ""
         statuscheckbox.Checked = True
         id_number = ""
-        savebtn.Enabled = True
+        savebtn.Enabled = Not (userPermission = "deny" Or userPermission = "read")
         If Language = "AR" Then
             ActiveControl = PaymentTermsARtxt
         Else
@@ -222,8 +222,12 @@ Public Class PaymentTermsForm
                 obj.gettable($"SELECT id FROM public.payment_terms WHERE id = @id AND {GetCompanyBranchFilter()}")
                 If obj.dt.Rows.Count > 0 Then
                     If MsgBox(SaveMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-                        obj.execon($"UPDATE public.payment_terms SET payment_terms_en = @payment_terms_en, payment_terms_ar = @payment_terms_ar, credit_days = @credit_days, status = @status, username_id = @username, date = @date WHERE id = @id AND {GetCompanyBranchFilter()}")
-                        clear()
+                        Dim res = obj.execon($"UPDATE public.payment_terms SET payment_terms_en = @payment_terms_en, payment_terms_ar = @payment_terms_ar, credit_days = @credit_days, status = @status, username_id = @username, date = @date WHERE id = @id AND {GetCompanyBranchFilter()}")
+                        If Not IsNumeric(res) Then
+                            MsgBox("Error updating record: " & res, MsgBoxStyle.Critical, "Database Error")
+                        Else
+                            clear()
+                        End If
                     End If
                 Else
                     If MsgBox(SaveMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
@@ -251,7 +255,7 @@ Public Class PaymentTermsForm
     Private Sub records_Gridview_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellContentClick
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
             If records_Gridview.Columns(e.ColumnIndex).Name = "btn" Then
-                If (userPermission = "modify" Or userPermission = "full permission" Or userPermission = "deny" Or userPermission = "") Then
+                If (userPermission = "modify" Or userPermission = "full permission" Or userPermission = "read" Or userPermission = "") Then
                     Try
                         id_number = records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString()
                         getData()
@@ -263,7 +267,7 @@ Public Class PaymentTermsForm
                 End If
             ElseIf records_Gridview.Columns(e.ColumnIndex).Name = "delBtn" Then
 
-                If (userPermission <> "full permission" AndAlso userPermission <> "deny" AndAlso userPermission <> "") Then
+                If (userPermission <> "full permission" AndAlso userPermission <> "") Then
                     MessageBox.Show(DeleteNotAllowdMessage)
                     Exit Sub
                 End If
@@ -279,9 +283,13 @@ Public Class PaymentTermsForm
                             querystring = "DELETE FROM public.payment_terms WHERE id='" & id_number & "' AND " & GetCompanyBranchFilter()
                         End If
 
-                        obj.execon(querystring)
-                        clear()
-                        datafetch()
+                        Dim res = obj.execon(querystring)
+                        If Not IsNumeric(res) Then
+                            MsgBox("Error deleting record: " & res, MsgBoxStyle.Critical, "Database Error")
+                        Else
+                            clear()
+                            datafetch()
+                        End If
                     End If
                 Catch ex As Exception
                     MessageBox.Show($"Error deleting record: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
