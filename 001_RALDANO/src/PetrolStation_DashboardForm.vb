@@ -332,7 +332,12 @@ Public Class PetrolStation_DashboardForm
         wavePhase = 0.0
 
         Paneltank.SuspendLayout()
+        Dim oldControls(Paneltank.Controls.Count - 1) As Control
+        Paneltank.Controls.CopyTo(oldControls, 0)
         Paneltank.Controls.Clear()
+        For Each oldCtrl As Control In oldControls
+            oldCtrl.Dispose()
+        Next
 
         ' Contents do not wrap, so cards line up in a single row and scroll horizontally when they
         ' overflow.
@@ -500,10 +505,11 @@ Public Class PetrolStation_DashboardForm
             End If
 
             ' Status chip on far right
-            Dim statusFmt As New StringFormat With {.Alignment = StringAlignment.Far}
-            ' Far alignment anchors the chip's right edge 12 px in from the card edge, whatever
-            ' the status text length.
-            g.DrawString(statusText, fontChip, brushAccent, w - 12, 10, statusFmt)
+            Using statusFmt As New StringFormat With {.Alignment = StringAlignment.Far}
+                ' Far alignment anchors the chip's right edge 12 px in from the card edge, whatever
+                ' the status text length.
+                g.DrawString(statusText, fontChip, brushAccent, w - 12, 10, statusFmt)
+            End Using
         End Using
 
         ' Liquid gauge area (inner rounded rect)
@@ -613,7 +619,7 @@ Public Class PetrolStation_DashboardForm
         ' The percentage text uses the real fill, not the animated value, so it shows the final
         ' figure at once.
         Dim pctStr As String = $"{Math.Round(fillPct * 100):0}%"
-        Dim volFmt As New StringFormat With {.Alignment = StringAlignment.Center}
+        Using volFmt As New StringFormat With {.Alignment = StringAlignment.Center}
         Using fontBig As New Font("Segoe UI", 12.0F, FontStyle.Bold), fontSm As New Font("Segoe UI", 8.5F, FontStyle.Bold)
             Using shBrush As New SolidBrush(Color.FromArgb(150, 0, 0, 0))
                 Dim levelY As Integer = gaugeRect.Y + 14
@@ -626,13 +632,14 @@ Public Class PetrolStation_DashboardForm
                 g.DrawString(pctStr, fontSm, Brushes.White, New RectangleF(gaugeRect.X, levelY + 22, gaugeRect.Width, 16), volFmt)
             End Using
         End Using
+        End Using
 
         ' Footer (total / free labels)
         Using fontFooterKey As New Font("Segoe UI", 7.2F, FontStyle.Regular),
               fontFooterVal As New Font("Segoe UI", 8.2F, FontStyle.Bold),
               brushFooterKey As New SolidBrush(Color.FromArgb(100, 116, 139)),
               brushFooterVal As New SolidBrush(Color.FromArgb(30, 41, 59))
-            Dim amtFmt As New StringFormat With {.Alignment = StringAlignment.Far}
+            Using amtFmt As New StringFormat With {.Alignment = StringAlignment.Far}
 
             Dim lblTotal As String = If(language = "AR", "السعة الكلية", "Total Capacity")
             Dim lblFree As String = If(language = "AR", "المتاح / الحر", "Usage / Free")
@@ -645,6 +652,7 @@ Public Class PetrolStation_DashboardForm
 
             g.DrawString(lblFree, fontFooterKey, brushFooterKey, w - 12, 106, amtFmt)
             g.DrawString(freeStr, fontFooterVal, brushFooterVal, w - 12, 119, amtFmt)
+            End Using
         End Using
     End Sub
 
