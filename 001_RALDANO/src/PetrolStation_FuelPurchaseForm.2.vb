@@ -172,16 +172,16 @@ Partial Public Class PetrolStation_FuelPurchaseForm
             Dim nameField As String
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 nameField = If(language = "AR", "A.[ledger_name_ar]", "A.[ledger_name]")
-                ' The OR sits outside the parentheses, so "Cash A/c" is listed whatever its
-                ' company, branch or status. Grouping by name with MIN(id) shows ledgers that
+                ' The OR sits inside the parentheses, so "Cash A/c" is listed only for the current
+                ' company and branch with an active status. Grouping by name with MIN(id) shows ledgers that
                 ' share a name only once.
                 query = "SELECT MIN(A.id) AS Id, " & nameField & " AS SupplierName " &
                         "FROM [account_ledger] A " &
                         "INNER JOIN [account_group] B ON A.[parent_group] = B.Id " &
-                        "WHERE (" & GetCompanyBranchFilter("A") & " " &
+                        "WHERE " & GetCompanyBranchFilter("A") & " " &
                         "AND A.status = '1' " &
-                        "AND B.[account_group_name] = 'Sundry Creditors') " &
-                        "OR A.ledger_name LIKE 'Cash A/c' " &
+                        "AND (B.[account_group_name] = 'Sundry Creditors' " &
+                        "OR A.ledger_name LIKE 'Cash A/c') " &
                         "GROUP BY " & nameField & " " &
                         "ORDER BY " & nameField
             Else
@@ -320,7 +320,8 @@ Partial Public Class PetrolStation_FuelPurchaseForm
             ' Selects the placeholder while isLoadingCombos is still True, so no cost is filled in
             ' on load.
             tankCombo.SelectedIndex = 0
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading tanks: " & ex.Message, , "Tank Load Error")
         Finally
             ' Always reset, even when the query fails, or later tank selections would be ignored.
             isLoadingCombos = False
