@@ -194,7 +194,7 @@ Partial Public Class PetrolStation_FuelSaleForm
             nozzleCombo.SelectedIndex = 0
 
         Catch ex As Exception
-            ' Silent fail
+            MsgBox("Error loading nozzles: " & ex.Message, MsgBoxStyle.OkOnly, "Nozzle Load Error")
         Finally
             ' Reset in Finally so a failed load does not leave the pump and nozzle handlers
             ' switched off.
@@ -247,7 +247,7 @@ Partial Public Class PetrolStation_FuelSaleForm
                 sql = "SELECT MIN(A.id) AS Id, " & title & " AS ClientName " &
                       "FROM [account_ledger] A " &
                       "INNER JOIN [account_group] B ON A.parent_group = B.Id " &
-                      "WHERE (" & GetCompanyBranchFilter("A") & " AND A.status = '1' AND B.[account_group_name] = 'Sundry Debtors') OR A.ledger_name LIKE 'Cash A/c' " &
+                      "WHERE (" & GetCompanyBranchFilter("A") & ") AND A.status = '1' AND (B.[account_group_name] = 'Sundry Debtors' OR A.ledger_name LIKE 'Cash A/c') " &
                       "GROUP BY " & title &
                       " ORDER BY " & title
             Else
