@@ -254,7 +254,7 @@ Partial Public Class PetrolStation_FuelSaleForm
     Public Sub save1()
         Try
             Class_sharedData.ParentVoucher = "Sales Invoice"
-            Dim form = New Checkout()
+            Using form = New Checkout()
             form.formName = "PetrolFuelSale"
             Dim clientLedgerId = GetClientLedgerId()
             form.client_ledger_id = If(clientLedgerId Is DBNull.Value, "", clientLedgerId.ToString())
@@ -267,6 +267,7 @@ Partial Public Class PetrolStation_FuelSaleForm
             ' ShowDialog blocks until Checkout closes, so isSaving stays True and the button stays
             ' disabled for the whole checkout, whether it is saved or cancelled.
             form.ShowDialog()
+            End Using
 
         Catch e As Exception
             MsgBox("Error: " & e.Source & ": " & e.Message, vbOKOnly, "Connection Error !!")
