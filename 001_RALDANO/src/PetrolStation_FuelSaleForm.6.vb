@@ -267,14 +267,20 @@ Partial Public Class PetrolStation_FuelSaleForm
                 If currentNum > 1 Then
                     currentNum -= 1
                     voucherNotxt.Text = INV_ABR & currentNum.ToString()
-                    Call LoadByVoucherNo(voucherNotxt.Text)
+                    If Not LoadByVoucherNo(voucherNotxt.Text) Then
+                        clear()
+                        voucherNotxt.Text = INV_ABR & currentNum.ToString()
+                    End If
                 End If
             Else
                 currentNum = Val(voucherNotxt.Text)
                 If currentNum > 1 Then
                     currentNum -= 1
                     voucherNotxt.Text = currentNum.ToString()
-                    LoadByVoucherNo(voucherNotxt.Text)
+                    If Not LoadByVoucherNo(voucherNotxt.Text) Then
+                        clear()
+                        voucherNotxt.Text = currentNum.ToString()
+                    End If
                 End If
             End If
         Catch
@@ -309,7 +315,10 @@ Partial Public Class PetrolStation_FuelSaleForm
             Else
                 current_n += 1
                 voucherNotxt.Text = INV_ABR & current_n.ToString()
-                LoadByVoucherNo(voucherNotxt.Text)
+                If Not LoadByVoucherNo(voucherNotxt.Text) Then
+                    clear()
+                    voucherNotxt.Text = INV_ABR & current_n.ToString()
+                End If
             End If
         Catch : End Try
     End Sub
