@@ -708,11 +708,12 @@ Public Class PetrolStation_FuelTypeForm
                 Exit Sub
             End If
             Try
-                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), currentId)
+                Dim deleteId As Integer = 0
+                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
 
                 If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     obj.cmd.Parameters.Clear()
-                    obj.cmd.Parameters.AddWithValue("@id", currentId)
+                    obj.cmd.Parameters.AddWithValue("@id", deleteId)
                     If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                         obj.execon("DELETE FROM [PetrolStation_FuelTypes] WHERE Id = @id AND " & GetCompanyBranchFilter())
                     Else
@@ -789,11 +790,15 @@ Public Class PetrolStation_FuelTypeForm
         End Try
     End Sub
     ''' <summary>
-    ''' A null, non-numeric or non-positive id leaves the combo on whatever it already shows. Errors
-    ''' from setting SelectedValue are ignored.
+    ''' A null id clears the selection. A non-numeric or non-positive id leaves the combo on whatever
+    ''' it already shows. Errors from setting SelectedValue are ignored.
     ''' </summary>
     Private Sub SelectTaxComboById(cmb As ComboBox, taxIdObj As Object)
-        If cmb Is Nothing OrElse IsDBNull(taxIdObj) Then Exit Sub
+        If cmb Is Nothing Then Exit Sub
+        If IsDBNull(taxIdObj) Then
+            cmb.SelectedIndex = -1
+            Exit Sub
+        End If
         Try
             Dim taxId As Integer = 0
             If Integer.TryParse(taxIdObj.ToString(), taxId) AndAlso taxId > 0 Then cmb.SelectedValue = taxId
