@@ -185,7 +185,7 @@ Public Class PetrolStation_Fuel_PriceForm
                 End If
             Else
                 'Postgresql
-                FetchingQuery = "SELECT A.id AS id, A.fuel_name AS ""Fuel Name"", A.unit_price AS ""Unit Price"", " &
+                FetchingQuery = "SELECT A.id AS id, A.fuel_name AS """ & FuelNameColName() & """, A.unit_price AS """ & UnitPriceColName() & """, " &
                                 "A.vat_cgst_tax_id, A.sgst_tax_id, A.igst_tax_id, A.cess_tax_id, " &
                                 "COALESCE(B.""Tax_percentage"", 0) AS vat_pct, " &
                                 "COALESCE(C.""Tax_percentage"", 0) AS sgst_pct, " &
@@ -354,7 +354,7 @@ Public Class PetrolStation_Fuel_PriceForm
             Else
                 'Postgresql
                 selection_query = "SELECT A.id AS id, A.id AS fuel_id, A.fuel_name AS ""Fuel Name"", " &
-                                  "A.unit_price AS ""Unit Price"", A.editeddate AS ""Last Updated"", " &
+                                  "A.unit_price AS """ & UnitPriceColName() & """, A.editeddate AS ""Last Updated"", " &
                                   "COALESCE(B.""Tax_percentage"", 0) AS vat_pct, " &
                                   "COALESCE(C.""Tax_percentage"", 0) AS sgst_pct, " &
                                   "COALESCE(D.""Tax_percentage"", 0) AS igst_pct, " &
