@@ -162,7 +162,8 @@ Public Class PetrolStation_NozzleForm
             pumpCombo.DisplayMember = "PumpName"
             pumpCombo.ValueMember = "Id"
             pumpCombo.SelectedIndex = 0
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading pumps: " & ex.Message, vbOKOnly, "Data Load Error")
         End Try
     End Sub
 
@@ -187,7 +188,8 @@ Public Class PetrolStation_NozzleForm
             fuelTypeCombo.DisplayMember = "FuelName"
             fuelTypeCombo.ValueMember = "Id"
             fuelTypeCombo.SelectedIndex = 0
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading fuel types: " & ex.Message, vbOKOnly, "Data Load Error")
         End Try
     End Sub
 
@@ -495,10 +497,11 @@ Public Class PetrolStation_NozzleForm
                 Exit Sub
             End If
             Try
-                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), currentId)
+                Dim delId As Integer
+                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), delId)
                 If MsgBox(Class_MessageHelper.DeleteMessage, vbOKCancel) = vbOK Then
                     obj.cmd.Parameters.Clear()
-                    obj.cmd.Parameters.AddWithValue("@id", currentId)
+                    obj.cmd.Parameters.AddWithValue("@id", delId)
                     If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                         ' The company/branch filter keeps a delete from reaching rows of another
                         ' company or branch.
