@@ -484,10 +484,11 @@ Public Class PetrolStation_PumpForm
             End If
 
             Try
-                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), currentId)
+                Dim deleteId As Integer = 0
+                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
                 If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     obj.cmd.Parameters.Clear()
-                    obj.cmd.Parameters.AddWithValue("@id", currentId)
+                    obj.cmd.Parameters.AddWithValue("@id", deleteId)
 
                     If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                         obj.execon("DELETE FROM [PetrolStation_Pumps] WHERE Id = @id AND " & GetCompanyBranchFilter(""))
