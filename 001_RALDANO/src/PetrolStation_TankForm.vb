@@ -170,6 +170,7 @@ Public Class PetrolStation_TankForm
             fuelTypeCombo.SelectedIndex = 0
 
         Catch ex As Exception
+            MsgBox("Error loading fuel types: " & ex.Message, MsgBoxStyle.OkOnly, "Data Load Error")
         End Try
     End Sub
 
@@ -510,10 +511,11 @@ Public Class PetrolStation_TankForm
             End If
 
             Try
-                Int32.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), currentId)
+                Dim deleteId As Integer = 0
+                Int32.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
                 If MsgBox(Class_MessageHelper.DeleteMessage, vbOKCancel) = vbOK Then
                     obj.cmd.Parameters.Clear()
-                    obj.cmd.Parameters.AddWithValue("@id", currentId)
+                    obj.cmd.Parameters.AddWithValue("@id", deleteId)
 
                     If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                         obj.execon("DELETE FROM [PetrolStation_Tanks] WHERE Id = @id AND " & GetCompanyBranchFilter())
