@@ -164,7 +164,8 @@ Public Class PetrolStation_ZozzleMeterReadingForm
             pumpCombo.DisplayMember = "PumpName"
             pumpCombo.ValueMember = "Id"
             pumpCombo.SelectedIndex = 0
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading pumps: " & ex.Message, MsgBoxStyle.OkOnly, "Data Load Error")
         Finally
             isLoadingCombos = False
         End Try
@@ -202,7 +203,8 @@ Public Class PetrolStation_ZozzleMeterReadingForm
             ' This runs with the loading flag set, so the nozzle handler does not fire.
             ' fuelTypetxt, selectedPumpId and selectedFuelTypeId keep whatever they held before.
             nozzleCombo.SelectedIndex = 0
-        Catch
+        Catch ex As Exception
+            MsgBox("Error loading nozzles: " & ex.Message, MsgBoxStyle.OkOnly, "Data Load Error")
         Finally
             isLoadingCombos = False
         End Try
@@ -532,12 +534,13 @@ Public Class PetrolStation_ZozzleMeterReadingForm
             End Select
 
             Try
-                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), currentId)
+                Dim deleteId As Integer = 0
+                Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
 
                 ' Deleting a reading leaves the nozzle's CurrentMeterReading unchanged.
                 If MsgBox(DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                     obj.cmd.Parameters.Clear()
-                    obj.cmd.Parameters.AddWithValue("@id", currentId)
+                    obj.cmd.Parameters.AddWithValue("@id", deleteId)
                     If default_Db_server = selected_Db_server Then
                         obj.execon("DELETE FROM [PetrolStation_NozzleMeterReadings] WHERE Id = @id AND " & GetCompanyBranchFilter())
                     Else
