@@ -329,6 +329,7 @@ FROM FilteredData
             PriceDataGrid.Refresh()
             PriceDataGrid.DataSource = obj.dt
         Else
+            PriceDataGrid.DataSource = Nothing
 
         End If
         Try
