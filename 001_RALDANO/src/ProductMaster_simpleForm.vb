@@ -13,8 +13,8 @@ Public Class ProductMaster_simpleForm
     Private BranchId As String
     Private language As String
     ''' <summary>
-    ''' Tax rate of the chosen category. It starts at 0 and changes only when the lookup finds a
-    ''' row, so a category with no tax row keeps the rate of the category picked before it.
+    ''' Tax rate of the chosen category. It starts at 0 and is set back to 0 when the lookup finds
+    ''' no row.
     ''' </summary>
     Dim taxPercent As Decimal = 0
     Public ReadOnly Property DataSharing As String
@@ -265,6 +265,8 @@ Public Class ProductMaster_simpleForm
 
         If obj.dt.Rows.Count > 0 Then
             taxPercent = CDec(obj.dt.Rows(0)(0).ToString())
+        Else
+            taxPercent = 0
         End If
     End Sub
 
@@ -286,7 +288,7 @@ Public Class ProductMaster_simpleForm
 
                 ' A single category is selected and locked, since there is nothing to choose.
                 ' Otherwise nothing is preselected, so the user must pick one.
-                If obj.dt.Rows.Count = 1 Then
+                If categcombo.Items.Count = 1 Then
                     categcombo.SelectedIndex = 0
                     categcombo.Enabled = False
 
@@ -319,7 +321,7 @@ Public Class ProductMaster_simpleForm
                     categcombo.ValueMember = "category_nameEN"
                 End If
 
-                If obj.dt.Rows.Count = 1 Then
+                If categcombo.Items.Count = 1 Then
                     categcombo.SelectedIndex = 0
                     categcombo.Enabled = False
 
