@@ -14,6 +14,7 @@ Public Class Purchase_return_rpt
     Dim CompanyId As String
     Dim BranchId As String
     Dim userPermission As String = ""
+    Dim lastRptDoc As ReportDocument
 
     Private Sub Purchase_return_rpt_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
@@ -147,8 +148,8 @@ Public Class Purchase_return_rpt
     End Sub
 
     Sub reportshow()
+        Dim rptDoc As ReportDocument = New ReportDocument
         Try
-            Dim rptDoc As ReportDocument = New ReportDocument
             Dim DBLogonInfos As TableLogOnInfos = New TableLogOnInfos
             Dim DBLogonInfo As TableLogOnInfo = New TableLogOnInfo
             Dim DBConnectionInfo As ConnectionInfo = New ConnectionInfo
@@ -195,10 +196,20 @@ Public Class Purchase_return_rpt
             End If
             report.CrystalReportViewer1.RefreshReport()
             report.CrystalReportViewer1.ReportSource = rptDoc
+            Dim previousRptDoc As ReportDocument = lastRptDoc
+            lastRptDoc = rptDoc
+            If previousRptDoc IsNot Nothing Then
+                previousRptDoc.Close()
+                previousRptDoc.Dispose()
+            End If
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.EnableDrillDown = False
             report.Show()
         Catch ex As Exception
+            If rptDoc IsNot lastRptDoc Then
+                rptDoc.Close()
+                rptDoc.Dispose()
+            End If
             MsgBox("Error: " & ex.Source & ": " & ex.Message, vbOKOnly, "Connection Error !!")
         End Try
     End Sub
