@@ -24,6 +24,7 @@ Public Class ReportAccountVoucher
     Private MainFormShared As Form
     Private CompanyId As String
     Private BranchId As String
+    Private lastReport As ReportDocument
     ''' <summary>
     ''' Must be "Receipt", "Payment" or "Expenses" before the form loads. Any other value leaves the
     ''' labels blank, the formula empty and no report loaded.
@@ -245,10 +246,10 @@ Public Class ReportAccountVoucher
                     crystalformula = crystalformula & " and {account_ledger.ledger_name} = '" & ledgercombobox.Text.Replace("'", "''") & "' "
                 End If
             End If
-            ' This compares against the same ledger-name field as the ledger filter above.
+            ' This compares against ledger_name, which the payment type combo lists in both languages.
             If payment_type.Text <> "" Then
                 If language = "AR" Then
-                    crystalformula = crystalformula & " and {account_ledger.ledger_name_ar} = '" & payment_type.Text.Replace("'", "''") & "' "
+                    crystalformula = crystalformula & " and {account_ledger.ledger_name} = '" & payment_type.Text.Replace("'", "''") & "' "
                 Else
                     crystalformula = crystalformula & " and {account_ledger.ledger_name} = '" & payment_type.Text.Replace("'", "''") & "' "
                 End If
@@ -311,6 +312,11 @@ Public Class ReportAccountVoucher
             ' The old source is detached here, and the new report is attached only after its
             ' parameters are set.
             report.CrystalReportViewer1.ReportSource = Nothing
+            If lastReport IsNot Nothing Then
+                lastReport.Close()
+                lastReport.Dispose()
+            End If
+            lastReport = cryRpt
 
             ' The report files must define parameters named fromdate and todate. They receive the
             ' picker text for display only, while the rows are limited by the selection formula.
