@@ -282,10 +282,12 @@ WHERE a.[Date] BETWEEN @FromDate AND @ToDate AND {GetCompanyBranchFilter("a")}
 SELECT *
 FROM FilteredData
 "
-        ' These conditions apply to the combined result, so they use the column aliases and not
-        ' the table columns. Each value is passed as a parameter. A combo left empty adds no
-        ' condition.
+        ' The ledger condition applies to the combined result, so it uses the column aliases. The
+        ' voucher type and username conditions apply to the entries inside each part, so the
+        ' summary rows are computed from the selected entries only. Each value is passed as a
+        ' parameter. A combo left empty adds no condition.
         Dim conditions As New List(Of String)()
+        Dim entryConditions As New List(Of String)()
         ' In Arabic mode the combos are filled with the Arabic names in masterData, so the filter
         ' has to compare against the Arabic columns. Keep both places in the same language.
         If language = "AR" Then
@@ -295,7 +297,7 @@ FROM FilteredData
             End If
 
             If Not String.IsNullOrEmpty(vouchertypeCombo.Text) Then
-                conditions.Add("[Display Voucher Type Ar] = @VoucherTypeFilter")
+                entryConditions.Add("D.[voucher_name_ar] = @VoucherTypeFilter")
                 obj.cmd.Parameters.AddWithValue("@VoucherTypeFilter", vouchertypeCombo.Text)
             End If
         Else
@@ -306,14 +308,17 @@ FROM FilteredData
             End If
 
             If Not String.IsNullOrEmpty(vouchertypeCombo.Text) Then
-                conditions.Add("[Display Voucher Type] = @VoucherTypeFilter")
+                entryConditions.Add("D.[voucher_name] = @VoucherTypeFilter")
                 obj.cmd.Parameters.AddWithValue("@VoucherTypeFilter", vouchertypeCombo.Text)
             End If
         End If
 
         If Not String.IsNullOrEmpty(username_combobox.Text) Then
-            conditions.Add("[Username] = @UsernameFilter")
+            entryConditions.Add("E.[username] = @UsernameFilter")
             obj.cmd.Parameters.AddWithValue("@UsernameFilter", username_combobox.Text)
+        End If
+        If entryConditions.Count > 0 Then
+            query = query.Replace("a.[Date] BETWEEN @FromDate AND @ToDate", "a.[Date] BETWEEN @FromDate AND @ToDate AND " & String.Join(" AND ", entryConditions))
         End If
         If conditions.Count > 0 Then
             query += " WHERE " & String.Join(" AND ", conditions)
@@ -460,13 +465,12 @@ FROM FilteredData
         'summary area
         y_initial += linegap
 
-        ' This estimate assumes 30 rows on the first page and 40 on each later page. With 100 rows
-        ' it is 1 + Ceiling(70 / 40) = 3. Below 30 rows the remainder is negative and its ceiling
-        ' is 0, so the result is 1 page.
+        ' The total is this page number plus the pages the remaining rows need, laid out the same
+        ' way as the later pages, group headers included.
         Dim remainIItem As Integer
         remainIItem = totalItems - transactionItemslimit
         If totalItems > 0 Then
-            totalPages = 1 + Math.Ceiling(remainIItem / transactionItemsYlimit)
+            totalPages = currentPage + CountRemainingPages(currentItemIndex, invoiceFooter)
         Else
             totalPages = 1
         End If
@@ -485,6 +489,25 @@ FROM FilteredData
         End If
     End Sub
 
+
+    Private Function CountRemainingPages(ByVal startIndex As Integer, ByVal invoiceFooter As Integer) As Integer
+        Dim pages As Integer = 0
+        Dim index As Integer = startIndex
+        While index < totalItems
+            pages += 1
+            Dim y As Integer = 10 + 40 + 10
+            Dim group As String = ""
+            While index < totalItems And y < invoiceFooter
+                Dim row = transactionData.Rows(index)
+                Dim rowGroup As String = If(language = "AR", row("Ledger Ar").ToString(), row("Ledger").ToString())
+                If rowGroup <> group Then y += 10 + linegap
+                y += height
+                group = rowGroup
+                index += 1
+            End While
+        End While
+        Return pages
+    End Function
 
     Private Sub PrintItemHeader(ByVal e As PrintPageEventArgs, ByVal y As Integer)
         Dim invoiceItemHeaderBgColor As Color = Color.LightGray
