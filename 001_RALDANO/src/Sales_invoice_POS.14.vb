@@ -19,6 +19,8 @@ Partial Public Class sales_invoice_POS
             obj.gettable(select_voucher_no)
             If obj.dt.Rows.Count > 0 Then
                 clientId = obj.dt.Rows(0)(0).ToString()
+            Else
+                clientId = ""
             End If
             Dim clslb As New ClassLedgerBalance()
             clslb.getLedgerBalance(clientId)
@@ -73,6 +75,7 @@ Partial Public Class sales_invoice_POS
             ledgerId = obj.dt.Rows(0)(0).ToString
         Else
             ClientDetails.Text = ""
+            VehicleNumber_txt.Text = ""
             ledgerId = ""
         End If
     End Sub
@@ -246,6 +249,7 @@ Partial Public Class sales_invoice_POS
             End If
 
         End If
+        frm.Dispose()
     End Sub
     Private Sub origin_invoice_no_KeyPress(sender As Object, e As KeyPressEventArgs) Handles origin_invoice_no.KeyPress
         ' Enter looks up the original invoice, but only on Credit Note vouchers.
@@ -360,7 +364,7 @@ Partial Public Class sales_invoice_POS
 
             Dim DeleteConfirmation As String
             ' Rows whose del_btn cell is read-only cannot be removed with Delete. SuppressKeyPress
-            ' stops the grid's own handling whenever removal is refused or declined.
+            ' stops the grid's own handling of Delete in every case.
             If DataGridView1.SelectedRows.Count > 0 AndAlso Not DataGridView1.SelectedRows(0).Cells("del_btn").ReadOnly Then
 
                 If language = "AR" Then
@@ -378,6 +382,7 @@ Partial Public Class sales_invoice_POS
 
 
                     End If
+                    e.SuppressKeyPress = True
 
                 Else
                     e.SuppressKeyPress = True
