@@ -47,7 +47,12 @@ Public Class Sales_report
 
             ClassCrystalReport.ApplyReportLogon(cryRpt)
 
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
             ' The report receives the pickers' displayed text, formatted by ApplyDateFormat. Row
             ' filtering uses the Value-based formula built in searchBtn_Click.
             cryRpt.SetParameterValue("fromdate", fromdate.Text)
@@ -331,9 +336,9 @@ Public Class Sales_report
         End Try
     End Sub
     Private Sub invtypecombo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles invtypecombo.SelectedIndexChanged
-        ' Only the exact text "Credit" disables the payment type combo. Every other value enables
-        ' it.
-        If invtypecombo.Text = "Credit" Then
+        ' Only the credit invoice type, in either language, disables the payment type combo. Every
+        ' other value enables it.
+        If invtypecombo.Text = "Credit" Or invtypecombo.Text = "اجـــل" Then
             paytypecomb.Enabled = False
         Else
             paytypecomb.Enabled = True
