@@ -200,6 +200,9 @@ Public Class Security_master
                 obj.cmd.Parameters.AddWithValue("@status", "Modify")
             ElseIf Me.records_Gridview.Rows(i).Cells(4).Value = True Then
                 obj.cmd.Parameters.AddWithValue("@status", "Full Permission")
+            Else
+                ' A row with no level ticked keeps its stored value.
+                Continue For
             End If
 
             Dim g As String = records_Gridview(0, i).Value
