@@ -366,9 +366,10 @@ Partial Public Class Settings
             If obj.dt.Rows.Count > 0 Then
 
                 ' Assigning the text to a Date property converts it implicitly. An empty or null
-                ' lock date makes that conversion throw, and every step after it in this Try is
-                ' skipped.
-                DateTimePicker1.Value = obj.dt.Rows(0).Item(0).ToString
+                ' lock date is not assigned, so the picker keeps its current value.
+                If obj.dt.Rows(0).Item(0).ToString <> "" Then
+                    DateTimePicker1.Value = obj.dt.Rows(0).Item(0).ToString
+                End If
                 taxnamecomp.Text = obj.dt.Rows(0).Item(1).ToString
 
             End If
@@ -404,10 +405,9 @@ Partial Public Class Settings
             column_visibility()
 
             obj.gettable("SELECT Computer_type FROM [Computer_settings] where system_name =" & PcNameSql & " and " & GetCompanyBranchFilter("") & " ")
-            ' This reads Rows(0) without checking the row count. With no Computer_settings row for
-            ' this computer it throws, and the Catch below ends loading here, so the page footer,
-            ' invoice, printer, button and return-password settings stay unloaded.
-            If obj.dt.Rows(0).Item(0).ToString = "POS" Then
+            ' With no Computer_settings row for this computer the theme check is skipped and
+            ' loading continues.
+            If obj.dt.Rows.Count > 0 AndAlso obj.dt.Rows(0).Item(0).ToString = "POS" Then
                 theme1_rad.Enabled = False
 
             End If
