@@ -294,7 +294,7 @@ Partial Public Class Settings
             End If
             ' A positive number of hours turns the return time limit on; in both branches the
             ' stored hours are shown.
-            If obj.dt.Rows(0).Item(21).ToString > 0 Then
+            If Val(obj.dt.Rows(0).Item(21).ToString) > 0 Then
                 return_date.Checked = True
                 sales_return_hours.Text = obj.dt.Rows(0).Item(21).ToString
             Else
