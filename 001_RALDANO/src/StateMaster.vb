@@ -151,6 +151,7 @@ Public Class StateMaster
                                      
                                     WHERE [ID] = @id")
                     Class_clearText.ClearTextBoxes(Me)
+                    id_number = ""
                 Else
                     obj.execon("insert into [stateMaster]
                                   ( [stateName],[stateName_ar],[stateCode] ,[country] ,[company])
