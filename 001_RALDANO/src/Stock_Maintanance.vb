@@ -357,7 +357,7 @@ Public Class Stock_Maintanance
             Next
 
         Catch ex As Exception
-            MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
+            Throw
         End Try
     End Sub
 
@@ -807,7 +807,7 @@ Public Class Stock_Maintanance
                         ' Both sides are converted to pieces before subtracting. Example with 12
                         ' per carton: stock "5/9" is 5*12+9 = 69 and counted "6/0" is 72, so the
                         ' row gets +3.
-                        Dim qty1_total As Decimal = (Val(qtyParts(0)) * product_conversion) + If(qtyParts.Length > 1, Val(qtyParts(1)), 0)
+                        Dim qty1_total As Decimal = (Val(qtyParts(0)) * product_conversion) + If(qtyParts(0).TrimStart().StartsWith("-"), -1, 1) * If(qtyParts.Length > 1, Val(qtyParts(1)), 0)
                         Dim qty2_total As Decimal = (Val(parts(0)) * product_conversion) + If(parts.Length > 1, Val(parts(1)), 0)
 
                         outPut = qty2_total - qty1_total
@@ -925,6 +925,7 @@ Public Class Stock_Maintanance
         Try
             If e.KeyCode = Keys.Delete Then
                 If DataGridView1.SelectedRows.Count > 0 Then
+                    e.Handled = True
                     Dim str As String
 
                     If language = "AR" Then
