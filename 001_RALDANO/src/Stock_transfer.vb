@@ -60,7 +60,7 @@ Public Class Stock_transfer
         End Try
     End Sub
     ''' <summary>
-    ''' Keeps the last installed layout, from index 1 on, whose name contains "Arabic", and likewise
+    ''' Keeps the last installed layout whose name contains "Arabic", and likewise
     ''' for "English". If none match, both stay the current input language.
     ''' </summary>
     Private Sub language()
@@ -68,7 +68,7 @@ Public Class Stock_transfer
         ArabicInput = InputLanguage.CurrentInputLanguage
         EnglishInput = InputLanguage.CurrentInputLanguage
         Dim inputLangs = InputLanguage.InstalledInputLanguages.Count
-        For i As Integer = 1 To inputLangs - 1
+        For i As Integer = 0 To inputLangs - 1
             If InputLanguage.InstalledInputLanguages(i).LayoutName.Contains("Arabic") Then ArabicInput = InputLanguage.InstalledInputLanguages(i) Else If InputLanguage.InstalledInputLanguages(i).LayoutName.Contains("English") Then EnglishInput = InputLanguage.InstalledInputLanguages(i)
         Next
     End Sub
@@ -78,7 +78,7 @@ Public Class Stock_transfer
         Try
             Select Case keyData
                 Case Keys.F8
-                    save1()
+                    If savebtn.Enabled Then save1()
                 Case Keys.F5
                     clear()
                     newnumber()
@@ -111,7 +111,7 @@ Public Class Stock_transfer
             ' under a new number.
             If Label20.Visible = True Then
                 'UPDATE INVOICE
-                Dim update_msg As String = RALDANO.Class_MessageHelper.SaveMessage
+                Dim update_msg As String = RALDANO.Class_MessageHelper.updateMessage
                 obj.cmd.Parameters.Clear()
                 obj.cmd.Parameters.AddWithValue("@transfer_no", transfer_no_txt.Text)
                 obj.gettable("SELECT transfer_no FROM [stock_transfer_invoice] WHERE transfer_no=@transfer_no ")
@@ -425,10 +425,15 @@ Public Class Stock_transfer
     End Sub
     Private Sub Discounttxt_TextChanged(sender As Object, e As EventArgs) Handles Discounttxt.TextChanged
         ' Val reads both texts, so an empty discount counts as 0 and anything after the first
-        ' non-number character is ignored. Gross 120.00 with discount 15 gives "105", unformatted.
+        ' non-number character is ignored. In the inclusive modes, gross 120.00 with discount 15
+        ' gives "105", unformatted; in other modes the VAT total is added to gross first.
         ' Adding or removing rows rewrites Netamttxt without the discount, and this handler runs
         ' again only when the discount text changes.
-        Netamttxt.Text = Val(gross_amttxt.Text) - Val(Discounttxt.Text)
+        If vat_status.Text = "Inv_Incl_tax" Or vat_status.Text = "Item_Incl_tax" Then
+            Netamttxt.Text = Val(gross_amttxt.Text) - Val(Discounttxt.Text)
+        Else
+            Netamttxt.Text = Val(gross_amttxt.Text) + Val(vattottxt.Text) - Val(Discounttxt.Text)
+        End If
     End Sub
     ''' <summary>
     ''' The Delete key removes the selected row after a Yes answer and rebuilds the totals from what
@@ -447,6 +452,7 @@ Public Class Stock_transfer
                 Else
                     name = "Do you want Remove this Product"
                 End If
+                e.Handled = True
                 If (MsgBox(name, MsgBoxStyle.YesNo)) = MsgBoxResult.Yes Then
                     DataGridView1.Rows.Remove(DataGridView1.SelectedRows(0))
                     item_count.Text = (DataGridView1.RowCount)
@@ -1036,7 +1042,7 @@ Public Class Stock_transfer
         Dim _j As Decimal
         Dim _i As Decimal
         Dim _x As Decimal
-        If item_count.Text > 0 Then
+        If item_count.Text > 0 AndAlso e.RowIndex >= 0 Then
             row = DataGridView1.Rows(e.RowIndex)
 
             Select Case DataGridView1.CurrentCell.ColumnIndex
@@ -1329,7 +1335,7 @@ Public Class Stock_transfer
     ''' <summary>
     ''' Permissions are read for the screen name 'Purchase_invoice'. deny locks entry and browsing,
     ''' read blocks save and delete, and modify blocks delete. No matching row leaves everything
-    ''' enabled. transfer_button is never disabled here.
+    ''' enabled. deny and read also disable transfer_button.
     ''' </summary>
     Private Sub Stock_transfer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
@@ -1346,9 +1352,11 @@ Public Class Stock_transfer
                     forwardbtn.Enabled = False
                     barcodetxt.Enabled = False
                     transfer_no_txt.Enabled = False
+                    transfer_button.Enabled = False
                 ElseIf obj.dt.Rows(0).Item(0).ToString() = "read" Then
                     savebtn.Enabled = False
                     deletebtn.Enabled = False
+                    transfer_button.Enabled = False
 
                 ElseIf obj.dt.Rows(0).Item(0).ToString() = "modify" Then
 
@@ -1507,9 +1515,11 @@ Public Class Stock_transfer
             obj.gettable("select  server_name from [branch_master] where branch_name_en = @branch_name ")
         End If
 
-        ' A branch name with no match returns no rows, and Rows(0) throws. server_name_txt is set,
-        ' but nothing else here reads it.
-        server_name_txt.Text = obj.dt.Rows(0).Item(0).ToString()
+        ' A branch name with no match returns no rows, and server_name_txt is then left as it is.
+        ' server_name_txt is set, but nothing else here reads it.
+        If obj.dt.Rows.Count > 0 Then
+            server_name_txt.Text = obj.dt.Rows(0).Item(0).ToString()
+        End If
 
         Dim obj1 As New Class1
         Dim k As Integer = New Integer
