@@ -151,8 +151,10 @@ Public Class SubCategoryForm
             End If
 
         Catch ex As Exception
-            ' Any query failure also leaves id_number at 1, so saving can still proceed.
-            id_number = 1
+            ' Any query failure leaves id_number at 0, which matches no row, and is passed on to
+            ' the caller, so no save updates row 1 with it.
+            id_number = 0
+            Throw
         End Try
     End Sub
     Public Sub datafetch()
@@ -494,12 +496,14 @@ Public Class SubCategoryForm
                 End If
 
                 Try
-                    ' The id is assigned before the confirmation. If the user cancels, id_number
-                    ' keeps the clicked row's id until the next reset.
-                    Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), id_number)
+                    ' The id is assigned only after the confirmation. If the user cancels, id_number
+                    ' keeps its previous value.
+                    Dim deleteId As Integer
+                    Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
 
 
                     If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
+                        id_number = deleteId
                         obj.cmd.Parameters.Clear()
                         obj.cmd.Parameters.AddWithValue("@id", id_number)
                         obj.cmd.Parameters.AddWithValue("@company", CompanyId)
