@@ -884,14 +884,14 @@ Public Class TaxReportForm
             ' The receipt scale has already been applied, so every coordinate below, including the
             ' 270-unit width, is in scaled units.
             Dim yPos As Integer = 10
-            Dim centerFormat As New StringFormat() With {.Alignment = StringAlignment.Center}
-            Dim titleFont As New Font("Arial", 12, FontStyle.Bold)
-            Dim headerFont As New Font("Arial", 9, FontStyle.Bold)
-            Dim normalFont As New Font("Arial", 9, FontStyle.Regular)
-            Dim smallFont As New Font("Arial", 8, FontStyle.Regular)
-            Dim blackBrush As New SolidBrush(Color.Black)
-            Dim solidPen As New Pen(Color.Black, 1)
-            Dim dashPen As New Pen(Color.Black, 1) With {.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot}
+            Using centerFormat As New StringFormat() With {.Alignment = StringAlignment.Center},
+                  titleFont As New Font("Arial", 12, FontStyle.Bold),
+                  headerFont As New Font("Arial", 9, FontStyle.Bold),
+                  normalFont As New Font("Arial", 9, FontStyle.Regular),
+                  smallFont As New Font("Arial", 8, FontStyle.Regular),
+                  blackBrush As New SolidBrush(Color.Black),
+                  solidPen As New Pen(Color.Black, 1),
+                  dashPen As New Pen(Color.Black, 1) With {.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot}
             Dim receiptWidth As Integer = 270
             Dim ar As Boolean = arabic_comp.Checked
 
@@ -1110,6 +1110,7 @@ Public Class TaxReportForm
             ' This is the time of printing, not the report date range.
             e.Graphics.DrawString(DateTime.Now.ToString("dd-MM-yyyy HH:mm:ss"), smallFont, blackBrush,
                        New RectangleF(10, yPos, receiptWidth, 20), centerFormat)
+            End Using
 
         Catch ex As Exception
             MsgBox("Print Error: " & ex.Message)
