@@ -102,6 +102,51 @@ Public Class SqlServerStandInReportProcTests
         Return t.Rows.Cast(Of DataRow)().Single(Function(r) r(column).ToString() = value.ToString())
     End Function
 
+    ' Receipts posted from sales take the next number of a Receipt type that has a prefix: a sale paid
+    ' partly on credit and partly in cash, then one paid in cash. Dated outside the year the other
+    ' cases total, and removed again.
+    <Fact>
+    Public Sub ReceiptsPostedFromSalesTakeTheNextNumbers()
+        Prepare()
+        Dim obj As New Class1
+        Dim prefix = Scalar("SELECT [voucher_prefix] FROM [voucher_type_master] WHERE [company] = 1 AND [branch] = 1 AND [voucher_name] = 'Receipt'")
+        Dim start = CInt(Scalar("SELECT [voucher_no_start] FROM [voucher_type_master] WHERE [company] = 1 AND [branch] = 1 AND [voucher_name] = 'Receipt'"))
+        obj.execon("UPDATE [voucher_type_master] SET [voucher_prefix] = 'RV' WHERE [company] = 1 AND [branch] = 1 AND [voucher_name] = 'Receipt'")
+        Try
+            For Each sale In {({"RPT-3", "Credit", "700", "Cash", "300"}), ({"RPT-4", "Cash", "100"})}
+                obj.cmd.Parameters.Clear()
+                obj.cmd.Parameters.AddWithValue("@voucher_no", sale(0))
+                obj.cmd.Parameters.AddWithValue("@client", customerB)
+                obj.cmd.Parameters.AddWithValue("@date", day.AddYears(1))
+                obj.execon("INSERT INTO [Sales_invoice] ([company], [branch], [voucher_no], [invoice_type], [client], [date], [time], [sub_total], [gross_amt], [net_amt], [Net_payable], [paid_amt], [bal_amt], [financial_year], [username], [voucher_type_id], " &
+                           "[discount], [vat_cgst_amount], [sgst_amount], [igst_amount], [cess_amount], [freight_amt], [discountFromNet], [rounding_off]) " &
+                           "VALUES (1, 1, @voucher_no, 2, @client, @date, '10:00:00', 1000, 1000, 1000, 1000, 0, 0, 1, 1, 2, 0, 0, 0, 0, 0, 0, 0, 0)")
+                For i = 1 To sale.Length - 1 Step 2
+                    obj.cmd.Parameters.Clear()
+                    obj.cmd.Parameters.AddWithValue("@voucher_no", sale(0))
+                    obj.cmd.Parameters.AddWithValue("@type", sale(i))
+                    obj.cmd.Parameters.AddWithValue("@amount", CDec(sale(i + 1)))
+                    obj.execon("INSERT INTO [Sales_payment_detail] ([company], [branch], [voucher_no], [payment_type_id], [amount], [voucher_type_id]) " &
+                               "VALUES (1, 1, @voucher_no, (SELECT [id] FROM [payment_type] WHERE [payment_type_name] = @type), @amount, 2)")
+                Next
+                Using AnswerMessageBoxes(New List(Of String))
+                    Dim je As New ClassJournalEntries
+                    je.JournalEntry(sale(0), "Sales Invoice")
+                End Using
+            Next
+            obj.gettable("SELECT [entry_from_no] + ' ' + [voucher_no] FROM [receipt_voucher] WHERE [entry_from_no] IN ('RPT-3', 'RPT-4') AND [ledgerType] = 'main' ORDER BY [entry_from_no]")
+            Assert.Equal({"RPT-3 RV" & (start + 1), "RPT-4 RV" & (start + 2)}, obj.dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()).ToArray())
+            Assert.Equal(start + 2, CInt(Scalar("SELECT [voucher_no_start] FROM [voucher_type_master] WHERE [company] = 1 AND [branch] = 1 AND [voucher_name] = 'Receipt'")))
+        Finally
+            obj.cmd.Parameters.Clear()
+            obj.cmd.Parameters.AddWithValue("@prefix", prefix)
+            obj.execon("DELETE FROM [receipt_voucher] WHERE [entry_from_no] IN ('RPT-3', 'RPT-4')")
+            obj.execon("DELETE FROM [Sales_payment_detail] WHERE [voucher_no] IN ('RPT-3', 'RPT-4')")
+            obj.execon("DELETE FROM [Sales_invoice] WHERE [voucher_no] IN ('RPT-3', 'RPT-4')")
+            obj.execon("UPDATE [voucher_type_master] SET [voucher_prefix] = @prefix WHERE [company] = 1 AND [branch] = 1 AND [voucher_name] = 'Receipt'")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TrialBalanceBalances()
         Prepare()
