@@ -177,6 +177,31 @@ Public Class AccountsAndReportsTests
     End Sub
 
     <Fact>
+    Public Sub JournalRowShowsItsDebitTotalAndIsEditedWithItsAmount()
+        Dim im = SignIn()
+        Dim customer = NewCustomer(im, "Journal Customer")
+        Using AnswerMessageBoxes(New List(Of String), DialogResult.OK)
+            Menu(im, "JournalVoucherToolStripMenuItem")
+            Click(Screen(Of AccountsVoucherDetailForm)(), "new_btn")
+            Dim v = Screen(Of AccountsVoucherForm)()
+            Dim mode = Field(Of ComboBox)(v, "paymentTypeCombo")
+            mode.SelectedIndex = mode.FindStringExact("Sales (Sales Accounts)")
+            Field(Of ComboBox)(v, "ledgerListcombo").SelectedValue = customer
+            Field(Of TextBox)(v, "amountTxt").Text = "400"
+            Click(v, "addbtn")
+            ' a Journal row is a debit: its total row is shown
+            Dim debitRow = Field(Of TableLayoutPanel)(v, "summaryLayout").RowStyles(0)
+            Assert.False(debitRow.SizeType = SizeType.Absolute AndAlso debitRow.Height = 0)
+            Assert.Equal("400.00", Field(Of Control)(v, "debitTotalAmttxt").Text)
+            ' the row's Edit puts its amount back into the amount box
+            Dim grid = Field(Of DataGridView)(v, "records_Gridview")
+            Raise(v, "records_Gridview_CellContentClick", New DataGridViewCellEventArgs(grid.Columns("btn").Index, 0))
+            Assert.Equal("400.00", Field(Of TextBox)(v, "amountTxt").Text)
+            DisposeScreen(v)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DayBookReportSelectsTheChosenDaysAndFinancialYear()
         Dim im = SignIn()
         PostVoucher(im, "Receipt", NewCustomer(im, "Daybook Customer"), "Cash A/c", "90")
