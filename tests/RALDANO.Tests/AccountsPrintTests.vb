@@ -48,6 +48,42 @@ Public Class AccountsPrintTests
     End Sub
 
     <Fact>
+    Public Sub LedgerReportOfOneVoucherTypeKeepsItsTotals()
+        Dim shown As New List(Of String)
+        Dim rows As DataTable = Nothing
+        SignedIn("Restaurant", "theme1", shown, Sub(pf)
+                                          ' ACCOUNTS > EXPENSES: office rent paid in cash
+                                          Click(pf, "AccountsMainBtn")
+                                          Click(pf, "dynamicTest1Btn4")
+                                          Click(Screen(Of AccountsVoucherDetailForm)(), "new_btn")
+                                          Dim v = Screen(Of AccountsVoucherForm)()
+                                          Dim mode = Field(Of ComboBox)(v, "paymentTypeCombo")
+                                          mode.SelectedIndex = mode.FindStringExact("Cash A/c")
+                                          Field(Of ComboBox)(v, "ledgerListcombo").SelectedValue = CInt(Scalar("SELECT id FROM account_ledger WHERE ledger_name = 'Office Rent'"))
+                                          Field(Of TextBox)(v, "amountTxt").Text = "80"
+                                          Click(v, "addbtn")
+                                          Click(v, "save_btn")
+                                          DisposeScreen(v)
+                                          Click(Screen(Of AccountsVoucherDetailForm)(), "exitbtn")
+
+                                          ' REPORTS > LEDGER REPORT for Office Rent, its Expenses only
+                                          Click(pf, "ReportsMainBtn")
+                                          Click(pf, "dynamicReportsBtn27")
+                                          Dim r = Screen(Of ReportLedger)()
+                                          Field(Of ComboBox)(r, "ledgercombobox").Text = "Office Rent"
+                                          Field(Of ComboBox)(r, "vouchertypeCombo").Text = "Expenses"
+                                          Dim all = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                                          r.GetType().GetMethod("LoadInvoiceData", all).Invoke(r, Nothing)
+                                          rows = CType(r.GetType().GetField("transactionData", all).GetValue(r), DataTable)
+                                          DisposeScreen(r)
+                                      End Sub)
+        ' the entries, then the Total, closing balance and Total Amount rows of their sums
+        Dim numbers = rows.Rows.Cast(Of DataRow)().Select(Function(x) x("Voucher No").ToString()).ToList()
+        Assert.Equal({"Total", "By Closing Balance", "Total Amount"}, numbers.Skip(numbers.Count - 3).ToArray())
+        Assert.Equal(CDec(rows.Rows(numbers.Count - 3)("Debit Amount")), rows.Rows.Cast(Of DataRow)().Take(numbers.Count - 3).Sum(Function(x) CDec(x("Debit Amount"))))
+    End Sub
+
+    <Fact>
     Public Sub VatCalculationReceiptIsPrintedOnTheReceiptPrinter()
         Dim shown As New List(Of String)
         Dim since = DateTime.UtcNow.AddSeconds(-1)
