@@ -192,6 +192,27 @@ Public Class SqlServerStandInReportProcTests
         Assert.Equal(600D, CDec(t.Rows(0)("opening_balance")) + CDec(t.Rows(0)("debit_amount")) - CDec(t.Rows(0)("credit_amount")))
     End Sub
 
+    ' The same balance under a culture whose decimal separator is a comma: a receipt of 0.25 more
+    ' (removed again) leaves 599.75.
+    <Fact>
+    Public Sub LedgerBalanceKeepsItsDecimalsUnderACommaCulture()
+        Prepare()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Using AnswerMessageBoxes(New List(Of String))
+            Receipt("RCV-3", customerA, 0.25D)
+        End Using
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Dim balance As New ClassLedgerBalance
+            balance.getLedgerBalance(CStr(customerA))
+            Assert.Equal("599,75", balance.ledgerBalance)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            Dim obj As New Class1
+            obj.execon("DELETE FROM [receipt_voucher] WHERE [voucher_no] = 'RCV-3'")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub BalanceSheetAndTradingAccountFromTheirScreens()
         Prepare()
