@@ -54,6 +54,38 @@ Public Class SalesAndMastersTests
     End Sub
 
     <Fact>
+    Public Sub ClientDetailsListsActiveClientsAndComesBackAfterEscape()
+        Dim shown As New List(Of String)
+        Dim names As New List(Of String)
+        Dim visible As Boolean
+        UseTestDatabase()
+        For Each c In {({"Esc Active", "1"}), ({"Esc Inactive", "0"})}
+            Exec("INSERT INTO [account_ledger] ([company], [branch], [ledger_name], [ledger_name_ar], [parent_group], [status], [recordType], [username], [date], [editeddate]) " &
+                 "VALUES (1, 1, @p0, @p0, (SELECT [Id] FROM [account_group] WHERE [account_group_name] = 'Sundry Debtors'), @p1, 'user', 1, GETDATE(), GETDATE())", c(0), CInt(c(1)))
+        Next
+        Try
+            SignedIn(shown, Sub(im)
+                                Using OnShown(Of ClientDetailForm)(Sub(list)
+                                                                       Dim grid = Field(Of DataGridView)(list, "clientDataGrid")
+                                                                       names.AddRange(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("ClientName").Value)))
+                                                                       ' Escape in the list hides it, and the next search shows it again
+                                                                       Raise(list, "clientDataGrid_KeyDown", New KeyEventArgs(Keys.Escape))
+                                                                       Raise(list, "clientnameTxt_KeyUp", New KeyEventArgs(Keys.E))
+                                                                       visible = grid.Visible
+                                                                       list.Close()
+                                                                   End Sub)
+                                    Menu(im, "CustomerMasterToolStripMenuItem")
+                                End Using
+                            End Sub)
+        Finally
+            Exec("DELETE FROM [account_ledger] WHERE [ledger_name] IN ('Esc Active', 'Esc Inactive')")
+        End Try
+        Assert.Contains("Esc Active", names)
+        Assert.DoesNotContain("Esc Inactive", names)
+        Assert.True(visible)
+    End Sub
+
+    <Fact>
     Public Sub ProductFromTheMastersIsFoundInASalesInvoice()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
