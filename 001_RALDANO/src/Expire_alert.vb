@@ -66,7 +66,7 @@ Public Class expire_alert
             Dim int_date As Date = DateTimePicker1.Value.Date
             Dim st_date As Date = Trim(int_date.ToString)
             If System.Threading.Thread.CurrentThread.CurrentCulture.TwoLetterISOLanguageName = "ar" Then
-                from_date_str = st_date.ToString("yyyy-MM-dd", ar_cultur)
+                from_date_str = st_date
             Else
                 from_date_str = st_date.ToString("yyyy-MM-dd", en_cultur)
 
@@ -78,7 +78,7 @@ Public Class expire_alert
             int_date = DateTimePicker2.Value.Date
             Dim en_date As Date = Trim(int_date.ToString)
             If System.Threading.Thread.CurrentThread.CurrentCulture.TwoLetterISOLanguageName = "ar" Then
-                to_date_str = en_date.ToString("yyyy-MM-dd", ar_cultur)
+                to_date_str = en_date
             Else
                 to_date_str = en_date.ToString("yyyy-MM-dd", en_cultur)
 
