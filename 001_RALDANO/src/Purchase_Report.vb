@@ -72,7 +72,12 @@ Public Class Purchase_Report
 
             Call ClassCrystalReport.ApplyReportLogon(cryRpt)
 
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
 
             cryRpt.SetParameterValue("fromdate", fromdate.Text)
             cryRpt.SetParameterValue("todate", todate.Text)
