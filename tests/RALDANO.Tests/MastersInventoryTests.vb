@@ -112,6 +112,30 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub StockAdjustmentOfANegativeCartonStockCountsItsPiecesAsNegative()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Product(9602, "SA9602", "Carton tea")
+                            Exec("INSERT INTO product_items (line_no, company, branch, ProductId, barcode, unit, conversion, cost, sale_price, mode) VALUES (2, 1, 1, 9602, 'SA9602C', 'CTN', 12, 60, 120, 'Unit')")
+                            Menu(im, "StockAdjustmentToolStripMenuItem")
+                            Dim sm = Opened(Of Stock_Maintanance)()
+                            ' 15 pieces short: -15 counted against none
+                            Field(Of TextBox)(sm, "Barcodetxt").Text = "SA9602"
+                            Raise(sm, "Barcodetxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Field(Of TextBox)(sm, "qtytxt").Text = "-15"
+                            Raise(sm, "qtytxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Click(sm, "savebtn")
+                            ' the carton shows the stock as -1 carton and 3 pieces; none counted is 15 pieces more
+                            Field(Of TextBox)(sm, "Barcodetxt").Text = "SA9602C"
+                            Raise(sm, "Barcodetxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Assert.Equal("-1/3", Field(Of TextBox)(sm, "stock_available_txt1").Text)
+                            Field(Of TextBox)(sm, "qtytxt").Text = "0/0"
+                            Raise(sm, "qtytxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Assert.Equal(15D, CDec(Field(Of DataGridView)(sm, "DataGridView1").Rows(0).Cells("Qty").Value))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BarcodeMergeMovesTheItemToANewlyDrawnBarcode()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
