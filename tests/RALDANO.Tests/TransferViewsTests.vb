@@ -75,6 +75,27 @@ Public Class TransferViewsTests
     End Sub
 
     <Fact>
+    Public Sub StockTransferDiscountLeavesTheVatInTheNet()
+        Dim shown As New List(Of String)
+        Dim gross, vat, net As Decimal
+        SignedIn(shown, Sub(im)
+                            ProductInStock(im, "ST630", "10")
+                            Menu(im, "StockTransferToolStripMenuItem")
+                            Dim st = Opened(Of Stock_transfer)()
+                            Field(Of Control)(st, "barcodetxt").Text = "ST630"
+                            Raise(st, "barcodetxt_LostFocus", EventArgs.Empty)
+                            Field(Of Control)(st, "qtytxt").Text = "4"
+                            Raise(st, "qtytxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            gross = CDec(Field(Of Control)(st, "gross_amttxt").Text)
+                            vat = CDec(Field(Of Control)(st, "vattottxt").Text)
+                            Field(Of Control)(st, "Discounttxt").Text = "10"
+                            net = CDec(Field(Of Control)(st, "Netamttxt").Text)
+                        End Sub)
+        Assert.True(vat > 0)
+        Assert.Equal(gross + vat - 10D, net)
+    End Sub
+
+    <Fact>
     Public Sub GoodsTransferTakesTheStockAndPrintsItsNote()
         Dim shown As New List(Of String)
         Dim formula As String = Nothing
