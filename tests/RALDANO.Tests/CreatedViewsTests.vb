@@ -78,6 +78,25 @@ Public Class CreatedViewsTests
     End Sub
 
     <Fact>
+    Public Sub ExpiryAlertUnderAGregorianArabicCultureListsAnItemNearItsExpiry()
+        Dim shown As New List(Of String)
+        Dim row As DataGridViewRow = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "EX310", "40", "50")
+                            Dim v = Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "EX310", "5")
+                            Click(v, "warrantyBtn")
+                            Field(Of DateTimePicker)(v, "warrantyDatePicker").Value = Today.AddDays(10)
+                            Click(v, "warrantyOkBtn")
+                            Save(v)
+                            ' an Egyptian Arabic desktop: Arabic, with the Gregorian calendar
+                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ar-EG")
+                            Menu(im, "ItemExpireStockToolStripMenuItem")
+                            row = Field(Of DataGridView)(Opened(Of expire_alert)(), "DataGridView1").Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells("barcode").Value) = "EX310")
+                        End Sub)
+        Assert.NotNull(row)
+    End Sub
+
+    <Fact>
     Public Sub ExpiryAlertListsTheItemsBoughtWithDatesPickedOnTheExpiryPicker()
         Dim shown As New List(Of String)
         Dim listed As String() = Nothing
