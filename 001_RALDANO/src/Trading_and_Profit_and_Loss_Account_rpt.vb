@@ -718,7 +718,12 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
 
             ClassCrystalReport.ApplyReportLogon(cryrpt)
 
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
 
             ' The financial year is re-read here, so the report uses the current shared value even
             ' if it changed after the form loaded.
