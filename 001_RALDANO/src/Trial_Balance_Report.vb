@@ -91,7 +91,12 @@ Public Class Trial_Balance_Report
 
             ' Apply database logon to the report
             ClassCrystalReport.ApplyReportLogon(cryRpt)
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
             ' Set financialYear before refresh (prefer setting parameter by name)
             FinancialYearId = CInt(Val(Class_sharedData.financialYear))
 
