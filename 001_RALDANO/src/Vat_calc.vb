@@ -311,7 +311,12 @@ Public Class Vat_calc
             End If
             ClassCrystalReport.ApplyReportLogon(rptdoc)
 
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
             ' The report receives the on-screen text, so it prints exactly what the form shows.
             ' These names must match the parameters defined in the .rpt files.
             rptdoc.SetParameterValue("fromdate", fromdate1.Text)
