@@ -32,7 +32,12 @@ Public Class day_wise_report
             ClassCrystalReport.ApplyReportLogon(rptCryDoc)
 
             ' Clearing first drops the previously shown report.
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
             report.CrystalReportViewer1.RefreshReport()
             report.CrystalReportViewer1.ReportSource = rptCryDoc
             report.CrystalReportViewer1.Visible = True
