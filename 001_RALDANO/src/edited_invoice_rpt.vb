@@ -45,7 +45,12 @@ Public Class edited_invoice_rpt
             End If
             ClassCrystalReport.ApplyReportLogon(report1)
 
+            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
             report1.SetParameterValue("fromdate", fromdate.Value)
             report1.SetParameterValue("todate", todate.Value)
 
@@ -87,7 +92,12 @@ Public Class edited_invoice_rpt
 
             ClassCrystalReport.ApplyReportLogon(report1)
 
+            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
             report1.SetParameterValue("fromdate", fromdate.Value)
             report1.SetParameterValue("todate", todate.Value)
 
