@@ -446,7 +446,12 @@ Partial Public Class inventory_management
             report.CrystalReportViewer1.SelectionFormula = selectionFormula
 
             ' Reset the report source
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
 
             ' Initialize and configure the report document
             Dim rptDoc As New ReportDocument()
