@@ -618,7 +618,12 @@ Partial Public Class parentForm1
 
             report.CrystalReportViewer1.SelectionFormula = sql
             ' The old source is cleared before the new document is loaded.
+            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
 
             Dim rptDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
 
