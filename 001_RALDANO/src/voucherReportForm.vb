@@ -304,7 +304,12 @@ Public Class voucherReportForm
 
             ' The viewer drops its previous document here. The new one is assigned only after its
             ' logon and parameters are set.
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
 
 
             ' These receive the pickers' displayed text in the format set by ApplyDateFormat. The
