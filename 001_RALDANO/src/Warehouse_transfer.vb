@@ -712,7 +712,12 @@ Public Class Warehouse_transfer
 
             ClassCrystalReport.ApplyReportLogon(cryRpt)
 
+            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
             report.CrystalReportViewer1.ReportSource = cryRpt
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.RefreshReport()
