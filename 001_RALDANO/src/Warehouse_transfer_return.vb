@@ -733,7 +733,12 @@ Public Class Warehouse_transfer_return
             ClassCrystalReport.ApplyReportLogon(rptDoc)
 
 
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
 
             report.CrystalReportViewer1.ReportSource = rptDoc
             report.CrystalReportViewer1.Visible = True
