@@ -63,7 +63,13 @@ Public Class ClassDatabaseCredentials
         ' server or wrong database name also ends up here after about two seconds.
         Try
             ' Try SQL Login with a short timeout
-            Dim testString As String = "server=" & serverName & ";uid=" & DbUserName & ";pwd=" & DbPassword & ";database=" & DatabaseName & ";Connection Timeout=2"
+            Dim csb As New SqlConnectionStringBuilder()
+            csb.DataSource = serverName
+            csb.UserID = DbUserName
+            csb.Password = DbPassword
+            csb.InitialCatalog = DatabaseName
+            csb.ConnectTimeout = 2
+            Dim testString As String = csb.ConnectionString
 
             Using con As New SqlClient.SqlConnection(testString)
                 con.Open() ' This will throw if authentication fails
