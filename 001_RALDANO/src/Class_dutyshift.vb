@@ -133,7 +133,7 @@ Public Class Class_dutyshift
 
             ' Only "salesblock" restricts sales, so a login-only restriction never blocks a sale.
             If afterShiftProhibited = "salesblock" Then
-                If currentDateTime.TimeOfDay >= shiftFromTime.TimeOfDay AndAlso currentDateTime.TimeOfDay <= shiftToTime.TimeOfDay Then
+                If (shiftFromTime.TimeOfDay <= shiftToTime.TimeOfDay AndAlso currentDateTime.TimeOfDay >= shiftFromTime.TimeOfDay AndAlso currentDateTime.TimeOfDay <= shiftToTime.TimeOfDay) OrElse (shiftFromTime.TimeOfDay > shiftToTime.TimeOfDay AndAlso (currentDateTime.TimeOfDay >= shiftFromTime.TimeOfDay OrElse currentDateTime.TimeOfDay <= shiftToTime.TimeOfDay)) Then
                     Return True
                 Else
                     If language = "AR" Then
