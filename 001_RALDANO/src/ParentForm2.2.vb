@@ -212,8 +212,10 @@ Partial Public Class ParentForm2
         Try
             Select Case keyData
                 Case Keys.F1
-                    Class_sharedData.ParentVoucher = "Sales Invoice"
-                    Voucherform_open()
+                    If New ClassPermission().GetPermission("Sales Invoice") <> "deny" Then
+                        Class_sharedData.ParentVoucher = "Sales Invoice"
+                        Voucherform_open()
+                    End If
 
                 Case Keys.F4
                     ' Only write-level access opens the screen. Both "Deny" and "Read" block it,
