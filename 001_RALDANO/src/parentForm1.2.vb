@@ -208,14 +208,16 @@ Partial Public Class parentForm1
             ' child form.
             Select Case keyData
                 Case Keys.F1
-                    Class_sharedData.ParentVoucher = "Sales Invoice"
-                    Voucherform_open()
+                    If New ClassPermission().GetPermission("Sales Invoice") <> "deny" Then
+                        Class_sharedData.ParentVoucher = "Sales Invoice"
+                        Voucherform_open()
+                    End If
                     Return True ' Indicate that the key press was processed
 
 
                 Case Keys.F4
                     ' F4, F10 and F2 return True even when blocked, so the key is consumed anyway.
-                    ' "Deny" and "Read" both block; F1 has no check.
+                    ' "Deny" and "Read" both block; F1 is blocked only by "deny".
                     If shop_type_str = "Travels" Then
                     Else
                         If login.purchase_invoice_f4 = "Deny" Or login.purchase_invoice_f4 = "Read" Then
