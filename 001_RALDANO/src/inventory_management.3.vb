@@ -188,8 +188,9 @@ Partial Public Class inventory_management
             Select Case keyData
 
                 Case Keys.F1
-                    ' F1 opens a sales invoice only when the user's duty shift check passes.
-                    If duty.dutyshiftsales(username) = True Then
+                    ' F1 opens a sales invoice only when the user's duty shift check passes and
+                    ' the sales invoice is not denied.
+                    If New ClassPermission().GetPermission("Sales Invoice") <> "deny" AndAlso duty.dutyshiftsales(username) = True Then
                         Class_sharedData.ParentVoucher = "Sales Invoice"
                         Call Voucherform_open()
                     End If
