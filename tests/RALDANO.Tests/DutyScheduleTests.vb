@@ -74,4 +74,16 @@ Public Class DutyScheduleTests
                         End Sub)
         Assert.Contains(shown, Function(s) s.Contains("Current time is outside allowed shift!"))
     End Sub
+
+    <Fact>
+    Public Sub LoginIsAllowedInsideAShiftThatRunsPastMidnight()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            ' the shift starts an hour ago and ends an hour before that, the next day, so now lies inside it
+                            Exec("insert into shiftSchedule (company, branch, username, daysEn, shiftFromTime, shiftToTime, Aftershiftprohibited) select company, branch, userid, @p0, @p1, @p2, 'loginblock' from user_master where username='admin'",
+                                 Date.Today.DayOfWeek.ToString(), Date.Now.AddHours(-1).ToString("HH:mm:ss"), Date.Now.AddHours(-2).ToString("HH:mm:ss"))
+                            Assert.IsType(Of inventory_management)(FreshSignIn())
+                        End Sub)
+        Assert.DoesNotContain(shown, Function(s) s.Contains("outside allowed shift"))
+    End Sub
 End Class
