@@ -223,6 +223,26 @@ Public Class HrSettingsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SettingsOpenOnAComputerThatHasNoComputerSettingsRow()
+        UseTestDatabase()
+        SignedInAs(1)
+        Dim pc As String = SystemInformation.ComputerName
+        ' a computer that has no Computer_settings row yet
+        Exec("UPDATE [Computer_settings] SET system_name = @p1 WHERE system_name = @p0", pc, pc & "-away")
+        Dim captions As New List(Of String)
+        Dim f As New Settings()
+        Try
+            Using AnswerMessageBoxes(captions, DialogResult.OK)
+                f.Show()
+            End Using
+            Assert.DoesNotContain(captions, Function(c) c.StartsWith("Connection Error"))
+        Finally
+            DisposeScreen(f)
+            Exec("UPDATE [Computer_settings] SET system_name = @p0 WHERE system_name = @p1", pc, pc & "-away")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The activator, found beside the tests or where its own build puts it: its registration screen
     ''' writes the licence for the chosen end date and RALDANO's licence check reads that date back.
