@@ -62,6 +62,23 @@ Public Class PosPetrolTravelTests
         Assert.Equal(screen, opened)
     End Sub
 
+    <Fact>
+    Public Sub ScreenOpenedAgainFromTheMenuOfTheTheme4ParentStaysOpen()
+        Dim shown As Form = Nothing
+        SignedIn("Super Market", "theme4", Sub(p)
+                                               For i = 1 To 2
+                                                   Click(Field(Of Control)(p, "GunaButton10"))
+                                                   Click(p.Controls.Find("subBtn_2", True).Single())
+                                               Next
+                                               shown = p.MdiChildren.FirstOrDefault(Function(c) TypeOf c Is ZatcaSubmissionReportForm)
+                                               Assert.NotNull(shown)
+                                               Assert.True(shown.Visible)
+                                               For Each child In p.MdiChildren.ToList()
+                                                   child.Close()
+                                               Next
+                                           End Sub)
+    End Sub
+
     ''' <summary>
     ''' Dine-in: an item group and a food item from the restaurant parent's item screens, a table from
     ''' its table master, the order sent to the kitchen for that table, then recalled at the table and
