@@ -683,8 +683,8 @@ Public Class ParentForm3
     End Sub
 
     ''' <summary>
-    ''' Closes every MDI child except the dashboard, then opens formName. Afterwards only the
-    ''' dashboard and this form remain.
+    ''' Closes every MDI child except the dashboard and formName, then opens formName. Afterwards
+    ''' only the dashboard and this form remain.
     ''' </summary>
     Sub formOpen(ByVal formName As Form)
         HideSubPanel()
@@ -694,7 +694,7 @@ Public Class ParentForm3
 
         Dim mdiChild As Form
         For Each mdiChild In Me.MdiChildren
-            If TypeOf mdiChild IsNot DashBoard Then
+            If TypeOf mdiChild IsNot DashBoard AndAlso mdiChild IsNot formName Then
                 mdiChild.Close()
             End If
         Next
