@@ -476,7 +476,7 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
                 Using ms As New IO.MemoryStream
                     img.Save(ms, Imaging.ImageFormat.Png)
 
-                    obj.cmd.Parameters.AddWithValue("@image", SqlDbType.VarBinary).Value = ms.GetBuffer()
+                    obj.cmd.Parameters.AddWithValue("@image", SqlDbType.VarBinary).Value = ms.ToArray()
                 End Using
             End Using
             Dim SL_no_str As String = login.motherboard_SL_str
