@@ -465,8 +465,8 @@ Partial Public Class Settings
 
         ' Handle delete button click
         If columnName = "delBtn" Then
-            ' Any permission value other than these three stops the delete here.
-            If userPermission <> "full permission" AndAlso userPermission <> "deny" AndAlso userPermission <> "" Then
+            ' Any permission value other than these two stops the delete here.
+            If userPermission <> "full permission" AndAlso userPermission <> "" Then
                 MessageBox.Show(Class_MessageHelper.DeleteNotAllowdMessage)
                 Exit Sub
             End If
