@@ -62,6 +62,46 @@ Public Class PrintCodesTests
     End Sub
 
     <Fact>
+    Public Sub StoredInvoiceQrAndBarcodeEndWithTheirPngData()
+        UseTestDatabase()
+        Class_sharedData.company_id = 1 : Class_sharedData.branch_id = 1
+        Exec("delete from inv_QR_code where voucher_no = 'QR-5002'")
+        Using AnswerMessageBoxes(New List(Of String))
+            ClassQrCodeGenerate.GenerateAndSaveQRCodeAndBarcode(New PictureBox, New PictureBox, "متجر الاختبار", "300000000000003", "2025-12-15", "14:05:30",
+                                                               "1150.00", "150.00", "QR-5002", "inv_QR_code", 0)
+        End Using
+
+        ' a PNG ends with its IEND chunk and that chunk's CRC; nothing is stored after it
+        For Each column In {"QR_code", "inv_barcode"}
+            Dim png = CType(Scalar("select " & column & " from inv_QR_code where voucher_no = 'QR-5002'"), Byte())
+            Assert.Equal({&H49, &H45, &H4E, &H44, &HAE, &H42, &H60, &H82}, png.Skip(png.Length - 8).Select(Function(b) CInt(b)).ToArray())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub StockOfAnItemWithoutConversionIsShownOnTheBarcodePrintScreen()
+        UseTestDatabase()
+        Class_sharedData.company_id = 1 : Class_sharedData.branch_id = 1
+        Exec("delete from product_items where ProductId = 9502")
+        Exec("delete from Product_master where ProductId = 9502")
+        Exec("insert into Product_master (ProductId, company, branch, code, product_name_EN, product_name_AR, category, status, tax_status) values (9502, 1, 1, '9502', N'Loose dates', N'تمر', 1, 1, 1)")
+        Exec("insert into product_items (line_no, company, branch, ProductId, barcode, unit, conversion, cost, sale_price, mode) values (1, 1, 1, 9502, '6281000123462', 'KG', NULL, 5, 10, 'Base Unit')")
+
+        ' as the product list opens the screen on one item, whose row is then clicked
+        Dim f As New Barcode_print With {.target_itemId = Scalar("select itemId from product_items where ProductId = 9502").ToString()}
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim grid = Field(Of DataGridView)(f, "records_Gridview")
+            grid.CurrentCell = grid.Rows(0).Cells(0)
+            Raise(f, "records_Gridview_CellContentClick", New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal("0", Field(Of Control)(f, "stock_lbl").Text)
+        Finally
+            DisposeScreen(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProductLabelBarcodeReadsBackAsItemBarcode()
         UseTestDatabase()
         Class_sharedData.company_id = 1 : Class_sharedData.branch_id = 1
