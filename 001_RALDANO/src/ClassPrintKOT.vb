@@ -807,10 +807,10 @@ Public Class ClassPrintKOT
                         ' lines.
                         e.Graphics.DrawString(i_qty, itemFont, itemBrush, margin_qty, yPosition, rightAlign)
                         If invoiceFormat = "Format 1" Then
-                            ' The difference between the price and its 3-decimal rounding decides
-                            ' the precision. 12.5 gives 0, so "12.50" is printed. 12.3456 does not
-                            ' give 0, so "12.346" is printed.
-                            Dim val1 As Decimal = obj.dt.Rows(x)("price").ToString - Format(Val(obj.dt.Rows(x)("price").ToString), "0.000")
+                            ' The difference between the price and its 2-decimal rounding decides
+                            ' the precision. 12.5 gives 0, so "12.50" is printed. 12.345 does not
+                            ' give 0, so "12.345" is printed.
+                            Dim val1 As Decimal = obj.dt.Rows(x)("price").ToString - Format(Val(obj.dt.Rows(x)("price").ToString), "0.00")
                             If val1 = 0 Then
                                 price = Format(Val(obj.dt.Rows(x)("price").ToString), "0.00").PadRight(10)
                             Else
