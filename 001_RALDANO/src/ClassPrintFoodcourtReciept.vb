@@ -924,9 +924,9 @@ Public Class ClassPrintFoodcourtReciept
 
                     Dim wCost_Trans As Decimal
                     Dim wCost_Tax_included As Decimal
-                    ' This is the difference between the price and its three-decimal rounding.
+                    ' This is the difference between the price and its two-decimal rounding.
                     ' When it is zero, two decimals are printed; otherwise three.
-                    wCost_Trans = obj.dt.Rows(i)("price").ToString - Format(Val(obj.dt.Rows(i)("price").ToString), "0.000")
+                    wCost_Trans = obj.dt.Rows(i)("price").ToString - Format(Val(obj.dt.Rows(i)("price").ToString), "0.00")
 
                     If wCost_Trans = 0 Then
                         itemHeaderprice = Format(Val(obj.dt.Rows(i)("price").ToString), "0.00").PadRight(10)
