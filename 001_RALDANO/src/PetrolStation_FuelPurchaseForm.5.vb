@@ -31,13 +31,14 @@ Partial Public Class PetrolStation_FuelPurchaseForm
                 End If
 
                 Try
-                    Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), currentId)
+                    Dim deleteId As Integer = 0
+                    Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
 
                     If MsgBox(DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                         ' obj.cmd is shared by every query on this form, so parameters left over
                         ' from an earlier query must be removed before @id is added.
                         obj.cmd.Parameters.Clear()
-                        obj.cmd.Parameters.AddWithValue("@id", currentId)
+                        obj.cmd.Parameters.AddWithValue("@id", deleteId)
 
                         ' Delete from database
                         If default_Db_server = selected_Db_server Then
@@ -269,14 +270,20 @@ Partial Public Class PetrolStation_FuelPurchaseForm
                 If newVoucherNo > 1 Then
                     newVoucherNo -= 1
                     voucherNotxt.Text = INV_ABR & newVoucherNo.ToString()
-                    LoadByVoucherNo(voucherNotxt.Text)
+                    If Not LoadByVoucherNo(voucherNotxt.Text) Then
+                        clear()
+                        voucherNotxt.Text = INV_ABR & newVoucherNo.ToString()
+                    End If
                 End If
             Else
                 newVoucherNo = Val(voucherNotxt.Text)
                 If newVoucherNo > 1 Then
                     newVoucherNo -= 1
                     voucherNotxt.Text = newVoucherNo.ToString()
-                    LoadByVoucherNo(voucherNotxt.Text)
+                    If Not LoadByVoucherNo(voucherNotxt.Text) Then
+                        clear()
+                        voucherNotxt.Text = newVoucherNo.ToString()
+                    End If
                 End If
             End If
         Catch
@@ -320,7 +327,10 @@ Partial Public Class PetrolStation_FuelPurchaseForm
                 ' INV_ABR is empty when there is no prefix, so a single concatenation covers both
                 ' cases.
                 voucherNotxt.Text = INV_ABR & newVoucherNo.ToString()
-                LoadByVoucherNo(voucherNotxt.Text)
+                If Not LoadByVoucherNo(voucherNotxt.Text) Then
+                    clear()
+                    voucherNotxt.Text = INV_ABR & newVoucherNo.ToString()
+                End If
             End If
         Catch
         End Try
