@@ -235,6 +235,47 @@ Public Class PosPetrolTravelTests
         Assert.Equal("Cash A/c Dr 25.30 0.00; Fleet " & tag & " Cr 0.00 25.30", String.Join("; ", obj.dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString() & " " & r(1).ToString() & " " & Format(r(2), "0.00") & " " & Format(r(3), "0.00"))))
     End Sub
 
+    ''' <summary>
+    ''' With the Receipt voucher type prefixed "RV", the cash received on a fuel sale is posted under RV and
+    ''' the next receipt number, and the Receipt count moves on to that number for the next receipt.
+    ''' </summary>
+    <Fact>
+    Public Sub FuelSaleReceiptUnderAPrefixMovesTheReceiptCountOn()
+        Dim tag As String = Nothing, voucherNo As String = Nothing
+        UseTestDatabase()
+        Dim start = CInt(Scalar("SELECT [voucher_no_start] FROM [voucher_type_master] WHERE [voucher_name] = 'Receipt'"))
+        Exec("UPDATE [voucher_type_master] SET [voucher_prefix] = 'RV' WHERE [voucher_name] = 'Receipt'")
+        Try
+            SignedIn("Petrol Station", "theme1", Sub(p)
+                                                     tag = NewTag()
+                                                     FuelMasters(p, tag)
+                                                     Click(Field(Of Button)(p, "sales_main_btn"))
+                                                     Dim s = Opened(Of PetrolStation_FuelSaleForm)()
+                                                     Using OnShown(Of accountLedgerForm)(Sub(l)
+                                                                                             Field(Of TextBox)(l, "ledger_name_txt").Text = "Fleet " & tag
+                                                                                             Click(Field(Of Button)(l, "savebtn"))
+                                                                                         End Sub)
+                                                         Click(Field(Of Button)(s, "new_customer_btn"))
+                                                     End Using
+                                                     Field(Of ComboBox)(s, "clientCombo").Text = "Fleet " & tag
+                                                     Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
+                                                     Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
+                                                     Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
+                                                     Field(Of TextBox)(s, "qtytxt").Text = "10"
+                                                     Field(Of CheckBox)(s, "Printcheck").Checked = False
+                                                     voucherNo = Field(Of TextBox)(s, "voucherNotxt").Text
+                                                     Using PayInCheckout()
+                                                         Click(Field(Of Button)(s, "savebtn"))
+                                                     End Using
+                                                     s.Close()
+                                                 End Sub)
+        Finally
+            Exec("UPDATE [voucher_type_master] SET [voucher_prefix] = NULL WHERE [voucher_name] = 'Receipt'")
+        End Try
+        Assert.Equal("RV" & (start + 1), Scalar("SELECT MIN(r.[voucher_no]) FROM [receipt_voucher] r INNER JOIN [voucher_type_master] v ON v.[id] = r.[entry_from] AND v.[voucher_name] = 'Sales Invoice' WHERE r.[entry_from_no] = '" & voucherNo & "'"))
+        Assert.Equal(start + 1, CInt(Scalar("SELECT [voucher_no_start] FROM [voucher_type_master] WHERE [voucher_name] = 'Receipt'")))
+    End Sub
+
     ''' <summary>A dip of 9985 L in a full 10000 L tank is kept with its -15 L variance, and Tank Stock then shows the dip.</summary>
     <Fact>
     Public Sub TankDipReadingKeepsTheVarianceAndSetsTheTankToTheDip()
