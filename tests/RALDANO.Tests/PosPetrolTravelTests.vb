@@ -276,6 +276,38 @@ Public Class PosPetrolTravelTests
         Assert.Equal(start + 1, CInt(Scalar("SELECT [voucher_no_start] FROM [voucher_type_master] WHERE [voucher_name] = 'Receipt'")))
     End Sub
 
+    ''' <summary>A pump whose delete is cancelled stays as it is when a new pump is then entered and saved.</summary>
+    <Fact>
+    Public Sub CancelledPumpDeleteLeavesThePumpAndTheNextSaveAddsANewOne()
+        Dim tag As String = Nothing
+        SignedIn("Petrol Station", "theme1", Sub(p)
+                                                 tag = NewTag()
+                                                 FuelMasters(p, tag)
+                                             End Sub)
+        ' the delete is answered Cancel, so the pump screen is used outside the OK answers of SignedIn
+        Dim pm As New PetrolStation_PumpForm()
+        Try
+            pm.Show()
+            Application.DoEvents()
+            Dim grid = Field(Of DataGridView)(pm, "records_Gridview")
+            Dim row = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Pump Name").Value) = "Pump " & tag)
+            Using AnswerMessageBoxes(New List(Of String))
+                Raise(pm, "records_Gridview_CellClick", New DataGridViewCellEventArgs(grid.Columns("delBtn").Index, row.Index))
+            End Using
+            Field(Of TextBox)(pm, "pumpCodetxt").Text = tag & "B"
+            Field(Of TextBox)(pm, "pumpNametxt").Text = "Pump " & tag & "B"
+            Field(Of ComboBox)(pm, "tankCombo").Text = "Tank " & tag
+            Field(Of TextBox)(pm, "meterReadingtxt").Text = "0"
+            Using AnswerOk()
+                Click(Field(Of Button)(pm, "savebtn"))
+            End Using
+        Finally
+            DisposeScreen(pm)
+        End Try
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [PetrolStation_Pumps] WHERE [PumpName] = 'Pump " & tag & "'")))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [PetrolStation_Pumps] WHERE [PumpName] = 'Pump " & tag & "B'")))
+    End Sub
+
     ''' <summary>A dip of 9985 L in a full 10000 L tank is kept with its -15 L variance, and Tank Stock then shows the dip.</summary>
     <Fact>
     Public Sub TankDipReadingKeepsTheVarianceAndSetsTheTankToTheDip()
