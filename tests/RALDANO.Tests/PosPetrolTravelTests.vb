@@ -276,6 +276,40 @@ Public Class PosPetrolTravelTests
         Assert.Equal(start + 1, CInt(Scalar("SELECT [voucher_no_start] FROM [voucher_type_master] WHERE [voucher_name] = 'Receipt'")))
     End Sub
 
+    ''' <summary>
+    ''' With the sales numbers set to go on after 5 unused ones, a fuel sale is saved; stepping back past it
+    ''' onto an unused number and saving there leaves the sale under its own number.
+    ''' </summary>
+    <Fact>
+    Public Sub SteppingBackOntoAnUnusedFuelSaleNumberLeavesTheSaleBeforeIt()
+        Dim tag As String = Nothing, voucherNo As String = Nothing
+        UseTestDatabase()
+        Exec("UPDATE [voucher_type_master] SET [voucher_no_start] = [voucher_no_start] + 5 WHERE [voucher_name] = 'Sales Invoice'")
+        SignedIn("Petrol Station", "theme1", Sub(p)
+                                                 tag = NewTag()
+                                                 FuelMasters(p, tag)
+                                                 Click(Field(Of Button)(p, "sales_main_btn"))
+                                                 Dim s = Opened(Of PetrolStation_FuelSaleForm)()
+                                                 Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
+                                                 Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
+                                                 Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
+                                                 Field(Of TextBox)(s, "qtytxt").Text = "10"
+                                                 Field(Of CheckBox)(s, "Printcheck").Checked = False
+                                                 voucherNo = Field(Of TextBox)(s, "voucherNotxt").Text
+                                                 Using PayInCheckout()
+                                                     Click(Field(Of Button)(s, "savebtn"))
+                                                 End Using
+                                                 Click(Field(Of Button)(s, "backbtn"))
+                                                 Click(Field(Of Button)(s, "backbtn"))
+                                                 Field(Of CheckBox)(s, "Printcheck").Checked = False
+                                                 Using PayInCheckout()
+                                                     Click(Field(Of Button)(s, "savebtn"))
+                                                 End Using
+                                                 s.Close()
+                                             End Sub)
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [PetrolStation_Sales] WHERE [voucher_no] = '" & voucherNo & "' AND [QuantityLiters] = 10")))
+    End Sub
+
     ''' <summary>A pump whose delete is cancelled stays as it is when a new pump is then entered and saved.</summary>
     <Fact>
     Public Sub CancelledPumpDeleteLeavesThePumpAndTheNextSaveAddsANewOne()
