@@ -238,7 +238,7 @@ Partial Public Class PetrolStation_FuelPurchaseForm
     Sub save1()
         Try
             Class_sharedData.ParentVoucher = "Purchase Invoice"
-            Dim myFrm2 As Checkout = New Checkout()
+            Using myFrm2 As Checkout = New Checkout()
             myFrm2.formName = "PetrolFuelPurchase"
             Dim ledId As Object = GetSupplierLedgerId()
             ' A missing supplier is passed to checkout as an empty ledger id.
@@ -249,6 +249,7 @@ Partial Public Class PetrolStation_FuelPurchaseForm
             myFrm2.checkout_save_btn.Focus()
             myFrm2.Owner = Me
             myFrm2.ShowDialog()
+            End Using
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
