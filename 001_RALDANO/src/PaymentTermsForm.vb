@@ -273,14 +273,14 @@ Public Class PaymentTermsForm
                 End If
 
                 Try
-                    id_number = records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString()
+                    Dim deleteId As String = records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString()
                     If MsgBox(DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                         Dim querystring As String = ""
 
                         If default_Db_server = selected_Db_server Then
-                            querystring = "DELETE FROM [payment_terms] WHERE id='" & id_number & "' AND " & GetCompanyBranchFilter()
+                            querystring = "DELETE FROM [payment_terms] WHERE id='" & deleteId & "' AND " & GetCompanyBranchFilter()
                         Else
-                            querystring = "DELETE FROM public.payment_terms WHERE id='" & id_number & "' AND " & GetCompanyBranchFilter()
+                            querystring = "DELETE FROM public.payment_terms WHERE id='" & deleteId & "' AND " & GetCompanyBranchFilter()
                         End If
 
                         Dim res = obj.execon(querystring)
