@@ -223,12 +223,12 @@ Public Class StateMaster
                 End Try
             ElseIf records_Gridview.Columns(e.ColumnIndex).Name = "delBtn" Then
                 Try
-                    id_number = CInt(records_Gridview.Rows(e.RowIndex).Cells("ID").Value)
+                    Dim delete_id As String = CInt(records_Gridview.Rows(e.RowIndex).Cells("ID").Value)
 
                     Dim table As String = "stateMaster"
 
                     ' The grid is reloaded right after the delete so the removed row disappears.
-                    ClassDelete.DelData(table, id_number)
+                    ClassDelete.DelData(table, delete_id)
                     datafetch()
                 Catch ex As Exception
                     MessageBox.Show($"Error: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
