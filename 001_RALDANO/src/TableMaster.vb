@@ -233,9 +233,9 @@ Public Class TableMaster
                     Return
                 End If
                 Try
-                    id_number = records_Gridview.Rows(e.RowIndex).Cells("Id").Value.ToString()
+                    Dim deleteId As String = records_Gridview.Rows(e.RowIndex).Cells("Id").Value.ToString()
                     If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-                        obj.execon("DELETE FROM [table_master] WHERE id='" & id_number & "' AND " & GetCompanyBranchFilter(""))
+                        obj.execon("DELETE FROM [table_master] WHERE id='" & deleteId & "' AND " & GetCompanyBranchFilter(""))
                         ' Clearing before the refresh drops the deleted id, so a later save
                         ' inserts.
                         clear()
