@@ -112,11 +112,11 @@ Public Class Complaint_master
                     ' The delete runs only when the selected server is the default one; either way
                     ' the grid is reloaded.
                     If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-                        id_number = CInt(records_Gridview.Rows(e.RowIndex).Cells("id").Value)
+                        Dim deleteId As String = CInt(records_Gridview.Rows(e.RowIndex).Cells("id").Value)
 
                         If MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                             obj.cmd.Parameters.Clear()
-                            obj.cmd.Parameters.AddWithValue("@id", id_number)
+                            obj.cmd.Parameters.AddWithValue("@id", deleteId)
                             obj.execon("delete complaint_master WHERE id=@id")
                         End If
                     End If
