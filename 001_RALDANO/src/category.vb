@@ -259,8 +259,8 @@ Public Class category
 
     ''' <summary>
     ''' Takes the maximum over the whole table, not under the company/branch filter, and adds one.
-    ''' For example, a maximum of 41 gives 42. An empty table or any error gives 1: SQL Server
-    ''' returns NULL and PostgreSQL returns 0 from COALESCE.
+    ''' For example, a maximum of 41 gives 42. An empty table gives 1: SQL Server returns NULL
+    ''' and PostgreSQL returns 0 from COALESCE. An error is shown and leaves 0.
     ''' </summary>
     Private Sub new_code()
         Try
@@ -279,7 +279,8 @@ Public Class category
                 id_number = 1
             End If
         Catch ex As Exception
-            id_number = 1
+            id_number = 0
+            MsgBox("Error loading next id: " & ex.Message, , "Data Fetch Error")
         End Try
     End Sub
     Sub datafetch()
@@ -650,10 +651,11 @@ Public Class category
                         MessageBox.Show(Class_MessageHelper.DeleteNotAllowdMessage, "Permission Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Case Else
                         Try
-                            Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), id_number)
+                            Dim deleteId As Integer
+                            Integer.TryParse(records_Gridview.Rows(e.RowIndex).Cells("id").Value.ToString(), deleteId)
                             ' Category 1 is never deleted. On SQL Server it receives the products
                             ' of deleted categories.
-                            If id_number = 1 Then
+                            If deleteId = 1 Then
                                 If language = "AR" Then
                                     MessageBox.Show("لا يمكن حذف هذه الفئة ..!!", "تنبيه", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                 Else
@@ -664,7 +666,7 @@ Public Class category
                             Dim res = MsgBox(Class_MessageHelper.DeleteMessage, MsgBoxStyle.OkCancel)
                             If res = MsgBoxResult.Ok Then
                                 obj.cmd.Parameters.Clear()
-                                obj.cmd.Parameters.AddWithValue("@id", id_number)
+                                obj.cmd.Parameters.AddWithValue("@id", deleteId)
                                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                                     obj.execon("DELETE FROM [Category_master] WHERE id = @id AND " & GetCompanyBranchFilter(""))
                                     ' Products of the deleted category are moved to category 1.
