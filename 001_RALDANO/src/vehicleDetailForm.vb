@@ -250,10 +250,10 @@ values (@company,@branch,@vehicleNumber,@istimara,@client,@image,@username, @edi
                 ' Handle button click in the 'delBtn' column
                 Try
                     If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-                        id_number = CStr(CInt(records_Gridview.Rows(e.RowIndex).Cells("id").Value))
+                        Dim deleteId As String = CStr(CInt(records_Gridview.Rows(e.RowIndex).Cells("id").Value))
                         ' Nothing is removed unless the user confirms.
                         If MsgBox(Class_MessageHelper.DeleteMessage, vbOKCancel) = vbOK Then
-                            obj.execon("delete [vehicle_master] WHERE id='" & id_number & "'")
+                            obj.execon("delete [vehicle_master] WHERE id='" & deleteId & "'")
                         End If
                     Else
 
