@@ -258,14 +258,14 @@ Public Class Item_Modifiers
                     Return
                 End If
                 Try
-                    id_number = records_Gridview.Rows(e.RowIndex).Cells("Id").Value.ToString()
+                    Dim deleteId As String = records_Gridview.Rows(e.RowIndex).Cells("Id").Value.ToString()
                     If MsgBox(DeleteMessage, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
 
                         Dim query As String
                         If default_Db_server = selected_Db_server Then
-                            query = "DELETE FROM [Item_modifier_master] WHERE id='" & id_number & "' AND " & GetCompanyBranchFilter("")
+                            query = "DELETE FROM [Item_modifier_master] WHERE id='" & deleteId & "' AND " & GetCompanyBranchFilter("")
                         Else
-                            query = "DELETE FROM ""Item_modifier_master"" WHERE id='" & id_number & "' AND " & GetCompanyBranchFilter("")
+                            query = "DELETE FROM ""Item_modifier_master"" WHERE id='" & deleteId & "' AND " & GetCompanyBranchFilter("")
                         End If
                         obj.execon(query)
                         ' Clearing before the refresh puts the form back into new-entry state with
