@@ -206,12 +206,12 @@ Public Class natureOfAccountsForm
                 ' Check if the clicked column is the Delete button column
             ElseIf records_Gridview.Columns(e.ColumnIndex).Name = "delBtn" Then
                 Try
-                    ' id_number keeps the deleted Id afterwards. A save that follows then finds no
-                    ' row and inserts a new record.
-                    id_number = CInt(records_Gridview.Rows(e.RowIndex).Cells("Id").Value)
+                    ' id_number keeps the record loaded for editing, so a cancelled delete does not
+                    ' turn the next save into an update of the clicked row.
+                    Dim delete_id As String = CInt(records_Gridview.Rows(e.RowIndex).Cells("Id").Value)
 
                     Dim ColumnName As String = "nature_of_group"
-                    ClassDelete.DelData(ColumnName, id_number)
+                    ClassDelete.DelData(ColumnName, delete_id)
                     datafetch()
 
                 Catch ex As Exception
