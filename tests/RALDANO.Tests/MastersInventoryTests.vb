@@ -51,6 +51,56 @@ Public Class MastersInventoryTests
                         End Sub)
     End Sub
 
+    ''' <summary>The grid row of a master screen whose cell in column shows text.</summary>
+    Private Shared Function RowOf(grid As DataGridView, column As String, text As String) As Integer
+        Return grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(column).Value) = text).Index
+    End Function
+
+    <Fact>
+    Public Sub StateTypedAfterAnEditedStateIsSavedIsAddedBesideIt()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM [stateMaster] WHERE [stateName] IN (N'Tabuk Region', N'Tabuk Province', N'Jazan Region')")
+                            Dim sm = Saved(Of StateMaster)(im, "StateMasterToolStripMenuItem", "save_btn", New Dictionary(Of String, String) From {{"countrycomp", "Saudi Arabia"}, {"stateName_txt", "Tabuk Region"}, {"stateName_ar", "منطقة تبوك"}})
+                            Dim grid = Field(Of DataGridView)(sm, "records_Gridview")
+                            Raise(sm, "records_Gridview_CellContentClick", New DataGridViewCellEventArgs(grid.Columns("btn").Index, RowOf(grid, "Province/State", "Tabuk Region")))
+                            Field(Of TextBox)(sm, "stateName_txt").Text = "Tabuk Province"
+                            Click(sm, "save_btn")
+                            Field(Of ComboBox)(sm, "countrycomp").Text = "Saudi Arabia"
+                            Field(Of TextBox)(sm, "stateName_txt").Text = "Jazan Region"
+                            Field(Of TextBox)(sm, "stateName_ar").Text = "منطقة جازان"
+                            Click(sm, "save_btn")
+                            sm.Close()
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [stateMaster] WHERE [stateName] = N'Tabuk Province'")))
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [stateMaster] WHERE [stateName] = N'Jazan Region'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CityOpenedForEditingIsUpdatedAfterAnotherCityIsDeleted()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM [cityMaster] WHERE [cityName] IN (N'Abha', N'Abha City', N'Khamis Mushait')")
+                            Exec("DELETE FROM [stateMaster] WHERE [stateName] = N'Asir Region'")
+                            Exec("INSERT INTO [stateMaster] ([stateName], [stateName_ar], [stateCode], [company]) VALUES (N'Asir Region', N'منطقة عسير', '', 1)")
+                            ' a city screen left open lists only the states it loaded when it opened
+                            Application.OpenForms.OfType(Of CityMaster)().ToList().ForEach(Sub(x) x.Close())
+                            Dim cm = Saved(Of CityMaster)(im, "CityMasterToolStripMenuItem", "save_btn", New Dictionary(Of String, String) From {{"statecomp", "Asir Region"}, {"cityName_txt", "Abha"}, {"cityName_Ar_txt", "أبها"}})
+                            Field(Of ComboBox)(cm, "statecomp").Text = "Asir Region"
+                            Field(Of TextBox)(cm, "cityName_txt").Text = "Khamis Mushait"
+                            Field(Of TextBox)(cm, "cityName_Ar_txt").Text = "خميس مشيط"
+                            Click(cm, "save_btn")
+                            Dim grid = Field(Of DataGridView)(cm, "records_Gridview")
+                            Raise(cm, "records_Gridview_CellContentClick", New DataGridViewCellEventArgs(grid.Columns("btn").Index, RowOf(grid, "cityName", "Abha")))
+                            Raise(cm, "records_Gridview_CellContentClick", New DataGridViewCellEventArgs(grid.Columns("delBtn").Index, RowOf(grid, "cityName", "Khamis Mushait")))
+                            Field(Of TextBox)(cm, "cityName_txt").Text = "Abha City"
+                            Click(cm, "save_btn")
+                            cm.Close()
+                            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [cityMaster] WHERE [cityName] IN (N'Abha', N'Khamis Mushait')")))
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [cityMaster] WHERE [cityName] = N'Abha City'")))
+                        End Sub)
+    End Sub
+
     <Fact>
     Public Sub PaymentTypeTermsAndConditionsAreSaved()
         Dim shown As New List(Of String)
