@@ -154,9 +154,10 @@ Public Class Employee_loanForm
                     closeLoan_btn.Enabled = True
             End Select
         Catch ex As Exception
-            savebtn.Enabled = True
-            quickRepay_btn.Enabled = True
-            closeLoan_btn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False
+            quickRepay_btn.Enabled = False
+            closeLoan_btn.Enabled = False
         End Try
     End Sub
 
