@@ -116,8 +116,9 @@ Public Class Employee_attendanceForm
                     markAllPresent_btn.Enabled = True
             End Select
         Catch ex As Exception
-            savebtn.Enabled = True
-            markAllPresent_btn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False
+            markAllPresent_btn.Enabled = False
         End Try
     End Sub
 
