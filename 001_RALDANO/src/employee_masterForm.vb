@@ -134,7 +134,8 @@ Public Class Employee_masterForm
                 Case Else : savebtn.Enabled = True
             End Select
         Catch ex As Exception
-            savebtn.Enabled = True
+            userPermission = "deny"
+            savebtn.Enabled = False
         End Try
     End Sub
 
