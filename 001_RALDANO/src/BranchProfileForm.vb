@@ -291,7 +291,9 @@ Public Class BranchProfileForm
                 ' instead of aborting the load.
                 Dim imageData As Byte() = CType(dr("logo"), Byte())
                 Using ms As New MemoryStream(imageData)
-                    PictureBox1.Image = Image.FromStream(ms)
+                    Using img As Image = Image.FromStream(ms)
+                        PictureBox1.Image = New Bitmap(img)
+                    End Using
                 End Using
             Catch ex As Exception
                 PictureBox1.Image = Nothing
