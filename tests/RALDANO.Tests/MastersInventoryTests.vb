@@ -289,6 +289,26 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub CompanyProfileWithNoCountryChosenIsStillSaved()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Dim country = Scalar("SELECT country FROM [company_profile] WHERE id = 1")
+                            Menu(im, "CompanyProfileToolStripMenuItem")
+                            Dim cp = Opened(Of CompanyProfile)()
+                            Try
+                                Field(Of TextBox)(cp, "comptxtEN").Text = "Raldano No Country"
+                                Field(Of ComboBox)(cp, "countrycomp").SelectedIndex = -1
+                                Click(cp, "savebtn")
+                                Assert.Equal("Raldano No Country", CStr(Scalar("SELECT company_name_EN FROM [company_profile] WHERE id = 1")))
+                            Finally
+                                cp.Close()
+                                Exec("UPDATE [company_profile] SET [country] = @p0 WHERE id = 1", country)
+                                Exec("UPDATE [branch_profile] SET [country] = @p0 WHERE company_name = 1", country)
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub NewBranchWithoutLogoIsSavedAndListedWithItsCity()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)

@@ -183,6 +183,24 @@ Public Class SignInHrZatcaTests
     End Sub
 
     <Fact>
+    Public Sub DocumentAddedAgainWithAFileThatCannotBeReadKeepsTheStoredOne()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM [document_record] WHERE [number] = 'DR-27'")
+                            Exec("INSERT INTO [document_record] ([company], [branch], [document_name], [number], [status]) VALUES (1, 1, N'Licence', 'DR-27', 1)")
+                            Menu(im, "DocumentRecordToolStripMenuItem1")
+                            Dim f = Opened(Of Document_record)()
+                            Field(Of RadioButton)(f, "company_rad").Checked = True
+                            Field(Of ComboBox)(f, "doc_name_comb").Text = "Licence"
+                            Field(Of TextBox)(f, "doc_no_txt").Text = "DR-27"
+                            Field(Of TextBox)(f, "txtFileToUpload").Text = Path.Combine(Path.GetTempPath(), "no-such-file-27.pdf")
+                            Raise(f, "addbtn_Click", EventArgs.Empty)
+                            f.Close()
+                        End Sub)
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [document_record] WHERE [number] = 'DR-27'")))
+    End Sub
+
+    <Fact>
     Public Sub TravelInvoiceKeepsTheSuppliersOwnTelephoneAndVatNumberOnItsLedger()
         UseTestDatabase()
         Exec("INSERT INTO [account_ledger] ([company], [branch], [ledger_name], [ledger_name_ar], [parent_group], [tax_no], [Lan_no], [status]) SELECT 1, 1, N'Saudia TR16', N'Saudia TR16', [Id], '300000000000003', '0114440000', '1' FROM [account_group] WHERE [account_group_name] = 'Sundry Creditors'")
