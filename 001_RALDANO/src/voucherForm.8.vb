@@ -115,6 +115,7 @@ Partial Public Class voucherForm
 
             ClientDetails.Text = ""
             clientIdTxt.Text = ""
+            VehicleNumber_txt.Text = ""
             ledgerId = ""
 
         End If
