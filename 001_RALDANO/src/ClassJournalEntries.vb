@@ -125,6 +125,7 @@ Public Class ClassJournalEntries
 
     Dim new_accountNumber As String
     Dim new_accountCounter As String
+    Dim lastInsertFailed As Boolean = False
     Dim entry_type_str As String = ""
     Dim sl_no_str As String = ""
 
@@ -436,6 +437,7 @@ GROUP BY
                     ' row with the ledgers swapped and equal amounts.
                     SetVoucherState(accountsModeDr, jounalDebitLedgerName2, jounalCreditLedgerName2, netPayableAmount, 0, "main", new_accountNumber)
                     AccountvoucherEntryFuntion()
+                    If lastInsertFailed Then Exit For
                     SetVoucherState(accountsModeCr, jounalCreditLedgerName2, jounalDebitLedgerName2, 0, netPayableAmount, "sub", new_accountNumber)
                     AccountvoucherEntryFuntion()
 
@@ -632,13 +634,14 @@ GROUP BY
 
     End Sub
     ''' <summary>
-    ''' Inserts one row from the current field state. Errors are shown and not rethrown, so the
-    ''' caller goes on with the next row.
+    ''' Inserts one row from the current field state. Errors are shown and recorded in
+    ''' lastInsertFailed, and JournalEntry stops before the "sub" insert when the "main" insert failed.
     ''' </summary>
     Public Sub AccountvoucherEntryFuntion()
+        lastInsertFailed = False
         Try
             journalInsertParameters()
-            obj.execon($"
+            Dim res As String = obj.execon($"
             INSERT INTO [{AccountVoucherTableName}]
             ( 
                 [company], [branch], [voucher_no], [date], [time], [ledger_name], [opposit_ledger_name],  
@@ -656,7 +659,13 @@ GROUP BY
                 @entry_from, @entry_from_no, @ledgerType, @financial_year, @entryDate, @edit_date,
                 @vat_cgst_rate, @vat_cgst_amount, @total
             )")
+            ' execon returns the error text instead of throwing.
+            If Not IsNumeric(res) Then
+                lastInsertFailed = True
+                MsgBox("Error: " & res, , "Connection Error !!")
+            End If
         Catch ex As Exception
+            lastInsertFailed = True
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try
     End Sub
