@@ -378,7 +378,7 @@ Public Class ClassPrint_Barcode
                     price_value = Format(Val(total_price), "0.00")
                 End If
 
-                Using price_font_bold As New Font("arial", price_font, FontStyle.Bold), comp_name_font_bold As New Font("arial", comp_name_font, FontStyle.Bold), barcode_no_font_bold As New Font("arial", barcode_no_font, FontStyle.Bold), product_name_font_bold As New Font("arial", product_name_font, FontStyle.Bold)
+                Using price_font_bold As New Font("arial", price_font, FontStyle.Bold), comp_name_font_bold As New Font("arial", comp_name_font, FontStyle.Bold), barcode_no_font_bold As New Font("arial", barcode_no_font, FontStyle.Bold), product_name_font_bold As New Font("arial", product_name_font, FontStyle.Bold), expire_font_bold As New Font("arial", expire_font, FontStyle.Bold)
                 Dim priceSize As SizeF = e.Graphics.MeasureString(price_value, price_font_bold)
 
                 ' Calculate center position for UAE symbol
@@ -405,11 +405,7 @@ Public Class ClassPrint_Barcode
                         If currency_symbol IsNot Nothing And ((pricecombo_Checked = True) OrElse (price_with_vat_Checked = True)) Then e.Graphics.DrawImage(currency_symbol, uaeSymbolRect)
                         e.Graphics.DrawString(obj.dt.Rows(0)(0).ToString(), barcode_no_font_bold, Brushes.Black, barcodeNumberRect, sf)
                         e.Graphics.DrawString(productname, product_name_font_bold, Brushes.Black, productNameRect, sf)
-                        If expire_date_check_Checked Then
-                            Using expire_font_bold As New Font("arial", expire_font, FontStyle.Bold)
-                                e.Graphics.DrawString(expire_date_text, expire_font_bold, Brushes.Black, expire_RECT, sf)
-                            End Using
-                        End If
+                        If expire_date_check_Checked Then e.Graphics.DrawString(expire_date_text, expire_font_bold, Brushes.Black, expire_RECT, sf)
 
                     End Using
 
@@ -427,11 +423,7 @@ Public Class ClassPrint_Barcode
                         If currency_symbol IsNot Nothing And ((pricecombo_Checked = True) OrElse (price_with_vat_Checked = True)) Then e.Graphics.DrawImage(currency_symbol, uaeSymbolRect)
                         e.Graphics.DrawString(obj.dt.Rows(0)(0).ToString(), barcode_no_font_bold, Brushes.Black, barcodeNumberRect, sf)
                         e.Graphics.DrawString(productname, product_name_font_bold, Brushes.Black, productNameRect, sf)
-                        If expire_date_check_Checked Then
-                            Using expire_font_bold As New Font("arial", expire_font, FontStyle.Bold)
-                                e.Graphics.DrawString(expire_date_text, expire_font_bold, Brushes.Black, expire_RECT, sf)
-                            End Using
-                        End If
+                        If expire_date_check_Checked Then e.Graphics.DrawString(expire_date_text, expire_font_bold, Brushes.Black, expire_RECT, sf)
 
                         e.HasMorePages = False ' If you don't want any more pages, set this
                     End Using
