@@ -126,7 +126,6 @@ Public Class ClassJournalEntries
     Dim new_accountNumber As String
     Dim new_accountCounter As String
     Dim lastInsertFailed As Boolean = False
-    Dim entry_type_str As String = ""
     Dim sl_no_str As String = ""
 
     ' Add these new fields
