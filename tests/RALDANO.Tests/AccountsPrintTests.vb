@@ -4,25 +4,29 @@
 
 Public Class AccountsPrintTests
 
+    ' ACCOUNTS > EXPENSES: office rent paid in cash, saved from a new voucher of the expenses list
+    Private Shared Sub OfficeRentPaidInCash(pf As Form, amount As String, narration As String)
+        Click(pf, "AccountsMainBtn")
+        Click(pf, "dynamicTest1Btn4")
+        Click(Screen(Of AccountsVoucherDetailForm)(), "new_btn")
+        Dim v = Screen(Of AccountsVoucherForm)()
+        Dim mode = Field(Of ComboBox)(v, "paymentTypeCombo")
+        mode.SelectedIndex = mode.FindStringExact("Cash A/c")
+        Field(Of ComboBox)(v, "ledgerListcombo").SelectedValue = CInt(Scalar("SELECT id FROM account_ledger WHERE ledger_name = 'Office Rent'"))
+        Field(Of TextBox)(v, "amountTxt").Text = amount
+        Click(v, "addbtn")
+        Field(Of RichTextBox)(v, "narrationTxt").Text = narration
+        Click(v, "save_btn")
+        DisposeScreen(v)
+        Click(Screen(Of AccountsVoucherDetailForm)(), "exitbtn")
+    End Sub
+
     <Fact>
     Public Sub LedgerReportIsPreviewedAndPrintedWithTheLedgersMovements()
         Dim shown As New List(Of String)
         Dim since = DateTime.UtcNow.AddSeconds(-1)
         SignedIn("Restaurant", "theme1", shown, Sub(pf)
-                                          ' ACCOUNTS > EXPENSES: office rent paid in cash
-                                          Click(pf, "AccountsMainBtn")
-                                          Click(pf, "dynamicTest1Btn4")
-                                          Click(Screen(Of AccountsVoucherDetailForm)(), "new_btn")
-                                          Dim v = Screen(Of AccountsVoucherForm)()
-                                          Dim mode = Field(Of ComboBox)(v, "paymentTypeCombo")
-                                          mode.SelectedIndex = mode.FindStringExact("Cash A/c")
-                                          Field(Of ComboBox)(v, "ledgerListcombo").SelectedValue = CInt(Scalar("SELECT id FROM account_ledger WHERE ledger_name = 'Office Rent'"))
-                                          Field(Of TextBox)(v, "amountTxt").Text = "125.50"
-                                          Click(v, "addbtn")
-                                          Field(Of RichTextBox)(v, "narrationTxt").Text = "rent T8"
-                                          Click(v, "save_btn")
-                                          DisposeScreen(v)
-                                          Click(Screen(Of AccountsVoucherDetailForm)(), "exitbtn")
+                                          OfficeRentPaidInCash(pf, "125.50", "rent T8")
 
                                           ' REPORTS > LEDGER REPORT for Office Rent, previewed and printed from the preview
                                           Click(pf, "ReportsMainBtn")
@@ -52,19 +56,7 @@ Public Class AccountsPrintTests
         Dim shown As New List(Of String)
         Dim rows As DataTable = Nothing
         SignedIn("Restaurant", "theme1", shown, Sub(pf)
-                                          ' ACCOUNTS > EXPENSES: office rent paid in cash
-                                          Click(pf, "AccountsMainBtn")
-                                          Click(pf, "dynamicTest1Btn4")
-                                          Click(Screen(Of AccountsVoucherDetailForm)(), "new_btn")
-                                          Dim v = Screen(Of AccountsVoucherForm)()
-                                          Dim mode = Field(Of ComboBox)(v, "paymentTypeCombo")
-                                          mode.SelectedIndex = mode.FindStringExact("Cash A/c")
-                                          Field(Of ComboBox)(v, "ledgerListcombo").SelectedValue = CInt(Scalar("SELECT id FROM account_ledger WHERE ledger_name = 'Office Rent'"))
-                                          Field(Of TextBox)(v, "amountTxt").Text = "80"
-                                          Click(v, "addbtn")
-                                          Click(v, "save_btn")
-                                          DisposeScreen(v)
-                                          Click(Screen(Of AccountsVoucherDetailForm)(), "exitbtn")
+                                          OfficeRentPaidInCash(pf, "80", "")
 
                                           ' REPORTS > LEDGER REPORT for Office Rent, its Expenses only
                                           Click(pf, "ReportsMainBtn")

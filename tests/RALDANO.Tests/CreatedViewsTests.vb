@@ -56,18 +56,23 @@ Public Class CreatedViewsTests
         Assert.Equal(360D, after - before)
     End Sub
 
+    ' A new item (cost 40, price 50) bought 5 times on a purchase invoice, its expiry date 10 days ahead set
+    ' through the date button of the voucher.
+    Private Shared Sub BoughtExpiringIn10Days(im As inventory_management, barcode As String)
+        NewProduct(im, barcode, "40", "50")
+        Dim v = Voucher(im, "PurchaseInvoiceToolStripMenuItem2", barcode, "5")
+        Click(v, "warrantyBtn")
+        Field(Of DateTimePicker)(v, "warrantyDatePicker").Value = Today.AddDays(10)
+        Click(v, "warrantyOkBtn")
+        Save(v)
+    End Sub
+
     <Fact>
     Public Sub ExpiryAlertListsAnItemBoughtWithANearExpiryDate()
         Dim shown As New List(Of String)
         Dim row As DataGridViewRow = Nothing
         SignedIn(shown, Sub(im)
-                            NewProduct(im, "EX300", "40", "50")
-                            Dim v = Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "EX300", "5")
-                            ' the line's expiry date through the date button of the voucher
-                            Click(v, "warrantyBtn")
-                            Field(Of DateTimePicker)(v, "warrantyDatePicker").Value = Today.AddDays(10)
-                            Click(v, "warrantyOkBtn")
-                            Save(v)
+                            BoughtExpiringIn10Days(im, "EX300")
                             Menu(im, "ItemExpireStockToolStripMenuItem")
                             row = Field(Of DataGridView)(Opened(Of expire_alert)(), "DataGridView1").Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells("barcode").Value) = "EX300")
                         End Sub)
@@ -82,12 +87,7 @@ Public Class CreatedViewsTests
         Dim shown As New List(Of String)
         Dim row As DataGridViewRow = Nothing
         SignedIn(shown, Sub(im)
-                            NewProduct(im, "EX310", "40", "50")
-                            Dim v = Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "EX310", "5")
-                            Click(v, "warrantyBtn")
-                            Field(Of DateTimePicker)(v, "warrantyDatePicker").Value = Today.AddDays(10)
-                            Click(v, "warrantyOkBtn")
-                            Save(v)
+                            BoughtExpiringIn10Days(im, "EX310")
                             ' an Egyptian Arabic desktop: Arabic, with the Gregorian calendar
                             Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ar-EG")
                             Menu(im, "ItemExpireStockToolStripMenuItem")

@@ -152,6 +152,32 @@ Public Class PosPetrolTravelTests
         Return Opened(Of T)()
     End Function
 
+    ''' <summary>
+    ''' On the open fuel sale screen: 10 L of the tag's diesel on its pump and nozzle, paid in cash through
+    ''' checkout, sold to a new customer "Fleet tag" when newCustomer. Gives the sale's number.
+    ''' </summary>
+    Private Shared Function SoldTenLitres(s As Form, tag As String, newCustomer As Boolean) As String
+        If newCustomer Then
+            Using OnShown(Of accountLedgerForm)(Sub(l)
+                                                    Field(Of TextBox)(l, "ledger_name_txt").Text = "Fleet " & tag
+                                                    Click(Field(Of Button)(l, "savebtn"))
+                                                End Sub)
+                Click(Field(Of Button)(s, "new_customer_btn"))
+            End Using
+            Field(Of ComboBox)(s, "clientCombo").Text = "Fleet " & tag
+        End If
+        Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
+        Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
+        Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
+        Field(Of TextBox)(s, "qtytxt").Text = "10"
+        Field(Of CheckBox)(s, "Printcheck").Checked = False
+        Dim voucherNo As String = Field(Of TextBox)(s, "voucherNotxt").Text
+        Using PayInCheckout()
+            Click(Field(Of Button)(s, "savebtn"))
+        End Using
+        Return voucherNo
+    End Function
+
     ''' <summary>A fuel type (tag, 2.30 with 15 % VAT), its tank of 10000 L, a pump and a nozzle, each from the Fuel Master menu.</summary>
     Private Shared Sub FuelMasters(p As Form, tag As String)
         Dim ft = Menu(Of PetrolStation_FuelTypeForm)(p, "Fuel_master_main_btn", "FUEL TYPE MASTER")
@@ -210,22 +236,7 @@ Public Class PosPetrolTravelTests
 
                                                  Click(Field(Of Button)(p, "sales_main_btn"))
                                                  Dim s = Opened(Of PetrolStation_FuelSaleForm)()
-                                                 Using OnShown(Of accountLedgerForm)(Sub(l)
-                                                                                         Field(Of TextBox)(l, "ledger_name_txt").Text = "Fleet " & tag
-                                                                                         Click(Field(Of Button)(l, "savebtn"))
-                                                                                     End Sub)
-                                                     Click(Field(Of Button)(s, "new_customer_btn"))
-                                                 End Using
-                                                 Field(Of ComboBox)(s, "clientCombo").Text = "Fleet " & tag
-                                                 Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
-                                                 Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
-                                                 Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
-                                                 Field(Of TextBox)(s, "qtytxt").Text = "10"
-                                                 Field(Of CheckBox)(s, "Printcheck").Checked = False
-                                                 voucherNo = Field(Of TextBox)(s, "voucherNotxt").Text
-                                                 Using PayInCheckout()
-                                                     Click(Field(Of Button)(s, "savebtn"))
-                                                 End Using
+                                                 voucherNo = SoldTenLitres(s, tag, True)
                                                  s.Close()
                                              End Sub)
         Assert.Equal("Nozzle " & tag & " Pump " & tag & " 25.30", Scalar("SELECT n.[NozzleName] + ' ' + p.[PumpName] + ' ' + CAST(CAST(s.[net_amt] AS DECIMAL(10, 2)) AS NVARCHAR(20)) FROM [PetrolStation_Sales] s INNER JOIN [PetrolStation_Nozzles] n ON n.[Id] = s.[NozzleID] INNER JOIN [PetrolStation_Pumps] p ON p.[Id] = s.[PumpID] WHERE s.[voucher_no] = '" & voucherNo & "'"))
@@ -251,22 +262,7 @@ Public Class PosPetrolTravelTests
                                                      FuelMasters(p, tag)
                                                      Click(Field(Of Button)(p, "sales_main_btn"))
                                                      Dim s = Opened(Of PetrolStation_FuelSaleForm)()
-                                                     Using OnShown(Of accountLedgerForm)(Sub(l)
-                                                                                             Field(Of TextBox)(l, "ledger_name_txt").Text = "Fleet " & tag
-                                                                                             Click(Field(Of Button)(l, "savebtn"))
-                                                                                         End Sub)
-                                                         Click(Field(Of Button)(s, "new_customer_btn"))
-                                                     End Using
-                                                     Field(Of ComboBox)(s, "clientCombo").Text = "Fleet " & tag
-                                                     Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
-                                                     Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
-                                                     Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
-                                                     Field(Of TextBox)(s, "qtytxt").Text = "10"
-                                                     Field(Of CheckBox)(s, "Printcheck").Checked = False
-                                                     voucherNo = Field(Of TextBox)(s, "voucherNotxt").Text
-                                                     Using PayInCheckout()
-                                                         Click(Field(Of Button)(s, "savebtn"))
-                                                     End Using
+                                                     voucherNo = SoldTenLitres(s, tag, True)
                                                      s.Close()
                                                  End Sub)
         Finally
@@ -290,15 +286,7 @@ Public Class PosPetrolTravelTests
                                                  FuelMasters(p, tag)
                                                  Click(Field(Of Button)(p, "sales_main_btn"))
                                                  Dim s = Opened(Of PetrolStation_FuelSaleForm)()
-                                                 Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
-                                                 Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
-                                                 Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
-                                                 Field(Of TextBox)(s, "qtytxt").Text = "10"
-                                                 Field(Of CheckBox)(s, "Printcheck").Checked = False
-                                                 voucherNo = Field(Of TextBox)(s, "voucherNotxt").Text
-                                                 Using PayInCheckout()
-                                                     Click(Field(Of Button)(s, "savebtn"))
-                                                 End Using
+                                                 voucherNo = SoldTenLitres(s, tag, False)
                                                  Click(Field(Of Button)(s, "backbtn"))
                                                  Click(Field(Of Button)(s, "backbtn"))
                                                  Field(Of CheckBox)(s, "Printcheck").Checked = False
