@@ -383,8 +383,8 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
             ' negative value.
             Dim dt As DataTable = GetTradingAndPandLData(fromdate.Value.Date, todate.Value.Date, compId, brId, -1D)
 
-            ' GetTradingAndPandLData returns Nothing on any exception, so a failed query shows the
-            ' "no transactions" row instead of an error message.
+            ' A failed query throws and reaches the message box below; a Nothing result shows the
+            ' "no transactions" row.
             If dt Is Nothing Then dt = New DataTable()
 
             PopulateGrid(dt)
@@ -698,6 +698,7 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
 
     ' ==================== REPORT ====================
     Public Sub reportshow()
+        Dim cryrpt As ReportDocument = Nothing
         Try
             If fromdate.Value.Date > todate.Value.Date Then
                 Dim msg = If(language = "AR", "تاريخ البداية لا يمكن أن يكون بعد تاريخ النهاية!", "From Date cannot be later than To Date!")
@@ -708,7 +709,7 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
 
             ' Each language has its own report file under the application's reports folder. A
             ' missing file throws, and the Catch below reports it.
-            Dim cryrpt As New ReportDocument
+            cryrpt = New ReportDocument
 
             If language = "AR" Then
                 cryrpt.Load(Application.StartupPath & "\reports\Trading_and_PandL_Report_ar.rpt")
@@ -763,6 +764,10 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
 
         Catch ex As Exception
             MessageBox.Show("Error opening Trading & Profit and Loss report: " & ex.Message, "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If cryrpt IsNot Nothing AndAlso cryrpt IsNot report.CrystalReportViewer1.ReportSource Then
+                cryrpt.Close()
+                cryrpt.Dispose()
+            End If
         End Try
     End Sub
 
@@ -802,11 +807,13 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
             ' This reads the form's FinancialYearId field rather than a parameter, so the field
             ' must already be set. A value of 0 or less is sent as DBNull.
             If FinancialYearId > 0 Then obj.cmd.Parameters.AddWithValue("@financialYear", FinancialYearId) Else obj.cmd.Parameters.AddWithValue("@financialYear", DBNull.Value)
-            ' The result is read from obj.dt after the call; Nothing is returned on any exception.
+            ' The result is read from obj.dt after the call; any exception is passed on to the caller.
             obj.gettablestore("sp_Trading_and_Profit_and_Loss")
+            ' gettablestore gives a table without columns when the call fails.
+            If obj.dt.Columns.Count = 0 Then Throw New DataException("sp_Trading_and_Profit_and_Loss failed")
             Return obj.dt
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
