@@ -248,9 +248,9 @@ Partial Public Class UpdateClass1
 
     End Sub
     Private Sub hold_invoice_type()
-        obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'holded_Sales_invoice' and COLUMN_NAME ='invoice_type'")
+        obj.gettable("select data_type, character_maximum_length from INFORMATION_SCHEMA.COLUMNS where table_name  = 'holded_Sales_invoice' and COLUMN_NAME ='invoice_type'")
         If obj.dt.Rows.Count > 0 Then
-            If obj.dt.Rows(0).Item(0).ToString = "nvarchar(50)" Then
+            If obj.dt.Rows(0).Item(0).ToString = "nvarchar" AndAlso obj.dt.Rows(0).Item(1).ToString = "50" Then
 
             Else
 
