@@ -4,7 +4,8 @@ Partial Public Class UpdateClass1
 
 
     ''' <summary>
-    ''' Rebuilds customer_advance when the current_bal column is absent. Only that one column is
+    ''' Adds current_bal and the other columns of the layout below to customer_advance, or creates
+    ''' the table, when current_bal is absent. Only that one column is
     ''' checked, so a table that has current_bal but differs elsewhere is left as it is.
     ''' </summary>
     Private Sub customer_advance_table()
@@ -14,18 +15,19 @@ Partial Public Class UpdateClass1
         If obj.dt.Rows.Count > 0 Then
 
         Else
-            ' The table is dropped and rebuilt, not altered, whenever current_bal is missing, so
-            ' any rows it held are not carried over. The drop error is ignored so that a database
-            ' without this table still reaches the CREATE.
-            strSQL = "DROP TABLE customer_advance "
-            obj_new.CommandText = strSQL
-            Try
-
-                obj_new.ExecuteNonQuery()
-
-            Catch ex As Exception
-
-            End Try
+            ' When current_bal is missing, the columns of the layout below that the older table
+            ' lacks are added to it, so any rows it holds are kept. Each ALTER error is ignored so
+            ' that a column already there, or a database without this table, still reaches the CREATE.
+            For Each col As String In {"[Payment_type] [nvarchar](50)", "[online_trx_no] [nvarchar](100)", "[bank_name] [nvarchar](100)",
+                    "[chq_no] [nvarchar](100)", "[chq_date] [smalldatetime]", "[Description] [nvarchar](200)", "[ref_no] [nvarchar](200)",
+                    "[current_bal] [decimal](18, 2)", "[currency] [nvarchar](50)", "[disc_amt] [decimal](18, 2)", "[new_bal] [decimal](18, 2)",
+                    "[hijri_date] [nvarchar](50)", "[bank_holder_code] [nvarchar](20)", "[inv_no] [nvarchar](20)"}
+                obj_new.CommandText = "ALTER TABLE customer_advance ADD  " & col & " NULL"
+                Try
+                    obj_new.ExecuteNonQuery()
+                Catch ex As Exception
+                End Try
+            Next
             ' advance_mode and trx_no are NOT NULL with no defaults, so every insert must supply
             ' them.
             strSQL = "CREATE TABLE [customer_advance]( " &
