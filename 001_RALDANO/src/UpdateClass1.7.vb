@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Partial Public Class UpdateClass1
     Private Sub sales_alter()
-        obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Sales_invoice' and COLUMN_NAME ='service_voucher_no'")
+        obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Sales_invoice' and COLUMN_NAME ='service_ticket_no'")
         If obj.dt.Rows.Count > 0 Then
 
         Else
@@ -385,11 +385,11 @@ Partial Public Class UpdateClass1
             ' This replaces the stored customer name with the customer id. Rows whose name matches
             ' no customer keep their text. If two customers share a name, SQL Server takes the id
             ' from one of them with no defined choice.
-            obj.execon("UPDATE [Sales_Return]  SET   [Cutomer] =  b.Customer_id  FROM [Sales_Return] A inner join [customer_master] B on a.Cutomer=b.customer_name_EN ")
+            obj.execon("IF EXISTS (select data_type from INFORMATION_SCHEMA.COLUMNS where table_name = 'Sales_Return' and COLUMN_NAME = 'Cutomer' and data_type <> 'int') UPDATE [Sales_Return]  SET   [Cutomer] =  b.Customer_id  FROM [Sales_Return] A inner join [customer_master] B on a.Cutomer=b.customer_name_EN ")
 
 
         Else
-            obj.execon("UPDATE [Sales_Return]  SET   [Cutomer] =  b.Customer_id  FROM [Sales_Return] A inner join [customer_master] B on a.Cutomer=b.customer_name_AR")
+            obj.execon("IF EXISTS (select data_type from INFORMATION_SCHEMA.COLUMNS where table_name = 'Sales_Return' and COLUMN_NAME = 'Cutomer' and data_type <> 'int') UPDATE [Sales_Return]  SET   [Cutomer] =  b.Customer_id  FROM [Sales_Return] A inner join [customer_master] B on a.Cutomer=b.customer_name_AR")
         End If
 
         ' This must run after the name-to-id update. Converting to int NOT NULL fails if any row
