@@ -42,6 +42,10 @@ Public Class UpdateClass10_oneTime
             End If
             objCon = Nothing
         Catch ex As Exception
+        Finally
+            If objCon IsNot Nothing AndAlso objCon.State = ConnectionState.Open Then
+                objCon.Close()
+            End If
         End Try
     End Sub
 
