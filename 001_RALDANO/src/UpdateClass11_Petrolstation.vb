@@ -33,7 +33,7 @@ Public Class UpdateClass11_Petrolstation
     ''' <summary>
     ''' The view goes last because it reads tanks, fuel types, purchases, sales, pumps and dip
     ''' readings, and SQL Server will not create a view over missing tables. An exception skips
-    ''' every remaining step, and the connection is left open.
+    ''' every remaining step, and the connection is still closed.
     ''' </summary>
     Sub Table_Updation11_Petrolstation()
         Try
@@ -49,8 +49,9 @@ Public Class UpdateClass11_Petrolstation
             PetrolStation_TankDipReadings()
             PetrolStation_NozzleMeterReadings()
             PetrolStation_StockView()
-            If objCon IsNot Nothing AndAlso objCon.State = ConnectionState.Open Then objCon.Close()
         Catch ex As Exception
+        Finally
+            If objCon IsNot Nothing AndAlso objCon.State = ConnectionState.Open Then objCon.Close()
         End Try
     End Sub
 
