@@ -15,7 +15,7 @@ Partial Public Class UpdateClass2
         If obj.dt.Rows.Count > 0 Then
 
         Else
-            strSQL = "EXEC sp_rename 'holded_Sales_invoice', 'holded_Sales_invoice_old';" + vbCrLf
+            strSQL = "IF COL_LENGTH('holded_Sales_invoice', 'hold_no') IS NOT NULL EXEC sp_rename 'holded_Sales_invoice', 'holded_Sales_invoice_old';" + vbCrLf
 
             obj_new.CommandText = strSQL
             Try
@@ -25,7 +25,7 @@ Partial Public Class UpdateClass2
             Catch ex As Exception
             End Try
 
-            strSQL = "EXEC sp_rename 'holded_Sales_transaction', 'holded_Sales_transaction_old';" + vbCrLf
+            strSQL = "IF COL_LENGTH('holded_Sales_transaction', 'hold_no') IS NOT NULL EXEC sp_rename 'holded_Sales_transaction', 'holded_Sales_transaction_old';" + vbCrLf
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
@@ -205,7 +205,7 @@ Partial Public Class UpdateClass2
         If obj.dt.Rows.Count > 0 Then
 
         Else
-            strSQL = "EXEC sp_rename 'opening_stock', 'opening_stock_old';" + vbCrLf
+            strSQL = "IF COL_LENGTH('opening_stock', 'Transaction_no') IS NOT NULL EXEC sp_rename 'opening_stock', 'opening_stock_old';" + vbCrLf
 
             obj_new.CommandText = strSQL
             Try
@@ -214,7 +214,7 @@ Partial Public Class UpdateClass2
             End Try
 
 
-            strSQL = "EXEC sp_rename 'Damage_Items', 'Damage_Items_old';" + vbCrLf
+            strSQL = "IF COL_LENGTH('opening_stock_old', 'Transaction_no') IS NOT NULL EXEC sp_rename 'Damage_Items', 'Damage_Items_old';" + vbCrLf
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
