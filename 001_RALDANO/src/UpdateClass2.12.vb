@@ -197,7 +197,7 @@ Partial Public Class UpdateClass2
                   ,[date]   ,[time]   ,[taxable_amt]    ,[nontaxable_amt]      ,([taxable_amt]+ [nontaxable_amt]  )   ,[discount]
                   ,[taxable_disc_amt]  ,([gross_amt]-[discount] )    ,[Vat_amt]
                   ,[net_amt]   ,0  ,[freight_amt]      ,0    ,[rounding_off]  ,[Net_payable]      ,[Paid_amt]   ,[Payment_type]   ,[Paid_amt]   ,''
-                  ,0   ,[Bal_amt]   ,0      ,0      ,''    ,''   ,''   ,''   ,''   ,[refer_no]   ,[supp_purch_date]      ,''   ,''   ,''   ,''   ,[Hijri_date]  ,1
+                  ,0   ,[Bal_amt]   ,0      ,0      ,0      ,0      ,''    ,''   ,''   ,''   ,''   ,[refer_no]   ,[supp_purch_date]      ,''   ,''   ,''   ,''   ,[Hijri_date]  ,1
                   ,[username]   ,[date]   ,[date]FROM [purchase_invoice_old]  
             ")
 
@@ -390,7 +390,7 @@ Partial Public Class UpdateClass2
             ,0            ,[gross_amt]      ,[discount]  ,0       ,([gross_amt]-[discount] )        ,[vat_amt]
              ,[net_amt]       ,0     ,0       ,0       ,0  
             ,[net_amt]       ,[net_amt]         ,1       ,0       ,1       ,0    
-            ,0       ,0       ,0  ,''     ,0       ,''       ,''       ,''       ,[refer_no]  
+            ,0       ,0       ,0       ,0       ,0  ,''     ,0       ,''       ,''       ,''       ,[refer_no]  
             ,''       ,''       ,''       ,''       ,''       ,''       ,1    
             ,[username]       ,[date]       ,[date]   FROM [purchase_return_old]  where [invoice_type] =1  
             ")
@@ -401,7 +401,7 @@ Partial Public Class UpdateClass2
             ,0            ,[gross_amt]      ,[discount]  ,0       ,([gross_amt]-[discount] )        ,[vat_amt]
              ,[net_amt]       ,0      ,0       ,0       ,0  
             ,[net_amt]       ,0       ,1       ,0       ,1       ,0    
-            ,[net_amt]       ,0       ,0  ,''     ,0       ,''       ,''       ,''       ,[refer_no]  
+            ,[net_amt]       ,0       ,0       ,0       ,0  ,''     ,0       ,''       ,''       ,''       ,[refer_no]  
             ,''       ,''       ,''       ,''       ,''       ,''       ,1    
             ,[username]       ,[date]       ,[date]   FROM [purchase_return_old]  where [invoice_type] =2  
             ")
