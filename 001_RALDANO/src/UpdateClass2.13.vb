@@ -8,66 +8,74 @@ Partial Public Class UpdateClass2
     ''' run again and sections already done are skipped.
     ''' </summary>
     Private Sub createNew_tableForOrders()
-        ' Only Quotation_invoice_old is tested. If any column of it exists, all eight renames are
-        ' skipped. INFORMATION_SCHEMA.COLUMNS has no rows for a missing table, so an empty result
-        ' means the renames have not run yet. The query matches the name in any schema.
-        obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Quotation_invoice_old'")
+        ' All eight renames are skipped only when both Quotation_invoice_old and the new
+        ' Quotation_invoice exist. INFORMATION_SCHEMA.COLUMNS has no rows for a missing table, so an
+        ' empty result means the renames have not all run yet. The query matches the name in any schema.
+        obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Quotation_invoice_old' and exists (select 1 from INFORMATION_SCHEMA.COLUMNS where table_name = 'Quotation_invoice')")
         If obj.dt.Rows.Count > 0 Then
         Else
-            strSQL = "EXEC sp_rename 'Quotation_invoice', 'Quotation_invoice_old';" & vbCrLf
+            strSQL = "IF OBJECT_ID('Quotation_invoice') IS NOT NULL AND OBJECT_ID('Quotation_invoice_old') IS NULL EXEC sp_rename 'Quotation_invoice', 'Quotation_invoice_old';" & vbCrLf
             obj_new.CommandText = strSQL
             Try
-                ' sp_rename fails when the source is absent or the target name is already taken.
-                ' The error is dropped so the remaining renames still run. obj_new must already
-                ' hold an open connection; otherwise ExecuteNonQuery throws and each step is
-                ' passed over by its empty Catch.
+                ' Each rename runs only when the source exists and the target name is free.
+                ' Any other error stops the method, so no new table is created until every
+                ' rename has succeeded. obj_new must already hold an open connection;
+                ' otherwise ExecuteNonQuery throws and the method stops here.
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
+                Exit Sub
             End Try
-            strSQL = "EXEC sp_rename 'quotation_transaction', 'quotation_transaction_old';" & vbCrLf
+            strSQL = "IF OBJECT_ID('quotation_transaction') IS NOT NULL AND OBJECT_ID('quotation_transaction_old') IS NULL EXEC sp_rename 'quotation_transaction', 'quotation_transaction_old';" & vbCrLf
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
-            End Try
-
-            strSQL = "EXEC sp_rename 'Sales_order_invoice', 'Sales_order_invoice_old';" & vbCrLf
-            obj_new.CommandText = strSQL
-            Try
-                obj_new.ExecuteNonQuery()
-            Catch ex As Exception
-            End Try
-            strSQL = "EXEC sp_rename 'Sales_order_transaction', 'Sales_order_transaction_old';" & vbCrLf
-            obj_new.CommandText = strSQL
-            Try
-                obj_new.ExecuteNonQuery()
-            Catch ex As Exception
+                Exit Sub
             End Try
 
-            strSQL = "EXEC sp_rename 'Delivery_Challan_invoice', 'Delivery_Challan_invoice_old';" & vbCrLf
+            strSQL = "IF OBJECT_ID('Sales_order_invoice') IS NOT NULL AND OBJECT_ID('Sales_order_invoice_old') IS NULL EXEC sp_rename 'Sales_order_invoice', 'Sales_order_invoice_old';" & vbCrLf
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
+                Exit Sub
             End Try
-            strSQL = "EXEC sp_rename 'Delivery_Challan_transaction', 'Delivery_Challan_transaction_old';" & vbCrLf
+            strSQL = "IF OBJECT_ID('Sales_order_transaction') IS NOT NULL AND OBJECT_ID('Sales_order_transaction_old') IS NULL EXEC sp_rename 'Sales_order_transaction', 'Sales_order_transaction_old';" & vbCrLf
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
+                Exit Sub
             End Try
 
-            strSQL = "EXEC sp_rename 'Client_contract_invoice', 'Client_contract_invoice_old';" & vbCrLf
+            strSQL = "IF OBJECT_ID('Delivery_Challan_invoice') IS NOT NULL AND OBJECT_ID('Delivery_Challan_invoice_old') IS NULL EXEC sp_rename 'Delivery_Challan_invoice', 'Delivery_Challan_invoice_old';" & vbCrLf
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
+                Exit Sub
             End Try
-            strSQL = "EXEC sp_rename 'client_contract_invoice_transaction', 'client_contract_invoice_transaction_old';" & vbCrLf
+            strSQL = "IF OBJECT_ID('Delivery_Challan_transaction') IS NOT NULL AND OBJECT_ID('Delivery_Challan_transaction_old') IS NULL EXEC sp_rename 'Delivery_Challan_transaction', 'Delivery_Challan_transaction_old';" & vbCrLf
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
+                Exit Sub
+            End Try
+
+            strSQL = "IF OBJECT_ID('Client_contract_invoice') IS NOT NULL AND OBJECT_ID('Client_contract_invoice_old') IS NULL EXEC sp_rename 'Client_contract_invoice', 'Client_contract_invoice_old';" & vbCrLf
+            obj_new.CommandText = strSQL
+            Try
+                obj_new.ExecuteNonQuery()
+            Catch ex As Exception
+                Exit Sub
+            End Try
+            strSQL = "IF OBJECT_ID('client_contract_invoice_transaction') IS NOT NULL AND OBJECT_ID('client_contract_invoice_transaction_old') IS NULL EXEC sp_rename 'client_contract_invoice_transaction', 'client_contract_invoice_transaction_old';" & vbCrLf
+            obj_new.CommandText = strSQL
+            Try
+                obj_new.ExecuteNonQuery()
+            Catch ex As Exception
+                Exit Sub
             End Try
         End If
 
