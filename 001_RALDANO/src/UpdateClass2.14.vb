@@ -82,7 +82,7 @@ Partial Public Class UpdateClass2
             ,[nontaxable_amt]            ,([taxable_amt]+ [nontaxable_amt]  )      ,[discount]  ,[taxable_disc_amt]       ,([gross_amt]-[discount] )          ,[vat_amt]
              ,[net_amt]       ,[Return_amt]       ,[freight_amt]       ,0       ,[rounding_off]   
             ,[Net_payable]       ,[Paid_amt]       ,[Payment_type]       ,[Paid_amt]       ,1       ,0    
-            ,[Bal_amt]       ,[advance_amt]       ,0  ,''     ,[return_trx_no]       ,[quotation_no]       ,''       ,''       ,[refer_no]  
+            ,[Bal_amt]       ,0       ,0       ,[advance_amt]       ,0  ,''     ,[return_trx_no]       ,[quotation_no]       ,''       ,''       ,[refer_no]  
             ,''       ,[amount_in_words]       ,''       ,''       ,''       ,[Hijri_date]       ,1    
             ,[username]       ,[date]       ,[date]    FROM [Sales_invoice_old]   
             ")
@@ -351,7 +351,7 @@ Partial Public Class UpdateClass2
         obj.execon("
                  INSERT INTO [Sales_Return]
             	          SELECT  1  ,1 ,[trx_no] ,[invoice_type] ,[Cutomer],'',[date] ,[time] ,[taxable_amt] ,[nontaxable_amt] ,([taxable_amt]+[nontaxable_amt])
-                    ,[discount],[taxable_disc_amt] ,([gross_amt]-[discount] )    ,[Vat_amt],[net_amt] ,0  ,0   ,0  ,0   ,[net_amt]   ,[net_amt] ,1  ,[net_amt] ,'' ,0 ,0 ,0 ,0    ,''   ,'' ,'' ,'' ,'' ,[refer_no] ,'',''
+                    ,[discount],[taxable_disc_amt] ,([gross_amt]-[discount] )    ,[Vat_amt],[net_amt] ,0  ,0   ,0  ,0   ,[net_amt]   ,[net_amt] ,1  ,[net_amt] ,'' ,0 ,0 ,0 ,0 ,0 ,0    ,''   ,'' ,'' ,'' ,'' ,[refer_no] ,'',''
                     ,''   ,''     ,'' ,[Hijri_date] ,1     ,[username],[date]  ,[date]  FROM [Sales_Return_old]   where invoice_type=1
                                 ")
         ' This differs from the invoice_type 1 copy only in where net_amt goes. Type 1 puts
@@ -360,7 +360,7 @@ Partial Public Class UpdateClass2
         obj.execon("
                  INSERT INTO [Sales_Return]
             	                 SELECT  1  ,1 ,[trx_no] ,[invoice_type] ,[Cutomer],'',[date] ,[time] ,[taxable_amt] ,[nontaxable_amt] ,([taxable_amt]+[nontaxable_amt])
-                ,[discount],[taxable_disc_amt] ,([gross_amt]-[discount] )    ,[Vat_amt],[net_amt] ,0  ,0   ,0  ,0   ,[net_amt]   ,0 ,1  ,0 ,'' ,0 ,[net_amt] ,0 ,0    ,''   ,'' ,'' ,'' ,'' ,[refer_no] ,'',''
+                ,[discount],[taxable_disc_amt] ,([gross_amt]-[discount] )    ,[Vat_amt],[net_amt] ,0  ,0   ,0  ,0   ,[net_amt]   ,0 ,1  ,0 ,'' ,0 ,[net_amt] ,0 ,0 ,0 ,0    ,''   ,'' ,'' ,'' ,'' ,[refer_no] ,'',''
                 ,''   ,''     ,'' ,[Hijri_date] ,1     ,[username],[date]  ,[date]  FROM [Sales_Return_old]   where invoice_type=2
                                                 ")
 
