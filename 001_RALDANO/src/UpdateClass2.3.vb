@@ -137,12 +137,12 @@ SELECT a.[Id]
     ''' </summary>
     Private Sub pihtablewalkincustomercolumn()
 
-        obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'pihTable' and COLUMN_NAME ='walkin_client'")
+        obj.gettable("select data_type, character_maximum_length from INFORMATION_SCHEMA.COLUMNS where table_name  = 'pihTable' and COLUMN_NAME ='walkin_client'")
 
         If obj.dt.Rows.Count > 0 Then
-            ' INFORMATION_SCHEMA reports 'nvarchar' for every length, including max, so any
-            ' nvarchar column is left as it is.
-            If obj.dt.Rows(0).Item(0).ToString = "nvarchar" Then
+            ' INFORMATION_SCHEMA reports 'nvarchar' for every length and -1 as the length of max,
+            ' so only an nvarchar(max) column is left as it is.
+            If obj.dt.Rows(0).Item(0).ToString = "nvarchar" AndAlso obj.dt.Rows(0).Item(1).ToString = "-1" Then
 
             Else
                 ' An nvarchar(max) column cannot be an index key, so this fails if walkin_client
