@@ -6,10 +6,12 @@ Partial Public Class UpdateClass2
     ''' Ids of 1 go to the Cash A/c ledger first, and 10 is left unchanged.
     ''' </summary>
     Private Sub travelSales_billNumber_column_alter()
-        obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'sales_travel_agency' and COLUMN_NAME ='Bill_no'")
+        obj.gettable("select data_type, character_maximum_length from INFORMATION_SCHEMA.COLUMNS where table_name  = 'sales_travel_agency' and COLUMN_NAME ='Bill_no'")
         If obj.dt.Rows.Count > 0 Then
             Dim type As String = obj.dt.Rows(0)(0).ToString()
-            If type = "nvarchar(50)" Then
+            Dim maxLen As Integer = 0
+            Integer.TryParse(obj.dt.Rows(0)(1).ToString(), maxLen)
+            If type = "nvarchar" AndAlso (maxLen = -1 OrElse maxLen >= 50) Then
             Else
                 strSQL = "ALTER TABLE sales_travel_agency ALTER COLUMN Bill_no [nvarchar](50) NULL"
                 obj_new.CommandText = strSQL
@@ -25,12 +27,13 @@ Partial Public Class UpdateClass2
         obj.gettable("select  id from [account_ledger] where ledger_name = N'Cash A/c' ")
         If obj.dt.Rows.Count > 0 Then
             obj.cmd.Parameters.AddWithValue("@travelclient", obj.dt.Rows(0)(0).ToString())
-            obj.execon("update [sales_travel_agency]  set   [airlines_id]=@travelclient where airlines_id=1 ")
+            ' Remapped ids are held as negative values until all remapping is done, so no row is mapped twice.
+            obj.execon("update [sales_travel_agency]  set   [airlines_id]=0 - @travelclient where airlines_id=1 ")
         End If
 
 
         'find travel client
-        obj.gettable("SELECT DISTINCT airlines_id FROM [sales_travel_agency] WHERE airlines_id <> 10")
+        obj.gettable("SELECT DISTINCT airlines_id FROM [sales_travel_agency] WHERE airlines_id <> 10 AND airlines_id > 0")
         If obj.dt.Rows.Count > 0 Then
             For Each r As DataRow In obj.dt.Rows
                 Dim customerId As String = r(0).ToString()
@@ -51,11 +54,13 @@ Partial Public Class UpdateClass2
                     ' This rewrites every sale carrying the old id at once, so each distinct id
                     ' needs only one update.
                     obj.execon("UPDATE [sales_travel_agency] 
-                        SET [airlines_id] = @tracelnewclient 
+                        SET [airlines_id] = 0 - @tracelnewclient 
                         WHERE airlines_id = @tracelclient_current")
                 End If
             Next
         End If
+
+        obj.execon("update [sales_travel_agency]  set   [airlines_id]=0 - [airlines_id] where airlines_id<0 ")
 
         'end travel client
 
@@ -63,10 +68,10 @@ Partial Public Class UpdateClass2
         obj.gettable("select  id from [account_ledger] where ledger_name = N'Cash A/c' ")
         If obj.dt.Rows.Count > 0 Then
             obj.cmd.Parameters.AddWithValue("@travelcustomer", obj.dt.Rows(0)(0).ToString())
-            obj.execon("update [sales_travel_agency]  set   [customer_id]=@travelcustomer where customer_id=1 ")
+            obj.execon("update [sales_travel_agency]  set   [customer_id]=0 - @travelcustomer where customer_id=1 ")
         End If
 
-        obj.gettable("SELECT DISTINCT customer_id FROM [sales_travel_agency] WHERE customer_id <> 10")
+        obj.gettable("SELECT DISTINCT customer_id FROM [sales_travel_agency] WHERE customer_id <> 10 AND customer_id > 0")
         If obj.dt.Rows.Count > 0 Then
             For Each r As DataRow In obj.dt.Rows
                 Dim customerId As String = r(0).ToString()
@@ -80,11 +85,13 @@ Partial Public Class UpdateClass2
                     obj.cmd.Parameters.AddWithValue("@tracelnewcustomer", customer_ledgerId)
                     obj.cmd.Parameters.AddWithValue("@tracelcustomer_current", customerId)
                     obj.execon("UPDATE [sales_travel_agency] 
-                        SET [customer_id] = @tracelnewcustomer 
+                        SET [customer_id] = 0 - @tracelnewcustomer 
                         WHERE customer_id = @tracelcustomer_current")
                 End If
             Next
         End If
+
+        obj.execon("update [sales_travel_agency]  set   [customer_id]=0 - [customer_id] where customer_id<0 ")
 
     End Sub
     Private Sub createLedgerAccountView()
