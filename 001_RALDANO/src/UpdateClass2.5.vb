@@ -10,13 +10,14 @@ Partial Public Class UpdateClass2
 
         Else
 
-            ' Every CREATE/ALTER in this class sits in an empty Try/Catch, so a failed statement
-            ' is ignored and the next step still runs.
+            ' Apart from the Sales_invoice_pos create below, every CREATE/ALTER in this class sits
+            ' in an empty Try/Catch, so a failed statement is ignored and the next step still runs.
             strSQL = "CREATE TABLE [Sales_invoice_pos]( 	[Id] [int] IDENTITY(1,1) NOT NULL, 	[company] [int] NULL, 	[branch] [int] NULL, 	[voucher_no] [nvarchar](50) NULL, 	[invoice_type] [int] NULL, 	[client] [int] NULL, 	[walk_in_client] [nvarchar](max) NULL, 	[date] [date] NULL, 	[time] [time](7) NULL, 	[taxable_amt] [decimal](18, 5) NULL, 	[nontaxable_amt] [decimal](18, 5) NULL, 	[sub_total] [decimal](18, 5) NULL, 	[discount] [decimal](18, 5) NULL, 	[taxable_disc_amt] [decimal](18, 5) NULL, 	[gross_amt] [decimal](18, 5) NULL, 	[tax_amt] [decimal](18, 5) NULL, 	[net_amt] [decimal](18, 5) NULL, 	[Return_amt] [decimal](18, 5) NULL, 	[freight_amt] [decimal](18, 5) NULL, 	[discountFromNet] [decimal](18, 5) NULL, 	[rounding_off] [decimal](18, 5) NULL, 	[Net_payable] [decimal](18, 5) NULL, 	[Paid_amt] [decimal](18, 5) NULL, 	[Payment_type] [nvarchar](50) NULL, 	[Paid_amt1] [decimal](18, 5) NULL, 	[Payment_type2] [nvarchar](50) NULL, 	[Paid_amt2] [decimal](18, 5) NULL, 	[Bal_amt] [decimal](18, 5) NULL, 	[advance_amt] [decimal](18, 2) NULL, 	[client_balanace] [decimal](18, 2) NULL, 	[originalInvoice_no] [nvarchar](50) NULL, 	[return_trx_no] [nvarchar](50) NULL, 	[quotation_no] [nvarchar](50) NULL, 	[order_no] [nvarchar](50) NULL, 	[refer_no] [nvarchar](50) NULL, 	[dueOrderdate] [nvarchar](50) NULL, 	[amount_in_words] [nvarchar](300) NULL, 	[token_no] [int] NULL, 	[serve_type] [nvarchar](50) NULL, 	[report_date] [datetime] NULL, 	[table_no] [nvarchar](10) NULL, 	[discount_by_point] [nvarchar](20) NULL, 	[inv_point] [nvarchar](20) NULL, 	[aditional_terms] [text] NULL, 	[Hijri_date] [nvarchar](50) NULL, 	[financial_year] [int] NULL, 	[username] [int] NULL, 	[entryDate] [datetime] NULL, 	[editDate] [datetime] NULL ) ON [PRIMARY] TEXTIMAGE_ON [PRIMARY]   "
             obj_new.CommandText = strSQL
             Try
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
+                MessageBox.Show("Update failed: " & ex.Message)
             End Try
 
 
@@ -367,7 +368,7 @@ Partial Public Class UpdateClass2
             obj_new.CommandText = strSQL
 
             Try
-                ' This is the only step in the class that reports a failure to the user; all
+                ' This step and the Sales_invoice_pos create report a failure to the user; the
                 ' others fail silently.
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
