@@ -170,7 +170,8 @@ BEGIN
             je.branch,
             je.company,
             je.ledger_name,
-            SUM(CASE WHEN je.accountsMode='Dr' THEN ISNULL(je.opening_balance,0) ELSE 0 END) +
+            SUM(CASE WHEN je.accountsMode='Dr' THEN ISNULL(je.opening_balance,0) ELSE 0 END) -
+            SUM(CASE WHEN je.accountsMode='Cr' THEN ISNULL(je.opening_balance,0) ELSE 0 END) +
             SUM(ISNULL(je.debit_amount,0)) -
             SUM(ISNULL(je.credit_amount,0)) AS opening_net
         FROM journal_entry je
