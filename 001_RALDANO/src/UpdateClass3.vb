@@ -143,7 +143,7 @@ Public Class UpdateClass3
                         "[reciept_printer3], NULL, " &
                         "[reciept_printer4], NULL, " &
                         "[reciept_printer5], NULL, " &
-                        "NULL, NULL, NULL, NULL, NULL, NULL, NULL, " &
+                        "NULL, NULL, NULL, NULL, NULL, NULL, " &
                         "[Printing_mode], GETDATE(), GETDATE(), 1 " &
                         "FROM [printer_settings_pos_ver-06-2026]"
 
@@ -313,12 +313,12 @@ Public Class UpdateClass3
 
     Private Sub insert_data_into_voucher_table()
 
-        ' All four inserts in this block run only while holded_invoice is empty. That single check
-        ' is what keeps them from repeating on a later run.
+        ' The inserts in this block run only while holded_invoice is empty, and the edited and
+        ' stock inserts also skip a target that already has rows, so a later run does not repeat them.
         obj.gettable("select  * FROM [holded_invoice]  ")
         If obj.dt.Rows.Count = 0 Then
             Updation6.alter_VoucherTransaction_table()
-            obj.execon("
+            obj.execon(" IF NOT EXISTS (SELECT 1 FROM [Edited_Sales_invoice])
                  INSERT INTO [Edited_Sales_invoice]              SELECT [company]       ,[branch]       ,[voucher_no]       ,[invoice_type]       ,[client]      
                 ,[walk_in_client]       ,[date]       ,[time]       ,[taxable_amt]       ,[nontaxable_amt]       ,[sub_total]       ,[discount]       ,[taxable_disc_amt]     
                 ,[gross_amt]       ,[tax_amt] 	  ,0,0,0       ,[net_amt]       ,[Return_amt]       ,[freight_amt]       ,[discountFromNet]       ,[rounding_off]      
@@ -330,7 +330,7 @@ Public Class UpdateClass3
             ' The inner join on barcode drops archived lines whose barcode is not in
             ' product_items. A barcode held by two product_items rows copies the line twice.
             ' warehouse, status and sl_no are all set to 1.
-            obj.execon("
+            obj.execon(" IF NOT EXISTS (SELECT 1 FROM [Edited_Sales_transaction])
                   INSERT INTO [Edited_Sales_transaction]
                   (
                       [voucher_no], [itemid], [exp_date], [batch_no], [um], [qty], [price], [disc_type], [item_discount], [amount],
@@ -371,7 +371,7 @@ Public Class UpdateClass3
             End If
             ' Stock rows get company and branch 1 and the item id looked up by barcode. Rows with
             ' an unknown barcode are skipped.
-            obj.execon("
+            obj.execon(" IF NOT EXISTS (SELECT 1 FROM [Stock_Maintanance])
                            INSERT INTO [Stock_Maintanance]
           	        SELECT 
       1      ,1      ,[Transaction_no]      ,[year]
@@ -1403,7 +1403,7 @@ FROM [company_info_ver-06-2026]
             End Try
         End If
 
-        ' Everything from here to the end of the method runs only while the archived vat_master is
+        ' Everything from here to the quick search rebuild runs only while the archived vat_master is
         ' missing, so the category, product, image and history migration happens once. vat_apply
         ' is archived along with it but is not read again in this method.
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'vat_master_ver-06-2026'")
@@ -1689,10 +1689,6 @@ FROM [company_info_ver-06-2026]
             Else
                 Updation6.size_master()
             End If
-            ' Recreated on every call, since drop_views removed it. The transaction and stock
-            ' copies look up item ids through it by barcode.
-            Updation6.product_master_quick_search()
-
             ' Keeps one row per code in the archived Product_master and deletes the rest, so each
             ' code reaches the new Product_master only once. The ORDER BY uses the partition
             ' column itself, so which duplicate survives is not fixed.
@@ -1812,6 +1808,9 @@ FROM [company_info_ver-06-2026]
                 End Try
             End If
         End If
+        ' Recreated on every call, since drop_views removed it. The transaction and stock
+        ' copies look up item ids through it by barcode.
+        Updation6.product_master_quick_search()
     End Sub
 
     Private Sub drop_views()
