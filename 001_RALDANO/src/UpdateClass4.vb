@@ -267,10 +267,11 @@ Public Class UpdateClass4
 
         ' This produces up to three rows per invoice: Paid_amt1, Paid_amt2 and the unpaid Bal_amt,
         ' which is stored under payment type id 3. Payment types are matched by name, so an amount
-        ' whose type name has no match in payment_type yields no row. The insert has no column
-        ' list, so Sales_payment_detail must take exactly these five values in this order.
+        ' whose type name has no match in payment_type yields no row. The five values fill the
+        ' listed columns; the percentage and voucher type columns stay NULL.
         strSQL = " 
-       INSERT INTO [Sales_payment_detail]
+       IF NOT EXISTS (SELECT 1 FROM [Sales_payment_detail])
+       INSERT INTO [Sales_payment_detail] ([company], [branch], [voucher_no], [payment_type_id], [amount])
           SELECT 
       a.[company]
       ,a.[branch]
@@ -308,7 +309,8 @@ FROM [Sales_invoice_pos_ver-06-2026]  where [Bal_amt] > 0
 
 
         strSQL = " 
-   INSERT INTO [Sales_Return_payment_detail]
+   IF NOT EXISTS (SELECT 1 FROM [Sales_Return_payment_detail])
+   INSERT INTO [Sales_Return_payment_detail] ([company], [branch], [voucher_no], [payment_type_id], [amount])
           SELECT 
       a.[company]
       ,a.[branch]
@@ -334,6 +336,12 @@ SELECT
     ,[Bal_amt]
 FROM [Sales_Return_pos_ver-06-2026]  where [Bal_amt] > 0
                 "
+        obj_new.CommandText = strSQL
+        Try
+            obj_new.ExecuteNonQuery()
+        Catch ex As Exception
+
+        End Try
 
     End Sub
 
