@@ -30,11 +30,12 @@ create VIEW [dbo].[product_master_quick_search]
                                              tax_master AS t_cess ON c.cess_tax_id = t_cess.id
                          "
             obj_new.CommandText = strSQL
-            ' Errors are swallowed, so a failed create leaves the view missing with no message,
-            ' and STOCK and profit, which read it, cannot be created either.
+            ' A failed create leaves the view missing and shows a message, and STOCK and profit,
+            ' which read it, cannot be created either.
             Try
                 obj_new.ExecuteNonQuery()
             Catch ex As Exception
+                MsgBox("product_master_quick_search: " & ex.Message)
             End Try
         End If
     End Sub
@@ -234,6 +235,7 @@ LEFT OUTER JOIN (
         Try
             obj_new.ExecuteNonQuery()
         Catch ex As Exception
+            MsgBox("STOCK: " & ex.Message)
         End Try
     End Sub
 
