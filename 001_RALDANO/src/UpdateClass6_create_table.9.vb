@@ -1710,7 +1710,7 @@ FROM
         pr.[date],
         pr.[time],
         CASE 
-            WHEN pr.[rounding_off] > 0 THEN al_round.id
+            WHEN pr.[rounding_off] < 0 THEN al_round.id
             ELSE 
                 CASE 
                     WHEN al_c.id IS NOT NULL AND al_c.ledger_name <> '' AND al_c.ledger_name <> 'Cash A/c' THEN al_c.id
@@ -1719,7 +1719,7 @@ FROM
                 END
         END AS [ledger_name],
         CASE 
-            WHEN pr.[rounding_off] > 0 THEN 
+            WHEN pr.[rounding_off] < 0 THEN 
                 CASE 
                     WHEN al_c.id IS NOT NULL AND al_c.ledger_name <> '' AND al_c.ledger_name <> 'Cash A/c' THEN al_c.id
                     WHEN pt.payment_type_name = 'Credit' THEN al_c.id 
@@ -1768,7 +1768,7 @@ FROM
         pr.[date],
         pr.[time],
         CASE 
-            WHEN pr.[rounding_off] > 0 THEN 
+            WHEN pr.[rounding_off] < 0 THEN 
                 CASE 
                     WHEN al_c.id IS NOT NULL AND al_c.ledger_name <> '' AND al_c.ledger_name <> 'Cash A/c' THEN al_c.id
                     WHEN pt.payment_type_name = 'Credit' THEN al_c.id 
@@ -1777,7 +1777,7 @@ FROM
             ELSE al_round.id
         END AS [ledger_name],
         CASE 
-            WHEN pr.[rounding_off] > 0 THEN al_round.id
+            WHEN pr.[rounding_off] < 0 THEN al_round.id
             ELSE 
                 CASE 
                     WHEN al_c.id IS NOT NULL AND al_c.ledger_name <> '' AND al_c.ledger_name <> 'Cash A/c' THEN al_c.id
