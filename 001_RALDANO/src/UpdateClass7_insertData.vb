@@ -1209,7 +1209,7 @@ Public Class UpdateClass7_insertData
             ' Makes sure a KOT voucher type exists, matching on either name column. This runs
             ' once per field, so for every call after the first it finds the row and inserts
             ' nothing.
-            obj.execon("IF NOT EXISTS (SELECT 1 FROM [voucher_type_master] WHERE [voucher_name] = 'KOT' OR [voucher_name_ar] = 'KOT') BEGIN     INSERT INTO [voucher_type_master] ([company],[branch],[voucher_name],[voucher_name_ar],[recordType],[username])     VALUES ('1','1','KOT',N'KOT','initial','1') END")
+            obj.execon("IF NOT EXISTS (SELECT 1 FROM [voucher_type_master] WHERE [voucher_name] = 'KOT' OR [voucher_name_ar] = 'KOT') BEGIN     INSERT INTO [voucher_type_master] ([company],[branch],[voucher_name],[voucher_name_ar],[voucher_no_start],[recordType],[username],[editeddate],[date],[status])     VALUES ('1','1','KOT',N'KOT','0','initial','1',GETDATE(),GETDATE(),'1') END")
             obj.gettable("SELECT [Id] FROM [voucher_type_master] WHERE [voucher_name] = 'KOT' OR [voucher_name_ar] = 'KOT'")
             If obj.dt IsNot Nothing AndAlso obj.dt.Rows.Count > 0 Then
                 ' Val returns 0 for text that is not numeric. The > 0 test keeps such a value
@@ -1601,10 +1601,11 @@ Public Class UpdateClass7_insertData
             If obj.dt.Rows.Count = 0 Then
                 Dim curDate As String = ClassFormControls.FormatDbDateTime(DateTime.Now)
                 Dim edit_date As String = ClassFormControls.FormatDbDateTime(DateTime.Now)
-                ' The Dashboard rows added here give Full Permission to all three groups.
+                ' The Dashboard rows added here match the fresh seed: Full Permission for
+                ' Administrator and Standard, Deny for Local.
                 obj.execon($"INSERT INTO [security_master] ([screen_name], [permision], [group_name], [company], [branch], [date], [edit_date], [username]) VALUES (N'Dashboard', N'Full Permission', N'Administrator', 1, 1, '{edit_date}', '{curDate}', 1)")
                 obj.execon($"INSERT INTO [security_master] ([screen_name], [permision], [group_name], [company], [branch], [date], [edit_date], [username]) VALUES (N'Dashboard', N'Full Permission', N'Standard', 1, 1, '{edit_date}', '{curDate}', 1)")
-                obj.execon($"INSERT INTO [security_master] ([screen_name], [permision], [group_name], [company], [branch], [date], [edit_date], [username]) VALUES (N'Dashboard', N'Full Permission', N'Local', 1, 1, '{edit_date}', '{curDate}', 1)")
+                obj.execon($"INSERT INTO [security_master] ([screen_name], [permision], [group_name], [company], [branch], [date], [edit_date], [username]) VALUES (N'Dashboard', N'Deny', N'Local', 1, 1, '{edit_date}', '{curDate}', 1)")
             End If
         End If
     End Sub
