@@ -197,7 +197,7 @@ Partial Public Class UpdateClass9StoreProceedures
 "    -- Invoices without any Sales_payment_detail records" & vbCrLf & _
 "    SELECT " & vbCrLf & _
 "        @sales_cash = @sales_cash + ISNULL(SUM(CASE WHEN ISNULL(si.Paid_amt, 0) > 0 THEN si.Paid_amt ELSE 0 END), 0)," & vbCrLf & _
-"        @sales_credit = @sales_credit + ISNULL(SUM(CASE WHEN ISNULL(si.Bal_amt, 0) > 0 THEN si.Bal_amt WHEN ISNULL(si.Paid_amt, 0) = 0 AND ISNULL(si.Net_payable, 0) > 0 THEN si.Net_payable ELSE 0 END), 0)" & vbCrLf & _
+"        @sales_credit = @sales_credit + ISNULL(SUM(CASE WHEN ISNULL(si.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(si.Paid_amt, 0) = 0 AND ISNULL(si.Net_payable, 0) > 0 THEN si.Net_payable ELSE 0 END), 0)" & vbCrLf & _
 "    FROM Sales_invoice si" & vbCrLf & _
 "    WHERE si.date BETWEEN @fromDate AND @toDate" & vbCrLf & _
 "      AND (@company IS NULL OR si.company = @company)" & vbCrLf & _
@@ -257,7 +257,7 @@ Partial Public Class UpdateClass9StoreProceedures
 "" & vbCrLf & _
 "    SELECT " & vbCrLf & _
 "        @sr_cash = @sr_cash + ISNULL(SUM(CASE WHEN ISNULL(sr.Paid_amt, 0) > 0 THEN sr.Paid_amt ELSE 0 END), 0)," & vbCrLf & _
-"        @sr_credit = @sr_credit + ISNULL(SUM(CASE WHEN ISNULL(sr.Bal_amt, 0) > 0 THEN sr.Bal_amt WHEN ISNULL(sr.Paid_amt, 0) = 0 AND ISNULL(sr.Net_payable, 0) > 0 THEN sr.Net_payable ELSE 0 END), 0)" & vbCrLf & _
+"        @sr_credit = @sr_credit + ISNULL(SUM(CASE WHEN ISNULL(sr.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(sr.Paid_amt, 0) = 0 AND ISNULL(sr.Net_payable, 0) > 0 THEN sr.Net_payable ELSE 0 END), 0)" & vbCrLf & _
 "    FROM Sales_Return sr" & vbCrLf & _
 "    WHERE sr.date BETWEEN @fromDate AND @toDate" & vbCrLf & _
 "      AND (@company IS NULL OR sr.company = @company)" & vbCrLf & _
@@ -323,7 +323,7 @@ Partial Public Class UpdateClass9StoreProceedures
 "" & vbCrLf & _
 "    SELECT " & vbCrLf & _
 "        @pur_cash = @pur_cash + ISNULL(SUM(CASE WHEN ISNULL(pi.Paid_amt, 0) > 0 THEN pi.Paid_amt ELSE 0 END), 0)," & vbCrLf & _
-"        @pur_credit = @pur_credit + ISNULL(SUM(CASE WHEN ISNULL(pi.Bal_amt, 0) > 0 THEN pi.Bal_amt WHEN ISNULL(pi.Paid_amt, 0) = 0 AND ISNULL(pi.Net_payable, 0) > 0 THEN pi.Net_payable ELSE 0 END), 0)" & vbCrLf & _
+"        @pur_credit = @pur_credit + ISNULL(SUM(CASE WHEN ISNULL(pi.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(pi.Paid_amt, 0) = 0 AND ISNULL(pi.Net_payable, 0) > 0 THEN pi.Net_payable ELSE 0 END), 0)" & vbCrLf & _
 "    FROM purchase_invoice pi" & vbCrLf & _
 "    WHERE pi.date BETWEEN @fromDate AND @toDate" & vbCrLf & _
 "      AND (@company IS NULL OR pi.company = @company)" & vbCrLf & _
@@ -382,7 +382,7 @@ Partial Public Class UpdateClass9StoreProceedures
 "" & vbCrLf & _
 "    SELECT " & vbCrLf & _
 "        @pr_cash = @pr_cash + ISNULL(SUM(CASE WHEN ISNULL(pr.Paid_amt, 0) > 0 THEN pr.Paid_amt ELSE 0 END), 0)," & vbCrLf & _
-"        @pr_credit = @pr_credit + ISNULL(SUM(CASE WHEN ISNULL(pr.Bal_amt, 0) > 0 THEN pr.Bal_amt WHEN ISNULL(pr.Paid_amt, 0) = 0 AND ISNULL(pr.Net_payable, 0) > 0 THEN pr.Net_payable ELSE 0 END), 0)" & vbCrLf & _
+"        @pr_credit = @pr_credit + ISNULL(SUM(CASE WHEN ISNULL(pr.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(pr.Paid_amt, 0) = 0 AND ISNULL(pr.Net_payable, 0) > 0 THEN pr.Net_payable ELSE 0 END), 0)" & vbCrLf & _
 "    FROM purchase_return pr" & vbCrLf & _
 "    WHERE pr.date BETWEEN @fromDate AND @toDate" & vbCrLf & _
 "      AND (@company IS NULL OR pr.company = @company)" & vbCrLf & _
