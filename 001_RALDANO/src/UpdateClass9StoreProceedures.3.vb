@@ -310,7 +310,7 @@ BEGIN
     FROM @LedgerBalances lb
     INNER JOIN @LedgerHierarchy lh ON lh.ledger_id = lb.ledger_id
     WHERE (lh.natureOfGroup_name = 'Liabilities' OR lh.root_group_name LIKE '%Loan%' OR lh.account_group_name LIKE '%Loan%')
-      AND lh.root_group_name NOT IN ('Capital A/c', 'Current Liabilities', 'Duties & Taxes', 'Sundry Creditors', 'Provisions')
+      AND lh.root_group_name NOT IN ('Capital A/c', 'Current Liabilities', 'Duties & Taxes', 'Sundry Creditors', 'Provisions', 'Current Assets')
       AND lh.account_group_name NOT IN ('Capital A/c', 'Current Liabilities', 'Duties & Taxes', 'Sundry Creditors', 'Provisions')
       AND (lb.closing_net <> 0 OR lb.period_debit <> 0 OR lb.period_credit <> 0 OR lb.opening_net <> 0);
 
@@ -326,7 +326,7 @@ BEGIN
         FROM @LedgerHierarchy lh
         INNER JOIN @LedgerBalances lb ON lb.ledger_id = lh.ledger_id
         WHERE (lh.natureOfGroup_name = 'Liabilities' OR lh.root_group_name LIKE '%Loan%' OR lh.account_group_name LIKE '%Loan%')
-          AND lh.root_group_name NOT IN ('Capital A/c', 'Current Liabilities', 'Duties & Taxes', 'Sundry Creditors', 'Provisions')
+          AND lh.root_group_name NOT IN ('Capital A/c', 'Current Liabilities', 'Duties & Taxes', 'Sundry Creditors', 'Provisions', 'Current Assets')
           AND lh.account_group_name NOT IN ('Capital A/c', 'Current Liabilities', 'Duties & Taxes', 'Sundry Creditors', 'Provisions')
           AND (lb.closing_net <> 0 OR lb.period_debit <> 0 OR lb.period_credit <> 0 OR lb.opening_net <> 0);
 
