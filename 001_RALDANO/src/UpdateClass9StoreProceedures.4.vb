@@ -114,7 +114,7 @@ BEGIN
         CASE 
             WHEN ISNULL(SUM(CASE WHEN liability_particulars = 'Current Liabilities' THEN liability_amount ELSE 0 END), 0) > 0
             THEN CAST(ISNULL(SUM(CASE WHEN asset_particulars = 'Current Assets' THEN asset_amount ELSE 0 END), 0) /
-                      SUM(CASE WHEN liability_particulars = 'Current Liabilities' THEN liability_amount ELSE 0 END) AS DECIMAL(5,2))
+                      SUM(CASE WHEN liability_particulars = 'Current Liabilities' THEN liability_amount ELSE 0 END) AS DECIMAL(38,2))
             ELSE 0 
         END AS current_ratio
     FROM @tbl;
@@ -122,8 +122,8 @@ END
 "
         ' Example: current assets of 150000 and current liabilities of 100000 give a working
         ' capital of 50000 and a current_ratio of 1.50. If current liabilities are zero or
-        ' less, the ratio is 0. A ratio of 1000 or more does not fit DECIMAL(5,2) and raises
-        ' an overflow.
+        ' less, the ratio is 0. A ratio of 1000 or more still fits DECIMAL(38,2) and is
+        ' returned as it is.
         obj_new.CommandText = strSQL
         Try
             obj_new.ExecuteNonQuery()
