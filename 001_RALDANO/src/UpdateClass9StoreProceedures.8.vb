@@ -198,7 +198,7 @@ BEGIN
     -- Invoices without any Sales_payment_detail records at all
     SELECT 
         @sales_cash = @sales_cash + ISNULL(SUM(CASE WHEN ISNULL(si.Paid_amt, 0) > 0 THEN si.Paid_amt ELSE 0 END), 0),
-        @sales_credit = @sales_credit + ISNULL(SUM(CASE WHEN ISNULL(si.Bal_amt, 0) > 0 THEN si.Bal_amt WHEN ISNULL(si.Paid_amt, 0) = 0 AND ISNULL(si.Net_payable, 0) > 0 THEN si.Net_payable ELSE 0 END), 0)
+        @sales_credit = @sales_credit + ISNULL(SUM(CASE WHEN ISNULL(si.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(si.Paid_amt, 0) = 0 AND ISNULL(si.Net_payable, 0) > 0 THEN si.Net_payable ELSE 0 END), 0)
     FROM Sales_invoice si
     WHERE si.date BETWEEN @fromDate AND @toDate
       AND (@company IS NULL OR si.company = @company)
@@ -249,7 +249,7 @@ BEGIN
 
     SELECT 
         @pr_cash = @pr_cash + ISNULL(SUM(CASE WHEN ISNULL(pr.Paid_amt, 0) > 0 THEN pr.Paid_amt ELSE 0 END), 0),
-        @pr_credit = @pr_credit + ISNULL(SUM(CASE WHEN ISNULL(pr.Bal_amt, 0) > 0 THEN pr.Bal_amt WHEN ISNULL(pr.Paid_amt, 0) = 0 AND ISNULL(pr.Net_payable, 0) > 0 THEN pr.Net_payable ELSE 0 END), 0)
+        @pr_credit = @pr_credit + ISNULL(SUM(CASE WHEN ISNULL(pr.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(pr.Paid_amt, 0) = 0 AND ISNULL(pr.Net_payable, 0) > 0 THEN pr.Net_payable ELSE 0 END), 0)
     FROM purchase_return pr
     WHERE pr.date BETWEEN @fromDate AND @toDate
       AND (@company IS NULL OR pr.company = @company)
@@ -336,7 +336,7 @@ BEGIN
 
     SELECT 
         @pur_cash = @pur_cash + ISNULL(SUM(CASE WHEN ISNULL(pi.Paid_amt, 0) > 0 THEN pi.Paid_amt ELSE 0 END), 0),
-        @pur_credit = @pur_credit + ISNULL(SUM(CASE WHEN ISNULL(pi.Bal_amt, 0) > 0 THEN pi.Bal_amt WHEN ISNULL(pi.Paid_amt, 0) = 0 AND ISNULL(pi.Net_payable, 0) > 0 THEN pi.Net_payable ELSE 0 END), 0)
+        @pur_credit = @pur_credit + ISNULL(SUM(CASE WHEN ISNULL(pi.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(pi.Paid_amt, 0) = 0 AND ISNULL(pi.Net_payable, 0) > 0 THEN pi.Net_payable ELSE 0 END), 0)
     FROM purchase_invoice pi
     WHERE pi.date BETWEEN @fromDate AND @toDate
       AND (@company IS NULL OR pi.company = @company)
@@ -387,7 +387,7 @@ BEGIN
 
     SELECT 
         @sr_cash = @sr_cash + ISNULL(SUM(CASE WHEN ISNULL(sr.Paid_amt, 0) > 0 THEN sr.Paid_amt ELSE 0 END), 0),
-        @sr_credit = @sr_credit + ISNULL(SUM(CASE WHEN ISNULL(sr.Bal_amt, 0) > 0 THEN sr.Bal_amt WHEN ISNULL(sr.Paid_amt, 0) = 0 AND ISNULL(sr.Net_payable, 0) > 0 THEN sr.Net_payable ELSE 0 END), 0)
+        @sr_credit = @sr_credit + ISNULL(SUM(CASE WHEN ISNULL(sr.Bal_amt, 0) > 0 THEN 0 WHEN ISNULL(sr.Paid_amt, 0) = 0 AND ISNULL(sr.Net_payable, 0) > 0 THEN sr.Net_payable ELSE 0 END), 0)
     FROM Sales_Return sr
     WHERE sr.date BETWEEN @fromDate AND @toDate
       AND (@company IS NULL OR sr.company = @company)
