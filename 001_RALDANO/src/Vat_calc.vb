@@ -309,6 +309,7 @@ Public Class Vat_calc
                 End If
 
             End If
+            If Not rptdoc.IsLoaded Then Exit Sub
             ClassCrystalReport.ApplyReportLogon(rptdoc)
 
             Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
@@ -561,6 +562,15 @@ Public Class Vat_calc
             ' This stamps the time of printing, not the selected date range.
             e.Graphics.DrawString(Date.Now.ToString("dd-MM-yyyy HH:mm:ss"), receiptFontSmall, receiptBrush, New RectangleF(10, y, receiptWidth, 20), centerFormat)
 
+            receiptFontTitle.Dispose()
+            receiptFontHeader.Dispose()
+            receiptFontText.Dispose()
+            receiptFontSmall.Dispose()
+            receiptBrush.Dispose()
+            receiptPen.Dispose()
+            receiptDotPen.Dispose()
+            centerFormat.Dispose()
+
         Catch ex As Exception
             MsgBox("Print Error: " & ex.Message)
         End Try
@@ -597,6 +607,8 @@ Public Class Vat_calc
 
         ' Automatically move Y by the height of label
         y += CInt(labelHeight.Height) + 3 ' add small padding
+        leftFormat.Dispose()
+        rightFormat.Dispose()
     End Sub
 
     Private Sub searchBtn_Click(sender As Object, e As EventArgs) Handles searchBtn.Click

@@ -165,6 +165,12 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public ReadOnly Property ExportOptions As New ExportOptions()
         Public Property RecordSelectionFormula As String = ""
 
+        Public ReadOnly Property IsLoaded As Boolean
+            Get
+                Return _FileName <> ""
+            End Get
+        End Property
+
         Public Sub Load(filename As String)
             _FileName = filename
             If Database.Tables.Count = 0 Then Database.Tables.Items.Add(New Table(IO.Path.GetFileNameWithoutExtension(ReportOutput.ReportName(Me))))
