@@ -127,7 +127,16 @@ Public Class VoucherReceiptPrint
 
         obj.gettable(query)
 
-        ' With no matching row, every voucher field keeps the value it held before this call.
+        ' With no matching row, every voucher field is cleared to an empty value.
+        voucherType = ""
+        dateValue = Nothing
+        timeValue = TimeSpan.Zero
+        LedgerNameEn = ""
+        LedgerNameAr = ""
+        paymenttype_en = ""
+        paymenttype_ar = ""
+        narration = ""
+        amount = 0
         If obj.dt.Rows.Count > 0 Then
             voucherType = obj.dt.Rows(0)("voucher_name") & " / " & obj.dt.Rows(0)("voucher_name_ar")
             dateValue = Convert.ToDateTime(obj.dt.Rows(0)("date").ToString())
@@ -728,6 +737,20 @@ Public Class VoucherReceiptPrint
         rectF = New RectangleF(0, y, pageWidth, 16)
         e.Graphics.DrawString("Thank You / شكراً لكم", fontSmallBold, Brushes.Black, rectF, sfCenter)
         y += 20
+
+        borderPen.Dispose()
+        fontBold.Dispose()
+        fontCompanySmall.Dispose()
+        fontTitle.Dispose()
+        fontNormal.Dispose()
+        fontSmallBold.Dispose()
+        fontValue.Dispose()
+        fontBigValue.Dispose()
+        fontSmallNormal.Dispose()
+        fontSmallItalic.Dispose()
+        sfCenter.Dispose()
+        sfLeft.Dispose()
+        sfRight.Dispose()
 
     End Sub
 
