@@ -188,9 +188,9 @@ Public Class VoucherReportSummaryFilterForm
 
             End If
         End If
-        permission()
         tableName_fetch()
         masterData()
+        permission()
 
     End Sub
     Private Sub tableName_fetch()
@@ -215,7 +215,7 @@ Public Class VoucherReportSummaryFilterForm
             If Class_sharedData.parentVouchers_for_Sundry_Creditors.Contains(ParentVoucher) Then
                 obj.cmd.Parameters.Clear()
                 AddCompanyBranchParameters()
-                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c'   and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name_ar asc")
+                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c')   and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name_ar asc")
                 obj.cmd.Parameters.Clear()
                 clientcombobox.DataSource = obj.dt
                 clientcombobox.DisplayMember = "ledger_name_ar"
@@ -228,7 +228,7 @@ Public Class VoucherReportSummaryFilterForm
             Else
                 obj.cmd.Parameters.Clear()
                 AddCompanyBranchParameters()
-                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c'   and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name_ar asc")
+                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c')   and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name_ar asc")
                 obj.cmd.Parameters.Clear()
                 clientcombobox.DataSource = obj.dt
                 clientcombobox.DisplayMember = "ledger_name_ar"
@@ -241,7 +241,7 @@ Public Class VoucherReportSummaryFilterForm
             If Class_sharedData.parentVouchers_for_Sundry_Creditors.Contains(ParentVoucher) Then
                 obj.cmd.Parameters.Clear()
                 AddCompanyBranchParameters()
-                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c'  and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name asc")
+                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c')  and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name asc")
                 obj.cmd.Parameters.Clear()
                 clientcombobox.DataSource = obj.dt
                 clientcombobox.DisplayMember = "ledger_name"
@@ -250,7 +250,7 @@ Public Class VoucherReportSummaryFilterForm
             Else
                 obj.cmd.Parameters.Clear()
                 AddCompanyBranchParameters()
-                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c'  and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name asc")
+                obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c')  and a.company  =@CompanyId and  a.branch  =@BranchId order by ledger_name asc")
                 obj.cmd.Parameters.Clear()
                 clientcombobox.DataSource = obj.dt
                 clientcombobox.DisplayMember = "ledger_name"
@@ -519,10 +519,16 @@ Public Class VoucherReportSummaryFilterForm
         Dim taxAmount As Decimal = 0
         Dim NetAmount As Decimal = 0
 
-        Dim summarySubtotal As Decimal = 0
-        Dim summarydiscount As Decimal = 0
-        Dim summaryTaxAmount As Decimal = 0
-        Dim summaryNetAmount As Decimal = 0
+        Static summarySubtotal As Decimal = 0
+        Static summarydiscount As Decimal = 0
+        Static summaryTaxAmount As Decimal = 0
+        Static summaryNetAmount As Decimal = 0
+        If currentItemIndex = 0 Then
+            summarySubtotal = 0
+            summarydiscount = 0
+            summaryTaxAmount = 0
+            summaryNetAmount = 0
+        End If
 
 
         ' --- Print page header and invoice header on first page only ---
@@ -547,13 +553,15 @@ Public Class VoucherReportSummaryFilterForm
         ' and does not move it.
         y += 45
         ' --- Loop through and print invoice items ---
-        While currentItemIndex < totalItems And y < footerStartY
+        While currentItemIndex < totalItems And y + height <= pageHeight - 50
 
             Dim row = transactionData.Rows(currentItemIndex)
 
             voucher_no = row("voucher_no")
             VoucherDate = row("date")
 
+            LedgerNameEn = String.Empty
+            LedgerNameAr = String.Empty
             If Not IsDBNull(row("ledger_name")) Then
                 LedgerNameEn = row("ledger_name")
             End If
@@ -685,6 +693,7 @@ Public Class VoucherReportSummaryFilterForm
         ' --- Draw header background and Rectangle border and text ---
         Dim lightGrayBrush As New SolidBrush(Color.LightGray)
         e.Graphics.FillRectangle(lightGrayBrush, margin, y, pageWidth - (margin * 2), headerHeight)
+        lightGrayBrush.Dispose()
         e.Graphics.DrawRectangle(Pens.Black, margin, y, pageWidth - (margin * 2), headerHeight)
         e.Graphics.DrawString(title, smallFont, brush, textX, y + (headerHeight - textSize.Height) / 2)
 
