@@ -11,6 +11,7 @@ Public Class Warehouse_transfer_return
     Dim p As New Integer
     Dim product As String
     Dim reciept_ptrtxt, bill As String
+    Dim save_failed As Boolean
     ''' <summary>
     ''' Ids are held as strings. They stay Nothing until the first lookup; a name with no match
     ''' stores "0", or "1" where noted.
@@ -122,10 +123,12 @@ Public Class Warehouse_transfer_return
     End Sub
 
     Private Sub savebtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles savebtn.Click
+        save_failed = False
         Call save1()
         ' clear() runs even when save1 stops early (missing number, no items or Cancel), so the
-        ' item grid is emptied in those cases too.
-        Call clear()
+        ' item grid is emptied in those cases too. It is skipped when an insert fails, so the
+        ' grid can be saved again.
+        If Not save_failed Then Call clear()
     End Sub
 
     Sub save1()
@@ -255,11 +258,14 @@ Public Class Warehouse_transfer_return
                     ' There is no column list, so the values bind by column position in
                     ' Warehouse_stock_return. Adding or reordering a table column shifts them.
                     ' Status is always written as 'Open'.
-                    obj.execon("insert into [Warehouse_stock_return] values (@Trxnotxt,@barcode,@batch_no,@date,@um,@qty,@refernotxt,@from_warehouse,@branch,@customer,@to_warehouse,@user,'Open',@received_by)")
+                    Dim res As String = obj.execon("insert into [Warehouse_stock_return] values (@Trxnotxt,@barcode,@batch_no,@date,@um,@qty,@refernotxt,@from_warehouse,@branch,@customer,@to_warehouse,@user,'Open',@received_by)")
+                    ' execon returns the error text instead of throwing.
+                    If Not IsNumeric(res) Then Throw New Exception(res)
                 End If
 
             Next
         Catch ex As Exception
+            save_failed = True
             MsgBox("Error: " + ex.Source + ": " + ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub
@@ -384,6 +390,8 @@ Public Class Warehouse_transfer_return
                 obj.gettable("SELECT   a.[barcode] ,b.product_name_EN ,b.product_name_AR ,[UM] ,sum([Qty]) FROM [Warehouse_stock]A  inner join product_master B on a.barcode=b.barcode where To_branch ='" & branch_id & "' group by       a.[barcode],b.product_name_EN ,b.product_name_AR    ,[UM]")
             ElseIf from_warehouse.Text <> "" Then
                 obj.gettable("SELECT   a.[barcode] ,b.product_name_EN ,b.product_name_AR ,[UM] ,sum([Qty]) FROM [Warehouse_stock]A  inner join product_master B on a.barcode=b.barcode where To_warehouse ='" & warehouse_id & "' group by       a.[barcode],b.product_name_EN ,b.product_name_AR    ,[UM]")
+            Else
+                Exit Sub
             End If
 
             descrtxt.DataSource = obj.dt
@@ -418,6 +426,8 @@ Public Class Warehouse_transfer_return
                 obj.gettable("SELECT   a.[barcode] ,b.product_name_EN ,b.product_name_AR ,[UM] ,sum([Qty]) FROM [Warehouse_stock]A  inner join product_master B on a.barcode=b.barcode where To_branch ='" & branch_id & "' group by       a.[barcode],b.product_name_EN ,b.product_name_AR    ,[UM]")
             ElseIf from_warehouse.Text <> "" Then
                 obj.gettable("SELECT   a.[barcode] ,b.product_name_EN ,b.product_name_AR ,[UM] ,sum([Qty]) FROM [Warehouse_stock]A  inner join product_master B on a.barcode=b.barcode where To_warehouse ='" & warehouse_id & "' group by       a.[barcode],b.product_name_EN ,b.product_name_AR    ,[UM]")
+            Else
+                Exit Sub
             End If
 
             descrtxt.DataSource = obj.dt
@@ -559,6 +569,7 @@ Public Class Warehouse_transfer_return
 
             branch_comp.Text = ""
             customercombo.Text = ""
+            customer_id = Nothing
 
             DataGridView1.Rows.Clear()
 
