@@ -203,7 +203,7 @@ FORMAT(A.net_amt , 'N2')  AS net_amt
         If conditions.Count > 0 Then
             query &= " AND " & String.Join(" AND ", conditions)
         End If
-        query &= "ORDER BY A.[date], A.[time] ASC"
+        query &= " ORDER BY A.[date], A.[time] ASC"
 
         obj.gettable(query)
 
@@ -406,7 +406,7 @@ ledger_name.Equals("Cash A/c", StringComparison.OrdinalIgnoreCase) OrElse
     Private Sub clientData()
         If language = "AR" Then
 
-            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' and  " & GetCompanyBranchFilter("a") & " ")
+            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c') and  " & GetCompanyBranchFilter("a") & " ")
             obj.cmd.Parameters.Clear()
 
             client_combobox.DataSource = obj.dt
@@ -416,7 +416,7 @@ ledger_name.Equals("Cash A/c", StringComparison.OrdinalIgnoreCase) OrElse
             ' until the user picks one.
             client_combobox.SelectedIndex = -1
         Else
-            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' and  " & GetCompanyBranchFilter("a") & " ")
+            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c') and  " & GetCompanyBranchFilter("a") & " ")
             obj.cmd.Parameters.Clear()
 
             client_combobox.DataSource = obj.dt
