@@ -84,12 +84,15 @@ Public Class ZatcaXmlReporting
         Dim success As Boolean = binDataObj.AppendEncoded(responseXml, "base64")
 
         If (success = False) Then
+            Return False
         End If
 
         ' save the decoded xml
         success = binDataObj.WriteFile(newXmlPathFile)
         If (success = False) Then
+            Return False
         End If
+        Return True
     End Function
 
     Public Function GetQrCodeBase64ZatcaCryptStamp(invoiceFilePath)
@@ -97,6 +100,7 @@ Public Class ZatcaXmlReporting
 
         Dim success As Boolean = xml.LoadXmlFile(invoiceFilePath)
         If (success = False) Then
+            Return Nothing
         End If
         ' to get the QrCode base64 zatcaCrypt stamp 
         Dim value As String = xml.GetChildContent("cac:AdditionalDocumentReference[2]|cac:Attachment|cbc:EmbeddedDocumentBinaryObject")
@@ -117,6 +121,7 @@ Public Class ZatcaXmlReporting
         Dim xml As New Chilkat.Xml
         Dim success As Boolean = xml.LoadXmlFile(inVoiceFilePath)
         If (success = False) Then
+            Return Newtonsoft.Json.JsonConvert.SerializeObject(New With {.reportingStatus = xml.LastErrorText})
         End If
         ' to get the invoice hash
         Dim invoiceHash As String = xml.GetChildContent("ext:UBLExtensions|ext:UBLExtension|ext:ExtensionContent|sig:UBLDocumentSignatures|sac:SignatureInformation|ds:Signature|ds:SignedInfo|ds:Reference[0]|ds:DigestValue")
@@ -188,7 +193,7 @@ Public Class ZatcaXmlReporting
         Dim qrCode As String = String.Empty
 
         ''-------Success Response -----------
-        If code >= 200 AndAlso code < 400 Then
+        If code >= 200 AndAlso code < 300 Then
             Dim responseResult As Object
             ' Extracts the cleared invoice by plain text, so this works only while
             ' clearedInvoice is the last member of its object; the end marker is the closing
@@ -205,13 +210,17 @@ Public Class ZatcaXmlReporting
                 success = ComposeStdInvoices(newXmlPathFile, clearedInvoice)
 
                 If (success = False) Then
-
+                    DisconnectPortal(rest)
+                    Return Newtonsoft.Json.JsonConvert.SerializeObject(New With {.reportingStatus = "Failed to save the cleared invoice."})
                 End If
 
                 Dim errors As String = String.Empty
                 ' Reads the QR from the file written just above, so the write must come first.
                 qrCode = GetQrCodeBase64ZatcaCryptStamp(newXmlPathFile)
+                If String.IsNullOrEmpty(qrCode) Then errors = "Failed to read the QR code from the cleared invoice."
                 If Not String.IsNullOrEmpty(errors) Then
+                    DisconnectPortal(rest)
+                    Return Newtonsoft.Json.JsonConvert.SerializeObject(New With {.reportingStatus = errors})
                 End If
 
                 responseResult = New With {
@@ -239,6 +248,7 @@ Public Class ZatcaXmlReporting
             ' failure JSON below carries only reportingStatus, so callers must handle both
             ' shapes.
             Dim json As String = Newtonsoft.Json.JsonConvert.SerializeObject(responseResult)
+            DisconnectPortal(rest)
             Return json
 
             ''-------Failed Response-------

@@ -97,14 +97,17 @@ Namespace Chilkat
 
     Public Class Xml
         Private _doc As XmlDocument
+        Public Property LastErrorText As String = ""
 
         Public Function LoadXmlFile(path As String) As Boolean
             Try
                 Dim doc As New XmlDocument() With {.PreserveWhitespace = True}
                 doc.Load(path)
                 _doc = doc
+                LastErrorText = ""
                 Return True
-            Catch
+            Catch ex As Exception
+                LastErrorText = ex.Message
                 Return False
             End Try
         End Function
