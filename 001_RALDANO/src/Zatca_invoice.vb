@@ -734,7 +734,7 @@ FORMAT(A.net_amt , 'N2')  AS net_amt
 
     Private Sub clientData()
         If language = "AR" Then
-            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' and " & GetCompanyBranchFilter("a") & " ")
+            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c') and " & GetCompanyBranchFilter("a") & " ")
             obj.cmd.Parameters.Clear()
             ' SelectedIndex -1 leaves the client filter empty, so searchData adds no client
             ' condition until the user picks one.
@@ -743,7 +743,7 @@ FORMAT(A.net_amt , 'N2')  AS net_amt
             client_combobox.ValueMember = "ledger_name_ar"
             client_combobox.SelectedIndex = -1
         Else
-            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' and " & GetCompanyBranchFilter("a") & " ")
+            obj.gettable("SELECT   [ledger_name],[ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c') and " & GetCompanyBranchFilter("a") & " ")
             obj.cmd.Parameters.Clear()
             client_combobox.DataSource = obj.dt
             client_combobox.DisplayMember = "ledger_name"
@@ -837,12 +837,14 @@ FORMAT(A.net_amt , 'N2')  AS net_amt
                         End If
 
 
+                        Parent_Voucher = ""
                         If records_Gridview.Rows(e.RowIndex).Cells("ZatcaInvoiceType").Value.ToString = "Standard Invoice" Or records_Gridview.Rows(e.RowIndex).Cells("ZatcaInvoiceType").Value.ToString = "Simplified Invoice" Then
                             Parent_Voucher = "Sales Invoice"
                         ElseIf records_Gridview.Rows(e.RowIndex).Cells("ZatcaInvoiceType").Value.ToString = "Standard Credit Note" Or records_Gridview.Rows(e.RowIndex).Cells("ZatcaInvoiceType").Value.ToString = "Simplified Credit Note" Then
 
                             Parent_Voucher = "Credit Note"
                         End If
+                        If String.IsNullOrEmpty(Parent_Voucher) Then Exit Sub
                         Dim vno As String = CStr(records_Gridview.Rows(e.RowIndex).Cells("Voucherno").Value)
                         Dim obj2 = zatcafunctionXmlCreation.ComposeSignXMLUBL(ZatcaIntegrationType, vno, Parent_Voucher)
                         records_Gridview.Rows(e.RowIndex).Cells("Submitteddate").Value = DateTime.Now
