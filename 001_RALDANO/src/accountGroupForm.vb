@@ -136,9 +136,11 @@ Public Class accountGroupForm
                 If obj.dt.Rows.Count > 0 Then
                     nature_of_group = obj.dt.Rows(0)("Id")
                 Else
-                    ' If the name is not found, the stored nature is null. Such a row then drops
+                    ' If the name is not found, nothing is saved. A row with a null nature would drop
                     ' out of the grid, because datafetch uses an inner join on nature_of_group.
-                    nature_of_group = DBNull.Value
+                    MessageBox.Show("natureofGroup..!!")
+                    natureofGroup_combo.Focus()
+                    Exit Sub
                 End If
 
                 Dim parent_group
@@ -152,6 +154,11 @@ Public Class accountGroupForm
                 End If
                 If obj.dt.Rows.Count > 0 Then
                     parent_group = obj.dt.Rows(0)("Id")
+                    If id_number <> "" AndAlso parent_group.ToString() = id_number Then
+                        MessageBox.Show("parentGroup..!!")
+                        parentGroupCombo.Focus()
+                        Exit Sub
+                    End If
                 Else
                     parent_group = DBNull.Value
                 End If
@@ -208,11 +215,10 @@ Public Class accountGroupForm
                     End If
 
 
+                    ' datafetch also resets id_number to empty, so the next save inserts unless a row
+                    ' is opened again.
+                    datafetch()
                 End If
-
-                ' datafetch also resets id_number to empty, so the next save inserts unless a row
-                ' is opened again.
-                datafetch()
             End If
 
         Catch ex As Exception
