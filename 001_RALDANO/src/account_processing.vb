@@ -30,10 +30,9 @@ Public Class account_processing
                 obj.cmd.Parameters.AddWithValue("@discount", obj.dt.Rows(p).Item(2).ToString)
                 obj.cmd.Parameters.AddWithValue("@vat", obj.dt.Rows(p).Item(3).ToString)
                 obj.cmd.Parameters.AddWithValue("@net_amt", obj.dt.Rows(p).Item(4).ToString)
-                ' Paid and balance are set to zero for every corrected sales invoice rather than
-                ' taken from the selected row.
-                obj.cmd.Parameters.AddWithValue("@paid", "0")
-                obj.cmd.Parameters.AddWithValue("@balance", "0")
+                ' Paid and balance are taken from the selected row for every corrected sales invoice.
+                obj.cmd.Parameters.AddWithValue("@paid", obj.dt.Rows(p).Item(5).ToString)
+                obj.cmd.Parameters.AddWithValue("@balance", obj.dt.Rows(p).Item(6).ToString)
                 obj.execon("update Sales_invoice set gross_amt = @gross_amt where [Invoice_no]=  @invoice_no")
                 obj.execon("update Sales_invoice set discount = @discount where [Invoice_no]=  @invoice_no")
                 obj.execon("update Sales_invoice set Vat_amt = @vat where [Invoice_no]=  @invoice_no")
