@@ -30,7 +30,9 @@ Partial Public Class counterOpeningBalance
         ' Stops at 10 points even if the text is still too wide, so the font may exceed maxWidth.
         ' For example, a 14-point font shrinks to 10 at most, in four steps.
         While m.Width > maxWidth AndAlso ff.Size > 10.0F
-            ff = New Font(ff.FontFamily, ff.Size - 1, ff.Style)
+            Dim nf As Font = New Font(ff.FontFamily, ff.Size - 1, ff.Style)
+            If ff IsNot baseFont Then ff.Dispose()
+            ff = nf
             m = e.Graphics.MeasureString(text, ff)
         End While
         Return ff
