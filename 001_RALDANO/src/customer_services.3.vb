@@ -350,10 +350,9 @@ Partial Public Class customer_services
             obj.cmd.Parameters.Clear()
             obj.cmd.Parameters.AddWithValue("@ticket_no", If(DATE_number, ""))
             ' SUM without GROUP BY always returns one row, even when no service_center rows match.
-            ' In that case the box gets the text of a NULL, not "0.00", and the Else branch is not
-            ' reached.
+            ' In that case the sum is NULL, so the Else branch shows "0.00".
             obj.gettable("SELECT  sum([price]) FROM [service_center] WHERE  ticket_no =@ticket_no")
-            If obj.dt.Rows.Count > 0 Then
+            If obj.dt.Rows.Count > 0 AndAlso Not IsDBNull(obj.dt.Rows(0)(0)) Then
                 due_amt_txt.Text = obj.dt.Rows(0)(0).ToString
             Else
                 due_amt_txt.Text = "0.00"
@@ -484,7 +483,7 @@ Partial Public Class customer_services
         obj.gettable("SELECT max([ticket_no])  FROM [services_front_desk]")
         ' AndAlso must stay. It stops empty text from reaching the numeric comparison against the
         ' highest stored ticket number.
-        If Edittxt.Text <> "" AndAlso (Edittxt.Text > obj.dt.Rows(0)(0)) Then
+        If Edittxt.Text <> "" AndAlso (Not IsNumeric(Edittxt.Text) OrElse Edittxt.Text > obj.dt.Rows(0)(0)) Then
             invalid_number_labl.Visible = True
 
         Else
@@ -514,7 +513,7 @@ Partial Public Class customer_services
             ' The alias only names the column. The value is read by index.
             obj.gettable("SELECT max([ticket_no])as int  FROM [services_front_desk]")
 
-            If Edittxt.Text <> "" AndAlso (Edittxt.Text > obj.dt.Rows(0)(0)) Then
+            If Edittxt.Text <> "" AndAlso (Not IsNumeric(Edittxt.Text) OrElse Edittxt.Text > obj.dt.Rows(0)(0)) Then
                 invalid_number_labl.Visible = True
 
 
