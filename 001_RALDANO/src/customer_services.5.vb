@@ -59,7 +59,7 @@ Partial Public Class customer_services
             ' Branch order decides which filter wins. The two date-range branches run only when
             ' every search field is empty, so a filled field takes over and a checked date radio
             ' is ignored. If two or more fields are filled, no branch matches, no query is issued
-            ' here, and the loop below reads obj.dt as it stands.
+            ' here, and the grid is left empty as cleared above.
             If job_date_rad.Checked = False And due_date_rad.Checked = False And ticket_no4_txt.Text = "" And category4_comb.Text = "" And brand4_comb.Text = "" And product_name4_comb.Text = "" And model4_txt.Text = "" And sn4_txt.Text = "" And tech_name4_txt.Text = "" And job_done4_comb.Text = "" And job_status4_comb.Text = "" And customer4_comp.Text = "" And mobile4_txt.Text = "" Then
                 ' The inner joins leave out any job whose ticket has no front-desk row, whose
                 ' customer is not in customer_master, or whose tech_name has no user_master row.
@@ -115,6 +115,8 @@ Partial Public Class customer_services
             ElseIf ticket_no4_txt.Text = "" And category4_comb.Text = "" And brand4_comb.Text = "" And product_name4_comb.Text = "" And model4_txt.Text = "" And sn4_txt.Text = "" And tech_name4_txt.Text = "" And job_done4_comb.Text = "" And job_status4_comb.Text = "" And customer4_comp.Text = "" And mobile4_txt.Text <> "" Then
                 obj.gettable("SELECT a.[date]  ,cast( b.due_on as date), [job_no] ,a.[ticket_no]  ,a.[category] ,a.[brand] ,a.[product_name],a.[model],a.[sn],d.Username ,[job_done],[job_status]    , c.customer_name_ar  FROM [service_center] A inner join services_front_desk B on A.[ticket_no]=b.ticket_no   inner join customer_master c on c.Customer_id=b.customer INNER JOIN user_master D ON A.tech_name   = D.userID    where    [mobile]=@mobile4    order by [date] desc")
 
+            Else
+                Exit Sub
             End If
 
         Else
@@ -164,6 +166,8 @@ Partial Public Class customer_services
 
             ElseIf ticket_no4_txt.Text = "" And category4_comb.Text = "" And brand4_comb.Text = "" And product_name4_comb.Text = "" And model4_txt.Text = "" And sn4_txt.Text = "" And tech_name4_txt.Text = "" And job_done4_comb.Text = "" And job_status4_comb.Text = "" And customer4_comp.Text = "" And mobile4_txt.Text <> "" Then
                 obj.gettable("SELECT a.[date]  ,cast( b.due_on as date), [job_no] ,a.[ticket_no]  ,a.[category] ,a.[brand] ,a.[product_name],a.[model],a.[sn],d.Username ,[job_done],[job_status]    , c.customer_name_en  FROM [service_center] A inner join services_front_desk B on A.[ticket_no]=b.ticket_no   inner join customer_master c on c.Customer_id=b.customer INNER JOIN user_master D ON A.tech_name   = D.userID    where    [mobile]=@mobile4    order by [date] desc")
+            Else
+                Exit Sub
             End If
         End If
 
