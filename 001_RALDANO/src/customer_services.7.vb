@@ -541,19 +541,23 @@ Partial Public Class customer_services
                 obj.cmd.Parameters.AddWithValue("@warranty_date", warranty_date.Value)
                 obj.cmd.Parameters.AddWithValue("@priority_comp", priority_comp.Text)
                 obj.cmd.Parameters.AddWithValue("@received_by_name", received_by_comp.Text)
-                ' Usernames are resolved to user IDs. If no user matches, @received_by_comp is not
-                ' added for the insert.
+                ' Usernames are resolved to user IDs. If no user matches, @received_by_comp is
+                ' added as a null value for the insert.
                 obj.gettable("select  userID from [user_master] where Username =@received_by_name ")
                 If obj.dt.Rows.Count > 0 Then
                     obj.cmd.Parameters.AddWithValue("@received_by_comp", obj.dt.Rows(0).Item(0).ToString)
+                Else
+                    obj.cmd.Parameters.AddWithValue("@received_by_comp", DBNull.Value)
                 End If
 
                 obj.cmd.Parameters.AddWithValue("@assigned_name", assigned_comp.Text)
                 ' Same lookup as above for the assigned technician; with no match, @asigned_comp
-                ' is not added.
+                ' is added as a null value.
                 obj.gettable("select  userID from [user_master] where Username =@assigned_name ")
                 If obj.dt.Rows.Count > 0 Then
                     obj.cmd.Parameters.AddWithValue("@asigned_comp", obj.dt.Rows(0).Item(0).ToString)
+                Else
+                    obj.cmd.Parameters.AddWithValue("@asigned_comp", DBNull.Value)
                 End If
                 obj.cmd.Parameters.AddWithValue("@staff_comts_rich", staff_comts_rich.Text.Trim)
 
@@ -577,6 +581,8 @@ Partial Public Class customer_services
                         ' match the column order of services_front_desk.
                         obj.execon("insert into services_front_desk values (@ticket_no_txt,@customer,@entry_date,@catogory_comp,@brand_comp,@product_name_comp,@model_txt,@sn_txt,@refernotxt,@customer_comts_rich,@received_items_rich,@complaint_rich_txt,@due_on_date,@status_comp,@warranty,@warranty_date,@priority_comp,@received_by_comp,@asigned_comp,@staff_comts_rich,@item_condition,@estimated_amt,@item_no)")
 
+                    Else
+                        Exit Sub
                     End If
 
                 Else
@@ -599,6 +605,8 @@ Partial Public Class customer_services
 
                             obj.cmd.Parameters.AddWithValue("@item_no", ITEM_No1)
                             obj.execon("insert into services_front_desk values (@ticket_no_txt,@customer,@entry_date,@catogory_comp,@brand_comp,@product_name_comp,@model_txt,@sn_txt,@refernotxt,@customer_comts_rich,@received_items_rich,@complaint_rich_txt,@due_on_date,@status_comp,@warranty,@warranty_date,@priority_comp,@received_by_comp,@asigned_comp,@staff_comts_rich,@item_condition,@estimated_amt,@item_no)")
+                        Else
+                            Exit Sub
                         End If
 
                     Else
@@ -615,11 +623,14 @@ Partial Public Class customer_services
 
                         End If
 
+                        obj.cmd.Parameters("@ticket_no_txt").Value = ticket_no_txt.Text
                         obj.cmd.Parameters.AddWithValue("@item_no", 1)
 
                         If MsgBox(msg, MsgBoxStyle.OkCancel) = vbOK Then
                             obj.execon("insert into services_front_desk values (@ticket_no_txt,@customer,@entry_date,@catogory_comp,@brand_comp,@product_name_comp,@model_txt,@sn_txt,@refernotxt,@customer_comts_rich,@received_items_rich,@complaint_rich_txt,@due_on_date,@status_comp,@warranty,@warranty_date,@priority_comp,@received_by_comp,@asigned_comp,@staff_comts_rich,@item_condition,@estimated_amt,@item_no)")
 
+                        Else
+                            Exit Sub
                         End If
                     End If
                 End If
@@ -706,13 +717,13 @@ Partial Public Class customer_services
 
     Private Sub received_add_btn_Click(sender As Object, e As EventArgs) Handles received_add_btn.Click
         Dim received As String = received_items_rich.Text
-        ' Contains is a substring test. "Charger" is refused when "Charger Cable" is already
+        ' Whole lines are compared, so "Charger" is not refused when "Charger Cable" is already
         ' listed, and an empty selection always reports "Already Available".
-        If received.Contains(received_items_comb.Text) Then
+        If Array.IndexOf(received.Replace(vbCr, "").Split(CChar(vbLf)), received_items_comb.Text) >= 0 Then
             MsgBox("Already Available", vbOKOnly)
         Else
 
-            ' Each accessory goes on its own line. The substring check above relies on this list
+            ' Each accessory goes on its own line. The line check above relies on this list
             ' text.
             received_items_rich.AppendText(received_items_comb.Text & Environment.NewLine)
         End If
