@@ -105,7 +105,7 @@ Partial Public Class customer_services
         Try
             If accessories_comb.Text = "" Then
                 find_product_grid.Visible = False
-                find_product_grid.DataSource = ""
+                find_product_grid.DataSource = Nothing
             Else
 
                 ' The N prefix keeps non-ASCII search text intact. GROUP BY lists each English
@@ -135,7 +135,7 @@ Partial Public Class customer_services
                     End With
                 Else
                     find_product_grid.Visible = False
-                    find_product_grid.DataSource = ""
+                    find_product_grid.DataSource = Nothing
 
                 End If
             End If
