@@ -1679,10 +1679,11 @@ Public Class daybook
                 y += 15
 
 
-                Dim pn As New System.Drawing.Pen(System.Drawing.Color.Black, 1)
-                pn.DashStyle = Drawing2D.DashStyle.Dash
+                Using pn As New System.Drawing.Pen(System.Drawing.Color.Black, 1)
+                    pn.DashStyle = Drawing2D.DashStyle.Dash
 
-                e.Graphics.DrawLine(pn, 5, y, 297, y)
+                    e.Graphics.DrawLine(pn, 5, y, 297, y)
+                End Using
             Next
             Dim Cash1 As String = ""
             Dim Bank As String = ""
@@ -2099,7 +2100,7 @@ ORDER BY
         openingBalanceAmount = Format(Val(obj.dt.Rows(0).Item(0).ToString), "0.00")
 
         Dim query = "
-                        Select   SUM(credit_amount-[debit_amount])  As intial_balance from  
+                        Select   SUM([debit_amount]-credit_amount)  As intial_balance from  
                         [journal_entry_view]  where [date] <@oldBalanceTillDate and " & GetCompanyBranchFilter("") & financialYearFilter & "
                         "
 
@@ -2107,7 +2108,7 @@ ORDER BY
         obj.gettable(query)
         oldBalanceAmount = Format(Val(obj.dt.Rows(0).Item(0).ToString), "0.00")
 
-        ' Example: opening balances of 500 and credit minus debit of -200 before the from date
+        ' Example: opening balances of 500 and debit minus credit of -200 before the from date
         ' give 300, shown as 300 Dr. A result of -150 would show as 150 Cr.
         old_balance_amt = oldBalanceAmount + openingBalanceAmount
 
@@ -2197,7 +2198,8 @@ ORDER BY
             obj.gettable("SELECT userid FROM [user_master] WHERE username = @username and " & GetCompanyBranchFilter(""))
             If obj.dt.Rows.Count > 0 Then
                 data_userid = obj.dt.Rows(0).Item(0).ToString
-
+            Else
+                data_userid = 0
             End If
         End If
 
@@ -2415,7 +2417,7 @@ INNER JOIN [user_master] AS c
                 productDataGrid.DataSource = Nothing  ' Clear grid if desired
                 cashinhand_txt.Text = "0.00"
                 BankAccountstxt.Text = "0.00"
-                CredittotalTxt.Text = "0.00"
+                CredittotalTxt.Text = If(old_balance_amt >= 0, old_balance_amt.ToString("N2") & " Dr", Math.Abs(old_balance_amt).ToString("N2") & " Cr")
                 totalAmountTxt.Text = "0.00"
                 Label1.Visible = False
                 totalAmountTxt.Visible = False
@@ -2458,10 +2460,12 @@ INNER JOIN [user_master] AS c
     End Sub
 
     ''' <summary>
-    ''' Closes the print panel and unlocks the filters that printBtn_Click locked.
+    ''' Closes the print panel and unlocks the filters that printBtn_Click locked, unless
+    ''' LoadPermission locked them.
     ''' </summary>
     Private Sub GunaButton2_Click(sender As Object, e As EventArgs) Handles GunaButton2.Click
         GunaGradientPanel1.Visible = False
+        If userPermission = "deny" OrElse userPermission = "read" Then Return
         fromdate1.Enabled = True
         fromtime_picker.Enabled = True
         todate1.Enabled = True
