@@ -56,7 +56,7 @@ Public Class discount_master
             If (obj.dt.Rows(0)(0).ToString = "deny") Then
                 savebtn.Enabled = False
 
-                categorycodetxt.ReadOnly = False
+                categorycodetxt.ReadOnly = True
 
 
             ElseIf (obj.dt.Rows(0)(0).ToString = "read") Then
@@ -78,6 +78,20 @@ Public Class discount_master
     End Sub
 
     Private Sub savebtn_Click(sender As Object, e As EventArgs) Handles savebtn.Click
+
+        If discount_type.Text <> "%" Then
+            If Not IsNumeric(discount_txt.Text) Then
+                MsgBox("Enter a valid discount.")
+                Exit Sub
+            End If
+            obj.gettable("SELECT conversion FROM [product_master] WHERE  Category_code=N'" & QuoteLiteral(categorycodetxt.Text) & "'")
+            For c = 0 To obj.dt.Rows.Count - 1
+                If Not IsNumeric(obj.dt.Rows(c)(0).ToString) OrElse CDbl(obj.dt.Rows(c)(0).ToString) = 0 Then
+                    MsgBox("A product in this category has no valid conversion.")
+                    Exit Sub
+                End If
+            Next
+        End If
 
         ' The five updates below share these three parameters.
         obj.cmd.Parameters.Clear()
@@ -110,8 +124,8 @@ Public Class discount_master
                     ' below.
                     obj.cmd.Parameters.Clear()
                     ' Money discounts are split per unit by the product's conversion. For example,
-                    ' 10 with conversion 4 gives 2.5. Empty or non-numeric text, or a zero
-                    ' conversion, raises an exception here, and this handler has no Try.
+                    ' 10 with conversion 4 gives 2.5. The text and conversions were checked
+                    ' before any update was written.
                     Dim ss As Decimal = discount_txt.Text / obj.dt.Rows(i)(1).ToString
 
                     obj.cmd.Parameters.AddWithValue("@SUB_discount", ss)
