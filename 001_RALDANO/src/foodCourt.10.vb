@@ -175,6 +175,7 @@ Partial Public Class foodCourt
                 AddHandler btnDelete.MouseLeave, Sub(sender, ev)
                                                      Dim b As Label = DirectCast(sender, Label)
                                                      b.ForeColor = Color.FromArgb(244, 63, 94)
+                                                     RestoreCartRowColor(b.Parent)
                                                  End Sub
                 AddHandler btnDelete.Click, Sub(sender, ev)
                                                 Dim b As Label = DirectCast(sender, Label)
@@ -192,6 +193,9 @@ Partial Public Class foodCourt
                 AddHandler lblName.MouseEnter, Sub(sender, ev)
                                                    Dim l As Label = DirectCast(sender, Label)
                                                    l.Parent.BackColor = Color.FromArgb(248, 250, 252)
+                                               End Sub
+                AddHandler lblName.MouseLeave, Sub(sender, ev)
+                                                   RestoreCartRowColor(DirectCast(sender, Label).Parent)
                                                End Sub
                 AddHandler lblName.Click, Sub(sender, ev)
                                               Dim l As Label = DirectCast(sender, Label)
@@ -221,6 +225,7 @@ Partial Public Class foodCourt
                                                    Else
                                                        l.ForeColor = Color.FromArgb(100, 116, 139)
                                                    End If
+                                                   RestoreCartRowColor(l.Parent)
                                                End Sub
                 AddHandler lblUnit.Click, Sub(sender, ev)
                                               Dim l As Label = DirectCast(sender, Label)
@@ -247,6 +252,9 @@ Partial Public Class foodCourt
                                                    Dim l As Label = DirectCast(sender, Label)
                                                    l.Parent.BackColor = Color.FromArgb(248, 250, 252)
                                                End Sub
+                AddHandler lblMath.MouseLeave, Sub(sender, ev)
+                                                   RestoreCartRowColor(DirectCast(sender, Label).Parent)
+                                               End Sub
                 AddHandler lblMath.Click, Sub(sender, ev)
                                               Dim l As Label = DirectCast(sender, Label)
                                               selectedCartIdx = CInt(l.Parent.Tag)
@@ -263,6 +271,9 @@ Partial Public Class foodCourt
                 AddHandler lblSubtotal.MouseEnter, Sub(sender, ev)
                                                        Dim l As Label = DirectCast(sender, Label)
                                                        l.Parent.BackColor = Color.FromArgb(248, 250, 252)
+                                                   End Sub
+                AddHandler lblSubtotal.MouseLeave, Sub(sender, ev)
+                                                       RestoreCartRowColor(DirectCast(sender, Label).Parent)
                                                    End Sub
                 AddHandler lblSubtotal.Click, Sub(sender, ev)
                                                   Dim l As Label = DirectCast(sender, Label)
@@ -300,6 +311,7 @@ Partial Public Class foodCourt
                 AddHandler btnPlus.MouseLeave, Sub(sender, ev)
                                                    Dim b As Label = DirectCast(sender, Label)
                                                    b.BackColor = Color.Transparent
+                                                   RestoreCartRowColor(b.Parent.Parent)
                                                End Sub
                 AddHandler btnPlus.Click, Sub(sender, ev)
                                               Dim b As Label = DirectCast(sender, Label)
@@ -323,6 +335,7 @@ Partial Public Class foodCourt
                 AddHandler btnMinus.MouseLeave, Sub(sender, ev)
                                                     Dim b As Label = DirectCast(sender, Label)
                                                     b.BackColor = Color.Transparent
+                                                    RestoreCartRowColor(b.Parent.Parent)
                                                 End Sub
                 AddHandler btnMinus.Click, Sub(sender, ev)
                                                Dim b As Label = DirectCast(sender, Label)
@@ -339,6 +352,9 @@ Partial Public Class foodCourt
                 AddHandler lblQty.MouseEnter, Sub(sender, ev)
                                                   Dim l As Label = DirectCast(sender, Label)
                                                   l.Parent.Parent.BackColor = Color.FromArgb(248, 250, 252)
+                                              End Sub
+                AddHandler lblQty.MouseLeave, Sub(sender, ev)
+                                                  RestoreCartRowColor(DirectCast(sender, Label).Parent.Parent)
                                               End Sub
                 AddHandler lblQty.Click, Sub(sender, ev)
                                              Dim l As Label = DirectCast(sender, Label)
@@ -540,6 +556,17 @@ Partial Public Class foodCourt
         ' This counts rows, not units; the quantity total on the next line may be fractional.
         total_item.Text = CartList.Count.ToString()
         tot_qty_lbl.Text = CartList.Sum(Function(x) x.Quantity).ToString("0.##")
+    End Sub
+
+    Private Sub RestoreCartRowColor(ByVal row As Control)
+        If row Is Nothing OrElse row.Tag Is Nothing Then Exit Sub
+        ' The pointer is still over the row, so the hover color stays.
+        If row.ClientRectangle.Contains(row.PointToClient(Control.MousePosition)) Then Exit Sub
+        If CInt(row.Tag) <> selectedCartIdx Then
+            row.BackColor = Color.White
+        Else
+            row.BackColor = Color.FromArgb(219, 234, 254)
+        End If
     End Sub
 
     Private Sub IncrementCartRow(ByVal rowIdx As Integer)
