@@ -43,6 +43,7 @@ Partial Public Class foodCourt
                 End If
             End If
         Catch ex As Exception
+            MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Error")
         End Try
     End Sub
 
@@ -250,6 +251,7 @@ Partial Public Class foodCourt
             Next
 
         Catch ex As Exception
+            If mode = "holdBtn" Then Throw
             MsgBox("Error saving transaction: " & ex.Message, MsgBoxStyle.Critical)
         End Try
 
@@ -592,7 +594,14 @@ Partial Public Class foodCourt
 
                     ' The header is inserted above before the lines, so Save_Transaction can find
                     ' its id by voucher number.
-                    Save_Transaction("holdBtn")
+                    Try
+                        Save_Transaction("holdBtn")
+                    Catch
+                        obj.execon("delete from [hold_transaction_modifier] where [transactionId] in (select id from [holded_transaction] where voucher_no='" & invoicenotxt.Text.Replace("'", "''") & "' and " & GetCompanyBranchFilter("") & " and [voucher_type_id] ='" & Replace(voucherId, "'", "''") & "')")
+                        obj.execon("delete from [holded_transaction] where voucher_no='" & invoicenotxt.Text.Replace("'", "''") & "' and " & GetCompanyBranchFilter("") & " and [voucher_type_id] ='" & Replace(voucherId, "'", "''") & "'")
+                        obj.execon("delete from [holded_invoice] where voucher_no='" & invoicenotxt.Text.Replace("'", "''") & "' and " & GetCompanyBranchFilter("") & " and [voucher_type_id] ='" & Replace(voucherId, "'", "''") & "'")
+                        Throw
+                    End Try
                     clear()
                 End If
             End If
