@@ -91,72 +91,71 @@ Partial Public Class foodCourt
 
     ' ====== NumberPad Button Click Handlers (insert into active textbox) ======
     Private Sub No_0_btn_Click(sender As Object, e As EventArgs) Handles No_0_btn.Click
-        ' Empty text sorts before "0" as a string, so the first digit replaces the box contents
-        ' instead of appending to them.
-        If GetTargetTextBox().Text < "0" Then
+        ' On empty text the first digit replaces the box contents instead of appending to them.
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "0"
         Else
             GetTargetTextBox().Text += "0"
         End If
     End Sub
     Private Sub No_1_btn_Click(sender As Object, e As EventArgs) Handles No_1_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "1"
         Else
             GetTargetTextBox().Text += "1"
         End If
     End Sub
     Private Sub No_2_btn_Click(sender As Object, e As EventArgs) Handles No_2_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "2"
         Else
             GetTargetTextBox().Text += "2"
         End If
     End Sub
     Private Sub No_3_btn_Click(sender As Object, e As EventArgs) Handles No_3_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "3"
         Else
             GetTargetTextBox().Text += "3"
         End If
     End Sub
     Private Sub No_4_btn_Click(sender As Object, e As EventArgs) Handles No_4_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "4"
         Else
             GetTargetTextBox().Text += "4"
         End If
     End Sub
     Private Sub No_5_btn_Click(sender As Object, e As EventArgs) Handles No_5_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "5"
         Else
             GetTargetTextBox().Text += "5"
         End If
     End Sub
     Private Sub No_6_btn_Click(sender As Object, e As EventArgs) Handles No_6_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "6"
         Else
             GetTargetTextBox().Text += "6"
         End If
     End Sub
     Private Sub No_7_btn_Click(sender As Object, e As EventArgs) Handles No_7_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "7"
         Else
             GetTargetTextBox().Text += "7"
         End If
     End Sub
     Private Sub No_8_btn_Click(sender As Object, e As EventArgs) Handles No_8_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "8"
         Else
             GetTargetTextBox().Text += "8"
         End If
     End Sub
     Private Sub No_9_btn_Click(sender As Object, e As EventArgs) Handles No_9_btn.Click
-        If GetTargetTextBox().Text < "0" Then
+        If GetTargetTextBox().Text = "" Then
             GetTargetTextBox().Text = "9"
         Else
             GetTargetTextBox().Text += "9"
@@ -533,6 +532,7 @@ Partial Public Class foodCourt
         Next
 
         ' Show menu under the button
+        AddHandler channelMenu.Closed, Sub(s3 As Object, e3 As ToolStripDropDownClosedEventArgs) BeginInvoke(New Action(AddressOf channelMenu.Dispose))
         channelMenu.Show(online_btn, New Point(0, online_btn.Height))
     End Sub
 
