@@ -147,10 +147,12 @@ Partial Public Class foodCourt
 
         ' Tax settings
         obj.gettable("SELECT cast (b.tax_percentage as int),[Vat_apply_type],country FROM [settings] A inner join tax_master B on a.default_Tax_percentage =b.tax_name where " & GetCompanyBranchFilter("a"))
-        If obj.dt.Rows.Count > 0 Then TAX_PERCENTAGE = CDec(obj.dt.Rows(0)(0).ToString())
-        vat_status.Text = obj.dt.Rows(0)(1).ToString()
-        vat_apply_type = obj.dt.Rows(0)(1).ToString()
-        country_str = obj.dt.Rows(0)(2).ToString()
+        If obj.dt.Rows.Count > 0 Then
+            TAX_PERCENTAGE = CDec(obj.dt.Rows(0)(0).ToString())
+            vat_status.Text = obj.dt.Rows(0)(1).ToString()
+            vat_apply_type = obj.dt.Rows(0)(1).ToString()
+            country_str = obj.dt.Rows(0)(2).ToString()
+        End If
 
         ' Token number
         If Parent_Voucher = "Sales Invoice" Then
@@ -370,13 +372,14 @@ Partial Public Class foodCourt
 
         If language = "AR" Then
             top = 10
-            left = panel_size_str
+            left = panel_size_str - item_width - 5
         Else
             top = 10
             left = 5
         End If
         CloseVariantPopup()
         ' Clear previous items from panel
+        DisposeItemCards()
         itemPanel.Controls.Clear()
         ' Add item cards to UI
         itemPanel.HorizontalScroll.Enabled = False
@@ -487,11 +490,11 @@ Partial Public Class foodCourt
 
                 If language = "AR" Then
 
-                    ' Arabic layout mirrors this, starting at the panel width and stepping
-                    ' leftwards by item_width + 10.
+                    ' Arabic layout mirrors this, starting one card width plus 5 in from the
+                    ' panel width and stepping leftwards by item_width + 10.
                     If left - item_width - (label_left + item_width) <= 5 Then
                         top = top + item_hieght + label_top
-                        left = panel_size_str
+                        left = panel_size_str - item_width - 5
                     Else
                         left = left - (item_width + label_left)
                     End If
@@ -547,7 +550,9 @@ Partial Public Class foodCourt
                         ' Copying into a new Bitmap detaches it from the stream. GDI+ needs the
                         ' source stream for an image loaded from a stream, and this stream is
                         ' disposed at End Using.
-                        pic.Image = New Bitmap(Bitmap.FromStream(ms))
+                        Using srcImg As Image = Bitmap.FromStream(ms)
+                            pic.Image = New Bitmap(srcImg)
+                        End Using
                     End Using
                     pnl.Controls.Add(pic)
                 End If
@@ -608,13 +613,13 @@ Partial Public Class foodCourt
                     ' --- INDIA BRANCH ---
                     default_price_str =
                     "RS :  " &
-                    Format(Val(obj.dt.Rows(i)("price").ToString()), "0.00")
+                    Format(Val(obj.dt.Rows(i)("price").ToString().Replace(",", "")), "0.00")
 
                 Else
                     ' --- SAUDI BRANCH ---
                     ' ✅ View-only price
                     Dim final_price As Decimal =
-                    CDec(Val(obj.dt.Rows(i)("price").ToString()))
+                    CDec(Val(obj.dt.Rows(i)("price").ToString().Replace(",", "")))
 
                     If language = "AR" Then
                         default_price_str = final_price & " : ريال"
@@ -654,6 +659,22 @@ Partial Public Class foodCourt
             Next
 
         End If
+    End Sub
+
+    Private Sub DisposeItemCards()
+        ' Only the item cards are disposed; the designer's panels stay for Controls.Clear to remove.
+        For Each card As Control In itemPanel.Controls.Cast(Of Control)().ToList()
+            If card Is GunaElipsePanel1 OrElse card Is GunaLinePanel8 Then Continue For
+            Dim leftovers As New List(Of IDisposable)()
+            For Each child As Control In card.Controls
+                If TypeOf child Is PictureBox AndAlso CType(child, PictureBox).Image IsNot Nothing Then leftovers.Add(CType(child, PictureBox).Image)
+                If TypeOf child Is Label AndAlso child.Font IsNot Nothing Then leftovers.Add(child.Font)
+            Next
+            card.Dispose()
+            For Each res As IDisposable In leftovers
+                res.Dispose()
+            Next
+        Next
     End Sub
 
     Private Sub DrawRoundedCard(g As Graphics, bounds As Rectangle, radius As Integer, fillColor As Color, borderColor As Color, borderWidth As Integer)
