@@ -191,13 +191,16 @@ Partial Public Class foodCourt
                                         Dim r = 16
 
                                         ' Rounded background fill
-                                        Dim bg As New GraphicsPath()
-                                        bg.AddArc(0, 0, r * 2, r * 2, 180, 90)
-                                        bg.AddArc(W - r * 2, 0, r * 2, r * 2, 270, 90)
-                                        bg.AddArc(W - r * 2, H - r * 2, r * 2, r * 2, 0, 90)
-                                        bg.AddArc(0, H - r * 2, r * 2, r * 2, 90, 90)
-                                        bg.CloseFigure()
-                                        g.FillPath(New SolidBrush(Color.White), bg)
+                                        Using bg As New GraphicsPath()
+                                            bg.AddArc(0, 0, r * 2, r * 2, 180, 90)
+                                            bg.AddArc(W - r * 2, 0, r * 2, r * 2, 270, 90)
+                                            bg.AddArc(W - r * 2, H - r * 2, r * 2, r * 2, 0, 90)
+                                            bg.AddArc(0, H - r * 2, r * 2, r * 2, 90, 90)
+                                            bg.CloseFigure()
+                                            Using br As New SolidBrush(Color.White)
+                                                g.FillPath(br, bg)
+                                            End Using
+                                        End Using
                                     End Sub
 
             ' ── Title: item name ──────────────────────
@@ -276,7 +279,7 @@ Partial Public Class foodCourt
                 Dim displayVariation As String = row("variation").ToString().Trim()
                 If String.IsNullOrEmpty(displayVariation) OrElse displayVariation = "0" Then displayVariation = popupTitle
 
-                Dim sPrice As Decimal = CDec(Val(row("price_Withtax").ToString()))
+                Dim sPrice As Decimal = CDec(Val(row("price_Withtax").ToString().Replace(",", "")))
 
                 Dim priceStr As String = ""
                 ' The currency prefix is RS only when country_str is exactly "India"; any other
@@ -336,6 +339,10 @@ Partial Public Class foodCourt
                                                           Return
                                                       End Sub
                 setColors.Invoke(card) : setColors.Invoke(lblName) : setColors.Invoke(lblPrice)
+
+                AddHandler card.Click, Sub(s, ev) applySelect(card)
+                AddHandler lblName.Click, Sub(s, ev) applySelect(card)
+                AddHandler lblPrice.Click, Sub(s, ev) applySelect(card)
 
                 allCards.Add(card)
                 cardLabels.Add(card, Tuple.Create(lblName, lblPrice, varItemId))
