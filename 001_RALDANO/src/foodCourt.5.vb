@@ -41,8 +41,8 @@ Partial Public Class foodCourt
         price = Val(obj.dt.Rows(0)(1).ToString).ToString("0.00")
 
         ' Merge or add to cart
-        Dim existingItem = CartList.FirstOrDefault(Function(x) x.ItemName = itemName AndAlso x.ModifierGroupId Is Nothing)
-        ' Only a cart line whose ModifierGroupId is Nothing absorbs another unit; lines with a
+        Dim existingItem = CartList.FirstOrDefault(Function(x) x.ItemName = itemName AndAlso String.IsNullOrEmpty(x.ModifierGroupId))
+        ' Only a cart line whose ModifierGroupId is Nothing or empty absorbs another unit; lines with a
         ' modifier group stay separate. Subtotal is recomputed from the unit price, e.g. 3 × 5.50
         ' = 16.50.
         If existingItem IsNot Nothing Then
@@ -307,7 +307,9 @@ Partial Public Class foodCourt
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj.gettable("SELECT originalInvoice_no, [voucher_no] ,[net_amt] FROM [Sales_Return]  WHERE  originalInvoice_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and " & GetCompanyBranchFilter("") & " ")
             Else
-                obj.gettable("SELECT ""originalInvoice_no"", voucher_no, net_amt FROM public.sales_return WHERE ""originalInvoice_no"" = '" & invoicenotxt.Text.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
+                Dim pg_obj As New Class_postgresqlConnection
+                pg_obj.gettable("SELECT ""originalInvoice_no"", voucher_no, net_amt FROM public.sales_return WHERE ""originalInvoice_no"" = '" & invoicenotxt.Text.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
+                obj.dt = pg_obj.dt
             End If
 
             ' notification is shown before its labels are filled; no return row closes it.
@@ -663,7 +665,9 @@ Partial Public Class foodCourt
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj.gettable("SELECT [voucher_prefix], [voucher_no_start] FROM [voucher_type_master] where " & GetCompanyBranchFilter("") & " and voucher_name = N'" & Replace(Parent_Voucher, "'", "''") & "' ")
         Else
-            obj.gettable("SELECT voucher_prefix, voucher_no_start FROM public.voucher_type_master WHERE " & GetCompanyBranchFilter("") & " and voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'")
+            Dim pg_obj As New Class_postgresqlConnection
+            pg_obj.gettable("SELECT voucher_prefix, voucher_no_start FROM public.voucher_type_master WHERE " & GetCompanyBranchFilter("") & " and voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'")
+            obj.dt = pg_obj.dt
         End If
         If obj.dt.Rows.Count > 0 Then
 
