@@ -139,12 +139,12 @@ Partial Public Class foodCourt
                 Return candidate
             End If
         Catch ex As Exception
-            ' On any failure, the number already shown is reused, or newnumber() runs when the box
-            ' is blank. The flag is still set, so save2 does not try to allocate again.
+            ' On any failure, newnumber() runs when the box is blank. The flag stays False and the
+            ' error is passed on, so save2 does not save under a number that was not allocated.
             If String.IsNullOrEmpty(invoicenotxt.Text) Then newnumber()
             VoucherNo = invoicenotxt.Text
-            isVoucherNumberAllocated = True
-            Return invoicenotxt.Text
+            isVoucherNumberAllocated = False
+            Throw
         End Try
         ' Reached only when the SQL Server batch returns no rows. The flag stays False, so the
         ' next save2 tries again.
@@ -159,7 +159,8 @@ Partial Public Class foodCourt
             obj.cmd.Parameters.AddWithValue("@inv_no1", new_number)
             obj.execon("update [voucher_type_master] set [voucher_no_start] = @inv_no1 where " & GetCompanyBranchFilter("") & " and voucher_name  = N'" & Replace(Parent_Voucher, "'", "''") & "'   ")
         Else
-            obj.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & CStr(new_number) & " WHERE " & GetCompanyBranchFilter("") & " and voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'")
+            If obj_posgress Is Nothing Then obj_posgress = New Class_postgresqlConnection()
+            obj_posgress.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & CStr(new_number) & " WHERE " & GetCompanyBranchFilter("") & " and voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'")
         End If
     End Sub
 
@@ -304,7 +305,7 @@ Partial Public Class foodCourt
                     ' QR table is configured.
                     obj.execon(String.Format("delete [{0}] WHERE voucher_no='", TransactionTableName) & Replace(invoicenotxt.Text, "'", "''") & "' and " & GetCompanyBranchFilter("") & " ")
                     obj.execon(String.Format("delete [{0}] WHERE voucher_no='", InvoiceTableName) & Replace(invoicenotxt.Text, "'", "''") & "' and " & GetCompanyBranchFilter("") & " ")
-                    If InvoiceQRTableName <> "" Then obj.execon(String.Format("delete [{0}]  WHERE voucher_no='", InvoiceQRTableName) & Replace(invoicenotxt.Text, "'", "''") & "'")
+                    If InvoiceQRTableName <> "" Then obj.execon(String.Format("delete [{0}]  WHERE voucher_no='", InvoiceQRTableName) & Replace(invoicenotxt.Text, "'", "''") & "' and " & GetCompanyBranchFilter("") & " ")
                     If Order_Parent_voucher = "Hold Invoice" Then obj.execon("delete from [hold_transaction_modifier] where voucher_no='" & Replace(invoicenotxt.Text, "'", "''") & "' and " & GetCompanyBranchFilter(""))
                 End If
                 save()
@@ -374,8 +375,9 @@ Partial Public Class foodCourt
             Else
                 If printing_type = "report" Then
                 Else
-                    ' The item count and quantity total both take the quantity label's value.
-                    total_items_count = tot_qty_lbl.Text
+                    ' The item count takes the item label's value; the quantity total takes the
+                    ' quantity label's value.
+                    total_items_count = total_item.Text
                     qty_total = tot_qty_lbl.Text
                     ksa_Print_sample_1(mode)
                 End If
