@@ -172,8 +172,7 @@ Partial Public Class foodCourt
 
         obj.cmd.Parameters.AddWithValue("@token", token_no.Text)
         ' The serve type is taken from whichever button is red, checked in the order Delivery,
-        ' Parcel, Dine-in, Online. If none is red, @serve_type is never added, yet the
-        ' extra-fields insert uses it.
+        ' Parcel, Dine-in, Online. If none is red, @serve_type is an empty string.
         If Delivery_btn.BackColor = Color.Red Then
             obj.cmd.Parameters.AddWithValue("@serve_type", Delivery_btn.Text)
         ElseIf Parcel_btn.BackColor = Color.Red Then
@@ -182,6 +181,8 @@ Partial Public Class foodCourt
             obj.cmd.Parameters.AddWithValue("@serve_type", dine_in_btn.Text)
         ElseIf online_btn.BackColor = Color.Red Then
             obj.cmd.Parameters.AddWithValue("@serve_type", online_btn.Text)
+        Else
+            obj.cmd.Parameters.AddWithValue("@serve_type", "")
         End If
 
         ' A report date is worked out only when entrydate is locked. For a new invoice it compares
