@@ -328,6 +328,7 @@ Partial Public Class foodCourt
             frm_checkout.Owner = Me
             ' Modal: save1 returns only after checkout closes.
             frm_checkout.ShowDialog()
+            frm_checkout.Dispose()
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try
@@ -355,7 +356,9 @@ Partial Public Class foodCourt
 
         ' Decrease font size if text exceeds maxWidth
         Do While stringSize.Width > maxWidth AndAlso fontSize.Size > 10
-            fontSize = New Font(fontSize.FontFamily, fontSize.Size - 1, fontSize.Style)
+            Dim previousFont As Font = fontSize
+            fontSize = New Font(previousFont.FontFamily, previousFont.Size - 1, previousFont.Style)
+            If previousFont IsNot baseFont Then previousFont.Dispose()
             stringSize = e.Graphics.MeasureString(text, fontSize)
         Loop
 
@@ -560,6 +563,8 @@ Partial Public Class foodCourt
             Dim closePopup As Action = Sub()
                                            If shadow IsNot Nothing AndAlso Me.Controls.Contains(shadow) Then Me.Controls.Remove(shadow)
                                            If Me.Controls.Contains(pnl) Then Me.Controls.Remove(pnl)
+                                           shadow.Dispose()
+                                           pnl.Dispose()
                                        End Sub
 
             AddHandler btnCancel.Click, Sub(s, ev)
@@ -681,6 +686,7 @@ Partial Public Class foodCourt
 
             UpdateCartUI() ' Ensure initial rebuild
         Catch ex As Exception
+            MsgBox("Cart Error: " & ex.Message)
         End Try
     End Sub
 
