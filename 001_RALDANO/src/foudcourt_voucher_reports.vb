@@ -125,8 +125,8 @@ Public Class foudcourt_voucher_reports
 
             End If
 
-            ' Runs before the default mode is checked. ClearAndDisableFields never touches
-            ' username_txt, so the read-only lock set here survives mode changes.
+            ' Runs before the default mode is checked. ClearAndDisableFields keeps username_txt
+            ' disabled for "deny" and "read", so the read-only lock set here survives mode changes.
             LoadPermission()
 
             lang_selection()
@@ -390,7 +390,7 @@ Public Class foudcourt_voucher_reports
 
             If paytypecomb.Text <> "" Then
                 If language = "AR" Then
-                    DateStr = DateStr & " and {voucher_payment_details.payment_type_name_ar} = '" & paytypecomb.Text.Replace("'", "''") & "' "
+                    DateStr = DateStr & " and {voucher_payment_details.payment_type_name} = '" & paytypecomb.Text.Replace("'", "''") & "' "
                 Else
                     DateStr = DateStr & " and {voucher_payment_details.payment_type_name} = '" & paytypecomb.Text.Replace("'", "''") & "' "
                 End If
@@ -584,7 +584,8 @@ Public Class foudcourt_voucher_reports
     End Sub
 
     ''' <summary>
-    ''' Despite the name, this re-enables every filter control except username_txt. Each mode
+    ''' Despite the name, this re-enables every filter control, and username_txt unless the
+    ''' permission is "deny" or "read". Each mode
     ''' handler then disables what it does not use. The customer combo keeps its text while
     ''' ledgerIdtxt is cleared, so no customer filter applies until a customer is picked again.
     ''' </summary>
@@ -606,6 +607,7 @@ Public Class foudcourt_voucher_reports
         invnotxt.Enabled = True
         paytypecomb.Enabled = True
         ledger_name_txt.Enabled = True
+        username_txt.Enabled = (userPermission <> "deny" AndAlso userPermission <> "read")
     End Sub
 
 
