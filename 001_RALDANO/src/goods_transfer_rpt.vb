@@ -14,6 +14,14 @@ Public Class goods_transfer_rpt
     End Function
 
     ''' <summary>
+    ''' Returns the English name behind the chosen item, or the typed text when nothing is chosen.
+    ''' </summary>
+    Private Function FilterValue(box As ComboBox) As String
+        If box.SelectedValue IsNot Nothing Then Return box.SelectedValue.ToString()
+        Return box.Text
+    End Function
+
+    ''' <summary>
     ''' Each of the three filters counts only when its box is non-empty. The eight branches cover
     ''' every empty and non-empty combination, so exactly one formula is always set before the
     ''' report opens.
@@ -28,20 +36,20 @@ Public Class goods_transfer_rpt
             ' With no filter chosen, only the date range limits the rows.
             report.CrystalReportViewer1.SelectionFormula = " {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
         ElseIf from_warehouse.Text <> "" And branch_comp.Text = "" And customercombo.Text = "" Then
-            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(from_warehouse.Text) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
+            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(FilterValue(from_warehouse)) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
         ElseIf from_warehouse.Text = "" And branch_comp.Text <> "" And customercombo.Text = "" Then
-            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.To branch EN}='" & FormulaText(branch_comp.Text) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
+            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.To branch EN}='" & FormulaText(FilterValue(branch_comp)) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
         ElseIf from_warehouse.Text = "" And branch_comp.Text = "" And customercombo.Text <> "" Then
-            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.customer_name_EN}='" & FormulaText(customercombo.Text) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
+            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.customer_name_EN}='" & FormulaText(FilterValue(customercombo)) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
 
         ElseIf from_warehouse.Text <> "" And branch_comp.Text <> "" And customercombo.Text = "" Then
-            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(from_warehouse.Text) & "' and {goods_transfer.To branch EN}='" & FormulaText(branch_comp.Text) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
+            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(FilterValue(from_warehouse)) & "' and {goods_transfer.To branch EN}='" & FormulaText(FilterValue(branch_comp)) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
         ElseIf from_warehouse.Text <> "" And branch_comp.Text <> "" And customercombo.Text <> "" Then
-            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(from_warehouse.Text) & "' and {goods_transfer.To branch EN}='" & FormulaText(branch_comp.Text) & "' and {goods_transfer.customer_name_EN}='" & FormulaText(customercombo.Text) & "' and {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
+            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(FilterValue(from_warehouse)) & "' and {goods_transfer.To branch EN}='" & FormulaText(FilterValue(branch_comp)) & "' and {goods_transfer.customer_name_EN}='" & FormulaText(FilterValue(customercombo)) & "' and {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
         ElseIf from_warehouse.Text <> "" And branch_comp.Text = "" And customercombo.Text <> "" Then
-            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(from_warehouse.Text) & "' and {goods_transfer.customer_name_EN}='" & FormulaText(customercombo.Text) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
+            report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.From Warehouse EN}='" & FormulaText(FilterValue(from_warehouse)) & "' and {goods_transfer.customer_name_EN}='" & FormulaText(FilterValue(customercombo)) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
         ElseIf from_warehouse.Text = "" And branch_comp.Text <> "" And customercombo.Text <> "" Then
-            report.CrystalReportViewer1.SelectionFormula = " {goods_transfer.To branch EN}='" & FormulaText(branch_comp.Text) & "' and {goods_transfer.customer_name_EN}='" & FormulaText(customercombo.Text) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
+            report.CrystalReportViewer1.SelectionFormula = " {goods_transfer.To branch EN}='" & FormulaText(FilterValue(branch_comp)) & "' and {goods_transfer.customer_name_EN}='" & FormulaText(FilterValue(customercombo)) & "' and  {goods_transfer.date} >= DateValue('" & s_fromdate & "') and {goods_transfer.date} <= DateValue('" & s_todate & "')"
         End If
 
 
@@ -60,26 +68,26 @@ Public Class goods_transfer_rpt
 
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
 
-            obj.gettable("select warehouseAR FROM [warehouse_master] order by id desc ")
+            obj.gettable("select warehouseAR, warehouseEN FROM [warehouse_master] order by id desc ")
             from_warehouse.DataSource = obj.dt
             from_warehouse.DisplayMember = "warehouseAR"
-            from_warehouse.ValueMember = "warehouseAR"
+            from_warehouse.ValueMember = "warehouseEN"
             ' Binding a DataSource selects the first row. Resetting to -1 leaves the box empty,
             ' which means "no filter" when the report is previewed.
             from_warehouse.SelectedIndex = -1
 
 
-            obj.gettable("select branch_name_ar FROM [branch_master] where Status='Yes' order by id asc ")
+            obj.gettable("select branch_name_ar, branch_name_en FROM [branch_master] where Status='Yes' order by id asc ")
             branch_comp.DataSource = obj.dt
             branch_comp.DisplayMember = "branch_name_ar"
-            branch_comp.ValueMember = "branch_name_ar"
+            branch_comp.ValueMember = "branch_name_en"
             branch_comp.SelectedIndex = -1
 
-            obj.gettable("select customer_name_AR FROM [customer_master]")
+            obj.gettable("select customer_name_AR, customer_name_EN FROM [customer_master]")
             obj.cmd.Parameters.Clear()
             customercombo.DataSource = obj.dt
             customercombo.DisplayMember = "customer_name_AR"
-            customercombo.ValueMember = "customer_name_AR"
+            customercombo.ValueMember = "customer_name_EN"
             customercombo.SelectedIndex = -1
         Else
 
