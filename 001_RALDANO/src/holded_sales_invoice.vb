@@ -105,8 +105,8 @@ Public Class holded_sales_invoice
                     End If
                     ' Ten query fields become nine grid cells because only one ledger name is
                     ' kept. Val gives 0 for empty or non-numeric text, so a NULL amount shows as
-                    ' 0.00, and "12.5" shows as "12.50".
-                    DataGridView1.Rows.Add(obj.dt.Rows(i).Item(0).ToString(), obj.dt.Rows(i).Item(1).ToString(), clientName, obj.dt.Rows(i).Item(4).ToString(), obj.dt.Rows(i).Item(5).ToString(), Format(Val(obj.dt.Rows(i).Item(6).ToString), "0.00"), Format(Val(obj.dt.Rows(i).Item(7).ToString), "0.00"), Format(Val(obj.dt.Rows(i).Item(8).ToString), "0.00"), Format(Val(obj.dt.Rows(i).Item(9).ToString), "0.00"))
+                    ' zero in the company's decimal format.
+                    DataGridView1.Rows.Add(obj.dt.Rows(i).Item(0).ToString(), obj.dt.Rows(i).Item(1).ToString(), clientName, obj.dt.Rows(i).Item(4).ToString(), obj.dt.Rows(i).Item(5).ToString(), Format(Val(obj.dt.Rows(i).Item(6).ToString), DecimalPoint), Format(Val(obj.dt.Rows(i).Item(7).ToString), DecimalPoint), Format(Val(obj.dt.Rows(i).Item(8).ToString), DecimalPoint), Format(Val(obj.dt.Rows(i).Item(9).ToString), DecimalPoint))
                 Next
                 ' Widths are only set when at least one row was loaded.
                 Dim dgvcmb As DataGridViewColumn
@@ -260,7 +260,7 @@ Public Class holded_sales_invoice
                         Else
                             companyBranchFilter = "(company = '" & CompanyId & "' or company is null)"
                         End If
-                        obj.execon("delete [holded_transaction] WHERE [voucher_no]='" & holdNo.Replace("'", "''") & "' and " & companyBranchFilter)
+                        obj.execon("delete [holded_transaction] WHERE [voucher_no]='" & holdNo.Replace("'", "''") & "' and [voucher_type_id]= '" & voucherId & "' and " & companyBranchFilter)
                         obj.execon("delete holded_invoice WHERE [voucher_no]='" & holdNo.Replace("'", "''") & "' and [voucher_type_id]= '" & voucherId & "' and " & GetCompanyBranchFilter(""))
                         ' With full-row selection, the selected row is the current row whose hold
                         ' number was used above.
