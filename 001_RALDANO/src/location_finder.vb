@@ -16,10 +16,8 @@ Public Class location_finder
         ' Warehouse and product names come from the AR or EN columns, so warehouse_combo text has
         ' to be in the same language as the branch chosen here.
         If language = "AR" Then
-            ' Only the combinations listed in this chain run a query. A barcode is searched only
-            ' when it is the sole filter, and a warehouse only alone or together with both
-            ' location and rack. Any other mix runs no query here, and the check below sees obj.dt
-            ' as the last gettable call left it.
+            ' The combinations listed in this chain each run their own query. Any other mix
+            ' falls through to the last branch, which applies every filter together.
             If Barcode_comp.Text = "" And warehouse_combo.Text = "" And location_combo.Text = "" And rack_combo.Text = "" Then
                 obj.gettable("SELECT [barcode],[product_name_ar]  ,c.warehousear   ,b.main_location ,b.Rack   FROM [product_master_quick_search] A inner join location_master B on a.location=b.id inner join warehouse_master c on c.ID=b.warehouse_id ")
 
@@ -35,6 +33,8 @@ Public Class location_finder
                 obj.gettable("SELECT [barcode],[product_name_ar]  ,c.warehousear   ,b.main_location ,b.Rack   FROM [product_master_quick_search] A inner join location_master B on a.location=b.id inner join warehouse_master c on c.ID=b.warehouse_id where b.main_location  like  @location ")
             ElseIf Barcode_comp.Text = "" And warehouse_combo.Text = "" And location_combo.Text = "" And rack_combo.Text <> "" Then
                 obj.gettable("SELECT [barcode],[product_name_ar]  ,c.warehousear   ,b.main_location ,b.Rack   FROM [product_master_quick_search] A inner join location_master B on a.location=b.id inner join warehouse_master c on c.ID=b.warehouse_id where b.Rack  like  @rack ")
+            Else
+                obj.gettable("SELECT [barcode],[product_name_ar]  ,c.warehousear   ,b.main_location ,b.Rack   FROM [product_master_quick_search] A inner join location_master B on a.location=b.id inner join warehouse_master c on c.ID=b.warehouse_id where barcode  like  @barcode and c.warehousear  like  @warehouse and b.main_location  like  @location and b.Rack  like  @rack ")
             End If
 
         Else
@@ -55,6 +55,8 @@ Public Class location_finder
                 obj.gettable("SELECT [barcode],[product_name_EN]  ,c.warehouseEN   ,b.main_location ,b.Rack   FROM [product_master_quick_search] A inner join location_master B on a.location=b.id inner join warehouse_master c on c.ID=b.warehouse_id where b.main_location  like  @location ")
             ElseIf Barcode_comp.Text = "" And warehouse_combo.Text = "" And location_combo.Text = "" And rack_combo.Text <> "" Then
                 obj.gettable("SELECT [barcode],[product_name_EN]  ,c.warehouseEN   ,b.main_location ,b.Rack   FROM [product_master_quick_search] A inner join location_master B on a.location=b.id inner join warehouse_master c on c.ID=b.warehouse_id where b.Rack  like  @rack ")
+            Else
+                obj.gettable("SELECT [barcode],[product_name_EN]  ,c.warehouseEN   ,b.main_location ,b.Rack   FROM [product_master_quick_search] A inner join location_master B on a.location=b.id inner join warehouse_master c on c.ID=b.warehouse_id where barcode  like  @barcode and c.warehouseEN  like  @warehouse and b.main_location  like  @location and b.Rack  like  @rack ")
             End If
 
         End If
@@ -133,8 +135,8 @@ Public Class location_finder
     End Sub
 
     ''' <summary>
-    ''' Blanking the other filters leaves the barcode as the only filled box, which is the only
-    ''' combination that searches by barcode.
+    ''' Blanking the other filters leaves the barcode as the only filled box, which is the
+    ''' combination that searches by barcode alone.
     ''' </summary>
     Private Sub Barcode_comp_GotFocus(sender As Object, e As EventArgs) Handles Barcode_comp.GotFocus
 
