@@ -35,9 +35,10 @@ Public Class location_master
             obj.cmd.Parameters.Clear()
             obj.cmd.Parameters.AddWithValue("@location", location_combo.Text)
             obj.cmd.Parameters.AddWithValue("@rack", rack_combo.Text)
-            ' This runs before the id lookup, so a save is refused whenever the location and rack
-            ' pair already exists, even for the same id.
-            obj.gettable("SELECT id FROM [location_master] WHERE main_location=@location AND  Rack=@rack")
+            obj.cmd.Parameters.AddWithValue("@id", location_idtxt.Text)
+            ' This runs before the id lookup, so a save is refused whenever another id already
+            ' holds the same location and rack pair.
+            obj.gettable("SELECT id FROM [location_master] WHERE main_location=@location AND  Rack=@rack AND id<>@id")
             If obj.dt.Rows.Count > 0 Then
                 MsgBox("This Rack Name already exist under this location")
 
@@ -50,6 +51,18 @@ Public Class location_master
                 ' save().
                 If obj.dt.Rows.Count > 0 Then
                     If MsgBox(inventory_management.save_msg, vbOKCancel) = vbOK Then
+                        obj.cmd.Parameters.Clear()
+                        obj.cmd.Parameters.AddWithValue("@warehouse", warehousecombo.Text)
+                        If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
+                            obj.gettable("select id FROM [warehouse_master] WHERE warehouseAR= @warehouse")
+                        Else
+                            obj.gettable("select id FROM [warehouse_master] WHERE warehouseen= @warehouse")
+                        End If
+                        If obj.dt.Rows.Count = 0 Then
+                            MessageBox.Show("Warehouse Name Missing..!!")
+                            warehousecombo.Focus()
+                            Exit Sub
+                        End If
                         obj.cmd.Parameters.Clear()
                         obj.cmd.Parameters.AddWithValue("@id", location_idtxt.Text)
                         obj.execon("delete location_master WHERE id=@id")
@@ -292,9 +305,9 @@ Public Class location_master
 
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
             obj.gettable("SELECT  a.[id]   ,[warehouseAR]  ,[main_location] ,[Rack] ,[remark] FROM [location_master] A inner join warehouse_master B on a.warehouse_id=b.id  ")
-            ' With no rows the grid is not rebound and keeps what it showed before.
+            ' The grid is always rebound, so an empty result clears what it showed before.
+            DataGridView2.DataSource = obj.dt
             If obj.dt.Rows.Count > 0 Then
-                DataGridView2.DataSource = obj.dt
                 With Me.DataGridView2
                     ' Widths are set by position: id, warehouse name, main location.
                     .Columns(0).Width = 50
@@ -304,8 +317,8 @@ Public Class location_master
             End If
         Else
             obj.gettable("SELECT  a.[id] ,[warehouseEN]  ,[main_location] ,[Rack] ,[remark] FROM [location_master] A inner join warehouse_master B on a.warehouse_id=b.id ")
+            DataGridView2.DataSource = obj.dt
             If obj.dt.Rows.Count > 0 Then
-                DataGridView2.DataSource = obj.dt
                 With Me.DataGridView2
                     .Columns(0).Width = 50
                     .Columns(1).Width = 150
