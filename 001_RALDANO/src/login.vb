@@ -213,6 +213,7 @@ Public Class login
                 usernametxt1.DropDownStyle = ComboBoxStyle.Simple
                 usernametxt1.Text = ""
                 ' Set default language
+                windows_lisplay_language = "English"
                 langcomb.Text = "English"
                 english_language()
 
@@ -313,14 +314,19 @@ Public Class login
                     End If
 
                     ' Check computer type for SQL Server
-                    obj.gettable("SELECT Computer_type FROM [Computer_settings]")
+                    obj.cmd.Parameters.Clear()
+                    obj.cmd.Parameters.AddWithValue("@system_name", System.Windows.Forms.SystemInformation.ComputerName)
+                    obj.gettable("SELECT Computer_type FROM [Computer_settings] where system_name =@system_name")
+                    obj.cmd.Parameters.Clear()
                     If obj.dt.Rows.Count > 0 Then
                         If obj.dt.Rows(0)(0).ToString = "POS" Then
                             inventory_management.shotcuts_toolstrip.Font = New Font("Segoe UI", 8, FontStyle.Regular)
                         End If
                     End If
                 Catch ex As Exception
-                    ' Silent error handling for better user experience
+                    ' Settings could not be loaded - stop the login
+                    MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
+                    Exit Sub
                 End Try
 
                 ' Check user credentials with a single query with OR condition
@@ -409,7 +415,9 @@ Public Class login
                         End If
                     End If
                 Catch ex As Exception
-                    ' Silent error - treat as failed login
+                    ' Report the error and stop the login
+                    MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
+                    Exit Sub
                 End Try
 
                 ' Process login result
