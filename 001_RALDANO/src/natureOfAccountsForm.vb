@@ -66,6 +66,7 @@ Public Class natureOfAccountsForm
 
 
                         Class_clearText.ClearTextBoxes(Me)
+                        id_number = ""
                     Else
                         obj.cmd.Parameters.Clear()
                         obj.cmd.Parameters.AddWithValue("@natureOfGroup_name", natureOfGroup_name_txt.Text)
@@ -145,7 +146,7 @@ Public Class natureOfAccountsForm
             buttonsClass.HideColumns(records_Gridview)
 
         Else
-            records_Gridview.DataSource = ""
+            records_Gridview.DataSource = Nothing
         End If
     End Sub
     Private Sub themes()
