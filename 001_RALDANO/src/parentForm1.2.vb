@@ -135,23 +135,30 @@ Partial Public Class parentForm1
         End If
 
         ' Fill the tab background with the selected color
-        e.Graphics.FillRectangle(New SolidBrush(backColor), e.Bounds)
+        Using backBrush As New SolidBrush(backColor)
+            e.Graphics.FillRectangle(backBrush, e.Bounds)
+        End Using
 
         ' Draw the text with a bold font
-        Dim font As New Font("Arial", 10, FontStyle.Bold) ' Make the font bold
+        Using font As New Font("Arial", 10, FontStyle.Bold) ' Make the font bold
         Dim stringSize As SizeF = e.Graphics.MeasureString(tab.Text, font)
 
         ' This centres the text, e.g. bounds width 100 and text width 60 puts it 20 px in from the
         ' left edge.
         Dim posX As Single = e.Bounds.X + (e.Bounds.Width - stringSize.Width) / 2
         Dim posY As Single = e.Bounds.Y + (e.Bounds.Height - stringSize.Height) / 2
-        e.Graphics.DrawString(tab.Text, font, New SolidBrush(textColor), posX, posY)
+        Using textBrush As New SolidBrush(textColor)
+            e.Graphics.DrawString(tab.Text, font, textBrush, posX, posY)
+        End Using
 
         ' Draw the bottom border if the tab is selected
         If TabControl1.SelectedIndex = e.Index Then
             ' The underline spans only the text width, 1 px above the tab's bottom edge.
-            e.Graphics.DrawLine(New Pen(Color.Black, 2), posX, e.Bounds.Bottom - 1, posX + stringSize.Width, e.Bounds.Bottom - 1)
+            Using borderPen As New Pen(Color.Black, 2)
+                e.Graphics.DrawLine(borderPen, posX, e.Bounds.Bottom - 1, posX + stringSize.Width, e.Bounds.Bottom - 1)
+            End Using
         End If
+        End Using
     End Sub
 
 
