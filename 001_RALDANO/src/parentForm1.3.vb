@@ -647,6 +647,15 @@ Partial Public Class parentForm1
         End Try
     End Sub
 
+    Private Sub ReleaseViewerReport()
+        Dim oldDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+        report.CrystalReportViewer1.ReportSource = Nothing
+        If oldDoc IsNot Nothing Then
+            oldDoc.Close()
+            oldDoc.Dispose()
+        End If
+    End Sub
+
     Private Sub stockRpt_btn_Click(sender As Object, e As EventArgs) Handles stockRpt_btn.Click
         Stock_report.MdiParent = Me
         Stock_report.Show()
@@ -666,6 +675,7 @@ Partial Public Class parentForm1
             conInfo = New CrystalDecisions.Shared.ConnectionInfo()
 
 
+            ReleaseViewerReport()
             rptDoc.Load(Application.StartupPath & "\reports\Category.rpt")
             ClassCrystalReport.ApplyReportLogon(rptDoc)
             report.CrystalReportViewer1.ReportSource = rptDoc
