@@ -320,7 +320,7 @@ Public Class paymentType
         ' The ledger lookup's @ledgerName is dropped before the save parameters are added, because
         ' the same command object runs the existence check and the write.
         obj.cmd.Parameters.Clear()
-        obj.cmd.Parameters.AddWithValue("@id", id_number)
+        obj.cmd.Parameters.AddWithValue("@id", If(String.IsNullOrEmpty(id_number), 0, CInt(id_number)))
         obj.cmd.Parameters.AddWithValue("@payment_type_name", PaymentTypeENtxt.Text)
         obj.cmd.Parameters.AddWithValue("@payment_type_name_ar", PaymentTypeARtxt.Text)
         obj.cmd.Parameters.AddWithValue("@status", status)
@@ -397,7 +397,7 @@ Public Class paymentType
     Private Sub clear()
         PaymentTypeENtxt.Text = ""
         PaymentTypeARtxt.Text = ""
-        savebtn.Enabled = True
+        savebtn.Enabled = userPermission <> "deny" AndAlso userPermission <> "read"
         id_number = ""
         Me.ActiveControl = PaymentTypeENtxt
     End Sub
