@@ -149,6 +149,7 @@ Partial Public Class sales_invoice_POS
                         End If
                         lineAmount = newGross - newLineDisc
                         row.Cells("Amount").Value = Format(Val(lineAmount), DecimalPoint)
+                        isItemTotalEdited = False
                     End If
                 End If
             End If
@@ -162,7 +163,7 @@ Partial Public Class sales_invoice_POS
                     igstamount = (lineAmount * igstrate) / (100 + totalTaxRate)
                     cessamount = (lineAmount * cessPercent) / (100 + totalTaxRate)
                 End If
-                ' In backward mode the typed Item_total stays as entered.
+                ' In backward mode the typed Item_total stays as entered unless the minimum price was enforced.
                 If Not isItemTotalEdited Then
                     itemTotal = lineAmount
                 End If
