@@ -322,7 +322,7 @@ Partial Public Class sales_invoice_POS
                 If Class_sharedData.Shoptype = "Workshop" Or Class_sharedData.Shoptype = "Spare Parts" Then
                     If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Then
                         ' Only the first vehicle found is shown, and none blanks the field.
-                        obj.gettable($"SELECT   [vehicleNumber] FROM [{vehicleTransTableName}] A inner join [vehicle_master] B on A.[vehicleId]=b.id where  voucher_no='" & Replace(voucherNumber, "'", "''") & "'")
+                        obj.gettable($"SELECT   [vehicleNumber] FROM [{vehicleTransTableName}] A inner join [vehicle_master] B on A.[vehicleId]=b.id where  voucher_no='" & Replace(voucherNumber, "'", "''") & $"' and {GetCompanyBranchFilter("b")}")
                         If obj.dt.Rows.Count > 0 Then VehicleNumber_txt.Text = obj.dt.Rows(0)(0).ToString() Else VehicleNumber_txt.Text = ""
                     End If
                 End If
@@ -393,10 +393,14 @@ Partial Public Class sales_invoice_POS
                 notification.Show()
                 notification.Label2.Text = obj.dt.Rows(0)(1).ToString()
                 notification.Label3.Text = obj.dt.Rows(0)(2).ToString()
-                ' Only the first return row counts. When its net amount equals this invoice's net
-                ' the invoice is fully returned, as with 115 against 115. With 50 against 115 it
-                ' is partial and does not lock.
-                If Val(notification.Label3.Text) = Val(Netamttxt.Text) Then
+                ' The net amounts of all return rows are added. When the total equals this
+                ' invoice's net the invoice is fully returned, as with 115 against 115. With 50
+                ' against 115 it is partial and does not lock.
+                Dim returnedTotal As Decimal = 0D
+                For Each returnRow As DataRow In obj.dt.Rows
+                    returnedTotal += CDec(Val(returnRow(2).ToString()))
+                Next
+                If returnedTotal = CDec(Val(Netamttxt.Text)) Then
                     checkreturn = "Returned"
                     If language = "AR" Then
                         notification.Label1.Text = "تم إرجاع الفاتورة"
