@@ -125,9 +125,8 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_0_btn_Click(sender As Object, e As EventArgs) Handles No_0_btn.Click
-        ' This is a string comparison: an empty box sorts below "0", so the first digit replaces
-        ' the text, and later digits are appended.
-        If lastTextBox.Text >= "0" Then
+        ' An empty box takes the first digit as its text, and later digits are appended.
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "0"
         Else
             lastTextBox.Text = "0"
@@ -135,7 +134,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_1_btn_Click(sender As Object, e As EventArgs) Handles No_1_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "1"
         Else
             lastTextBox.Text = "1"
@@ -143,7 +142,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_2_btn_Click(sender As Object, e As EventArgs) Handles No_2_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "2"
         Else
             lastTextBox.Text = "2"
@@ -151,7 +150,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_3_btn_Click(sender As Object, e As EventArgs) Handles No_3_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "3"
         Else
             lastTextBox.Text = "3"
@@ -159,7 +158,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_4_btn_Click(sender As Object, e As EventArgs) Handles No_4_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "4"
         Else
             lastTextBox.Text = "4"
@@ -167,7 +166,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_5_btn_Click(sender As Object, e As EventArgs) Handles No_5_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "5"
         Else
             lastTextBox.Text = "5"
@@ -175,7 +174,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_6_btn_Click(sender As Object, e As EventArgs) Handles No_6_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "6"
         Else
             lastTextBox.Text = "6"
@@ -183,7 +182,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_7_btn_Click(sender As Object, e As EventArgs) Handles No_7_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "7"
         Else
             lastTextBox.Text = "7"
@@ -191,7 +190,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_8_btn_Click(sender As Object, e As EventArgs) Handles No_8_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "8"
         Else
             lastTextBox.Text = "8"
@@ -199,7 +198,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Private Sub No_9_btn_Click(sender As Object, e As EventArgs) Handles No_9_btn.Click
-        If lastTextBox.Text >= "0" Then
+        If lastTextBox.Text <> "" Then
             lastTextBox.Text += "9"
         Else
             lastTextBox.Text = "9"
@@ -496,9 +495,10 @@ Partial Public Class sales_invoice_POS
                                     row.Cells("sgst_rate").Value = Val(obj.dt.Rows(0)("sgst_rate").ToString())
                                     row.Cells("igstrate").Value = Val(obj.dt.Rows(0)("igst_rate").ToString())
                                     row.Cells("cessRate").Value = Val(obj.dt.Rows(0)("cess_rate").ToString())
-                                    ' For example, a price of 100 at a vat_cgst_rate of 15 gives
-                                    ' an inclusive price of 115.
-                                    Dim incl_price As Decimal = final_price + (final_price * vat_cgst_rate / 100)
+                                    ' For example, a price of 100 at a combined tax rate of 15
+                                    ' gives an inclusive price of 115.
+                                    Dim totaltax_rate As Decimal = vat_cgst_rate + Val(row.Cells("sgst_rate").Value) + Val(row.Cells("igstrate").Value) + Val(row.Cells("cessRate").Value)
+                                    Dim incl_price As Decimal = final_price + (final_price * totaltax_rate / 100)
                                     If inclusiveTaxPrice_checkbox.Checked = True Then
                                         row.Cells("Price").Value = Format(Val(incl_price), DecimalPoint)
                                     Else
