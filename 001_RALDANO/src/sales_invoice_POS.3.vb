@@ -29,9 +29,12 @@ Partial Public Class sales_invoice_POS
             Dim fontgr = obj.dt.Rows(0)(5).ToString()
 
             Group_fontName = obj.dt.Rows(0)(6).ToString()
-            ' This sits outside any Try, so an empty or non-numeric size throws and stops the rest
-            ' of buttonSize from loading.
-            Group_fontsize = CSng(obj.dt.Rows(0)(7).ToString())
+            ' An empty or non-numeric size leaves the earlier value, so the rest of buttonSize
+            ' still loads.
+            Dim groupSize As Single
+            If Single.TryParse(obj.dt.Rows(0)(7).ToString(), groupSize) Then
+                Group_fontsize = groupSize
+            End If
 
             ' Handle font style parsing
             Try
@@ -53,6 +56,8 @@ Partial Public Class sales_invoice_POS
                     Dim parts = backgr.Split(","c)
                     If parts.Length = 3 Then
                         Group_backcolor = System.Drawing.Color.FromArgb(CInt(parts(0)), CInt(parts(1)), CInt(parts(2)))
+                    Else
+                        Group_backcolor = System.Drawing.Color.Empty
                     End If
                 End If
             Catch ex As Exception
@@ -66,6 +71,8 @@ Partial Public Class sales_invoice_POS
                     Dim parts = fontgr.Split(","c)
                     If parts.Length = 3 Then
                         Group_fontcolor = System.Drawing.Color.FromArgb(CInt(parts(0)), CInt(parts(1)), CInt(parts(2)))
+                    Else
+                        Group_fontcolor = System.Drawing.Color.Empty
                     End If
                 End If
             Catch ex As Exception
