@@ -35,7 +35,16 @@ Partial Public Class sales_invoice_POS
 
         End If
 
+        Dim oldTiles(GunaLinePanel3.Controls.Count - 1) As Control
+        GunaLinePanel3.Controls.CopyTo(oldTiles, 0)
         GunaLinePanel3.Controls.Clear()
+        For Each oldTile As Control In oldTiles
+            For Each part As Control In oldTile.Controls
+                Dim oldPic As GunaPictureBox = TryCast(part, GunaPictureBox)
+                If oldPic IsNot Nothing AndAlso oldPic.Image IsNot Nothing Then oldPic.Image.Dispose()
+            Next
+            oldTile.Dispose()
+        Next
         GunaLinePanel3.HorizontalScroll.Enabled = False
         GunaLinePanel3.HorizontalScroll.Visible = False
         GunaLinePanel3.AutoScroll = True
@@ -77,7 +86,11 @@ Partial Public Class sales_invoice_POS
             For i As Integer = 0 To obj.dt.Rows.Count - 1
 
                 Dim dynamicPanel As New Guna.UI.WinForms.GunaElipsePanel
-                dynamicPanel.Location = New Point(box_x, box_y)
+                If language = "AR" Then
+                    dynamicPanel.Location = New Point(CInt(box_x - item_width), box_y)
+                Else
+                    dynamicPanel.Location = New Point(box_x, box_y)
+                End If
 
                 Dim tax_rate As Decimal
                 tax_rate = Val(obj.dt.Rows(i)(6).ToString)
@@ -165,9 +178,12 @@ Partial Public Class sales_invoice_POS
                     dynamicPictureBox.BaseColor = Color.White
 
                     Dim imagg() As Byte = obj.dt.Rows(i)(5)
-                    Dim STREAM As New MemoryStream(imagg)
-                    ' The thumbnail is always 103 x 60, whatever the tile size.
-                    dynamicPictureBox.Image = Image.FromStream(STREAM).GetThumbnailImage(103, 60, Nothing, 0)
+                    Using STREAM As New MemoryStream(imagg)
+                        Using fullImage As Image = Image.FromStream(STREAM)
+                            ' The thumbnail is always 103 x 60, whatever the tile size.
+                            dynamicPictureBox.Image = fullImage.GetThumbnailImage(103, 60, Nothing, 0)
+                        End Using
+                    End Using
                     dynamicPanel.Controls.Add(dynamicPictureBox)
                 End If
 
