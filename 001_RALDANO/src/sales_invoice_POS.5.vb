@@ -140,7 +140,8 @@ Partial Public Class sales_invoice_POS
                         Dim disc As Decimal = Val(row.Cells("Discount").Value)
 
 
-                        Dim row_amount As Decimal = (new_qty * current_price) - disc
+                        Dim row_disc_total As Decimal = If(row_disc_type = "%", (new_qty * current_price * disc) / 100, disc)
+                        Dim row_amount As Decimal = (new_qty * current_price) - row_disc_total
 
                         row.Cells("Amount").Value = Format(Val(row_amount), DecimalPoint)
 
