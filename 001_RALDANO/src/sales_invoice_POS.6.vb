@@ -1,12 +1,14 @@
 Partial Public Class sales_invoice_POS
     Inherits System.Windows.Forms.Form
 
+    Private lastHoldFailed As Boolean = False
+
 
 #Region "Generate Next Sequential Invoice Voucher Number"
     ''' <summary>
     ''' Reserves the next invoice number for Parent_Voucher and shows it on invoicenotxt. It also
     ''' sets VoucherNo, INV_ABR and new_number, and sets isVoucherNumberAllocated to True. Any
-    ''' exception still returns a number and sets the flag; see the Catch.
+    ''' exception clears the flag and is rethrown; see the Catch.
     ''' </summary>
     Public Function AllocateNextVoucherNumber() As String
 
@@ -145,13 +147,13 @@ FOR UPDATE;
 
         Catch ex As Exception
             ' Keeps whatever number the label already holds. newnumber() runs only when the label
-            ' is empty, and the flag is set either way.
+            ' is empty, and the flag is cleared either way before the exception is rethrown.
             If String.IsNullOrEmpty(invoicenotxt.Text) Then
                 newnumber()
             End If
             VoucherNo = invoicenotxt.Text
-            isVoucherNumberAllocated = True
-            Return invoicenotxt.Text
+            isVoucherNumberAllocated = False
+            Throw
         End Try
 
         ' Reached only when the SQL Server batch returns no rows; the label is left unchanged.
@@ -379,8 +381,10 @@ FOR UPDATE;
                         invoicenotxt.Text = "1"
                     End If
                     hold()
-                    ' clear() runs only after the user confirms and hold() has been attempted.
-                    clear()
+                    ' clear() runs only after the user confirms and hold() has succeeded.
+                    If Not lastHoldFailed Then
+                        clear()
+                    End If
                 End If
             End If
         Catch ex As Exception
@@ -392,6 +396,7 @@ FOR UPDATE;
     ''' Save_Transaction.
     ''' </summary>
     Public Sub hold()
+        lastHoldFailed = False
         Try
             insertParameters()
             obj.cmd.Connection = obj.getconn()
@@ -435,6 +440,7 @@ FOR UPDATE;
             Save_Transaction("holdBtn", hodededVoucherID)
 
         Catch ex As Exception
+            lastHoldFailed = True
             MsgBox("Error: " & ex.Source + ": " + ex.Message, , "Connection Error !!")
         Finally
             If obj.cmd.Transaction Is Nothing AndAlso obj.con IsNot Nothing AndAlso obj.con.State = ConnectionState.Open Then
