@@ -179,9 +179,10 @@ Partial Public Class sales_invoice_POS
                     cr_no = drv("cr_no").ToString()
 
                     ' These checks only reject values that are non-empty and shorter than the
-                    ' minimum. Empty or longer values pass, and the characters are not checked to
+                    ' minimum, except the tax number, which must be exactly 15 long. Empty values
+                    ' pass, other longer values pass, and the characters are not checked to
                     ' be digits.
-                    If tax_id <> "" AndAlso tax_id.Length < 15 Then
+                    If tax_id <> "" AndAlso tax_id.Length <> 15 Then
                         If language = "AR" Then
                             MessageBox.Show("يجب أن يتكون الرقم الضريبي من 15 رقمًا.", "Validation Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Else
@@ -423,14 +424,14 @@ Partial Public Class sales_invoice_POS
                 obj.execon("delete [" & TransactionTableName & "] WHERE voucher_no='" + voucherNo + "' and " + GetCompanyBranchFilter(""))
                 obj.execon("delete [" & InvoiceTableName & "] WHERE voucher_no='" + voucherNo + "' and " + GetCompanyBranchFilter(""))
                 If InvoiceQRTableName <> "" Then
-                    obj.execon("delete [" & InvoiceQRTableName & "]  WHERE voucher_no='" + voucherNo + "'")
+                    obj.execon("delete [" & InvoiceQRTableName & "]  WHERE voucher_no='" + voucherNo + "' and " + GetCompanyBranchFilter(""))
                 End If
 
                 ' Vehicle rows are deleted only for these shop types, and only for Sales Invoice
                 ' or Credit Note.
                 If Class_sharedData.Shoptype = "Workshop" Or Class_sharedData.Shoptype = "Spare Parts" Then 'Vehicle related data deleting If shoptype is workshop or spare parts
                     If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Then
-                        obj.execon("delete [" & vehicleTransTableName & "] WHERE voucher_no='" + voucherNo + "' ")
+                        obj.execon("delete [" & vehicleTransTableName & "] WHERE voucher_no='" + voucherNo + "' and vehicleId in (select id from [vehicle_master] where " + GetCompanyBranchFilter("") + ")")
                     End If
                 End If
             End If
