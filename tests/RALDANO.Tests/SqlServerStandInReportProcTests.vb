@@ -258,4 +258,24 @@ Public Class SqlServerStandInReportProcTests
         Dim ies = Proc("sp_Income_and_Expenditure_Report_Summary", "@fromDate", fromDate.ToString("yyyy-MM-dd"), "@toDate", toDate.ToString("yyyy-MM-dd"), "@company", 1, "@branch", DBNull.Value, "@financialYear", 1)
         Assert.Equal(1300D, CDec(ies.Rows(0)("net_sales_total")))
     End Sub
+
+    ' A credit sale saved with no payment lines (nothing paid, all of it due), dated in a year of its own
+    ' and removed again: the cash flow and the income and expenditure report count its 200 once.
+    <Fact>
+    Public Sub CreditSaleWithoutPaymentLinesIsCountedOnce()
+        Prepare()
+        Dim obj As New Class1
+        obj.cmd.Parameters.AddWithValue("@client", customerB)
+        obj.cmd.Parameters.AddWithValue("@date", day.AddYears(3))
+        obj.execon("INSERT INTO [Sales_invoice] ([company], [branch], [voucher_no], [invoice_type], [client], [date], [time], [sub_total], [gross_amt], [net_amt], [Net_payable], [paid_amt], [bal_amt], [financial_year], [username], [voucher_type_id]) " &
+                   "VALUES (1, 1, 'RPT-6', 2, @client, @date, '10:00:00', 200, 200, 200, 200, 0, 200, 1, 1, 2)")
+        Try
+            Dim flow = New CashFlowReport().GetCashFlowData(fromDate.AddYears(3), toDate.AddYears(3))
+            Assert.Equal(200D, CDec(Row(flow, "particulars", "Total Sales")("credit")))
+            Dim ie = Proc("sp_Income_and_Expenditure_Report", "@fromDate", fromDate.AddYears(3).ToString("yyyy-MM-dd"), "@toDate", toDate.AddYears(3).ToString("yyyy-MM-dd"), "@company", 1, "@branch", DBNull.Value, "@financialYear", 1)
+            Assert.Equal(200D, CDec(Row(ie, "inc_particulars", "Total Sales")("inc_total")))
+        Finally
+            obj.execon("DELETE FROM [Sales_invoice] WHERE [voucher_no] = 'RPT-6'")
+        End Try
+    End Sub
 End Class
