@@ -278,4 +278,22 @@ Public Class SqlServerStandInReportProcTests
             obj.execon("DELETE FROM [Sales_invoice] WHERE [voucher_no] = 'RPT-6'")
         End Try
     End Sub
+
+    ' A purchase return from a supplier rounded up by 0.40 (removed again): the journal's round-off pair
+    ' is the mirror of a purchase's, Dr the supplier and Cr Round Off.
+    <Fact>
+    Public Sub PurchaseReturnRoundedUpDebitsTheSupplier()
+        Prepare()
+        Dim obj As New Class1
+        obj.cmd.Parameters.AddWithValue("@client", customerB)
+        obj.cmd.Parameters.AddWithValue("@date", day.AddYears(3))
+        obj.execon("INSERT INTO [purchase_return] ([company], [branch], [voucher_no], [invoice_type], [client], [date], [time], [sub_total], [gross_amt], [net_amt], [rounding_off], [Net_payable], [paid_amt], [bal_amt], [financial_year], [username], [voucher_type_id]) " &
+                   "VALUES (1, 1, 'RPT-PR1', 2, @client, @date, '10:00:00', 99.6, 99.6, 99.6, 0.4, 100, 0, 100, 1, 1, 4)")
+        Try
+            obj.gettable("SELECT [ledger_name], [accountsMode] FROM [journal_entry] WHERE [entry_from_no] = 'RPT-PR1' AND [accountBatchNo] = '5' ORDER BY [accountsMode] DESC")
+            Assert.Equal({customerB & " Dr", Ledger("Round Off") & " Cr"}, obj.dt.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString() & " " & r(1).ToString()).ToArray())
+        Finally
+            obj.execon("DELETE FROM [purchase_return] WHERE [voucher_no] = 'RPT-PR1'")
+        End Try
+    End Sub
 End Class
