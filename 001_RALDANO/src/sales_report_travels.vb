@@ -36,8 +36,7 @@ Public Class sales_report_travels
             Dim frmonittime As String = ClassFormControls.FormatDisplayDate(fromdate.Value)
             Dim tomonittime As String = ClassFormControls.FormatDisplayDate(todate.Value)
 
-            ' When both a supplier and a customer are chosen, no branch matches and the viewer
-            ' keeps whatever selection formula it already had.
+            ' When both a supplier and a customer are chosen, both names filter the records.
             If suppliercombo.Text = "" And customercombo.Text = "" Then
 
                 ' Both date bounds are inclusive, so a single-day range still returns that day's
@@ -47,10 +46,12 @@ Public Class sales_report_travels
                 ' Doubling single quotes keeps a name inside the Crystal string literal; for
                 ' example, O'Neil becomes 'O''Neil'. Suppliers are matched on account_ledger_view
                 ' while customers are matched on account_ledger.
-                report.CrystalReportViewer1.SelectionFormula = "{account_ledger_view.ledger_name}='" & Replace(suppliercombo.Text, "'", "''") & "'" & " " & " and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
+                report.CrystalReportViewer1.SelectionFormula = "{account_ledger_view.ledger_name}='" & Replace(LedgerFilterName(suppliercombo), "'", "''") & "'" & " " & " and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
 
             ElseIf suppliercombo.Text = "" And customercombo.Text <> "" Then
-                report.CrystalReportViewer1.SelectionFormula = "{account_ledger.ledger_name}='" & Replace(customercombo.Text, "'", "''") & "'" & " and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
+                report.CrystalReportViewer1.SelectionFormula = "{account_ledger.ledger_name}='" & Replace(LedgerFilterName(customercombo), "'", "''") & "'" & " and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
+            Else
+                report.CrystalReportViewer1.SelectionFormula = "{account_ledger_view.ledger_name}='" & Replace(LedgerFilterName(suppliercombo), "'", "''") & "' and {account_ledger.ledger_name}='" & Replace(LedgerFilterName(customercombo), "'", "''") & "' and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
             End If
             reportshow()
 
@@ -59,6 +60,16 @@ Public Class sales_report_travels
             MsgBox("Error: " + ex.Source + ": " + ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The English ledger name behind an Arabic list entry; the report compares English names.
+    ''' </summary>
+    Private Function LedgerFilterName(combo As ComboBox) As String
+        If language = "AR" AndAlso combo.SelectedValue IsNot Nothing Then
+            Return combo.SelectedValue.ToString()
+        End If
+        Return combo.Text
+    End Function
 
     ''' <summary>
     ''' Builds a new report document and shows it in the shared report viewer. It relies on the
@@ -127,11 +138,11 @@ Public Class sales_report_travels
 
             ' AND binds tighter than OR, so the 'Cash A/c' ledger is listed whatever its status or
             ' group. GROUP BY removes duplicate names.
-            obj.gettable("SELECT   [ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' group by [ledger_name_ar]")
+            obj.gettable("SELECT   [ledger_name_ar], [ledger_name] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' group by [ledger_name_ar], [ledger_name]")
             obj.cmd.Parameters.Clear()
             customercombo.DataSource = obj.dt
             customercombo.DisplayMember = "ledger_name_ar"
-            customercombo.ValueMember = "ledger_name_ar"
+            customercombo.ValueMember = "ledger_name"
             ' Starting with no selection leaves Text empty, so previewing without a choice applies
             ' only the date filter.
             customercombo.SelectedIndex = -1
@@ -151,11 +162,11 @@ Public Class sales_report_travels
 
         If language = "AR" Then
 
-            obj.gettable("SELECT   [ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c' group by [ledger_name_ar]")
+            obj.gettable("SELECT   [ledger_name_ar], [ledger_name] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where status='1' and B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c' group by [ledger_name_ar], [ledger_name]")
             obj.cmd.Parameters.Clear()
             suppliercombo.DataSource = obj.dt
             suppliercombo.DisplayMember = "ledger_name_ar"
-            suppliercombo.ValueMember = "ledger_name_ar"
+            suppliercombo.ValueMember = "ledger_name"
             suppliercombo.SelectedIndex = -1
         Else
 
