@@ -1146,6 +1146,8 @@ Public Class daybook
             obj.gettable("select userid  FROM [user_master] where username= @username and " & GetCompanyBranchFilter(""))
             If obj.dt.Rows.Count > 0 Then
                 data_userid = obj.dt.Rows(0).Item(0).ToString
+            Else
+                data_userid = 0
             End If
         End If
 
