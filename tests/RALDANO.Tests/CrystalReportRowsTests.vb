@@ -64,4 +64,34 @@ Public Class CrystalReportRowsTests
                         End Sub)
         Assert.Equal({"SM050"}, listed)
     End Sub
+
+    <Fact>
+    Public Sub GoodsTransferReportInArabicListsTheTransfersOfTheChosenWarehouse()
+        Dim shown As New List(Of String)
+        Dim listed As String() = Nothing
+        SignedIn(shown, Sub(im)
+                            ' a warehouse with both names and a transfer out of it today, as the transfer screen keeps them
+                            Exec("DELETE FROM [Warehouse_stock] WHERE [Transaction_no] = 9101")
+                            Exec("DELETE FROM [warehouse_master] WHERE [ID] = 9101")
+                            Exec("INSERT INTO [warehouse_master] ([ID], [warehouseEN], [warehouseAR], [status], [company], [branch]) VALUES (9101, 'GT Store', N'مخزن النقل', 1, 1, 1)")
+                            Exec("INSERT INTO [Warehouse_stock] ([Transaction_no], [barcode], [date], [Qty], [From_warehouse], [status]) VALUES (9101, 'GT100', @p0, 5, 9101, 'Open')", Date.Today)
+                            ' REPORTS > GOODS TRANSFER DETAILS in Arabic, the warehouse chosen by its Arabic name
+                            Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel5")
+                            Dim lang = label.Text
+                            label.Text = "AR"
+                            Try
+                                Menu(im, "GoodsTransferDetailsToolStripMenuItem")
+                                Dim g = Screen(Of goods_transfer_rpt)()
+                                Dim box = Field(Of ComboBox)(g, "from_warehouse")
+                                box.SelectedIndex = box.FindStringExact("مخزن النقل")
+                                Click(g, "Priviewbtn")
+                                Dim grid = Controls(Field(Of Control)(Screen(Of report)(), "CrystalReportViewer1")).OfType(Of DataGridView)().Single()
+                                listed = CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("barcode"))).ToArray()
+                                DisposeScreen(g)
+                            Finally
+                                label.Text = lang
+                            End Try
+                        End Sub)
+        Assert.Equal({"GT100"}, listed)
+    End Sub
 End Class
