@@ -101,4 +101,63 @@ Public Class RestaurantScreenTests
         Assert.Equal("Parcel", Scalar("SELECT [serve_type] FROM [KOT_ExtraFields] WHERE [voucher_no] = '" & kotNo & "'"))
         Assert.Equal(kotNo, Scalar("SELECT [order_no] FROM [Sales_invoice] WHERE [voucher_no] = '" & billNo & "' AND [net_amt] = 34.5"))
     End Sub
+
+    ''' <summary>
+    ''' An item whose variations the sale screen offers in a chooser: the card and the chooser show a price of
+    ''' 1,000 and more in full, and the variation tapped in the chooser is the one added to the cart.
+    ''' </summary>
+    <Fact>
+    Public Sub VariationTappedInTheChooserIsAddedAndPricesOfAThousandShowInFull()
+        UseTestDatabase()
+        Exec("UPDATE [settings] SET [shop_type] = @p0", "Restaurant")
+        Dim f As New login()
+        Try
+            Using AnswerOk()
+                SignIn(f)
+                Dim p = Class_sharedData.MainForm
+                Click(Field(Of Button)(p, "itemMaserMainBtn"))
+                Click(Field(Of Button)(p, "dynamicTestBtn2"))
+                Dim gm = Opened(Of ItemGroupMaster)()
+                Field(Of TextBox)(gm, "group_name_en").Text = "Steaks R7"
+                Field(Of ComboBox)(gm, "vat_cgst_comp").Text = "Tax 15 %"
+                Click(Field(Of Button)(gm, "savebtn"))
+                gm.Close()
+                Click(Field(Of Button)(p, "itemMaserMainBtn"))
+                Click(Field(Of Button)(p, "dynamicTestBtn1"))
+                Dim im = Opened(Of ItemMaster)()
+                Field(Of TextBox)(im, "item_name_en_txt").Text = "Steak R7"
+                Field(Of ComboBox)(im, "groupCombo").Text = "Steaks R7"
+                Field(Of CheckBox)(im, "variantPopupCheckbox").Checked = True
+                Dim grid = Field(Of DataGridView)(im, "variationsGrid")
+                grid.Rows.Add()
+                For Each v In {({"Family", "1000"}), ({"Single", "20"})}
+                    Dim row = grid.Rows(If(v(0) = "Family", 0, 1))
+                    row.Cells("variation").Value = v(0)
+                    row.Cells("unit").Value = "Plate"
+                    row.Cells("sale_price").Value = v(1)
+                Next
+                Click(Field(Of Button)(im, "savebtn"))
+                im.Close()
+
+                Click(Field(Of Button)(p, "saleButton"))
+                Dim fc = Opened(Of foodCourt)()
+                Click(Field(Of Control)(fc, "SideButtonFlowLayoutPanel").Controls.OfType(Of Button)().First(Function(b) b.Text = "Steaks R7"))
+                Dim card = Field(Of Control)(fc, "itemPanel").Controls.Cast(Of Control)().First(Function(c) c.Controls.Cast(Of Control)().Any(Function(l) l.Text = "Steak R7"))
+                Assert.Contains(card.Controls.Cast(Of Control)(), Function(l) l.Text = "SR : 1150")
+                Click(card)
+                Dim labels = Controls(fc).OfType(Of Label)().ToList()
+                Assert.Contains(labels, Function(l) l.Text = "SR 1150.00")
+                Click(labels.First(Function(l) l.Text = "Single"))
+                Click(Controls(fc).OfType(Of Button)().First(Function(b) b.Text.StartsWith("Add to Cart")))
+                Assert.Equal("23.00", Field(Of Control)(fc, "net_amt_label").Text)
+                fc.Close()
+            End Using
+        Finally
+            Exec("DELETE FROM [item_menu] WHERE [parrent_item] IN (SELECT [Id] FROM [item_master] WHERE [item_name_EN] = @p0)", "Steak R7")
+            Exec("DELETE FROM [item_master] WHERE [item_name_EN] = @p0", "Steak R7")
+            Exec("DELETE FROM [Item_group_master] WHERE [Group_name_en] = @p0", "Steaks R7")
+            DisposeDialogs()
+            If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
+        End Try
+    End Sub
 End Class
