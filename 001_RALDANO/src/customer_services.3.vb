@@ -651,7 +651,7 @@ Partial Public Class customer_services
         ' The search runs again on every key release. Empty text hides the list instead of
         ' matching every customer.
         If Mobile_notxt.Text = "" Then
-            DataGridView2.DataSource = ""
+            DataGridView2.DataSource = Nothing
             DataGridView2.Visible = False
         Else
             obj.cmd.Parameters.Clear()
@@ -683,7 +683,7 @@ Partial Public Class customer_services
             Else
 
                 DataGridView2.Visible = False
-                DataGridView2.DataSource = ""
+                DataGridView2.DataSource = Nothing
             End If
 
         End If
