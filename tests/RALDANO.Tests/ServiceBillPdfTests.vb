@@ -54,6 +54,33 @@ Public Class ServiceBillPdfTests
                                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A ticket number typed that no ticket has yet: the screen gives the ticket the next free number, and
+    ''' the item is saved under that number.
+    ''' </summary>
+    <Fact>
+    Public Sub TypedNewTicketNumberSavesTheItemUnderTheNextFreeNumber()
+        Dim shown As New List(Of String)
+        SignedIn("Super Market", "theme2", shown, Sub(pf)
+                                      Raise(pf, "seviceBtn_Click", EventArgs.Empty)
+                                      Dim cs = Application.OpenForms.OfType(Of customer_services)().Last()
+                                      Try
+                                          Dim box = Field(Of TextBox)(cs, "ticket_no_txt")
+                                          box.Text = CStr(CInt(box.Text) + 40)
+                                          Field(Of Control)(cs, "client_combobox").Text = "Salma Phones"
+                                          Field(Of Control)(cs, "Mobile_notxt").Text = "0500000202"
+                                          Field(Of Control)(cs, "product_name_comp").Text = "Galaxy A5"
+                                          Field(Of Control)(cs, "sn_txt").Text = "SN-A5-41"
+                                          Field(Of Control)(cs, "received_by_comp").Text = "admin"
+                                          Field(Of Control)(cs, "assigned_comp").Text = "admin"
+                                          Click(cs, "add_btn1")
+                                          Assert.Equal(box.Text, Convert.ToString(Scalar("SELECT [ticket_no] FROM [services_front_desk] WHERE [sn] = 'SN-A5-41'")))
+                                      Finally
+                                          DisposeScreen(cs)
+                                      End Try
+                                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub BillEntryIsSavedUnderItsNumberWithTheVatWorkedOut()
         Dim shown As New List(Of String)
