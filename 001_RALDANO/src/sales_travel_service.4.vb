@@ -185,9 +185,9 @@ Partial Public Class sales_travel_service
 
     End Sub
     Private Sub edit_bill()
-        obj.gettable("SELECT max([bill_no])  FROM [sales_travel_agency]")
+        obj.gettable("SELECT max(cast(bill_no as INT))  FROM [sales_travel_agency]")
         ' Numbers above the highest saved bill are refused before the empty check runs.
-        If Edittxt.Text > obj.dt.Rows(0).Item(0) Then
+        If Val(Edittxt.Text) > Val(obj.dt.Rows(0).Item(0).ToString()) Then
             invalid_number_labl.Visible = True
         Else
 
@@ -217,8 +217,8 @@ Partial Public Class sales_travel_service
             End If
             ' AND binds tighter than OR here. Rows match on (this bill and this ticket number) or
             ' on (this reference number with both ticket and reference non-empty). Cells 4 and 5
-            ' are the grid's ticket and reference columns. This filter must stay the same as the
-            ' one in item_delete.
+            ' are the grid's ticket and reference columns. item_delete uses this filter limited to
+            ' the current bill.
             obj.gettable("
 SELECT [Bill_no]       ,a.[date]       ,a.[hijri_date]       ,a.[time]       ,b.[ledger_name]        ,[agent_no]       ,[issuing_date]       ,[travel_from]       ,[travel_to]       ,[ticket_no]    
    ,[referance_no]       ,[flight_no]       ,[class]       ,[departure_date]       ,[departure_time]       ,[arrival_date]       ,[arrival_time]       ,[baggage]       ,c.[ledger_name]     
@@ -324,9 +324,9 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
         Dim rs As String = "Do you want Remove this Ticket"
 
         If MsgBox(rs, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-            ' Uses the same filter as data_search, so the row deleted is the row that clicking it
-            ' loads. The grid row is dropped only after the database delete runs.
-            obj.execon("delete [sales_travel_agency] where Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='" & Convert.ToString(DataGridView1.CurrentRow.Cells(4).Value).Replace("'", "''") & "' or referance_no ='" & Convert.ToString(DataGridView1.CurrentRow.Cells(5).Value).Replace("'", "''") & "' and   ticket_no <>'' and referance_no <>'' ")
+            ' Uses the filter of data_search, limited to the current bill number. The grid row is
+            ' dropped only after the database delete runs.
+            obj.execon("delete [sales_travel_agency] where Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  (ticket_no ='" & Convert.ToString(DataGridView1.CurrentRow.Cells(4).Value).Replace("'", "''") & "' or referance_no ='" & Convert.ToString(DataGridView1.CurrentRow.Cells(5).Value).Replace("'", "''") & "' and   ticket_no <>'' and referance_no <>'') ")
             ' SelectedRows(0) requires a selected row in the grid.
             DataGridView1.Rows.Remove(DataGridView1.SelectedRows(0))
             clear_sub()
