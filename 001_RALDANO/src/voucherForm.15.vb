@@ -168,7 +168,7 @@ Partial Public Class voucherForm
                     cr_no = row("cr_no").ToString()
 
                     ' Validate Tax Number Length
-                    If tax_id <> "" AndAlso tax_id.Length < 15 Then
+                    If tax_id <> "" AndAlso tax_id.Length <> 15 Then
                         If language = "AR" Then
                             MessageBox.Show("يجب أن يتكون الرقم الضريبي من 15 رقمًا.", "Validation Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Else

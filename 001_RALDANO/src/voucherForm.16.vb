@@ -160,11 +160,11 @@ Partial Public Class voucherForm
                     obj.execon(String.Format("delete [{0}] WHERE voucher_no='", TransactionTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
                     obj.execon(String.Format("delete [{0}] WHERE voucher_no='", InvoiceTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
                     ' QR rows are removed only when a QR table is set for this voucher type.
-                    If InvoiceQRTableName <> "" Then obj.execon(String.Format("delete [{0}]  WHERE voucher_no='", InvoiceQRTableName) & invoicenotxt.Text.Replace("'", "''") & "'")
+                    If InvoiceQRTableName <> "" Then obj.execon(String.Format("delete [{0}]  WHERE voucher_no='", InvoiceQRTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
                     If Class_sharedData.Shoptype = "Workshop" Or Class_sharedData.Shoptype = "Spare Parts" Then
                         ' Vehicle rows exist only for workshop and spare-parts shops on sales
                         ' invoices and credit notes.
-                        If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Then obj.execon(String.Format("delete [{0}] WHERE voucher_no='", vehicleTransTableName) & invoicenotxt.Text.Replace("'", "''") & "' ")
+                        If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Then obj.execon(String.Format("delete [{0}] WHERE voucher_no='", vehicleTransTableName) & invoicenotxt.Text.Replace("'", "''") & "' and vehicleId in (select id from [vehicle_master] where " & GetCompanyBranchFilter("") & ")")
                     End If
                 End If
             Else

@@ -47,7 +47,7 @@ Partial Public Class voucherForm
                         obj.execon(String.Format("delete [{0}] WHERE voucher_no='", TransactionTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
                         obj.execon(String.Format("delete [{0}] WHERE voucher_no='", InvoiceTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
                         obj.execon(String.Format("delete [{0}] WHERE voucher_no='", paymentTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
-                        If InvoiceQRTableName <> "" Then obj.execon(String.Format("delete [{0}]  WHERE voucher_no='", InvoiceQRTableName) & invoicenotxt.Text.Replace("'", "''") & "'")
+                        If InvoiceQRTableName <> "" Then obj.execon(String.Format("delete [{0}]  WHERE voucher_no='", InvoiceQRTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
                     End If
                     ' Linked payments or receipts are deleted even when no invoice row was found
                     ' above. They are matched by the voucher number and the voucher type id.
