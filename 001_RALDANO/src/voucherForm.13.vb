@@ -480,7 +480,7 @@ Partial Public Class voucherForm
                 If Shoptype = "Workshop" Or Shoptype = "Spare Parts" Then
                     If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Then
                         If default_Db_server = selected_Db_server Then
-                            obj.gettable(String.Format("SELECT   [vehicleNumber], [odometer_reading], [next_change_km], [next_change_date] FROM [{0}] A inner join [vehicle_master] B on A.[vehicleId]=b.id where  voucher_no='", vehicleTransTableName) & voucherNumber.Replace("'", "''") & "'")
+                            obj.gettable(String.Format("SELECT   [vehicleNumber], [odometer_reading], [next_change_km], [next_change_date] FROM [{0}] A inner join [vehicle_master] B on A.[vehicleId]=b.id where  voucher_no='", vehicleTransTableName) & voucherNumber.Replace("'", "''") & "' and " & GetCompanyBranchFilter("b"))
                             If obj.dt.Rows.Count > 0 Then
                                 VehicleNumber_txt.Text = obj.dt.Rows(0).Item("vehicleNumber").ToString
                                 odometer_reading_txt.Text = obj.dt.Rows(0).Item("odometer_reading").ToString
