@@ -321,9 +321,9 @@ Partial Public Class voucherForm
 
                             Dim actDiscount As Decimal = Val(row.Cells("Discount").Value)
 
-                            ' Discount is subtracted as an absolute amount; for example, qty 3 ×
-                            ' price 10 − discount 2 = 28.
-                            Dim ItemAmount As Decimal = (NoOfQty * price) - actDiscount
+                            ' A "%" discount is a percentage of qty × price; any other is an
+                            ' amount; for example, qty 3 × price 10 − discount 2 = 28.
+                            Dim ItemAmount As Decimal = (NoOfQty * price) - If(disctype = "%", (NoOfQty * price * actDiscount) / 100, actDiscount)
                             row.Cells("Amount").Value = Format(Val(ItemAmount), DecimalPoint)
 
                             Dim cgstPer As Decimal = Val(row.Cells("vat_cgst_rate").Value)
