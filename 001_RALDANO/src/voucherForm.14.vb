@@ -28,9 +28,13 @@ Partial Public Class voucherForm
                 notification.Show()
                 notification.Label2.Text = obj.dt.Rows(0)(1).ToString()
                 notification.Label3.Text = obj.dt.Rows(0)(2).ToString()
-                ' The invoice counts as fully returned only when the first return's net amount
-                ' equals this invoice's net amount; any other amount is shown as a partial return.
-                If Val(notification.Label3.Text) = Val(net_amt_label.Text) Then
+                ' The invoice counts as fully returned only when the net amounts of all its returns
+                ' add up to this invoice's net amount; any other total is shown as a partial return.
+                Dim returnedTotal As Decimal = 0D
+                For Each returnRow As DataRow In obj.dt.Rows
+                    returnedTotal += CDec(Val(returnRow(2).ToString()))
+                Next
+                If returnedTotal = CDec(Val(net_amt_label.Text)) Then
                     returned = "Returned"
                     If language = "AR" Then
                         notification.Label1.Text = "تم إرجاع الفاتورة"
