@@ -241,4 +241,24 @@ Public Class PosScreenTests
                         End Sub)
         Assert.Equal("SO600 Item SO600 x 3", fetched)
     End Sub
+
+    <Fact>
+    Public Sub PosItemScannedAgainKeepsItsPercentDiscountAPercentage()
+        Dim shown As New List(Of String)
+        Dim row As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PD700", "40", "100")
+                            Dim p = Pos(im, "PD700")
+                            ' a 10 % discount on the line, then the same barcode scanned again
+                            Dim line = Field(Of DataGridView)(p, "DataGridView1").Rows(0)
+                            line.Cells("disctype").Value = "%"
+                            line.Cells("Discount").Value = 10
+                            Field(Of TextBox)(p, "Barcode_txt").Text = "PD700"
+                            Raise(p, "Barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            row = CStr(line.Cells("Qty").Value) & " " & CStr(line.Cells("Amount").Value) & " " & CStr(line.Cells("vat_cgst_amount").Value) & " " & CStr(line.Cells("Item_total").Value)
+                            DisposeScreen(p)
+                        End Sub)
+        ' the screen's prices include the 15 % VAT: 2 x 115 less 10 %, with the VAT inside it
+        Assert.Equal("2 207.00 27.00 207.00", row)
+    End Sub
 End Class
