@@ -424,4 +424,38 @@ Public Class PosPetrolTravelTests
         Assert.Equal("Saudia TR2 Khalid TR2 RUH DXB 065-TR2  550.00 15.00 565.00", row)
         Assert.Equal("065-TR2 DXB 565.00", ticket)
     End Sub
+
+    ''' <summary>A ticket removed from a travel invoice leaves the ticket of another invoice with the same reference number.</summary>
+    <Fact>
+    Public Sub TicketRemovedFromATravelInvoiceLeavesOtherInvoicesTickets()
+        Dim first As String = Nothing
+        SignedIn("Travels", "theme1", Sub(p)
+                                          Click(Field(Of Button)(p, "saleButton"))
+                                          Dim f = Opened(Of sales_travel_service)()
+                                          ' two invoices, each with a ticket under the same booking reference; the second has one more ticket
+                                          For Each t In {"065-TR3A", "065-TR3B", "065-TR3C"}
+                                              If first Is Nothing Then first = Field(Of TextBox)(f, "invoicenotxt").Text
+                                              Field(Of ComboBox)(f, "suppliercombo").Text = "Saudia TR3"
+                                              Field(Of ComboBox)(f, "travel_from_comb").Text = "RUH"
+                                              Field(Of ComboBox)(f, "travel_to_comb").Text = "JED"
+                                              Field(Of TextBox)(f, "ticket_no_txt").Text = t
+                                              Field(Of TextBox)(f, "ref_no_txt").Text = If(t.EndsWith("C"), "PNR-TR3C", "PNR-TR3")
+                                              Field(Of ComboBox)(f, "Passenger_name_txt").Text = If(t.EndsWith("C"), "Saad TR3", "Khalid TR3")
+                                              For Each a In {"airline_gross_amt|400", "airlines_tax_amt|50", "service_amt_txt|100"}
+                                                  Typed(Field(Of TextBox)(f, a.Split("|"c)(0)), a.Split("|"c)(1))
+                                              Next
+                                              Click(Field(Of Button)(f, "save_btn"))
+                                              If t.EndsWith("A") Then Click(Field(Of Button)(f, "savebtn"))
+                                          Next
+                                          ' the second invoice's ticket is removed through the row's delete cell
+                                          Dim grid = Field(Of DataGridView)(f, "DataGridView1")
+                                          Dim row = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(4).Value) = "065-TR3B")
+                                          grid.CurrentCell = row.Cells(0)
+                                          row.Selected = True
+                                          Raise(f, "DataGridView1_CellContentClick", New DataGridViewCellEventArgs(9, row.Index))
+                                          f.Close()
+                                      End Sub)
+        Assert.Equal("065-TR3A", Scalar("SELECT [ticket_no] FROM [sales_travel_agency] WHERE [Bill_no] = '" & first & "'"))
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [sales_travel_agency] WHERE [ticket_no] = '065-TR3B'")))
+    End Sub
 End Class
