@@ -33,6 +33,11 @@ Public Class PosScreenTests
         Using OnShown(Of Checkout)(AddressOf PayInCash)
             Field(Of Button)(p, "savebtn").PerformClick()
         End Using
+        Return Returned(im, sold, take)
+    End Function
+
+    ''' <summary>Returns the POS sale sold on the POS return screen, its lines taken in the return form by take; gives the return's number.</summary>
+    Private Shared Function Returned(im As inventory_management, sold As String, take As Action(Of ReturnForm)) As String
         ' the POS return button of the parent window opens the same screen as a credit note
         Class_sharedData.ParentVoucher = "Credit Note"
         im.sales_POS_form_open()
@@ -260,5 +265,37 @@ Public Class PosScreenTests
                         End Sub)
         ' the screen's prices include the 15 % VAT: 2 x 115 less 10 %, with the VAT inside it
         Assert.Equal("2 207.00 27.00 207.00", row)
+    End Sub
+
+    <Fact>
+    Public Sub PosSaleReturnedInTwoPartsIsLockedAsReturned()
+        Dim shown As New List(Of String)
+        Dim button As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PT810", "40", "50")
+                            NewProduct(im, "PT820", "20", "30")
+                            Dim p = Pos(im, "PT810", "PT820")
+                            Dim sold = Field(Of Control)(p, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(p, "savebtn").PerformClick()
+                            End Using
+                            ' each line returned on a return of its own, by its "+" cell
+                            For Each b In {"PT810", "PT820"}
+                                Returned(im, sold, Sub(rf)
+                                                       Dim g = Field(Of DataGridView)(rf, "DataGridView2")
+                                                       Dim r = g.Rows.Cast(Of DataGridViewRow)().First(Function(x) x.Cells.Cast(Of DataGridViewCell)().Any(Function(c) Convert.ToString(c.Value) = b))
+                                                       g.CurrentCell = r.Cells(14)
+                                                       Raise(rf, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, r.Index))
+                                                   End Sub)
+                            Next
+                            ' the sale opened again through Edit
+                            Class_sharedData.ParentVoucher = "Sales Invoice"
+                            Dim s = Pos(im)
+                            Field(Of TextBox)(s, "Edittxt").Text = sold
+                            Raise(s, "Edittxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            button = Field(Of Button)(s, "savebtn").Text
+                            DisposeScreen(s)
+                        End Sub)
+        Assert.Equal("Print", button)
     End Sub
 End Class
