@@ -266,6 +266,22 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub LocationOpenedByItsIdAndSavedWithANewRemarkIsUpdated()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM location_master WHERE id = '9607'")
+                            Exec("INSERT INTO location_master (id, warehouse_id, main_location, rack, remark, company, branch) VALUES ('9607', '1', 'Back store', 'R9607', 'old', 1, 1)")
+                            Menu(im, "LocationMasterToolStripMenuItem")
+                            Dim lm = Opened(Of location_master)()
+                            Field(Of TextBox)(lm, "location_idtxt").Text = "9607"
+                            Raise(lm, "location_idtxt_LostFocus", EventArgs.Empty)
+                            Field(Of TextBox)(lm, "remark_txt").Text = "new"
+                            Click(lm, "savebtn")
+                            Assert.Equal("new", CStr(Scalar("SELECT remark FROM location_master WHERE id = '9607' AND rack = 'R9607'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CompanyProfileSavesItsNameTaxNumberAndLogo()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
