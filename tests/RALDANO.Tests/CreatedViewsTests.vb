@@ -160,6 +160,8 @@ Public Class CreatedViewsTests
                         End Sub)
         Assert.Equal(50D, CDec(Scalar("SELECT gross_amt FROM [Sales_invoice] WHERE voucher_no = '" & sold & "'")))
         Assert.Equal(57.5D, CDec(Scalar("SELECT net_amt FROM [Sales_invoice] WHERE voucher_no = '" & sold & "'")))
+        ' the cash paid at the checkout stays paid
+        Assert.Equal(57.5D, CDec(Scalar("SELECT Paid_amt FROM [Sales_invoice] WHERE voucher_no = '" & sold & "'")))
         Assert.Equal(80D, CDec(Scalar("SELECT gross_amt FROM [purchase_invoice] WHERE voucher_no = '" & bought & "'")))
         Assert.Equal(92D, CDec(Scalar("SELECT net_amt FROM [purchase_invoice] WHERE voucher_no = '" & bought & "'")))
     End Sub
