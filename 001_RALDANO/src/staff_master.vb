@@ -628,7 +628,7 @@ Public Class staff_master
             staff_data_grid.DataSource = obj.dt
 
         Else
-            staff_data_grid.DataSource = ""
+            staff_data_grid.DataSource = Nothing
         End If
     End Sub
 
