@@ -90,11 +90,11 @@ Public Class bill_entry
             obj.gettable("SELECT trx_no FROM [bill_entry] WHERE trx_no=@trxno")
             If obj.dt.Rows.Count > 0 Then
                 If MsgBox(Class_MessageHelper.updateMessage, vbOKCancel) = MsgBoxResult.Ok Then
-                    obj.execon("delete [bill_entry] WHERE trx_no=@trxno")
-                    ' Update is a delete followed by an insert of the same trx_no. The insert has
+                    ' Update is a delete followed by an insert of the same trx_no, in one
+                    ' transaction so a failed insert keeps the old bill. The insert has
                     ' no column list, so the values must stay in table order: number, date,
                     ' supplier id, amount, mode, supplier bill no, discount, VAT, net.
-                    obj.execon("insert into bill_entry values (@trxno,@date_payment,@supp,@amount,@Mode,@purch_no,@disc,@vat_amt,@net_amt)")
+                    obj.execon("SET XACT_ABORT ON; BEGIN TRAN; delete [bill_entry] WHERE trx_no=@trxno; insert into bill_entry values (@trxno,@date_payment,@supp,@amount,@Mode,@purch_no,@disc,@vat_amt,@net_amt); COMMIT TRAN")
                     clear()
                     new_number()
                 End If
@@ -116,9 +116,6 @@ Public Class bill_entry
                     new_number()
                 End If
             End If
-            ' These run whether or not the user confirmed the save or update.
-            clear()
-            new_number()
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, vbOKOnly, "Connection Error !!")
         End Try
@@ -140,8 +137,8 @@ Public Class bill_entry
     Private Sub bill_entry_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         new_number()
         If inventory_management.ToolStripStatusLabel5.Text = " AR" Then
-            ' GROUP BY gives one entry per distinct name. The same DataTable feeds both combos,
-            ' and index -1 leaves both of them empty.
+            ' GROUP BY gives one entry per distinct name. Each combo gets its own copy of the
+            ' DataTable, and index -1 leaves both of them empty.
             obj.gettable("select [supplier_name_AR] FROM [Supplier_Master] GROUP BY supplier_name_AR ")
             obj.cmd.Parameters.Clear()
             suppliercombo.DataSource = obj.dt
@@ -149,7 +146,7 @@ Public Class bill_entry
             suppliercombo.ValueMember = "supplier_name_AR"
             suppliercombo.SelectedIndex = -1
 
-            supp_name.DataSource = obj.dt
+            supp_name.DataSource = obj.dt.Copy()
             supp_name.DisplayMember = "supplier_name_AR"
             supp_name.ValueMember = "supplier_name_AR"
             supp_name.SelectedIndex = -1
@@ -161,7 +158,7 @@ Public Class bill_entry
             suppliercombo.ValueMember = "supplier_name_EN"
             suppliercombo.SelectedIndex = -1
 
-            supp_name.DataSource = obj.dt
+            supp_name.DataSource = obj.dt.Copy()
             supp_name.DisplayMember = "supplier_name_EN"
             supp_name.ValueMember = "supplier_name_EN"
             supp_name.SelectedIndex = -1
