@@ -422,10 +422,10 @@ Public Class category
                 obj.cmd.Parameters.AddWithValue("@catAr", catNameAR)
                 obj.cmd.Parameters.AddWithValue("@currentId", id_number)
 
-                ' A match on either name against another row blocks the save. An empty name
-                ' therefore matches any other row whose same name is empty. Case handling here
+                ' A match on either non-empty name against another row blocks the save. An empty
+                ' name is not compared. Case handling here
                 ' follows the column collation; the PostgreSQL check lowercases both sides.
-                obj.gettable("SELECT id FROM [Category_master] WHERE (category_nameEN = @catEn OR category_nameAR = @catAr) AND " & GetCompanyBranchFilter("") & " AND id <> @currentId")
+                obj.gettable("SELECT id FROM [Category_master] WHERE ((@catEn <> '' AND category_nameEN = @catEn) OR (@catAr <> '' AND category_nameAR = @catAr)) AND " & GetCompanyBranchFilter("") & " AND id <> @currentId")
                 If obj.dt.Rows.Count > 0 Then
                     If language = "AR" Then
                         MessageBox.Show("هذا العنصر موجود بالفعل", "تنبيه", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -524,7 +524,7 @@ Public Class category
                 obj.cmd.Parameters.AddWithValue("@currentId", id_number)
                 ' This branch uses the return value of gettable; the SQL Server branch reads
                 ' obj.dt after the call.
-                Dim duplicateDt As System.Data.DataTable = obj.gettable("SELECT id FROM public.category_master WHERE (LOWER(category_name_en) = LOWER(@catEn) OR LOWER(category_name_ar) = LOWER(@catAr)) AND " & GetCompanyBranchFilter("") & " AND id <> @currentId")
+                Dim duplicateDt As System.Data.DataTable = obj.gettable("SELECT id FROM public.category_master WHERE ((@catEn <> '' AND LOWER(category_name_en) = LOWER(@catEn)) OR (@catAr <> '' AND LOWER(category_name_ar) = LOWER(@catAr))) AND " & GetCompanyBranchFilter("") & " AND id <> @currentId")
 
                 If duplicateDt.Rows.Count > 0 Then
                     If language = "AR" Then
