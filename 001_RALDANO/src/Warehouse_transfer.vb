@@ -197,7 +197,6 @@ Public Class Warehouse_transfer
 
     Private Sub savebtn_Click(sender As Object, e As EventArgs) Handles savebtn.Click
         save1()
-        clear()
     End Sub
 
     Sub save1()
@@ -222,6 +221,7 @@ Public Class Warehouse_transfer
                     obj.execon("delete [Warehouse_stock] WHERE Transaction_no=@Trxnotxt")
 
                     save()
+                    clear()
 
 
 
@@ -240,6 +240,7 @@ Public Class Warehouse_transfer
 
 
                     save()
+                    clear()
 
                 End If
             End If
@@ -489,7 +490,7 @@ Public Class Warehouse_transfer
                     If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
 
                         obj.gettable("SELECT  a.[barcode],[Description_EN],[Description_AR],[sku],isnull(sum(a.sku_stock),0) as qty  FROM [ITEM_STOCK_STATUS] A   " &
-                                     " where Description_EN = @item_desc  and Warehouse_AR = @wh_name  group by a.[barcode],a.[Description_EN],categoryen,[sku], a.conversion,[Description_AR],Warehouse_ar  ")
+                                     " where Description_AR = @item_desc  and Warehouse_AR = @wh_name  group by a.[barcode],a.[Description_EN],categoryen,[sku], a.conversion,[Description_AR],Warehouse_ar  ")
                     Else
                         obj.gettable("SELECT  a.[barcode],[Description_EN],[Description_AR],[sku],isnull(sum(a.sku_stock),0) as qty  FROM [ITEM_STOCK_STATUS] A   " &
                                      " where Description_EN = @item_desc  and Warehouse_EN = @wh_name  group by a.[barcode],a.[Description_EN],categoryen,[sku], a.conversion,[Description_AR],Warehouse_EN  ")
@@ -711,6 +712,7 @@ Public Class Warehouse_transfer
             cryRpt.Load(Application.StartupPath & "\reports\Invoice_EN_A4_Branch.rpt")
 
             ClassCrystalReport.ApplyReportLogon(cryRpt)
+            cryRpt.RecordSelectionFormula = report.CrystalReportViewer1.SelectionFormula
 
             Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             report.CrystalReportViewer1.ReportSource = Nothing
@@ -900,7 +902,7 @@ Public Class Warehouse_transfer
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
             SetQueryParameter("@wh_name", from_warehouse.Text)
             obj.gettable("SELECT id  FROM [warehouse_master] WHERE  warehouseAR= @wh_name")
-            If obj.dt.Rows(0)(0).ToString() = "" Then
+            If obj.dt.Rows.Count = 0 OrElse obj.dt.Rows(0)(0).ToString() = "" Then
                 warehouse_id = 1
             Else
 
@@ -918,7 +920,7 @@ Public Class Warehouse_transfer
         Else
             SetQueryParameter("@wh_name", from_warehouse.Text)
             obj.gettable("SELECT id  FROM [warehouse_master] WHERE  warehouseEN= @wh_name")
-            If obj.dt.Rows(0)(0).ToString() = "" Then
+            If obj.dt.Rows.Count = 0 OrElse obj.dt.Rows(0)(0).ToString() = "" Then
                 warehouse_id = 1
             Else
                 warehouse_id = obj.dt.Rows(0)(0).ToString()
@@ -942,6 +944,12 @@ Public Class Warehouse_transfer
         SetQueryParameter("@item_barcode", Barcodetxt.Text)
         SetQueryParameter("@branch_name", branch_comp.Text)
         SetQueryParameter("@cust_name", customercombo.Text)
+        If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
+            obj.gettable("select branch_name_en from [branch_master] where branch_name_ar = @branch_name")
+            If obj.dt.Rows.Count > 0 Then SetQueryParameter("@branch_name", obj.dt.Rows(0)(0).ToString())
+            obj.gettable("select customer_name_EN from [customer_master] where customer_name_AR = @cust_name")
+            If obj.dt.Rows.Count > 0 Then SetQueryParameter("@cust_name", obj.dt.Rows(0)(0).ToString())
+        End If
         If branch_comp.Text <> "" And customercombo.Text <> "" Then
             obj.gettable("SELECT [Transaction_no],[date] ,[From Warehouse EN] ,[To branch EN] ,[customer_name_EN],A.[barcode] ,b.product_name_EN  ,[Qty] " &
                          "FROM [goods_transfer] A " &
