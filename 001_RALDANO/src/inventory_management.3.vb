@@ -501,6 +501,12 @@ Partial Public Class inventory_management
             rptDoc = New ReportDocument
             rptDoc.Load(Application.StartupPath & "\reports\User_master.rpt")
             ClassCrystalReport.ApplyReportLogon(rptDoc)
+            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
+            report.CrystalReportViewer1.ReportSource = Nothing
+            If oldRpt IsNot Nothing Then
+                oldRpt.Close()
+                oldRpt.Dispose()
+            End If
 
             report.CrystalReportViewer1.ReportSource = rptDoc
             report.CrystalReportViewer1.Visible = True
