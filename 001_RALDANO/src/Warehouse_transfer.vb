@@ -5,6 +5,7 @@ Public Class Warehouse_transfer
     Dim obj As New Class1()
     Dim p As Integer = 0
     Dim product, reciept_ptrtxt, bill, warehouse_id As String
+    Dim save_failed As Boolean
 
     Private Sub SetQueryParameter(name As String, value As Object)
         If obj.cmd.Parameters.Contains(name) Then
@@ -221,7 +222,7 @@ Public Class Warehouse_transfer
                     obj.execon("delete [Warehouse_stock] WHERE Transaction_no=@Trxnotxt")
 
                     save()
-                    clear()
+                    If Not save_failed Then clear()
 
 
 
@@ -240,7 +241,7 @@ Public Class Warehouse_transfer
 
 
                     save()
-                    clear()
+                    If Not save_failed Then clear()
 
                 End If
             End If
@@ -276,7 +277,7 @@ Public Class Warehouse_transfer
     End Sub
 
     Sub save()
-
+        save_failed = False
         Try
             obj.cmd.Parameters.Clear()
             Dim warehouse_from As Integer
@@ -352,7 +353,9 @@ Public Class Warehouse_transfer
                     obj.cmd.Parameters.AddWithValue("@barcode", DataGridView1(0, p).Value & "")
                     obj.cmd.Parameters.AddWithValue("@batch_no", DataGridView1(2, p).Value & "")
                     obj.cmd.Parameters.AddWithValue("@qty", DataGridView1(4, p).Value & "")
-                    obj.execon("insert into [Warehouse_stock] values (@Trxnotxt,@barcode,@batch_no,@date,@um, @qty,@refernotxt,@from_warehouse,@to_warehouse,@branch,@user,'Open',@customer,@received_by)")
+                    Dim res As String = obj.execon("insert into [Warehouse_stock] values (@Trxnotxt,@barcode,@batch_no,@date,@um, @qty,@refernotxt,@from_warehouse,@to_warehouse,@branch,@user,'Open',@customer,@received_by)")
+                    ' execon returns the error text instead of throwing.
+                    If Not IsNumeric(res) Then Throw New Exception(res)
 
                 End If
             Next
@@ -364,6 +367,7 @@ Public Class Warehouse_transfer
 
             End If
         Catch ex As Exception
+            save_failed = True
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub
