@@ -137,4 +137,30 @@ Public Class TransferViewsTests
         Assert.DoesNotContain(shown, Function(m) m.StartsWith("Connection Error"))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [bill_entry] b INNER JOIN [account_ledger] l ON l.id = b.supplier_name WHERE l.ledger_name = 'Bill Supplier BE' AND b.net_amt = 115")))
     End Sub
+
+    <Fact>
+    Public Sub BillEntryUpdateWhoseSupplierIsGoneKeepsTheBill()
+        Dim shown As New List(Of String)
+        Dim trx As Integer
+        SignedIn(shown, Sub(im)
+                            NewClient(im, "SupplierMasterToolStripMenuItem", "Bill Supplier BK")
+                            Menu(im, "BillEntryToolStripMenuItem")
+                            Dim be = Opened(Of bill_entry)()
+                            Dim supplier = Field(Of ComboBox)(be, "suppliercombo")
+                            supplier.SelectedIndex = supplier.FindStringExact("Bill Supplier BK")
+                            Field(Of Control)(be, "gross_amt_txt").Text = "200"
+                            Field(Of Control)(be, "net_amt_txt").Text = "230"
+                            Click(be, "save_btn")
+                            trx = CInt(Scalar("SELECT MAX(trx_no) FROM [bill_entry]"))
+                            ' the same number saved again after the chosen supplier was renamed elsewhere
+                            Field(Of Control)(be, "trxnotxt").Text = CStr(trx)
+                            supplier.SelectedIndex = supplier.FindStringExact("Bill Supplier BK")
+                            Exec("UPDATE [account_ledger] SET ledger_name = @p0 WHERE ledger_name = @p1", "Bill Supplier BK renamed", "Bill Supplier BK")
+                            Field(Of Control)(be, "gross_amt_txt").Text = "300"
+                            Field(Of Control)(be, "net_amt_txt").Text = "345"
+                            Click(be, "save_btn")
+                            be.Close()
+                        End Sub)
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [bill_entry] b INNER JOIN [account_ledger] l ON l.id = b.supplier_name WHERE b.trx_no = " & trx & " AND l.ledger_name = 'Bill Supplier BK renamed' AND b.net_amt = 230")))
+    End Sub
 End Class
