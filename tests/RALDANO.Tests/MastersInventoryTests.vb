@@ -31,6 +31,21 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub TwoCategoriesWithOnlyAnEnglishNameAreBothSaved()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Menu(im, "CategoryToolStripMenuItem1")
+                            Dim cat = Opened(Of category)()
+                            For Each name In {"Herbs", "Grains"}
+                                Field(Of TextBox)(cat, "categorynameENtxt").Text = name
+                                Field(Of ComboBox)(cat, "vat_cgst_comp").SelectedIndex = 1
+                                Field(Of Button)(cat, "savebtn").PerformClick()
+                            Next
+                        End Sub)
+        Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM [Category_master] WHERE [category_nameEN] IN (N'Herbs', N'Grains') AND [category_nameAR] = N''")))
+    End Sub
+
+    <Fact>
     Public Sub SubCategoryAndBrandAreSavedFromTheirMasters()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
