@@ -444,7 +444,7 @@ Public Class Barcode_print
     Private Sub productnameTxt_KeyUp(sender As Object, e As KeyEventArgs) Handles productnameTxt.KeyUp
         If productnameTxt.Text = "" Then
             product_grid.Visible = False
-            product_grid.DataSource = ""
+            product_grid.DataSource = Nothing
         Else
             getproductsearch()
         End If

@@ -530,7 +530,7 @@ Public Class ProductBulkUpdationForm
     Private Sub productNameTxt_KeyUp(sender As Object, e As KeyEventArgs) Handles productNameTxt.KeyUp
         If productNameTxt.Text = "" Then
             product_grid.Visible = False
-            product_grid.DataSource = ""
+            product_grid.DataSource = Nothing
         Else
             getproductsearch()
         End If

@@ -672,7 +672,7 @@ Public Class Stock_status
     Private Sub ProductNameTxt_KeyUp(sender As Object, e As KeyEventArgs) Handles ProductNameTxt.KeyUp
         If ProductNameTxt.Text = "" Then
             product_grid.Visible = False
-            product_grid.DataSource = ""
+            product_grid.DataSource = Nothing
         Else
             getproductsearch()
         End If

@@ -8,7 +8,7 @@ Public Class stock_in_hand
         Try
             ' Clearing the grid first means an empty result or an exception never leaves the
             ' previous search's rows on screen.
-            DataGridView1.DataSource = ""
+            DataGridView1.DataSource = Nothing
 
             ' The language comes from the main form's status label; any value other than "AR"
             ' takes the English branch.
@@ -164,7 +164,7 @@ Public Class stock_in_hand
     End Sub
 
     Private Sub clearbtn_Click(sender As Object, e As EventArgs) Handles clearbtn.Click
-        DataGridView1.DataSource = ""
+        DataGridView1.DataSource = Nothing
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click

@@ -268,7 +268,7 @@ Partial Public Class voucherForm
 
         If descrtxt.Text = "" Then
             product_grid.Visible = False
-            product_grid.DataSource = ""
+            product_grid.DataSource = Nothing
         Else
             getproductsearch()
         End If
