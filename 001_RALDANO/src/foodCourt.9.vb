@@ -88,10 +88,10 @@ Partial Public Class foodCourt
                     tax_id = row("tax_no").ToString()
                     crCode = row("cr_no").ToString()
 
-                    ' Each length check below only rejects a value that is present and too short.
-                    ' An empty value or a longer one passes. The full-address check further down
-                    ' is what catches missing fields.
-                    If tax_id <> "" AndAlso tax_id.Length < 15 Then
+                    ' Each length check below only rejects a value that is present and too short,
+                    ' except the tax number, which must be exactly 15 long. An empty value passes.
+                    ' The full-address check further down is what catches missing fields.
+                    If tax_id <> "" AndAlso tax_id.Length <> 15 Then
 
                         If language = "AR" Then
                             MessageBox.Show("يجب أن يتكون الرقم الضريبي من 15 رقمًا.", "Validation Error",
