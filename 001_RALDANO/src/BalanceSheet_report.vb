@@ -825,13 +825,7 @@ Public Class BalanceSheet_report
             ClassCrystalReport.ApplyReportLogon(reportDoc)
 
             ' Clears the viewer's previous source before the new one is attached.
-            Dim oldDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument =
-                TryCast(My.Forms.report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            My.Forms.report.CrystalReportViewer1.ReportSource = Nothing
-            If oldDoc IsNot Nothing AndAlso oldDoc IsNot reportDoc Then
-                oldDoc.Close()
-                oldDoc.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(My.Forms.report.CrystalReportViewer1, reportDoc)
 
             ' Re-read at print time so the report uses the current shared financial year, which
             ' may differ from the one used for the on-screen load.

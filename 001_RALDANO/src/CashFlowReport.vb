@@ -589,12 +589,7 @@ Public Class CashFlowReport
 
             report.Load(crystalreportpath)
             ClassCrystalReport.ApplyReportLogon(report)
-            Dim previousReport As ReportDocument = TryCast(My.Forms.report.CrystalReportViewer1.ReportSource, ReportDocument)
-            My.Forms.report.CrystalReportViewer1.ReportSource = Nothing
-            If previousReport IsNot Nothing AndAlso previousReport IsNot report Then
-                previousReport.Close()
-                previousReport.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(My.Forms.report.CrystalReportViewer1, report)
             ' The financial year is read again at print time, so the report uses the current
             ' shared value rather than the one read at load.
             FinancialYearId = CInt(Val(Class_sharedData.financialYear))
@@ -626,10 +621,7 @@ Public Class CashFlowReport
             My.Forms.report.BringToFront()
 
         Catch ex As Exception
-            If report IsNot Nothing AndAlso report IsNot My.Forms.report.CrystalReportViewer1.ReportSource Then
-                report.Close()
-                report.Dispose()
-            End If
+            ClassCrystalReport.CloseUnlessShown(My.Forms.report.CrystalReportViewer1, report)
             MessageBox.Show("Error opening Cash Flow report: " & ex.Message, "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

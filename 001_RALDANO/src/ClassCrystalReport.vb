@@ -64,4 +64,27 @@ Public Class ClassCrystalReport
         Next
     End Sub
 
+    ''' <summary>
+    ''' Takes the report the viewer shows off it and closes it, unless it is keep (a report that is
+    ''' about to be shown again).
+    ''' </summary>
+    Public Shared Sub CloseShownReport(viewer As CrystalDecisions.Windows.Forms.CrystalReportViewer, Optional keep As ReportDocument = Nothing)
+        Dim shown As ReportDocument = TryCast(viewer.ReportSource, ReportDocument)
+        viewer.ReportSource = Nothing
+        If shown IsNot Nothing AndAlso shown IsNot keep Then
+            shown.Close()
+            shown.Dispose()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Closes doc unless the viewer shows it: a report that failed before it was handed over.
+    ''' </summary>
+    Public Shared Sub CloseUnlessShown(viewer As CrystalDecisions.Windows.Forms.CrystalReportViewer, doc As ReportDocument)
+        If doc IsNot Nothing AndAlso doc IsNot viewer.ReportSource Then
+            doc.Close()
+            doc.Dispose()
+        End If
+    End Sub
+
 End Class

@@ -241,12 +241,7 @@ Public Class ClassPrintA4Invoice
         Dim current_balance As Decimal = previous_balance + creditAmount  ' Plus credit amount
 
         ' Initialize report before setting formula fields
-        Dim previousReport As ReportDocument = TryCast(My.Forms.report.CrystalReportViewer1.ReportSource, ReportDocument)
-        My.Forms.report.CrystalReportViewer1.ReportSource = Nothing
-        If previousReport IsNot Nothing Then
-            previousReport.Close()
-            previousReport.Dispose()
-        End If
+        ClassCrystalReport.CloseShownReport(My.Forms.report.CrystalReportViewer1)
 
         ' Pass values to Crystal Reports
         SetFormulaField(report, "pricewithTax_status", "'" & invoiceprint.pricewithTax_status & "'")
@@ -365,10 +360,7 @@ Public Class ClassPrintA4Invoice
         MsgBox("Error in A4_InvoicePrint: " & ex.Message)
     Finally
         ' The report the viewer holds stays open; it is closed when the next report replaces it.
-        If report IsNot Nothing AndAlso report IsNot My.Forms.report.CrystalReportViewer1.ReportSource Then
-            report.Close()
-            report.Dispose()
-        End If
+        ClassCrystalReport.CloseUnlessShown(My.Forms.report.CrystalReportViewer1, report)
     End Try
 End Sub
 

@@ -46,12 +46,7 @@ Public Class Deleted_sales_invoice_rpt
 
             ClassCrystalReport.ApplyReportLogon(MyReportDocument)
             ' Prepare Crystal Report Object 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             ' These names must match parameters defined in each .rpt file.
             MyReportDocument.SetParameterValue("fromdate", fromdate.Value)
             MyReportDocument.SetParameterValue("todate", todate.Value)
@@ -91,12 +86,7 @@ Public Class Deleted_sales_invoice_rpt
 
             ClassCrystalReport.ApplyReportLogon(MyReportDocument)
             ' Prepare Crystal Report Object 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             MyReportDocument.SetParameterValue("fromdate", fromdate.Value)
             MyReportDocument.SetParameterValue("todate", todate.Value)
 

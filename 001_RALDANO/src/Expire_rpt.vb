@@ -82,13 +82,7 @@ Public Class Expire_rpt
             ClassCrystalReport.ApplyReportLogon(cryRpt)
             ' Clearing the source first makes the viewer drop any report from an earlier preview
             ' before the new one is attached.
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument =
-                TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing AndAlso oldRpt IsNot cryRpt Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1, cryRpt)
             report.CrystalReportViewer1.ReportSource = cryRpt
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.RefreshReport()

@@ -1,6 +1,5 @@
 Public Class ExpiryDateRpt
     Dim obj As New Class1
-    Private lastReport As CrystalDecisions.CrystalReports.Engine.ReportDocument
 
     Public ReadOnly Property DataSharing As String
         Get
@@ -84,12 +83,7 @@ Public Class ExpiryDateRpt
             ClassCrystalReport.ApplyReportLogon(rptobj)
 
             ' Show the report
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If lastReport IsNot Nothing Then
-                lastReport.Close()
-                lastReport.Dispose()
-            End If
-            lastReport = rptobj
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             ' These parameters take the pickers' display text, while the selection formula uses
             ' their Value.
             rptobj.SetParameterValue("fromdate", fromdate.Text)

@@ -29,9 +29,6 @@ Public Class Income_and_Expenditure_Form
     ' report data (filled once and reused for grid/report)
     Private dtReport As DataTable = Nothing
 
-    ' report document currently shown by this screen in the viewer
-    Private lastReportDoc As ReportDocument = Nothing
-
     ''' <summary>
     ''' Shared session values are read once here and read again in Load, so values changed between
     ''' construction and display are still picked up.
@@ -686,12 +683,7 @@ Public Class Income_and_Expenditure_Form
             End If
             crp.Load(fullTempRpt)
             ClassCrystalReport.ApplyReportLogon(crp)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If lastReportDoc IsNot Nothing Then
-                lastReportDoc.Close()
-                lastReportDoc.Dispose()
-                lastReportDoc = Nothing
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             ' The financial year is re-read when printing, so the report uses the current session
             ' value.
             FinancialYearId = CInt(Val(Class_sharedData.financialYear))
@@ -713,7 +705,6 @@ Public Class Income_and_Expenditure_Form
             report.CrystalReportViewer1.SelectionFormula = ""
             report.CrystalReportViewer1.RefreshReport()
             report.CrystalReportViewer1.ReportSource = crp
-            lastReportDoc = crp
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.EnableDrillDown = False
             report.Show()
@@ -722,10 +713,7 @@ Public Class Income_and_Expenditure_Form
             MessageBox.Show("Error opening Income & Expenditure report: " & ex.Message,
                 "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            If crp IsNot Nothing AndAlso crp IsNot lastReportDoc Then
-                crp.Close()
-                crp.Dispose()
-            End If
+            ClassCrystalReport.CloseUnlessShown(report.CrystalReportViewer1, crp)
         End Try
     End Sub
 

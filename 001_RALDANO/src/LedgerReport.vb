@@ -251,12 +251,7 @@ Public Class LedgerReport
             End If
 
             ClassCrystalReport.ApplyReportLogon(objrep)
-            Dim previousRep As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If previousRep IsNot Nothing Then
-                previousRep.Close()
-                previousRep.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             ' The picker text is passed as it is displayed, so these parameters follow the custom
             ' date format applied on Load.

@@ -8,16 +8,6 @@ Imports System.ComponentModel
 Partial Public Class ParentForm2
     Inherits System.Windows.Forms.Form
 
-    Private shownReport As ReportDocument
-
-    Private Sub ReleaseShownReport()
-        If shownReport Is Nothing Then Return
-        If report.CrystalReportViewer1.ReportSource Is shownReport Then report.CrystalReportViewer1.ReportSource = Nothing
-        shownReport.Close()
-        shownReport.Dispose()
-        shownReport = Nothing
-    End Sub
-
     ''' <summary>
     ''' The report for one account group (customers or suppliers) is shown in the report viewer, in
     ''' the current language and limited to the current company, and to the branch too when data is
@@ -46,10 +36,8 @@ Partial Public Class ParentForm2
             report.CrystalReportViewer1.SelectionFormula = selectionFormula
             ' The viewer is detached from whatever report it showed before, so the new document is
             ' the only source once it is assigned below.
-            report.CrystalReportViewer1.ReportSource = Nothing
-            ReleaseShownReport()
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             Dim ObjRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            shownReport = ObjRpt
             ' Only "AR" picks the Arabic layout. Any other value, including an unset language,
             ' falls through to English.
             If language = "AR" Then
@@ -81,9 +69,8 @@ Partial Public Class ParentForm2
     Private Sub categoryRpt()
         HideSubPanel()
         Try
-            ReleaseShownReport()
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             Dim ObjRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            shownReport = ObjRpt
             ObjRpt.Load(Application.StartupPath + "\reports\Category.rpt")
             ApplyReportLogon(ObjRpt)
             report.CrystalReportViewer1.ReportSource = ObjRpt

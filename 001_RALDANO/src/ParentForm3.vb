@@ -61,8 +61,6 @@ Public Class ParentForm3
     ''' </summary>
     Dim dashboardMainBtn As Guna.UI.WinForms.GunaButton
 
-    Private currentReport As ReportDocument
-
     Public Sub New()
 
         ' This call is required by the designer.
@@ -836,10 +834,8 @@ Public Class ParentForm3
             report.CrystalReportViewer1.SelectionFormula = selectionFormula
             ' The previous report is cleared from the viewer before the new one is loaded. The
             ' file name follows the display language.
-            report.CrystalReportViewer1.ReportSource = Nothing
-            ReleaseCurrentReport()
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             Dim cryRpt As New ReportDocument
-            currentReport = cryRpt
 
             If language = "AR" Then
                 cryRpt.Load(Application.StartupPath & "\reports\client_details_Ar.rpt")
@@ -860,20 +856,11 @@ Public Class ParentForm3
         End Try
     End Sub
 
-    Private Sub ReleaseCurrentReport()
-        If currentReport Is Nothing Then Return
-        report.CrystalReportViewer1.ReportSource = Nothing
-        currentReport.Close()
-        currentReport.Dispose()
-        currentReport = Nothing
-    End Sub
-
     Private Sub categoryRpt()
         HideSubPanel()
         Try
-            ReleaseCurrentReport()
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             Dim cryRpt As New ReportDocument
-            currentReport = cryRpt
             Dim crtableLogoninfos As New TableLogOnInfos
             Dim crtableLogoninfo As New TableLogOnInfo
             Dim crConnectionInfo As New ConnectionInfo

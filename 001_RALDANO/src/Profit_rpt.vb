@@ -87,12 +87,7 @@ Public Class Profit_rpt
             ' Apply database logon info from centralized class
             ClassCrystalReport.ApplyReportLogon(report)
 
-            Dim previousReport As ReportDocument = TryCast(RALDANO.report.CrystalReportViewer1.ReportSource, ReportDocument)
-            RALDANO.report.CrystalReportViewer1.ReportSource = Nothing
-            If previousReport IsNot Nothing AndAlso previousReport IsNot report Then
-                previousReport.Close()
-                previousReport.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(RALDANO.report.CrystalReportViewer1, report)
 
             ' The parameters get the pickers' displayed text, not the values used in the selection
             ' formula, so their form follows the picker format.

@@ -72,12 +72,7 @@ Public Class Purchase_Report
 
             Call ClassCrystalReport.ApplyReportLogon(cryRpt)
 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             cryRpt.SetParameterValue("fromdate", fromdate.Text)
             cryRpt.SetParameterValue("todate", todate.Text)

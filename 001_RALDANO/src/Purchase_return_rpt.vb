@@ -14,7 +14,6 @@ Public Class Purchase_return_rpt
     Dim CompanyId As String
     Dim BranchId As String
     Dim userPermission As String = ""
-    Dim lastRptDoc As ReportDocument
 
     Private Sub Purchase_return_rpt_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
@@ -186,7 +185,7 @@ Public Class Purchase_return_rpt
                 End If
             End If
             ClassCrystalReport.ApplyReportLogon(rptDoc)
-            report.CrystalReportViewer1.ReportSource = Nothing
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             rptDoc.SetParameterValue("fromdate", fromdate.Text)
             rptDoc.SetParameterValue("todate", todate.Text)
             If language = "AR" Then
@@ -196,20 +195,11 @@ Public Class Purchase_return_rpt
             End If
             report.CrystalReportViewer1.RefreshReport()
             report.CrystalReportViewer1.ReportSource = rptDoc
-            Dim previousRptDoc As ReportDocument = lastRptDoc
-            lastRptDoc = rptDoc
-            If previousRptDoc IsNot Nothing Then
-                previousRptDoc.Close()
-                previousRptDoc.Dispose()
-            End If
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.EnableDrillDown = False
             report.Show()
         Catch ex As Exception
-            If rptDoc IsNot lastRptDoc Then
-                rptDoc.Close()
-                rptDoc.Dispose()
-            End If
+            ClassCrystalReport.CloseUnlessShown(report.CrystalReportViewer1, rptDoc)
             MsgBox("Error: " & ex.Source & ": " & ex.Message, vbOKOnly, "Connection Error !!")
         End Try
     End Sub

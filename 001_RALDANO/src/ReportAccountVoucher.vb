@@ -24,7 +24,6 @@ Public Class ReportAccountVoucher
     Private MainFormShared As Form
     Private CompanyId As String
     Private BranchId As String
-    Private lastReport As ReportDocument
     ''' <summary>
     ''' Must be "Receipt", "Payment" or "Expenses" before the form loads. Any other value leaves the
     ''' labels blank, the formula empty and no report loaded.
@@ -311,12 +310,7 @@ Public Class ReportAccountVoucher
             ClassCrystalReport.ApplyReportLogon(cryRpt)
             ' The old source is detached here, and the new report is attached only after its
             ' parameters are set.
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If lastReport IsNot Nothing Then
-                lastReport.Close()
-                lastReport.Dispose()
-            End If
-            lastReport = cryRpt
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             ' The report files must define parameters named fromdate and todate. They receive the
             ' picker text for display only, while the rows are limited by the selection formula.

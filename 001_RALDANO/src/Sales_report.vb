@@ -47,12 +47,7 @@ Public Class Sales_report
 
             ClassCrystalReport.ApplyReportLogon(cryRpt)
 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             ' The report receives the pickers' displayed text, formatted by ApplyDateFormat. Row
             ' filtering uses the Value-based formula built in searchBtn_Click.
             cryRpt.SetParameterValue("fromdate", fromdate.Text)

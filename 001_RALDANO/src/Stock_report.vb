@@ -168,12 +168,7 @@ Public Class Stock_report
                 rptDoc.RecordSelectionFormula = report.CrystalReportViewer1.SelectionFormula
             End If
 
-            Dim previousDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If previousDoc IsNot Nothing AndAlso previousDoc IsNot rptDoc Then
-                previousDoc.Close()
-                previousDoc.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1, rptDoc)
             report.CrystalReportViewer1.ReportSource = rptDoc
 
             report.CrystalReportViewer1.Visible = True

@@ -755,12 +755,7 @@ Public Class TaxReportForm
                 If System.IO.File.Exists(rptPath) Then
                     rpt.Load(rptPath)
                     Call ClassCrystalReport.ApplyReportLogon(rpt)
-                    Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-                    report.CrystalReportViewer1.ReportSource = Nothing
-                    If oldRpt IsNot Nothing Then
-                        oldRpt.Close()
-                        oldRpt.Dispose()
-                    End If
+                    ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
                     Try
                         ' The dates are passed as the pickers' display text, so their format

@@ -719,12 +719,7 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
 
             ClassCrystalReport.ApplyReportLogon(cryrpt)
 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             ' The financial year is re-read here, so the report uses the current shared value even
             ' if it changed after the form loaded.
@@ -764,10 +759,7 @@ Public Class Trading_and_Profit_and_Loss_Account_rpt
 
         Catch ex As Exception
             MessageBox.Show("Error opening Trading & Profit and Loss report: " & ex.Message, "Report Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            If cryrpt IsNot Nothing AndAlso cryrpt IsNot report.CrystalReportViewer1.ReportSource Then
-                cryrpt.Close()
-                cryrpt.Dispose()
-            End If
+            ClassCrystalReport.CloseUnlessShown(report.CrystalReportViewer1, cryrpt)
         End Try
     End Sub
 

@@ -91,12 +91,7 @@ Public Class Trial_Balance_Report
 
             ' Apply database logon to the report
             ClassCrystalReport.ApplyReportLogon(cryRpt)
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             ' Set financialYear before refresh (prefer setting parameter by name)
             FinancialYearId = CInt(Val(Class_sharedData.financialYear))
 

@@ -312,12 +312,7 @@ Public Class Vat_calc
             If Not rptdoc.IsLoaded Then Exit Sub
             ClassCrystalReport.ApplyReportLogon(rptdoc)
 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             ' The report receives the on-screen text, so it prints exactly what the form shows.
             ' These names must match the parameters defined in the .rpt files.
             rptdoc.SetParameterValue("fromdate", fromdate1.Text)

@@ -718,12 +718,7 @@ Public Class Warehouse_transfer
             ClassCrystalReport.ApplyReportLogon(cryRpt)
             cryRpt.RecordSelectionFormula = report.CrystalReportViewer1.SelectionFormula
 
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report.CrystalReportViewer1.ReportSource = cryRpt
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.RefreshReport()

@@ -744,12 +744,7 @@ Public Class Warehouse_transfer_return
             ClassCrystalReport.ApplyReportLogon(rptDoc)
 
 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             report.CrystalReportViewer1.ReportSource = rptDoc
             report.CrystalReportViewer1.Visible = True

@@ -315,12 +315,7 @@ Public Class bill_entry
             ' Logon is applied before parameters are set and before the report is handed to the
             ' viewer.
             ClassCrystalReport.ApplyReportLogon(rpt)
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             rpt.SetParameterValue("fromdate", fromdate.Value)
             rpt.SetParameterValue("todate", todate.Value)
             rpt.SetParameterValue("mode", "Purchase")

@@ -185,12 +185,7 @@ Partial Public Class customer_services
 
             ClassCrystalReport.ApplyReportLogon(rptDoc)
 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report.CrystalReportViewer1.ReportSource = rptDoc
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.RefreshReport()

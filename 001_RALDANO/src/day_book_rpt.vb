@@ -45,12 +45,7 @@ Public Class day_book_rpt
                 End If
             End If
             ClassCrystalReport.ApplyReportLogon(rptDoc)
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             rptDoc.SetParameterValue("fromdate", fromdate.Text)
             rptDoc.SetParameterValue("todate", todate.Text)
             ' The detailed layouts take tax_mode and culture but no time or user parameters. The

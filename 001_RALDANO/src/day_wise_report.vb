@@ -32,12 +32,7 @@ Public Class day_wise_report
             ClassCrystalReport.ApplyReportLogon(rptCryDoc)
 
             ' Clearing first drops the previously shown report.
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report.CrystalReportViewer1.RefreshReport()
             report.CrystalReportViewer1.ReportSource = rptCryDoc
             report.CrystalReportViewer1.Visible = True

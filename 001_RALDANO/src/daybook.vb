@@ -426,12 +426,7 @@ Public Class daybook
             End If
 
             ClassCrystalReport.ApplyReportLogon(report)
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(My.Forms.report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            My.Forms.report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(My.Forms.report.CrystalReportViewer1)
 
             report.SetParameterValue("fromdate", fromdate1.Text)
             report.SetParameterValue("todate", todate1.Text)

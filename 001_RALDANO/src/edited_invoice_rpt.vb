@@ -45,12 +45,7 @@ Public Class edited_invoice_rpt
             End If
             ClassCrystalReport.ApplyReportLogon(report1)
 
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report1.SetParameterValue("fromdate", fromdate.Value)
             report1.SetParameterValue("todate", todate.Value)
 
@@ -92,12 +87,7 @@ Public Class edited_invoice_rpt
 
             ClassCrystalReport.ApplyReportLogon(report1)
 
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report1.SetParameterValue("fromdate", fromdate.Value)
             report1.SetParameterValue("todate", todate.Value)
 

@@ -309,12 +309,7 @@ Public Class foudcourt_voucher_reports
             End If
             ClassCrystalReport.ApplyReportLogon(crReport)
 
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             ' Both A4 .rpt files must define the fromdate, todate and Parent_Voucher parameters.
             ' The dates are passed as the pickers' display text.
             crReport.SetParameterValue("fromdate", fromdate.Text)

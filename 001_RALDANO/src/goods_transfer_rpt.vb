@@ -133,12 +133,7 @@ Public Class goods_transfer_rpt
             ' The logon is applied before the document reaches the viewer.
             ClassCrystalReport.ApplyReportLogon(mrd)
 
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report.CrystalReportViewer1.ReportSource = mrd
 
             report.CrystalReportViewer1.Visible = True

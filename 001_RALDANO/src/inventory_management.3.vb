@@ -377,12 +377,7 @@ Partial Public Class inventory_management
             rptDoc = New ReportDocument
             rptDoc.Load(Application.StartupPath & "\reports\Category.rpt")
             ClassCrystalReport.ApplyReportLogon(rptDoc)
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             report.CrystalReportViewer1.ReportSource = rptDoc
             report.CrystalReportViewer1.Visible = True
@@ -453,12 +448,7 @@ Partial Public Class inventory_management
             report.CrystalReportViewer1.SelectionFormula = selectionFormula
 
             ' Reset the report source
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             ' Initialize and configure the report document
             Dim rptDoc As New ReportDocument()
@@ -501,12 +491,7 @@ Partial Public Class inventory_management
             rptDoc = New ReportDocument
             rptDoc.Load(Application.StartupPath & "\reports\User_master.rpt")
             ClassCrystalReport.ApplyReportLogon(rptDoc)
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             report.CrystalReportViewer1.ReportSource = rptDoc
             report.CrystalReportViewer1.Visible = True

@@ -618,12 +618,7 @@ Partial Public Class parentForm1
 
             report.CrystalReportViewer1.SelectionFormula = sql
             ' The old source is cleared before the new document is loaded.
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             Dim rptDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
 
@@ -647,15 +642,6 @@ Partial Public Class parentForm1
         End Try
     End Sub
 
-    Private Sub ReleaseViewerReport()
-        Dim oldDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-        report.CrystalReportViewer1.ReportSource = Nothing
-        If oldDoc IsNot Nothing Then
-            oldDoc.Close()
-            oldDoc.Dispose()
-        End If
-    End Sub
-
     Private Sub stockRpt_btn_Click(sender As Object, e As EventArgs) Handles stockRpt_btn.Click
         Stock_report.MdiParent = Me
         Stock_report.Show()
@@ -675,7 +661,7 @@ Partial Public Class parentForm1
             conInfo = New CrystalDecisions.Shared.ConnectionInfo()
 
 
-            ReleaseViewerReport()
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             rptDoc.Load(Application.StartupPath & "\reports\Category.rpt")
             ClassCrystalReport.ApplyReportLogon(rptDoc)
             report.CrystalReportViewer1.ReportSource = rptDoc

@@ -88,12 +88,7 @@ Public Class product_master_rpt
             cryRpt.Load(Application.StartupPath & "\reports\Product_master.rpt")
             ClassCrystalReport.ApplyReportLogon(cryRpt)
             ClassCrystalReport.BindStoredProcTableDataSource(cryRpt, "product_master_proc", obj.dt)
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report.CrystalReportViewer1.ReportSource = cryRpt
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.RefreshReport()

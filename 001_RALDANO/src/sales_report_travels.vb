@@ -94,12 +94,7 @@ Public Class sales_report_travels
             'choose the path of report
             ClassCrystalReport.ApplyReportLogon(cryRpt1)
             ' This detaches the previous document from the viewer before the new one is prepared.
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             'here pass parameter from form to crystal report
 
             cryRpt1.SetParameterValue("fromdate", fromdate.Text)

@@ -61,12 +61,7 @@ Public Class Sales_return_rpt
 
             ClassCrystalReport.ApplyReportLogon(ReportDoc)
             ' Detaches whatever report the viewer held before the new one is assigned below.
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             ' Passes the pickers' formatted text, not the DateTime values used in the selection
             ' formula.

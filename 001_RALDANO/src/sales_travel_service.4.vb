@@ -398,12 +398,7 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
                 rdoc.Load(Application.StartupPath & "\reports\Invoice_EN_A4_Travel_service.rpt")
             End If
             ClassCrystalReport.ApplyReportLogon(rdoc)
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report.CrystalReportViewer1.ReportSource =
            rdoc
             report.CrystalReportViewer1.Visible = True

@@ -40,12 +40,7 @@ Public Class stock_movement
             ' Logon needs the loaded document, so it must follow Load and come before the viewer
             ' gets the report.
             ClassCrystalReport.ApplyReportLogon(myReportDocument)
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             report.CrystalReportViewer1.ReportSource = myReportDocument
             report.CrystalReportViewer1.Visible = True
             report.CrystalReportViewer1.RefreshReport()

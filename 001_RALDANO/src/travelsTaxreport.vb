@@ -102,12 +102,7 @@ Public Class travelsTaxreport
             End If
 
             ClassCrystalReport.ApplyReportLogon(rptDoc)
-            Dim oldRpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             ' The report gets the displayed texts, so it matches the form as the user sees it.
             rptDoc.SetParameterValue("fromdate", fromdate1.Text)

@@ -162,12 +162,7 @@ Public Class vat_details
             End If
             ' Logon is applied after Load because the tables come from the loaded report file.
             ClassCrystalReport.ApplyReportLogon(objrpt)
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
             ' tax_status stays Nothing when settings has no row for this company and branch.
             objrpt.SetParameterValue("tax_status", tax_status)

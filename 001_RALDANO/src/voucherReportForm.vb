@@ -304,12 +304,7 @@ Public Class voucherReportForm
 
             ' The viewer drops its previous document here. The new one is assigned only after its
             ' logon and parameters are set.
-            Dim oldRpt As ReportDocument = TryCast(report.CrystalReportViewer1.ReportSource, ReportDocument)
-            report.CrystalReportViewer1.ReportSource = Nothing
-            If oldRpt IsNot Nothing Then
-                oldRpt.Close()
-                oldRpt.Dispose()
-            End If
+            ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
 
 
             ' These receive the pickers' displayed text in the format set by ApplyDateFormat. The
