@@ -8,8 +8,8 @@ Public Class shiftDuty
     Dim obj_sqlExpress As New Class1()
     Dim obj_posgress As New Class_postgresqlConnection
     ''' <summary>
-    ''' This value is kept across calls. parameters() overwrites it only when the name lookup
-    ''' returns a row, so an unmatched name leaves the previous id in place.
+    ''' This value is kept across calls. parameters() clears it before each name lookup, so an
+    ''' unmatched name leaves it empty.
     ''' </summary>
     Dim recorduserId As String = ""
     ''' <summary>
@@ -143,6 +143,7 @@ Public Class shiftDuty
 
         obj.cmd.Parameters.AddWithValue("@branch", BranchId)
 
+        recorduserId = ""
         If user_comp.Text <> "" Then
             ' The selected name is resolved to a user id inside the current company and branch
             ' filter.
@@ -211,7 +212,8 @@ Public Class shiftDuty
 
     Private Sub saveBtn_Click(sender As Object, e As EventArgs) Handles saveBtn.Click
         Try
-            ' Only an empty name is rejected here. A name that matches no user passes this check.
+            ' Only an empty name is rejected here. A name that matches no user is rejected after
+            ' parameters() below.
             If user_comp.Text = "" Then
                 If language = "AR" Then
                     MessageBox.Show("أدخل اسم مستخدم صالح")
@@ -227,6 +229,15 @@ Public Class shiftDuty
                 ' This must run first. It fills recorduserId, which the queries below use through
                 ' safeUserId.
                 parameters()
+                If recorduserId = "" Then
+                    If language = "AR" Then
+                        MessageBox.Show("أدخل اسم مستخدم صالح")
+                    Else
+                        MessageBox.Show("Enter a valid username..!!")
+                    End If
+                    user_comp.Focus()
+                    Exit Sub
+                End If
 
                 ' The id is concatenated into the SQL below, so single quotes are doubled.
                 Dim safeUserId As String = recorduserId.Replace("'", "''")
@@ -304,8 +315,7 @@ Public Class shiftDuty
         ' id. Only the first row's value is read.
         obj.gettable("SELECT  [Aftershiftprohibited] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + "  and B.username= N'" & userText & "' ")
 
-        ' With no stored row, the radio buttons keep whatever was checked before, which may be the
-        ' previous user's choice.
+        ' With no stored row, the radio buttons are reset to none.
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0).Item(0).ToString = "loginblock" Then
                 loginblockRad.Checked = True
@@ -314,6 +324,8 @@ Public Class shiftDuty
             Else
                 noneRad.Checked = True
             End If
+        Else
+            noneRad.Checked = True
         End If
 
         obj.gettable("SELECT   [shiftFromTime]  ,[shiftToTime] FROM [shiftSchedule]A inner join user_master B on a.username=b.userID  where " + GetCompanyBranchFilter("a") + " and B.username= N'" & userText & "' and daysEn='Sunday'")
