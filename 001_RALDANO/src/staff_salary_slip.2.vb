@@ -390,7 +390,7 @@ Partial Public Class staff_salary_slip
         ' Commission owed is profit times the highest rate in the range over 100, minus what is
         ' already settled. For example, profit 10000 at 5 gives 500, and with 200 settled 300
         ' remains.
-        obj.gettable("select sum([net profit] ),sum([net profit])*max([commision])/100 FROM [tech_proft] where   [date]>=@fromDate3 and [date]<= @toDate3 and staff_id=@staff_id  group by date ")
+        obj.gettable("select sum([net profit] ),sum([net profit])*max([commision])/100 FROM [tech_proft] where   [date]>=@fromDate3 and [date]<= @toDate3 and staff_id=@staff_id  having count(*) > 0 ")
         If obj.dt.Rows.Count > 0 Then
 
             total_profit_txt.Text = Format(Val(obj.dt.Rows(0)(0).ToString), "0.00")
