@@ -21,15 +21,15 @@ Partial Public Class staff_salary_slip
         Dim f_date As Date
         Dim t_date As Date
         Dim lastDayMonth As String
-        ' The leading 01 is literal text in the format, so the range always starts on the first
-        ' day of the chosen month. March 2024 gives 01-03-2024, which VB converts back to a Date.
-        f_date = Trim(from_month.Value.Date.ToString("01-MM-yyyy"))
+        ' The day is set to 1, so the range always starts on the first
+        ' day of the chosen month. March 2024 gives 1 March 2024.
+        f_date = New Date(from_month.Value.Year, from_month.Value.Month, 1)
         ' DaysInMonth supplies the last day of the "to" month, so that whole month is included. It
         ' gives 29 for February 2024 and 30 for April 2024.
         lastDayMonth = DateTime.DaysInMonth(to_month.Value.Year, to_month.Value.Month)
-        ' The day count is written as literal digits ahead of the month and year, so February 2024
-        ' gives 29-02-2024.
-        t_date = to_month.Value.Date.ToString(lastDayMonth + "-MM-yyyy")
+        ' The day count is used as the day of the month, so February 2024
+        ' gives 29 February 2024.
+        t_date = New Date(to_month.Value.Year, to_month.Value.Month, CInt(lastDayMonth))
 
 
         ' All four parameters are sent on every search, even when a picker is unchecked or the
