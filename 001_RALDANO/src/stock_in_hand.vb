@@ -211,14 +211,14 @@ Public Class stock_in_hand
         ' for the newly checked one.
         If barcode_comp.Checked = True Then
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
-                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_AR]as ProcuctName , a.sku  , b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where a.sku='Kg'")
+                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_AR]as ProcuctName , a.sku  , b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where (a.sku='Kg' or a.sku='Mtr')")
                 searchcomp.DataSource = obj.dt
                 ' Display and value use the same column because the search reads searchcomp.Text,
                 ' so the shown value is exactly what gets searched.
                 searchcomp.DisplayMember = "Barcode"
                 searchcomp.ValueMember = "Barcode"
             Else
-                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_en]as ProcuctName ,a.sku  ,b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where a.sku='Kg'")
+                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_en]as ProcuctName ,a.sku  ,b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where (a.sku='Kg' or a.sku='Mtr')")
                 searchcomp.DataSource = obj.dt
                 searchcomp.DisplayMember = "Barcode"
                 searchcomp.ValueMember = "Barcode"
@@ -233,12 +233,12 @@ Public Class stock_in_hand
     Private Sub Product_comp_CheckedChanged(sender As Object, e As EventArgs) Handles Product_comp.CheckedChanged
         If Product_comp.Checked = True Then
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
-                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_AR]as ProcuctName , a.sku  , b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where a.sku='Kg'")
+                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_AR]as ProcuctName , a.sku  , b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where (a.sku='Kg' or a.sku='Mtr')")
                 searchcomp.DataSource = obj.dt
                 searchcomp.DisplayMember = "ProcuctName"
                 searchcomp.ValueMember = "ProcuctName"
             Else
-                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_en]as ProcuctName ,a.sku  ,b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where a.sku='Kg'")
+                obj.gettable("SELECT [barcode] as Barcode  ,[product_name_en]as ProcuctName ,a.sku  ,b.category_nameEN  as Category,c.warehouseEN  as Warehouse FROM [Product_master]A inner join Category_master B on a.Category_code=b.code inner join warehouse_master C on a.warehouse=c.ID where (a.sku='Kg' or a.sku='Mtr')")
                 searchcomp.DataSource = obj.dt
                 searchcomp.DisplayMember = "ProcuctName"
                 searchcomp.ValueMember = "ProcuctName"
