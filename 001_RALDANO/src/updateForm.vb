@@ -110,6 +110,7 @@ Public Class updateForm
         End If
 
         objCon.Open()
+        Try
         obj_new = objCon.CreateCommand
 
         create_updattion_table()
@@ -173,7 +174,9 @@ Public Class updateForm
 
         End If
 
-        objCon.Close()
+        Finally
+            objCon.Close()
+        End Try
 
     End Sub
     ''' <summary>
