@@ -475,6 +475,10 @@ Public Class user_master
 
     Private Sub showpassword_btn_Click(sender As Object, e As EventArgs) Handles showpassword_btn.Click
         Try
+            If userPermission = "deny" OrElse userPermission = "read" Then
+                MsgBox("You do not have permission to view passwords", MsgBoxStyle.Information, "Info")
+                Return
+            End If
             If String.IsNullOrEmpty(USERIDTXT.Text) Then
                 MsgBox("Please enter or select a User ID", MsgBoxStyle.Information, "Info")
                 Return
