@@ -99,9 +99,10 @@ Public Class VAT_master
         ' Otherwise obj.dt keeps whatever table the last query left, and the code below reads that
         ' table.
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-            ' The next id is the highest id for this company and branch, plus one. For example, if
-            ' ids 1 to 4 exist, the next id is 5. If there are none, ISNULL gives 0 + 1 = 1.
-            obj.gettable("SELECT ISNULL(MAX(id),0) + 1 FROM tax_master where  " & GetCompanyBranchFilter())
+            ' The next id is the highest id of any company or branch, plus one, as id alone is the
+            ' key. For example, if ids 1 to 4 exist, the next id is 5. If there are none, ISNULL
+            ' gives 0 + 1 = 1.
+            obj.gettable("SELECT ISNULL(MAX(id),0) + 1 FROM tax_master")
         End If
 
         If obj.dt.Rows.Count > 0 Then
