@@ -188,7 +188,7 @@ Partial Public Class voucherForm
 
                 ' Rows whose del_btn cell is read-only cannot be removed. The key is suppressed so
                 ' the grid does not delete the row on its own.
-                If DataGridView1.SelectedRows(0).Cells("del_btn").ReadOnly = False Then
+                If DataGridView1.SelectedRows.Count > 0 AndAlso DataGridView1.SelectedRows(0).Cells("del_btn").ReadOnly = False Then
                     Dim msg As String
                     If language = "AR" Then
                         msg = "هل تريد إزالة هذا المنتج"
@@ -198,6 +198,7 @@ Partial Public Class voucherForm
 
 
                     If MsgBox(msg, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                        e.SuppressKeyPress = True
                         If DataGridView1.SelectedRows.Count > 0 Then
                             ' With expire_check on, this PC's temp rows for the line are removed
                             ' by barcode and by batch_no from column 3.
@@ -245,9 +246,9 @@ Partial Public Class voucherForm
 
     Private Sub min_sell_price()
         Dim i As Integer
-        Dim j As Integer
-        Dim sell As Integer
-        Dim last_price As Integer
+        Dim j As Decimal
+        Dim sell As Decimal
+        Dim last_price As Decimal
         Dim add As Integer = 0
 
         obj.cmd.Parameters.Clear()
@@ -267,7 +268,7 @@ Partial Public Class voucherForm
         ' the 15 picks the average of the two newest prices. If stock exceeds every total,
         ' last_price stays 0.
         For i = 0 To obj.dt.Rows.Count - 1
-            sell = Convert.ToInt32(stock)
+            sell = Convert.ToDecimal(stock)
             j = obj.dt.Rows(i)(5).ToString
             If add = 0 Then
                 If sell > j Then
