@@ -101,6 +101,9 @@ Partial Public Class voucherForm
         item_count.Text = count_qty
         total_item.Text = DataGridView1.RowCount - 1
 
+        ' vattext holds the VAT/CGST part only: the other three taxes have boxes (and saved
+        ' columns) of their own, and the net amount takes all four.
+        Dim tax_share As Decimal = 1
         If Not Val(promotions) > 0 Then
             disc_from_gross_txt.Text = "0.00"
             disc_from_net_txt.Text = "0.00"
@@ -108,11 +111,17 @@ Partial Public Class voucherForm
         Else
             disc_from_gross_txt.Text = (Val(SubTotal_txt.Text) * promotions) / 100
             gross_amt_2.Text = Format(Val(subtotal) - Val(disc_from_gross_txt.Text), DecimalPoint)
-            vat1 = (Val(gross_amt_2.Text) * default_tax_perce) / 100
+            ' The promotion takes the same percentage off every line before tax, so the tax of
+            ' each line, at its own rate, shrinks by that percentage too.
+            tax_share = (100 - promotions) / 100
+            vat1 = cgstval * tax_share
             vattext.Text = Format(Val(vat1), DecimalPoint)
         End If
+        SgstTotalAmountTxt.Text = Format(sgstval * tax_share, DecimalPoint)
+        IgstTotalAmountTxt.Text = Format(igstval * tax_share, DecimalPoint)
+        CessTotalAmountTxt.Text = Format(cessval * tax_share, DecimalPoint)
 
-        Netamttxt.Text = Format(Val(gross_amt_2.Text) + Val(vattext.Text), DecimalPoint)
+        Netamttxt.Text = Format(Val(gross_amt_2.Text) + Val(vattext.Text) + Val(SgstTotalAmountTxt.Text) + Val(IgstTotalAmountTxt.Text) + Val(CessTotalAmountTxt.Text), DecimalPoint)
 
         addionalSummaryPanelValues()
 
