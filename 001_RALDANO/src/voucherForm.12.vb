@@ -7,8 +7,8 @@ Partial Public Class voucherForm
         Dim r As DataGridViewRow
 
         ' The search mode decides which row gets the quantity. Text searches use the first
-        ' selected row; any other mode uses CurrentRow.
-        If productSearchBy = "TextBox" Or productSearchBy = "FullTextBox" Then
+        ' selected row when there is one; otherwise CurrentRow is used.
+        If (productSearchBy = "TextBox" Or productSearchBy = "FullTextBox") AndAlso DataGridView1.SelectedRows.Count > 0 Then
             r = DataGridView1.SelectedRows(0)
         Else
             r = DataGridView1.CurrentRow
@@ -232,9 +232,9 @@ Partial Public Class voucherForm
                     current_count = Val(obj.dt.Rows(0)(0).ToString())
                 End If
 
-                ' With conversion 1 the count is shown as is. Otherwise it is shown as whole units
+                ' With conversion 1 (or no conversion) the count is shown as is. Otherwise it is shown as whole units
                 ' and loose pieces. For example, 25 pieces at 12 per unit shows "2/1".
-                If conversion = 1 Then
+                If conversion = 1 OrElse conversion = 0 Then
 
                     stock_counttxt.Text = current_count
                 Else
