@@ -141,6 +141,7 @@ Partial Public Class voucherForm
             ' The flag is cleared first, so any failure leaves it False. It is set True only at
             ' the end.
             isLastSaveSuccessful = False
+            Dim stepErrors As String = Nothing
             'save method is here
             insertParameters()
             ' Only the history step below sets a non-zero edit number.
@@ -336,7 +337,7 @@ Partial Public Class voucherForm
                     ' copies the same values as the invoice row.
                     obj.cmd.Parameters.AddWithValue("@edited_SL_number", editing_Number)
                     obj.cmd.Parameters.AddWithValue("@edited_user", UserId)
-                    obj.execon("insert into [" & InvoiceEditTableName & "] (
+                    Dim res As String = obj.execon("insert into [" & InvoiceEditTableName & "] (
                     [company]   ,[branch]   ,[voucher_no]   ,[invoice_type]   ,[client]   ,[walk_in_client]   ,[date]   ,[time]   ,
                     [taxable_amt]   ,[nontaxable_amt]   ,[sub_total]   ,[discount]   ,[taxable_disc_amt]   ,[gross_amt]   ,[vat_cgst_amount],[sgst_amount] ,[igst_amount],[cess_amount],
                     [net_amt]   ,[Return_amt]   ,[freight_amt]   ,[discountFromNet]   ,[rounding_off]   ,[Net_payable]   ,[Paid_amt]  
@@ -353,8 +354,9 @@ Partial Public Class voucherForm
                     @client_balanace  ,@originalInvoice_no  ,@return_trx_no  ,@quotation_no  ,@contract_no  ,@order_no  ,@refer_no  ,@dueOrderdate  ,
                     @amount_in_words  ,@service_ticket_no  ,@service_item_no  ,@aditional_terms  ,@Hijri_date  ,@financial_year  ,@username  ,
                     @entryDate  ,@editDate ,@voucher_type_id ,@edited_SL_number,@edited_user ,@paymentTerms ,@narration )")
+                    If Not IsNumeric(res) Then Throw New Exception(res)
                 Catch ex As Exception
-
+                    stepErrors &= ex.Message & vbCrLf
                 End Try
             End If
 
@@ -379,10 +381,11 @@ Partial Public Class voucherForm
 
                                 Else
                                     obj.cmd.Parameters.AddWithValue("@vehicleNumber", VehicleNumber_txt.Text)
-                                    obj.execon("insert into [vehicle_master]
+                                    Dim res As String = obj.execon("insert into [vehicle_master]
                                     ([company]  ,[branch] ,[vehicleNumber] ,[client_id] ,[username] ,[editeddate]  ,[date] ,[status]     )
 
                                     values (@company,@branch,@vehicleNumber,@client,@username, @editDate,@date,@status)")
+                                    If Not IsNumeric(res) Then Throw New Exception(res)
                                 End If
 
                                 obj.gettable("select  id from [vehicle_master] where [vehicleNumber] =N'" + VehicleNumber_txt.Text.Replace("'", "''") + "' and  " & GetCompanyBranchFilter("") & " ")
@@ -401,16 +404,18 @@ Partial Public Class voucherForm
                                 Else
                                     obj.cmd.Parameters.AddWithValue("@next_change_date", DBNull.Value)
                                 End If
-                                obj.execon("insert into [" & vehicleTransTableName & "] (
+                                Dim transRes As String = obj.execon("insert into [" & vehicleTransTableName & "] (
                                 [voucher_no]   ,[vehicleId]  ,[username]  ,[date] ,[status], [odometer_reading], [next_change_km], [next_change_date] 
 
                                 ) values (
                                @voucher_no  ,@vehicleId ,@username  ,@Date,@status, @odometer_reading, @next_change_km, @next_change_date )")
+                                If Not IsNumeric(transRes) Then Throw New Exception(transRes)
                             End If
                         End If
                     End If
                 End If
             Catch ex As Exception
+                stepErrors &= ex.Message & vbCrLf
             End Try
 
             Try
@@ -425,7 +430,7 @@ Partial Public Class voucherForm
                     End If
                 End If
             Catch ex As Exception
-
+                stepErrors &= ex.Message & vbCrLf
 
             End Try
 
@@ -440,14 +445,15 @@ Partial Public Class voucherForm
                         If obj.dt.Rows.Count > 0 Then
                             obj.execon($"delete [transactionVoucher] where [voucher_no] =@voucher_no and voucher_type=@voucherId and  " & GetCompanyBranchFilter("") & " ")
                         End If
-                        obj.execon("insert into [transactionVoucher]
+                        Dim res As String = obj.execon("insert into [transactionVoucher]
                                     ([company]  ,[branch] ,[voucher_no]  ,[username]   ,[entryDate]   ,[voucher_type]  )
                                     values (@company,@branch,@voucher_no ,@username, @date,@voucherId)")
+                        If Not IsNumeric(res) Then Throw New Exception(res)
                     End If
                 End If
 
             Catch ex As Exception
-
+                stepErrors &= ex.Message & vbCrLf
             End Try
             Try
                 If Parent_Voucher = "Sales Invoice" Then
@@ -515,7 +521,12 @@ Partial Public Class voucherForm
             End Try
 
             ' This is reached even when the vehicle, history, e-invoicing, QR, journal or
-            ' submission steps failed, because their errors are swallowed.
+            ' submission steps failed. Failures in the history, vehicle, e-invoicing or voucher
+            ' steps are reported. The invoice itself is stored, so the flag is still set and the
+            ' screen prints and clears; a second save of it would store it again under a new number.
+            If stepErrors IsNot Nothing Then
+                MsgBox("Error: " & stepErrors, MsgBoxStyle.OkOnly, "Save Error")
+            End If
             isLastSaveSuccessful = True
 
         Catch ex As Exception

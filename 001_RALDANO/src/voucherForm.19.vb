@@ -69,7 +69,7 @@ Partial Public Class voucherForm
                     .execon("delete [pihTable] WHERE voucher_no='" & invoicenotxt.Text.Replace("'", "''") & "' and invoicezatcacode ='" & invzatcacode & "' and  " & GetCompanyBranchFilter("") & " ")
                 End If
 
-                .execon("
+                Dim res As String = .execon("
             INSERT INTO [pihTable]
                 ([company],
                  [branch],
@@ -112,6 +112,7 @@ Partial Public Class voucherForm
               @vat_cgst_amount ,
                 @net_amt ,
                 @zatcastatus)")
+                If Not IsNumeric(res) Then Throw New Exception(res)
             End With
         End If
 
