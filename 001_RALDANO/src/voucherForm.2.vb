@@ -286,7 +286,14 @@ Partial Public Class voucherForm
                 postgresqlPermissionHelper.ApplyVoucherFormPermissions(Me)
             End If
         Catch ex As Exception
-
+            savebtn.Enabled = False
+            deletebtn.Enabled = False
+            holdbtn.Enabled = False
+            recallbtn.Enabled = False
+            edit.Enabled = False
+            backbtn.Enabled = False
+            forwardbtn.Enabled = False
+            history_btn.Enabled = False
         End Try
     End Sub
 
