@@ -380,7 +380,6 @@ Partial Public Class voucherForm
                             DataGridView1.ClearSelection()
                             row.Selected = True
                             DataGridView1.FirstDisplayedScrollingRowIndex = row.Index
-                            CheckMinQtyAlert(barcode, itemId)
 
                         End If
                     End If
