@@ -313,9 +313,9 @@ Partial Public Class voucherForm
                 obj.gettable(sqlPt)
 
                 ' Detached so that binding and resetting the index do not recalculate the due
-                ' date. Only SelectedIndexChanged is removed, and the TextChanged subscription
-                ' stays active.
+                ' date. Both SelectedIndexChanged and TextChanged are removed while loading.
                 RemoveHandler PaymentTermsCombo.SelectedIndexChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
+                RemoveHandler PaymentTermsCombo.TextChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
                 PaymentTermsCombo.DataSource = Nothing
                 PaymentTermsCombo.Items.Clear()
 
@@ -329,10 +329,15 @@ Partial Public Class voucherForm
 
                 ' Re-add SelectedIndexChanged after loading data
                 AddHandler PaymentTermsCombo.SelectedIndexChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
+                AddHandler PaymentTermsCombo.TextChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
             End If
 
 
         Catch ex As Exception
+            RemoveHandler PaymentTermsCombo.SelectedIndexChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
+            RemoveHandler PaymentTermsCombo.TextChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
+            AddHandler PaymentTermsCombo.SelectedIndexChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
+            AddHandler PaymentTermsCombo.TextChanged, AddressOf PaymentTermsCombo_SelectedIndexChanged
         End Try
     End Sub
 
@@ -384,19 +389,19 @@ Partial Public Class voucherForm
 
         If Not foundInDb Then
 
-            ' The first substring match wins, in this order. The text is searched for the digits
-            ' anywhere, not as a whole number.
-            If lower.Contains("7") Then
+            ' The first match wins, in this order. The text is searched for the digits as a
+            ' whole number only.
+            If Regex.IsMatch(lower, "(?<!\d)7(?!\d)") Then
                 daysToAdd = 7
-            ElseIf lower.Contains("15") Then
+            ElseIf Regex.IsMatch(lower, "(?<!\d)15(?!\d)") Then
                 daysToAdd = 15
-            ElseIf lower.Contains("30") Then
+            ElseIf Regex.IsMatch(lower, "(?<!\d)30(?!\d)") Then
                 daysToAdd = 30
-            ElseIf lower.Contains("45") Then
+            ElseIf Regex.IsMatch(lower, "(?<!\d)45(?!\d)") Then
                 daysToAdd = 45
-            ElseIf lower.Contains("60") Then
+            ElseIf Regex.IsMatch(lower, "(?<!\d)60(?!\d)") Then
                 daysToAdd = 60
-            ElseIf lower.Contains("90") Then
+            ElseIf Regex.IsMatch(lower, "(?<!\d)90(?!\d)") Then
                 daysToAdd = 90
             ElseIf lower.Contains("cash") OrElse lower.Contains("receipt") OrElse lower.Contains("immediate") OrElse lower.Contains("نقدي") Then
                 ' Cash-type terms put the due date on the entry date.
