@@ -36,6 +36,7 @@ Partial Public Class voucherForm
 
                 'Get existing discount type from grid
                 Dim discTypeValue As String = If(row.Cells("disctype").Value IsNot Nothing, row.Cells("disctype").Value.ToString(), "")
+                Dim previousDiscType As String = discTypeValue
                 If Not String.IsNullOrEmpty(discTypeCombo.Text) Then
                     discTypeValue = discTypeCombo.Text
                     row.Cells("disctype").Value = discTypeCombo.Text
@@ -61,7 +62,9 @@ Partial Public Class voucherForm
                     discountAmount = amountBeforeDiscount * Val(row.Cells("Discount").Value) / 100
                 Else
                     ' Increment or update discount amount in DataGridView
-                    Dim newDiscount As Decimal = Val(row.Cells("Discount").Value) + Val(item_disc_amt.Text)
+                    ' A stored percentage is carried over as the amount it took off the earlier
+                    ' quantity: 10 % of 1 x 40 carries 4.
+                    Dim newDiscount As Decimal = If(previousDiscType = "%", (newQty - Val(qtytxt.Text)) * itemPrice * Val(row.Cells("Discount").Value) / 100, Val(row.Cells("Discount").Value)) + Val(item_disc_amt.Text)
                     row.Cells("Discount").Value = Format(newDiscount, DecimalPoint)
                     discountAmount = newDiscount
                 End If
