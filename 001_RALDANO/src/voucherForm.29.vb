@@ -314,7 +314,7 @@ Partial Public Class voucherForm
 
         If Parent_Voucher = "Purchase Invoice" Or Parent_Voucher = "Opening Stock" Then
 
-            ' TOP applies after ORDER BY, so this lists the 20 earliest price rows. GROUP BY folds
+            ' TOP applies after ORDER BY, so this lists the 20 latest price rows. GROUP BY folds
             ' repeats of the same client, date and price into one row.
             obj.gettable("
                 SELECT top 20 concat(c.[ledger_name] ,c.[ledger_name_ar]) as client,b.date ,  FORMAT([price], 'N2')  AS price  FROM [purchase_transaction] A 
@@ -323,7 +323,7 @@ Partial Public Class voucherForm
                     inner join product_master_quick_search D on a.[itemid]=D.[itemid]
                      where D.barcode='" & barcode_txt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("b") & " 
                       group by concat(c.[ledger_name] ,c.[ledger_name_ar]) ,
-                      b.date,price order by date asc
+                      b.date,price order by date desc
                 ")
             If obj.dt.Rows.Count > 0 Then
                 itemdetailGrid.Location = New Point(50, 100)
@@ -410,6 +410,7 @@ Partial Public Class voucherForm
         ' A duration below 1 means no limit, so the form opens without looking up the invoice.
         If sales_return_duration_str < 1 Then
             returnform.ShowDialog()
+            returnform.Dispose()
             Exit Sub
         End If
 
@@ -476,6 +477,7 @@ Partial Public Class voucherForm
         End If
 
 
+        returnform.Dispose()
     End Sub
 
     Private Sub origin_invoice_no_TextChanged(sender As Object, e As EventArgs) Handles origin_invoice_no.TextChanged
@@ -497,6 +499,7 @@ Partial Public Class voucherForm
         orderConformFrm.FormBorderStyle = FormBorderStyle.None
         orderConformFrm.Owner = Me
         orderConformFrm.ShowDialog()
+        orderConformFrm.Dispose()
 
         grid_focus()
     End Sub
