@@ -409,7 +409,12 @@ Partial Public Class voucherForm
 
             ' Without a payment table name, the box stays empty.
             If Not String.IsNullOrEmpty(paymentTableName) Then
-                Dim classObject As New Class1()
+                Dim classObject As Object
+                If Class_db_selection.default_Db_server <> Class_db_selection.selected_Db_server Then ' PostgreSQL
+                    classObject = New Class_postgresqlConnection()
+                Else ' MS SQL Server
+                    classObject = New Class1()
+                End If
 
                 ' Build the query based on the database server
                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
