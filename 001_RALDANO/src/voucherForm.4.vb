@@ -364,7 +364,7 @@ Partial Public Class voucherForm
                 End If
             End If
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Public Sub tableName_fetch()
