@@ -571,6 +571,9 @@ Public Class Checkout
         checkout_save_btn.Enabled = False
         Try
             save()
+        Catch ex As Exception
+            ' E.g. no voucher number could be allocated: nothing is saved and the checkout stays open.
+            MessageBox.Show(ex.Message, "Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             isSavingPayment = False
             checkout_save_btn.Enabled = True

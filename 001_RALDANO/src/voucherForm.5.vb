@@ -224,11 +224,12 @@ FOR UPDATE;
             End If
 
         Catch ex As Exception
-            ' On any failure the screen keeps or regains the preview number and is still marked as
-            ' allocated. That number comes from a plain read with no lock.
+            ' On any failure the screen keeps or regains the preview number, but it is not marked as
+            ' allocated and the error is passed on. That number comes from a plain read with no lock.
             If String.IsNullOrEmpty(invoicenotxt.Text) Then newnumber()
             VoucherNo = invoicenotxt.Text
-            isVoucherNumberAllocated = True
+            isVoucherNumberAllocated = False
+            Throw
         End Try
         Return invoicenotxt.Text
     End Function
