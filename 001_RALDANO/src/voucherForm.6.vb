@@ -325,7 +325,8 @@ Partial Public Class voucherForm
 
             End If
         Catch ex As Exception
-
+            Printcheck.Checked = False
+            MessageBox.Show(ex.Message, "Printer settings", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
