@@ -8,18 +8,18 @@ Partial Public Class voucherForm
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             If language = "AR" Then
                 If Class_sharedData.parentVouchers_for_Sundry_Creditors.Contains(Parent_Voucher) Then
-                    obj.gettable("SELECT   [ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where  " & GetCompanyBranchFilter("a") & " and status='1' and B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c' group by [ledger_name_ar]")
+                    obj.gettable("SELECT   [ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where  " & GetCompanyBranchFilter("a") & " and status='1' and (B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c') group by [ledger_name_ar]")
 
                 Else
-                    obj.gettable("SELECT   [ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where   " & GetCompanyBranchFilter("a") & " and status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' group by [ledger_name_ar]")
+                    obj.gettable("SELECT   [ledger_name_ar] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where   " & GetCompanyBranchFilter("a") & " and status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c') group by [ledger_name_ar]")
 
                 End If
             Else
                 If Class_sharedData.parentVouchers_for_Sundry_Creditors.Contains(Parent_Voucher) Then
-                    obj.gettable("SELECT   [ledger_name] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where   " & GetCompanyBranchFilter("a") & " and  status='1' and B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c' group by [ledger_name]")
+                    obj.gettable("SELECT   [ledger_name] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where   " & GetCompanyBranchFilter("a") & " and  status='1' and (B.[account_group_name]='Sundry Creditors'  or ledger_name like'Cash A/c') group by [ledger_name]")
 
                 Else
-                    obj.gettable("SELECT   [ledger_name] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where   " & GetCompanyBranchFilter("a") & " and  status='1' and B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c' group by [ledger_name]")
+                    obj.gettable("SELECT   [ledger_name] FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id where   " & GetCompanyBranchFilter("a") & " and  status='1' and (B.[account_group_name]='Sundry Debtors'  or ledger_name like'Cash A/c') group by [ledger_name]")
 
                 End If
             End If
