@@ -234,10 +234,10 @@ Partial Public Class voucherForm
                                 ret_row.Cells("sgst_rate").Value = Val(obj.dt.Rows(0).Item("sgst_rate").ToString())
                                 ret_row.Cells("igstrate").Value = Val(obj.dt.Rows(0).Item("igst_rate").ToString())
                                 ret_row.Cells("cessRate").Value = Val(obj.dt.Rows(0).Item("cess_rate").ToString())
-                                ' Only the vat_cgst rate is added to build a tax-inclusive
-                                ' price. With a price of 100 and a rate of 5, the price shown
-                                ' is 105.
-                                Dim taxAmount As Decimal = (selectedUnitPrice * vat_pct) / 100
+                                ' All four tax rates are added to build a tax-inclusive
+                                ' price. With a price of 100 and a combined rate of 5, the
+                                ' price shown is 105.
+                                Dim taxAmount As Decimal = (selectedUnitPrice * (vat_pct + Val(ret_row.Cells("sgst_rate").Value) + Val(ret_row.Cells("igstrate").Value) + Val(ret_row.Cells("cessRate").Value))) / 100
                                 Dim totalUnitPrice As Decimal = selectedUnitPrice + taxAmount
                                 If inclusiveTaxPrice_checkbox.Checked Then
                                     ret_row.Cells("Price").Value = Format(Val(totalUnitPrice), DecimalPoint)
@@ -505,11 +505,9 @@ Partial Public Class voucherForm
 
                         Else
                             ' Outside batch tracking, the lookup goes through
-                            ' data_fetch_barcode with barcode_number. Here quantity is always
-                            ' reset to 1, even after scale decoding set it.
+                            ' data_fetch_barcode with barcode_number. The quantity set above,
+                            ' including one decoded from a scale barcode, is kept.
                             barcode_number = barcode1
-
-                            quantity = 1
 
                             Call data_fetch_barcode()
                         End If
@@ -613,9 +611,9 @@ Partial Public Class voucherForm
                             ret_row.Cells("sgst_rate").Value = sgst_Percentage
                             ret_row.Cells("igstrate").Value = igst_Percentage
                             ret_row.Cells("cessRate").Value = cess_Percentage
-                            ' The tax-inclusive price adds only the vat_cgst rate. With a
-                            ' price of 50 and a rate of 10, the price is 55.
-                            Dim totalUnitPriceWithTax As Decimal = Val(selected_Unit_Price) + Val(selected_Unit_Price) * Val(vat_cgst_Percentage) / 100
+                            ' The tax-inclusive price adds all four tax rates. With a
+                            ' price of 50 and a combined rate of 10, the price is 55.
+                            Dim totalUnitPriceWithTax As Decimal = Val(selected_Unit_Price) + Val(selected_Unit_Price) * (Val(vat_cgst_Percentage) + Val(sgst_Percentage) + Val(igst_Percentage) + Val(cess_Percentage)) / 100
 
                             If inclusiveTaxPrice_checkbox.Checked Then
                                 selected_Unit_Price = Format(Val(totalUnitPriceWithTax), DecimalPoint)
