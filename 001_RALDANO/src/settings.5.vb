@@ -312,15 +312,18 @@ Partial Public Class Settings
             rectBarcode = New RectangleF(0, barcode_no_location, labelWidthPx, 0)
             rectExpire = New RectangleF(0, expire_location, labelWidthPx, 0)
         End If
-        g.DrawString(compText, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, rectComp, format)
-        g.DrawString(priceText, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, rectPrice, format)
-        g.DrawString(product_name, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, rectForn, format)
+        Using font10 As New Font("Arial", 10, FontStyle.Bold), font9 As New Font("Arial", 9, FontStyle.Bold), font8 As New Font("Arial", 8)
+            g.DrawString(compText, font10, Brushes.Black, rectComp, format)
+            g.DrawString(priceText, font10, Brushes.Black, rectPrice, format)
+            g.DrawString(product_name, font9, Brushes.Black, rectForn, format)
 
-        g.DrawString(barcodeValue, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, rectBarcode, format)
-        ' Today's date stands in for the expiry date on the sample.
-        If expire_date_check = True Then
-            g.DrawString(DateTime.Now.ToShortDateString, New Font("Arial", 8), Brushes.Black, rectExpire, format)
-        End If
+            g.DrawString(barcodeValue, font10, Brushes.Black, rectBarcode, format)
+            ' Today's date stands in for the expiry date on the sample.
+            If expire_date_check = True Then
+                g.DrawString(DateTime.Now.ToShortDateString, font8, Brushes.Black, rectExpire, format)
+            End If
+        End Using
+        format.Dispose()
 
         ' Barcode
         Dim bc As Limilabs.Barcode.BaseBarcode = Limilabs.Barcode.BarcodeFactory.GetBarcode(sym)
