@@ -28,7 +28,15 @@ Public Class staff_master
         id2.Text = ""
         id3.Text = ""
         login_id_txt.Text = ""
+        Dim old_img As Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        If old_img IsNot Nothing Then old_img.Dispose()
+        basic_salary_str = ""
+        HRA_str = ""
+        Food_allowance_str = ""
+        transportation_str = ""
+        commission_str = ""
+        overtime_str = ""
     End Sub
     Public Sub save()
         Try
@@ -113,7 +121,9 @@ Public Class staff_master
             obj.cmd.Parameters.AddWithValue("@overtime_mode", overtime_cal_comb.Text)
             obj.cmd.Parameters.AddWithValue("@overtime_calc", over_time_txt.Text)
             obj.cmd.Parameters.AddWithValue("@login_id", login_id_txt.Text)
-            obj.execon("insert into [staff_master] values (@staff_id,@first_name,@second_name,@last_name,@place,@post,@district,@state,@country,@gender, @dateof_birth,@mobile,@email,@basic_salary,@hra,@food_a,@transportation,@commission,@joining_date,@designation,@id1,@id2,@id3,@image,@user,@dateof_entry,@overtime_mode,@overtime_calc,@login_id)")
+            Dim res As String = obj.execon("insert into [staff_master] values (@staff_id,@first_name,@second_name,@last_name,@place,@post,@district,@state,@country,@gender, @dateof_birth,@mobile,@email,@basic_salary,@hra,@food_a,@transportation,@commission,@joining_date,@designation,@id1,@id2,@id3,@image,@user,@dateof_entry,@overtime_mode,@overtime_calc,@login_id)")
+            ' execon returns the error text instead of throwing.
+            If Not IsNumeric(res) Then Throw New Exception(res)
 
             If basic_salary_str <> basic_salary_txt.Text Then
                 save_salary_details()
@@ -131,7 +141,8 @@ Public Class staff_master
 
 
         Catch ex As Exception
-            MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
+            ' savebtn_Click shows the error and keeps the entered data on the form.
+            Throw
         End Try
 
     End Sub
@@ -157,7 +168,7 @@ Public Class staff_master
         End Using
     End Function
     Private Sub newstaff_id()
-        obj.gettable("SELECT MAX(CAST(staff_id AS INT)) FROM [staff_master]")
+        obj.gettable("SELECT MAX(CAST(CASE WHEN ISNUMERIC(staff_id) = 1 THEN staff_id ELSE '0' END AS INT)) FROM [staff_master]")
 
         If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
             staff_id_txt.Text = 1
@@ -177,7 +188,8 @@ Public Class staff_master
                 browsebtn.Enabled = False
                 Button1.Enabled = False
             ElseIf obj.dt.Rows(0)(0).ToString = "read" Then
-
+                savebtn.Enabled = False
+                deletebtn.Enabled = False
             ElseIf obj.dt.Rows(0)(0).ToString = "modify" Then
                 deletebtn.Enabled = False
             ElseIf obj.dt.Rows(0)(0).ToString = "full permission" Then
@@ -605,7 +617,9 @@ Public Class staff_master
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim old_img As Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        If old_img IsNot Nothing Then old_img.Dispose()
     End Sub
 
     Private Sub browsebtn_Click(sender As Object, e As EventArgs) Handles browsebtn.Click
@@ -613,7 +627,9 @@ Public Class staff_master
             Dim obj As New OpenFileDialog
             obj.Filter = "chose image(*.jpg);*.jpeg;*.png|*.jpg;*.jpeg;*.png"
             If obj.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Dim old_img As Image = PictureBox1.Image
                 PictureBox1.Image = Image.FromFile(obj.FileName)
+                If old_img IsNot Nothing Then old_img.Dispose()
 
             End If
         Catch ex As Exception
