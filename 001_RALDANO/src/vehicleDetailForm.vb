@@ -154,7 +154,7 @@ Public Class vehicleDetailForm
             obj.cmd.Parameters.AddWithValue("@status", "1")
             ' This existence check picks update or insert. id_number holds the row opened from the
             ' grid, or a new or blank value after new_code or clear, which leads to an insert.
-            obj.gettable("SELECT id FROM [vehicle_master] WHERE id='" & id_number & "'")
+            obj.gettable("SELECT id FROM [vehicle_master] WHERE id='" & id_number & "' and " & GetCompanyBranchFilter(""))
             If obj.dt.Rows.Count > 0 Then
                 If MsgBox(Class_MessageHelper.updateMessage, vbOKCancel) = vbOK Then
                     obj.execon("update [vehicle_master] set 
@@ -223,6 +223,7 @@ values (@company,@branch,@vehicleNumber,@istimara,@client,@image,@username, @edi
             buttonsClass.add_buttons(records_Gridview)
             buttonsClass.HideColumns(records_Gridview)
         Else
+            records_Gridview.DataSource = Nothing
         End If
     End Sub
     Private Sub records_Gridview_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellContentClick
@@ -309,6 +310,9 @@ values (@company,@branch,@vehicleNumber,@istimara,@client,@image,@username, @edi
         vehicleNumber_txt.Text = ""
         istimara_txt.Text = ""
         client_combobox.Text = ""
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
+        PictureBox1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         Me.ActiveControl = vehicleNumber_txt
     End Sub
@@ -323,7 +327,9 @@ values (@company,@branch,@vehicleNumber,@istimara,@client,@image,@username, @edi
 
             If dlg.ShowDialog() = DialogResult.OK Then
                 ' Image.FromFile keeps the file locked until the image is disposed.
+                Dim oldImage As System.Drawing.Image = PictureBox1.Image
                 PictureBox1.Image = System.Drawing.Image.FromFile(dlg.FileName)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         Catch ex As Exception
 
@@ -332,6 +338,8 @@ values (@company,@branch,@vehicleNumber,@istimara,@client,@image,@username, @edi
     End Sub
 
     Private Sub imgClearBtn_Click(sender As Object, e As EventArgs) Handles imgClearBtn.Click
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 End Class
