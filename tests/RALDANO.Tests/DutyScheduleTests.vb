@@ -64,6 +64,32 @@ Public Class DutyScheduleTests
     End Sub
 
     <Fact>
+    Public Sub ANameOfNoUserTypedAfterAdminIsRefusedAndShowsNoBlockRule()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Menu(im, "UserDutyScheduleToolStripMenuItem")
+                            Dim f = Application.OpenForms.OfType(Of shiftDuty)().Last()
+                            Try
+                                Field(Of ComboBox)(f, "user_comp").Text = "admin"
+                                Field(Of RadioButton)(f, "loginblockRad").Checked = True
+                                Raise(f, "saveBtn_Click", EventArgs.Empty)
+                                ' a name with no user and no stored schedule
+                                Field(Of ComboBox)(f, "user_comp").Text = "nobody"
+                                Raise(f, "user_comp_SelectedIndexChanged", EventArgs.Empty)
+                                Assert.True(Field(Of RadioButton)(f, "noneRad").Checked)
+                                Field(Of DateTimePicker)(f, "saturdaytotime").Value = Date.Today.AddHours(18)
+                                Raise(f, "saveBtn_Click", EventArgs.Empty)
+                                Application.DoEvents()
+                            Finally
+                                DisposeScreen(f)
+                            End Try
+                            Assert.Equal(7, CInt(Scalar("select count(*) from shiftSchedule A inner join user_master B on A.username=B.userid where B.username='admin' and A.Aftershiftprohibited='loginblock' and A.shiftToTime='23:59:59'")))
+                            Assert.Equal(0, CInt(Scalar("select count(*) from shiftSchedule where username = ''")))
+                        End Sub)
+        Assert.Contains(shown, Function(s) s.Contains("Enter a valid username"))
+    End Sub
+
+    <Fact>
     Public Sub LoginIsRefusedOutsideTheSavedHours()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
