@@ -117,6 +117,21 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub TaxWhoseNextIdIsHeldByAnotherCompanyIsStillAdded()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            ' another company's tax holds the id that follows this company's last one
+                            Exec("INSERT INTO [tax_master] ([id], [company], [branch], [tax_name], [tax_percentage], [status]) SELECT MAX([id]) + 1, 2, 1, N'Tax 5 %', 5, 1 FROM [tax_master] WHERE [company] = 1")
+                            Try
+                                Saved(Of VAT_master)(im, "TaxPercentageMasterToolStripMenuItem", "savebtn", New Dictionary(Of String, String) From {{"taxnametxt", "Tax 5 %"}, {"taxpertxt", "5"}})
+                                Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [tax_master] WHERE [tax_name] = N'Tax 5 %' AND [company] = 1")))
+                            Finally
+                                Exec("DELETE FROM [tax_master] WHERE [tax_name] = N'Tax 5 %'")
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PaymentTypeTermsAndConditionsAreSaved()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
