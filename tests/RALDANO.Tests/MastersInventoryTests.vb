@@ -132,6 +132,32 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub VehicleWhoseNextIdIsHeldByAnotherCompanyIsAddedAndTheNextOneWithoutAPhotoHasNone()
+        Dim shown As New List(Of String)
+        Dim photo As String = Path.Combine(Path.GetTempPath(), "vehicle-photo.png")
+        Using b As New Drawing.Bitmap(8, 8)
+            b.Save(photo, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        SignedIn(shown, Sub(im)
+                            ' another company's vehicle holds the id that follows this company's last one
+                            Exec("SET IDENTITY_INSERT [vehicle_master] ON; INSERT INTO [vehicle_master] ([Id], [company], [branch], [vehicleNumber]) SELECT ISNULL(MAX([Id]), 0) + 1, 2, 1, N'OTHER-1' FROM [vehicle_master] WHERE [company] = 1; SET IDENTITY_INSERT [vehicle_master] OFF")
+                            Dim f As New vehicleDetailForm()
+                            Try
+                                f.Show()
+                                Field(Of TextBox)(f, "vehicleNumber_txt").Text = "ABC-1"
+                                Field(Of PictureBox)(f, "PictureBox1").Image = Drawing.Image.FromFile(photo)
+                                Click(f, "savebtn")
+                                Field(Of TextBox)(f, "vehicleNumber_txt").Text = "ABC-2"
+                                Click(f, "savebtn")
+                            Finally
+                                DisposeScreen(f)
+                            End Try
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [vehicle_master] WHERE [vehicleNumber] = N'ABC-1' AND [company] = 1 AND [image] IS NOT NULL")))
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [vehicle_master] WHERE [vehicleNumber] = N'ABC-2' AND [image] IS NULL")))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PaymentTypeTermsAndConditionsAreSaved()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
