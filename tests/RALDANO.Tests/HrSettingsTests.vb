@@ -186,6 +186,25 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub StaffAutoNumberingFollowsTheNumberedIdsBesideAnIdWithLetters()
+        UseTestDatabase()
+        SignedInAs(1)
+        Exec("DELETE FROM [staff_master] WHERE [staff_id] IN ('S-9', '41')")
+        Exec("INSERT INTO [staff_master] ([staff_id], [first_name]) VALUES ('S-9', N'Yusuf'), ('41', N'Omar')")
+        Dim captions As New List(Of String)
+        Dim f As New staff_master()
+        Try
+            Using AnswerMessageBoxes(captions, DialogResult.OK)
+                f.Show()
+                Field(Of CheckBox)(f, "auto_num_check").Checked = True
+            End Using
+            Assert.Equal("42", Field(Of TextBox)(f, "staff_id_txt").Text)
+        Finally
+            DisposeScreen(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SettingsSavedTaxModeIsReadBackAtSignIn()
         UseTestDatabase()
         SignedInAs(1)
