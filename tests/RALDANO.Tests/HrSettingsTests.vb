@@ -57,6 +57,28 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub ShowPasswordIsRefusedToAUserWhoMayOnlyReadUsersAndShownToAdmin()
+        UseTestDatabase()
+        Exec("DELETE FROM [user_master] WHERE [userID] = '72'")
+        Exec("INSERT INTO [user_master] ([userID], [Username], [Password], [group_name], [status], [company], [branch]) VALUES (72, N'viewer', @p0, N'Standard', N'Yes', 1, 1)", user_master.Encrypt("Look-72"))
+        Dim captions As New List(Of String)
+        For Each who In {72, 1}
+            SignedInAs(who)
+            Dim users As New user_master()
+            Try
+                Using AnswerMessageBoxes(captions, DialogResult.OK)
+                    users.Show()
+                    Field(Of TextBox)(users, "USERIDTXT").Text = "72"
+                    Field(Of Button)(users, "showpassword_btn").PerformClick()
+                End Using
+                Assert.Equal(If(who = 1, "Look-72", ""), Field(Of TextBox)(users, "showpass_txt").Text)
+            Finally
+                DisposeScreen(users)
+            End Try
+        Next
+    End Sub
+
+    <Fact>
     Public Sub EmployeeAddedFromTheEmployeeListIsSaved()
         UseTestDatabase()
         SignedInAs(1)
