@@ -227,6 +227,31 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub StaffSalarySlipHistorySearchesUnderAMonthFirstCultureWithTheStaffIdHeader()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        UseTestDatabase()
+        SignedInAs(1)
+        Dim f As New staff_salary_slip()
+        Try
+            f.Show()
+            Dim grid = Field(Of DataGridView)(f, "DataGridView1")
+            ' the to month (unchecked) ends on day 31, which a month-first culture can't read as a month
+            Field(Of DateTimePicker)(f, "from_month").Value = New Date(2026, 3, 15)
+            Field(Of DateTimePicker)(f, "to_month").Value = New Date(2026, 3, 15)
+            Field(Of ComboBox)(f, "acc_type_comb1").Text = ""
+            Raise(f, "hist_btn_Click", EventArgs.Empty)
+            Assert.Equal("Account Type", grid.Columns(1).HeaderText)
+            Field(Of ComboBox)(f, "acc_type_comb1").Text = "Salary"
+            Raise(f, "hist_btn_Click", EventArgs.Empty)
+            Assert.Equal("Staff ID", grid.Columns(1).HeaderText)
+        Finally
+            DisposeScreen(f)
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SettingsSavedTaxModeIsReadBackAtSignIn()
         UseTestDatabase()
         SignedInAs(1)
