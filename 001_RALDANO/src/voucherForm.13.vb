@@ -264,7 +264,7 @@ Partial Public Class voucherForm
                         SELECT A.[voucher_no], COALESCE(B.[barcode], '') AS barcode, COALESCE(B.[product_name_EN], '') AS product_name_EN, A.exp_date, A.[batch_no], A.[um], A.[qty], A.[price], A.[disc_type], 
                         A.[item_discount], A.[amount],
                         A.[vat_cgst_rate], A.[vat_cgst_amount], A.[sgst_rate], A.[sgst_amount], A.[igst_rate], A.[igst_amount], A.[cess_rate], A.[cess_amount],
-                        A.[Item_total], COALESCE(B.[product_name_AR], '') AS product_name_AR, FORMAT((COALESCE(B.[sale_price], 0) + (COALESCE(B.[sale_price], 0) * A.[vat_cgst_rate] / 100)), 'N2') AS salePrice_with_tax, A.[size], A.[color], A.[itemid], A.[warehouse], A.[status], A.[sl_no], COALESCE(B.ProductId, 0) AS ProductId 
+                        A.[Item_total], COALESCE(B.[product_name_AR], '') AS product_name_AR, FORMAT((COALESCE(B.[sale_price], 0) + (COALESCE(B.[sale_price], 0) * A.[vat_cgst_rate] / 100)), 'F2', 'en-US') AS salePrice_with_tax, A.[size], A.[color], A.[itemid], A.[warehouse], A.[status], A.[sl_no], COALESCE(B.ProductId, 0) AS ProductId 
                         FROM [{0}] A LEFT JOIN product_master_quick_search B ON A.[itemid] = B.[itemid] AND ", TransactionTableName) & GetCompanyBranchFilter("b") & " 
                         WHERE A.[voucher_no] = '" & voucherNumber.Replace("'", "''") & "' AND (A.[voucher_type_id] = '" & Search_voucher_Id & "' OR A.[voucher_type_id] IS NULL) AND " & GetCompanyBranchFilter("a") & " ORDER BY A.[sl_no] ASC")
                 Else
