@@ -39,6 +39,24 @@ Public Class SalesScreenTests
     End Sub
 
     <Fact>
+    Public Sub ReopenedInvoiceShowsASalePriceWithTaxOfAThousandOrMore()
+        Dim no As String = Nothing
+        Dim reopened As String = Nothing
+        Dim price As Double
+        SignedIn(New List(Of String), Sub(im)
+                                          NewProduct(im, "ST150", "900", "1000")
+                                          Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "ST150", Nothing)
+                                          no = Save(v)
+                                          Click(v, "backbtn")
+                                          reopened = Field(Of Control)(v, "invoicenotxt").Text
+                                          price = Val(Field(Of DataGridView)(v, "DataGridView1").Rows(0).Cells("salesPrice").Value.ToString())
+                                      End Sub)
+        Assert.Equal(no, reopened)
+        ' 1000 with 15 % VAT, not 1 (Val stops at the comma of "1,150.00")
+        Assert.Equal(1150.0, price)
+    End Sub
+
+    <Fact>
     Public Sub SplitPaymentTakesDecimalAmountsTypedIntoTheGrid()
         Dim shown As New List(Of String)
         Dim no As String = Nothing
