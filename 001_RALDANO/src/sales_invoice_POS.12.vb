@@ -162,7 +162,7 @@ Partial Public Class sales_invoice_POS
                         SELECT A. [voucher_no] ,b.[barcode],B.product_name_EN,  A.exp_date, A.[batch_no],A.[um],A.[qty],A.[price],A.[disc_type], 
                         A.[item_discount],A.[amount],
                         a.[vat_cgst_rate]  ,[vat_cgst_amount]  ,a.[sgst_rate] ,[sgst_amount]  ,a.[igst_rate]  ,[igst_amount]  ,a.[cess_rate] ,[cess_amount],
-                        [Item_total],B.product_name_AR,format(([sale_price]+([sale_price]*a.[vat_cgst_rate] /100)),'N2')as salePrice_with_tax ,a.[size] ,a.[color] ,a.[itemid],a.[warehouse]   ,a.[status]   ,[sl_no], B.ProductId 
+                        [Item_total],B.product_name_AR,format(([sale_price]+([sale_price]*a.[vat_cgst_rate] /100)),'F2','en-US')as salePrice_with_tax ,a.[size] ,a.[color] ,a.[itemid],a.[warehouse]   ,a.[status]   ,[sl_no], B.ProductId 
                         FROM [{TransactionTableName}] A INNER JOIN product_master_quick_search B ON  A.[itemid] =B.[itemid] 
                         WHERE voucher_no='" & Replace(voucherNumber, "'", "''") & "' and (A.[voucher_type_id] = '" & invVoucherId & $"' or A.[voucher_type_id] IS NULL) and {GetCompanyBranchFilter("a")} and {GetCompanyBranchFilter("b")} ORDER BY sl_no ASC")
                 If obj.dt.Rows.Count > 0 Then
