@@ -233,6 +233,7 @@ Partial Public Class foodCourt
 
     Public Sub save()
         Try
+            Dim stepErrors As String = Nothing
             insertParameters()
             editing_Number = 0
 
@@ -333,7 +334,7 @@ Partial Public Class foodCourt
                 End If
                 obj.cmd.Parameters.AddWithValue("@edited_SL_number", editing_Number)
                 obj.cmd.Parameters.AddWithValue("@edited_user", UserId)
-                obj.execon($"insert into [{InvoiceEditTableName}] (
+                Dim res As String = obj.execon($"insert into [{InvoiceEditTableName}] (
                 [company]   ,[branch]   ,[voucher_no]   ,[invoice_type]   ,[client]   ,[walk_in_client]   ,[date]   ,[time]   ,
                 [taxable_amt]   ,[nontaxable_amt]   ,[sub_total]   ,[discount]   ,[taxable_disc_amt]   ,[gross_amt]   ,[vat_cgst_amount],[sgst_amount] ,[igst_amount],[cess_amount],
                 [net_amt]   ,[Return_amt]   ,[freight_amt]   ,[discountFromNet]   ,[rounding_off]   ,[Net_payable]   ,[Paid_amt]  
@@ -350,6 +351,7 @@ Partial Public Class foodCourt
                 @client_balanace  ,@originalInvoice_no  ,@return_trx_no  ,@quotation_no  ,@contract_no  ,@order_no  ,@refer_no  ,@dueOrderdate  ,
                 @amount_in_words  ,@service_ticket_no  ,@service_item_no  ,@aditional_terms  ,@Hijri_date  ,@financial_year  ,@username  ,
                 @entryDate  ,@editDate,@voucher_type_id,@edited_SL_number,@edited_user ,@narration )")
+                If Not IsNumeric(res) Then stepErrors &= res & vbCrLf
             End If
 
             ' The voucher is queued in pihTable only when its date is on or after submitStartDate,
@@ -375,9 +377,10 @@ Partial Public Class foodCourt
                 If obj.dt.Rows.Count > 0 Then
                     obj.execon("delete [transactionVoucher] where [voucher_no] =@voucher_no and voucher_type=@voucherId and " & GetCompanyBranchFilter(""))
                 End If
-                obj.execon("insert into [transactionVoucher]
+                Dim res As String = obj.execon("insert into [transactionVoucher]
                                 ([company]  ,[branch] ,[voucher_no]  ,[username]   ,[entryDate]   ,[voucher_type]  )
                                 values (@company,@branch,@voucher_no ,@username, @date,@voucherId)")
+                If Not IsNumeric(res) Then stepErrors &= res & vbCrLf
             End If
 
             Save_Transaction("saveBtn")
@@ -421,6 +424,8 @@ Partial Public Class foodCourt
                 End If
             End If
 
+            ' The history and transactionVoucher rows above are checked and reported here.
+            If stepErrors IsNot Nothing Then MsgBox("Error: " & stepErrors, MsgBoxStyle.OkOnly, "Save Error")
         Catch ex As Exception
             ' Any failing step ends up here. Statements that already ran before the failure are
             ' not undone by this method.

@@ -158,6 +158,7 @@ Partial Public Class sales_invoice_POS
 
     Public Sub save()
         Try
+            Dim stepErrors As String = Nothing
 
             insertParameters()
 
@@ -248,7 +249,7 @@ Partial Public Class sales_invoice_POS
                 obj.cmd.Parameters.AddWithValue("@edited_SL_number", editing_Number)
                 obj.cmd.Parameters.AddWithValue("@edited_user", UserId)
 
-                obj.execon($"insert into [{InvoiceEditTableName}] (
+                Dim res As String = obj.execon($"insert into [{InvoiceEditTableName}] (
                 [company]   ,[branch]   ,[voucher_no]   ,[invoice_type]   ,[client]   ,[walk_in_client]   ,[date]   ,[time]   ,
                 [taxable_amt]   ,[nontaxable_amt]   ,[sub_total]   ,[discount]   ,[taxable_disc_amt]   ,[gross_amt]   ,[vat_cgst_amount],[sgst_amount] ,[igst_amount],[cess_amount],
                 [net_amt]   ,[Return_amt]   ,[freight_amt]   ,[discountFromNet]   ,[rounding_off]   ,[Net_payable]   ,[Paid_amt]  
@@ -265,6 +266,7 @@ Partial Public Class sales_invoice_POS
                 @client_balanace  ,@originalInvoice_no  ,@return_trx_no  ,@quotation_no  ,@contract_no  ,@order_no  ,@refer_no  ,@dueOrderdate  ,
                 @amount_in_words  ,@service_ticket_no  ,@service_item_no  ,@aditional_terms  ,@Hijri_date  ,@financial_year  ,@username  ,
                 @entryDate  ,@editDate ,@voucher_type_id ,@edited_SL_number,@edited_user ,@narration )")
+                If Not IsNumeric(res) Then stepErrors &= res & vbCrLf
 
             End If
             ' Vehicle rows are kept only for Workshop and Spare Parts shops, and only when a
@@ -283,10 +285,11 @@ Partial Public Class sales_invoice_POS
                         Else
                             obj.cmd.Parameters.AddWithValue("@vehicleNumber", VehicleNumber_txt.Text)
 
-                            obj.execon("insert into [vehicle_master]
+                            Dim res As String = obj.execon("insert into [vehicle_master]
                                 ([company]  ,[branch] ,[vehicleNumber] ,[client_id] ,[username] ,[editeddate]  ,[date] ,[status]     )
 
                                 values (@company,@branch,@vehicleNumber,@client,@username, @editDate,@date,@status)")
+                            If Not IsNumeric(res) Then stepErrors &= res & vbCrLf
                         End If
 
                         obj.gettable("select id from [vehicle_master] where [vehicleNumber] =N'" & VehicleNumber_txt.Text.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
@@ -294,11 +297,12 @@ Partial Public Class sales_invoice_POS
                             obj.cmd.Parameters.AddWithValue("@vehicleId", obj.dt.Rows(0)(0).ToString)
                         End If
 
-                        obj.execon($"insert into [{vehicleTransTableName}] (
+                        Dim transRes As String = obj.execon($"insert into [{vehicleTransTableName}] (
                             [voucher_no]   ,[vehicleId]  ,[username]  ,[date] ,[status] 
 
                             ) values (
                            @voucher_no  ,@vehicleId ,@username  ,@Date,@status )")
+                        If Not IsNumeric(transRes) Then stepErrors &= transRes & vbCrLf
                     End If
 
                 End If
@@ -324,9 +328,10 @@ Partial Public Class sales_invoice_POS
                 If obj.dt.Rows.Count > 0 Then
                     obj.execon("delete [transactionVoucher] where [voucher_no] =@voucher_no and voucher_type=@voucherId and " & GetCompanyBranchFilter(""))
                 End If
-                obj.execon("insert into [transactionVoucher]
+                Dim res As String = obj.execon("insert into [transactionVoucher]
                                 ([company]  ,[branch] ,[voucher_no]  ,[username]   ,[entryDate]   ,[voucher_type]  )
                                 values (@company,@branch,@voucher_no ,@username, @date,@voucherId)")
+                If Not IsNumeric(res) Then stepErrors &= res & vbCrLf
 
             End If
 
@@ -361,6 +366,8 @@ Partial Public Class sales_invoice_POS
 
             End If
 
+            ' The history, vehicle and transactionVoucher rows above are checked and reported here.
+            If stepErrors IsNot Nothing Then MsgBox("Error: " & stepErrors, MsgBoxStyle.OkOnly, "Save Error")
         Catch ex As Exception
             ' Every failure ends here as a message box, and save returns normally. Nothing in this
             ' method undoes rows written before the failing step.
