@@ -130,6 +130,27 @@ Public Class SalesAndMastersTests
     End Sub
 
     <Fact>
+    Public Sub PurchasePriceHistoryOfAnItemBoughtOftenShowsItsLatestPurchase()
+        Dim shown As New List(Of String)
+        Dim dates As List(Of String) = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PH350", "40", "50")
+                            Dim v = Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "PH350", "1")
+                            Dim no = Save(v)
+                            ' twenty earlier purchases of the item, one a day in January 2020
+                            For i = 1 To 20
+                                Exec("INSERT INTO [purchase_invoice] ([company],[branch],[voucher_no],[client],[date]) SELECT [company],[branch],@p0,[client],@p1 FROM [purchase_invoice] WHERE voucher_no = @p2", "PH" & i, New Date(2020, 1, i), no)
+                                Exec("INSERT INTO [purchase_transaction] ([company],[branch],[voucher_no],[itemid],[price]) SELECT [company],[branch],@p0,[itemid],@p1 FROM [purchase_transaction] WHERE voucher_no = @p2", "PH" & i, 30 + i, no)
+                            Next
+                            Field(Of TextBox)(v, "barcode_txt").Text = "PH350"
+                            Raise(v, "pricetxt_GotFocus", EventArgs.Empty)
+                            dates = Field(Of DataGridView)(v, "itemdetailGrid").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CDate(r.Cells("date").Value).ToString("yyyy-MM-dd")).ToList()
+                        End Sub)
+        Assert.Equal(20, dates.Count)
+        Assert.Equal(Date.Today.ToString("yyyy-MM-dd"), dates(0))
+    End Sub
+
+    <Fact>
     Public Sub SalesReturnOfAnInvoiceBringsItsStockBackAndReversesItsPosting()
         Dim shown As New List(Of String)
         Dim no As String = Nothing
