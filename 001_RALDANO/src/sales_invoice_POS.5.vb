@@ -403,15 +403,15 @@ Partial Public Class sales_invoice_POS
         item_count.Text = Toatl_item
         total_item.Text = DataGridView1.RowCount
 
-        ' With a promotion, tax is recomputed on the discounted gross at default_tax_perce, not
-        ' from the per-row rates. Example: subtotal 200, promotions 10 and tax 15 give a discount
-        ' of 20, a gross of 180, VAT 27 and a net of 207.
+        ' A promotion takes the same percentage off every row before tax, so the VAT of the
+        ' rows, each at its own rate, shrinks by that percentage too. Example: subtotal 200,
+        ' promotions 10 and tax 15 give a discount of 20, a gross of 180, VAT 27 and a net of 207.
         If Val(promotions) > 0 Then
 
             disc_from_gross_txt.Text = Format(Val(SubTotal_txt.Text) * promotions / 100, DecimalPoint)
 
             gross_amt_2.Text = Format(Val(SubTotal_txt_dbl) - Val(disc_from_gross_txt.Text), DecimalPoint)
-            vat1 = Val(gross_amt_2.Text) * default_tax_perce / 100
+            vat1 = vat_cgst_amount_for_amt_row * (100 - promotions) / 100
             vattext.Text = Format(Val(vat1), DecimalPoint)
 
         Else
