@@ -24,6 +24,31 @@ Public Class SalesAndMastersTests
         Return CDec(Scalar("SELECT [" & column & "] FROM [STOCK] WHERE [barcode] = '" & barcode & "'"))
     End Function
 
+    ''' <summary>
+    ''' A sales invoice whose products are entered in its grid (product search "Grid", as the voucher settings
+    ''' keep it while the screen opens), with barcode typed into the first cell of a line. Under Mono the grid
+    ''' adds its next new row only after its own CellEndEdit, so the handler is raised once more as the
+    ''' typed line stands.
+    ''' </summary>
+    Private Shared Function GridInvoice(im As inventory_management, barcode As String, inclusive As Boolean) As voucherForm
+        Const sales = "(SELECT [Id] FROM [voucher_type_master] WHERE [voucher_name] = N'Sales Invoice')"
+        Exec("UPDATE [voucherSettings] SET [productSearchBy] = 'Grid' WHERE [voucherType] = " & sales)
+        Try
+            Menu(im, "SalesInvoiceToolStripMenuItem")
+        Finally
+            Exec("UPDATE [voucherSettings] SET [productSearchBy] = 'TextBox' WHERE [voucherType] = " & sales)
+        End Try
+        Dim v = Opened(Of voucherForm)()
+        Field(Of CheckBox)(v, "inclusiveTaxPrice_checkbox").Checked = inclusive
+        Dim grid = Field(Of DataGridView)(v, "DataGridView1")
+        grid.CurrentCell = grid.Rows(0).Cells(0)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = barcode
+        grid.EndEdit()
+        Raise(v, "DataGridView1_CellEndEdit", New DataGridViewCellEventArgs(0, 0))
+        Return v
+    End Function
+
     Private Shared Function Journal(voucherType As Integer, no As String) As String
         Dim obj As New Class1
         obj.gettable("SELECT l.ledger_name, j.accountsMode, j.debit_amount, j.credit_amount FROM [journal_entry] j INNER JOIN [account_ledger] l ON l.id = j.ledger_name WHERE j.voucher_type = " & voucherType & " AND j.voucher_no = '" & no & "' ORDER BY l.ledger_name, j.accountsMode")
@@ -148,6 +173,69 @@ Public Class SalesAndMastersTests
                         End Sub)
         Assert.Equal(20, dates.Count)
         Assert.Equal(Date.Today.ToString("yyyy-MM-dd"), dates(0))
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseItemAddedAgainCarriesItsPercentDiscountAsAnAmount()
+        Dim shown As New List(Of String)
+        Dim row As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PD350", "40", "50")
+                            Dim v = Voucher(im, "PurchaseInvoiceToolStripMenuItem2", "PD350", "1")
+                            ' a 10 % discount on the line, then the same item added again with the entry's own fixed type
+                            Dim line = Field(Of DataGridView)(v, "DataGridView1").Rows(0)
+                            line.Cells("disctype").Value = "%"
+                            line.Cells("Discount").Value = 10
+                            Field(Of TextBox)(v, "barcode_txt").Text = "PD350"
+                            Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Field(Of TextBox)(v, "qtytxt").Text = "1"
+                            Raise(v, "addbtn_Click", EventArgs.Empty)
+                            row = CStr(line.Cells("Qty").Value) & " " & CStr(line.Cells("disctype").Value) & " " & CStr(line.Cells("Discount").Value) & " " & CStr(line.Cells("Amount").Value)
+                        End Sub)
+        ' the 10 % took 4.60 off the first 46 (40 with its 15 % VAT), and stays 4.60 off once the line turns fixed: 2 x 46 less 4.60
+        Assert.Equal("2 Fixed 4.60 87.40", row)
+    End Sub
+
+    <Fact>
+    Public Sub SalesInvoiceItemWithStateTaxTakesItInPriceNetAndItsOwnColumn()
+        Dim shown As New List(Of String)
+        Dim line As String = Nothing, no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "GS450", "40", "100")
+                            ' the category's 15 % VAT/CGST, the same 15 % as SGST, and no IGST or cess
+                            Exec("UPDATE [Category_master] SET [sgst_tax_id] = [vat_cgst_tax_id], [igst_tax_id] = (SELECT [id] FROM [tax_master] WHERE [tax_percentage] = 0), [cess_tax_id] = (SELECT [id] FROM [tax_master] WHERE [tax_percentage] = 0) WHERE [category_nameEN] = 'Cat GS450'")
+                            Dim v = GridInvoice(im, "GS450", True)
+                            Dim r = Field(Of DataGridView)(v, "DataGridView1").Rows(0)
+                            line = CStr(r.Cells("Price").Value) & " " & CStr(r.Cells("vat_cgst_amount").Value) & " " & CStr(r.Cells("sgstAmt").Value)
+                            no = Save(GridInvoice(im, "GS450", False))
+                        End Sub)
+        Assert.DoesNotContain(shown, Function(m) m.StartsWith("Connection Error"))
+        ' tax-inclusive, the price carries both taxes: 100 + 15 + 15
+        Assert.Equal("130.00 15.00 15.00", line)
+        ' exclusive, the saved net takes both taxes, and each tax keeps its own column
+        Dim obj As New Class1
+        obj.gettable("SELECT net_amt, vat_cgst_amount, sgst_amount FROM [Sales_invoice] WHERE voucher_no = '" & no & "'")
+        Assert.Equal("130.00 15.00 15.00", String.Join(" ", obj.dt.Rows(0).ItemArray.Select(Function(x) Format(x, "0.00"))))
+    End Sub
+
+    <Fact>
+    Public Sub ScaleBarcodeInASalesInvoiceBillsItsWeight()
+        Dim shown As New List(Of String)
+        Dim line As String = Nothing
+        UseTestDatabase()
+        Dim machine = Scalar("SELECT [Weighing_Machine] FROM [settings]"), readType = Scalar("SELECT [Weighing_Read_type] FROM [settings]")
+        Exec("UPDATE [settings] SET [Weighing_Machine] = 'Yes', [Weighing_Read_type] = 'Weight'")
+        Try
+            SignedIn(shown, Sub(im)
+                                NewProduct(im, "2104500", "4", "10")
+                                ' item 2104500 weighing 01.250
+                                Dim r = Field(Of DataGridView)(GridInvoice(im, "2104500012500", False), "DataGridView1").Rows(0)
+                                line = Format(Val(r.Cells("Qty").Value), "0.000") & " " & CStr(r.Cells("Amount").Value)
+                            End Sub)
+        Finally
+            Exec("UPDATE [settings] SET [Weighing_Machine] = @p0, [Weighing_Read_type] = @p1", If(machine, DBNull.Value), If(readType, DBNull.Value))
+        End Try
+        Assert.Equal("1.250 12.50", line)
     End Sub
 
     <Fact>
