@@ -239,6 +239,23 @@ Public Class SalesAndMastersTests
     End Sub
 
     <Fact>
+    Public Sub StockButtonShowsTheCountOfAnItemWithoutConversion()
+        Dim shown As New List(Of String)
+        Dim count As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "SB700", "40", "50")
+                            Exec("UPDATE [product_items] SET [conversion] = NULL WHERE [barcode] = 'SB700'")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "SB700", Nothing)
+                            Dim grid = Field(Of DataGridView)(v, "DataGridView1")
+                            grid.CurrentCell = grid.Rows(0).Cells(0)
+                            Raise(v, "stock_btn_Click", EventArgs.Empty)
+                            count = Field(Of TextBox)(v, "stock_counttxt").Text
+                        End Sub)
+        ' nothing in stock yet, shown as is rather than as units and pieces of a conversion of 0
+        Assert.Equal("0", count)
+    End Sub
+
+    <Fact>
     Public Sub SalesReturnOfAnInvoiceBringsItsStockBackAndReversesItsPosting()
         Dim shown As New List(Of String)
         Dim no As String = Nothing
