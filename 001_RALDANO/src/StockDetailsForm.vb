@@ -188,11 +188,11 @@ FROM [STOCK] where " & GetCompanyBranchFilter() & "
                 End If
                 ' --- 2) تحويل المدخلات إلى أرقام ---
 
-                conv = ItemStockGrid.Rows(e.RowIndex).Cells(2).Value
+                conv = Val(ItemStockGrid.Rows(e.RowIndex).Cells(2).Value)
                 ' --- 3) تطبيق التحويل ---
-                If conv = 1 Then
-                    ' A conversion of 1 means the row is the base unit, so the total is shown
-                    ' without a split.
+                If conv = 1 OrElse conv = 0 Then
+                    ' A conversion of 1 (or none, null or empty) means the row is the base unit,
+                    ' so the total is shown without a split.
                     StockTxt.Text = totalStockBase
                 Else
                     Dim sign As String = If(totalStockBase < 0, "-", "")
@@ -200,9 +200,7 @@ FROM [STOCK] where " & GetCompanyBranchFilter() & "
 
                     ' Splits the absolute total into whole large units plus leftover base units,
                     ' so the remainder is never negative. For a total of 25 and a conversion of
-                    ' 12, this gives 2 and 1, shown as "2/1". A total of -25 shows "-2/1". A
-                    ' conversion of 0 throws DivideByZeroException, and the Catch below reports
-                    ' it.
+                    ' 12, this gives 2 and 1, shown as "2/1". A total of -25 shows "-2/1".
                     Dim bigQty As Integer = Convert.ToInt32(Math.Truncate(absStock / conv))
                     Dim smallQty As Integer = Convert.ToInt32(absStock Mod conv)
 
