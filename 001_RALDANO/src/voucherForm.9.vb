@@ -54,7 +54,8 @@ Partial Public Class voucherForm
 
                                         calc = Val(DataGridView1.Rows(a).Cells("Qty").Value) * Val(DataGridView1.Rows(a).Cells("Price").Value)
 
-                                        If ret_row.Cells("disctype").Value IsNot Nothing AndAlso ret_row.Cells("disctype").Value.ToString() = "%" Then
+                                        ' Row a's own type decides, so its stored percentage is never taken as an amount.
+                                        If DataGridView1.Rows(a).Cells("disctype").Value IsNot Nothing AndAlso DataGridView1.Rows(a).Cells("disctype").Value.ToString() = "%" Then
                                             item_disc = (calc * Val(DataGridView1.Rows(a).Cells("Discount").Value) / 100)
                                         Else
                                             DataGridView1.Rows(a).Cells("Discount").Value = DataGridView1.Rows(a).Cells("Discount").Value
@@ -711,7 +712,8 @@ Partial Public Class voucherForm
                                                 DataGridView1.Rows(a).Cells("Qty").Value = Format((Val(DataGridView1.Rows(a).Cells("Qty").Value) + Val(quantity)), "0.00")
                                                 calc = Val(DataGridView1.Rows(a).Cells("Qty").Value) * Val(DataGridView1.Rows(a).Cells("Price").Value)
 
-                                                If ret_row.Cells("disctype").Value IsNot Nothing AndAlso ret_row.Cells("disctype").Value.ToString() = "%" Then
+                                                ' Row a's own type decides, so its stored percentage is never taken as an amount.
+                                                If DataGridView1.Rows(a).Cells("disctype").Value IsNot Nothing AndAlso DataGridView1.Rows(a).Cells("disctype").Value.ToString() = "%" Then
                                                     item_disc = (calc * Val(DataGridView1.Rows(a).Cells("Discount").Value) / 100)
                                                 Else
                                                     ' For fixed discounts, the scanned line's discount
@@ -792,7 +794,8 @@ Partial Public Class voucherForm
                                             DataGridView1.Rows(a).Cells("Qty").Value = Format((Val(DataGridView1.Rows(a).Cells("Qty").Value) + Val(quantity)), "0.00")
                                             calc = Val(DataGridView1.Rows(a).Cells("Qty").Value) * Val(DataGridView1.Rows(a).Cells("Price").Value)
 
-                                            If ret_row.Cells("disctype").Value IsNot Nothing AndAlso ret_row.Cells("disctype").Value.ToString() = "%" Then
+                                            ' Row a's own type decides, so its stored percentage is never taken as an amount.
+                                            If DataGridView1.Rows(a).Cells("disctype").Value IsNot Nothing AndAlso DataGridView1.Rows(a).Cells("disctype").Value.ToString() = "%" Then
                                                 item_disc = (calc * Val(DataGridView1.Rows(a).Cells("Discount").Value) / 100)
                                             Else
                                                 DataGridView1.Rows(a).Cells("Discount").Value = DataGridView1.Rows(a).Cells("Discount").Value + Val(prod_disc)
