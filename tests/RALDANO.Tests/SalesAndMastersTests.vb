@@ -26,9 +26,7 @@ Public Class SalesAndMastersTests
 
     ''' <summary>
     ''' A sales invoice whose products are entered in its grid (product search "Grid", as the voucher settings
-    ''' keep it while the screen opens), with barcode typed into the first cell of a line. Under Mono the grid
-    ''' adds its next new row only after its own CellEndEdit, so the handler is raised once more as the
-    ''' typed line stands.
+    ''' keep it while the screen opens), with barcode typed as its first line.
     ''' </summary>
     Private Shared Function GridInvoice(im As inventory_management, barcode As String, inclusive As Boolean) As voucherForm
         Const sales = "(SELECT [Id] FROM [voucher_type_master] WHERE [voucher_name] = N'Sales Invoice')"
@@ -40,14 +38,23 @@ Public Class SalesAndMastersTests
         End Try
         Dim v = Opened(Of voucherForm)()
         Field(Of CheckBox)(v, "inclusiveTaxPrice_checkbox").Checked = inclusive
+        TypeLine(v, barcode)
+        Return v
+    End Function
+
+    ''' <summary>
+    ''' Types barcode into the first cell of the grid's new row. Under Mono the grid adds its next new row
+    ''' only after its own CellEndEdit, so the handler is raised once more as the typed line stands.
+    ''' </summary>
+    Private Shared Sub TypeLine(v As voucherForm, barcode As String)
         Dim grid = Field(Of DataGridView)(v, "DataGridView1")
-        grid.CurrentCell = grid.Rows(0).Cells(0)
+        Dim row = grid.NewRowIndex
+        grid.CurrentCell = grid.Rows(row).Cells(0)
         grid.BeginEdit(True)
         grid.EditingControl.Text = barcode
         grid.EndEdit()
-        Raise(v, "DataGridView1_CellEndEdit", New DataGridViewCellEventArgs(0, 0))
-        Return v
-    End Function
+        Raise(v, "DataGridView1_CellEndEdit", New DataGridViewCellEventArgs(0, row))
+    End Sub
 
     Private Shared Function Journal(voucherType As Integer, no As String) As String
         Dim obj As New Class1
@@ -216,6 +223,24 @@ Public Class SalesAndMastersTests
         Dim obj As New Class1
         obj.gettable("SELECT net_amt, vat_cgst_amount, sgst_amount FROM [Sales_invoice] WHERE voucher_no = '" & no & "'")
         Assert.Equal("130.00 15.00 15.00", String.Join(" ", obj.dt.Rows(0).ItemArray.Select(Function(x) Format(x, "0.00"))))
+    End Sub
+
+    <Fact>
+    Public Sub SalesItemTypedAgainInTheGridKeepsItsPercentDiscountAPercentage()
+        Dim shown As New List(Of String)
+        Dim row As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "GP460", "40", "100")
+                            Dim v = GridInvoice(im, "GP460", False)
+                            ' a 10 % discount on the line, then the same barcode typed on the next line
+                            Dim line = Field(Of DataGridView)(v, "DataGridView1").Rows(0)
+                            line.Cells("disctype").Value = "%"
+                            line.Cells("Discount").Value = 10
+                            TypeLine(v, "GP460")
+                            row = Format(Val(line.Cells("Qty").Value), "0") & " " & CStr(line.Cells("disctype").Value) & " " & CStr(line.Cells("Amount").Value)
+                        End Sub)
+        ' merged into the first line: 2 x 100 less 10 %
+        Assert.Equal("2 % 180.00", row)
     End Sub
 
     <Fact>
