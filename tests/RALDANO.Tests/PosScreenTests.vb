@@ -268,6 +268,30 @@ Public Class PosScreenTests
     End Sub
 
     <Fact>
+    Public Sub PosPromotionTakesTheVatOfEachLineAtItsOwnRate()
+        Dim shown As New List(Of String)
+        Dim totals As String = Nothing
+        UseTestDatabase()
+        Dim promotions = Scalar("SELECT [promotions] FROM [settings]")
+        Exec("UPDATE [settings] SET [promotions] = 10")
+        Try
+            SignedIn(shown, Sub(im)
+                                NewProduct(im, "PV480", "40", "100")
+                                NewProduct(im, "PZ480", "40", "100")
+                                ' the second item zero-rated
+                                Exec("UPDATE [Category_master] SET [vat_cgst_tax_id] = (SELECT [id] FROM [tax_master] WHERE [tax_percentage] = 0) WHERE [category_nameEN] = 'Cat PZ480'")
+                                Dim p = Pos(im, "PV480", "PZ480")
+                                totals = Field(Of Control)(p, "vattext").Text & " " & Field(Of Control)(p, "Netamttxt").Text
+                                DisposeScreen(p)
+                            End Sub)
+        Finally
+            Exec("UPDATE [settings] SET [promotions] = @p0", If(promotions, DBNull.Value))
+        End Try
+        ' 10 % off 200 before VAT leaves 180, and only the first 100 carries 15 % VAT: 13.50
+        Assert.Equal("13.50 193.50", totals)
+    End Sub
+
+    <Fact>
     Public Sub PosSaleReturnedInTwoPartsIsLockedAsReturned()
         Dim shown As New List(Of String)
         Dim button As String = Nothing

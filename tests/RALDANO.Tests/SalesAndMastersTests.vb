@@ -244,6 +244,31 @@ Public Class SalesAndMastersTests
     End Sub
 
     <Fact>
+    Public Sub PromotionTakesTheVatOfEachLineAtItsOwnRate()
+        Dim shown As New List(Of String)
+        Dim totals As String = Nothing
+        UseTestDatabase()
+        Dim promotions = Scalar("SELECT [promotions] FROM [settings]")
+        Exec("UPDATE [settings] SET [promotions] = 10")
+        Try
+            SignedIn(shown, Sub(im)
+                                NewProduct(im, "PV470", "40", "100")
+                                NewProduct(im, "PZ470", "40", "100")
+                                ' the second item zero-rated
+                                Exec("UPDATE [Category_master] SET [vat_cgst_tax_id] = (SELECT [id] FROM [tax_master] WHERE [tax_percentage] = 0) WHERE [category_nameEN] = 'Cat PZ470'")
+                                Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "PV470", Nothing)
+                                Field(Of TextBox)(v, "barcode_txt").Text = "PZ470"
+                                Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                                totals = Field(Of Control)(v, "vattext").Text & " " & Field(Of Control)(v, "Netamttxt").Text
+                            End Sub)
+        Finally
+            Exec("UPDATE [settings] SET [promotions] = @p0", If(promotions, DBNull.Value))
+        End Try
+        ' 10 % off 200 leaves 180, and only the first 100 carries 15 % VAT: 13.50
+        Assert.Equal("13.50 193.50", totals)
+    End Sub
+
+    <Fact>
     Public Sub ScaleBarcodeInASalesInvoiceBillsItsWeight()
         Dim shown As New List(Of String)
         Dim line As String = Nothing
