@@ -408,11 +408,11 @@ Public Class category
             End If
             ' Get tax IDs
             Dim vat_cgst_tax_id = GetSelectedTaxId(vat_cgst_comp)
-            ' Outside India the SGST, IGST and CESS columns get the VAT id, because those combos
-            ' are hidden and never loaded.
-            Dim sgst_tax_id = If(IsIndia(), GetSelectedTaxId(sgstcombo), vat_cgst_tax_id)
-            Dim igst_tax_id = If(IsIndia(), GetSelectedTaxId(Igstcombo), vat_cgst_tax_id)
-            Dim cess_tax_id = If(IsIndia(), GetSelectedTaxId(cesscombo), vat_cgst_tax_id)
+            ' Outside India the SGST, IGST and CESS combos are hidden and never loaded, so those
+            ' columns get tax id 1 (0 %), as the seeded category and ItemGroupMaster store.
+            Dim sgst_tax_id = If(IsIndia(), GetSelectedTaxId(sgstcombo), 1)
+            Dim igst_tax_id = If(IsIndia(), GetSelectedTaxId(Igstcombo), 1)
+            Dim cess_tax_id = If(IsIndia(), GetSelectedTaxId(cesscombo), 1)
             Dim status = statuscheckbox.Checked
 
             ' Check if updating existing record
