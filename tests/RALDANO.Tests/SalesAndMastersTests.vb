@@ -226,6 +226,20 @@ Public Class SalesAndMastersTests
     End Sub
 
     <Fact>
+    Public Sub GridSaleOfAnItemWhoseCategoryWasSavedOnScreenTakesItsVatOnce()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            ' the category screen outside India shows only the VAT (15 %)
+                            NewProduct(im, "GV100", "40", "100")
+                            no = Save(GridInvoice(im, "GV100", False))
+                        End Sub)
+        Dim obj As New Class1
+        obj.gettable("SELECT net_amt, vat_cgst_amount, sgst_amount, igst_amount, cess_amount FROM [Sales_invoice] WHERE voucher_no = '" & no & "'")
+        Assert.Equal("115.00 15.00 0.00 0.00 0.00", String.Join(" ", obj.dt.Rows(0).ItemArray.Select(Function(x) Format(x, "0.00"))))
+    End Sub
+
+    <Fact>
     Public Sub SalesItemTypedAgainInTheGridKeepsItsPercentDiscountAPercentage()
         Dim shown As New List(Of String)
         Dim row As String = Nothing
