@@ -212,9 +212,11 @@ Public Class shiftDuty
 
     Private Sub saveBtn_Click(sender As Object, e As EventArgs) Handles saveBtn.Click
         Try
-            ' Only an empty name is rejected here. A name that matches no user is rejected after
-            ' parameters() below.
-            If user_comp.Text = "" Then
+            ' An empty name is rejected here, and so is a name that matches no user. parameters()
+            ' must run first: it fills recorduserId, which the queries below use through safeUserId.
+            Dim sqlServer As Boolean = Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server
+            If sqlServer Then parameters()
+            If user_comp.Text = "" OrElse (sqlServer AndAlso recorduserId = "") Then
                 If language = "AR" Then
                     MessageBox.Show("أدخل اسم مستخدم صالح")
                 Else
@@ -224,20 +226,7 @@ Public Class shiftDuty
                 Exit Sub
             End If
 
-            If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-
-                ' This must run first. It fills recorduserId, which the queries below use through
-                ' safeUserId.
-                parameters()
-                If recorduserId = "" Then
-                    If language = "AR" Then
-                        MessageBox.Show("أدخل اسم مستخدم صالح")
-                    Else
-                        MessageBox.Show("Enter a valid username..!!")
-                    End If
-                    user_comp.Focus()
-                    Exit Sub
-                End If
+            If sqlServer Then
 
                 ' The id is concatenated into the SQL below, so single quotes are doubled.
                 Dim safeUserId As String = recorduserId.Replace("'", "''")

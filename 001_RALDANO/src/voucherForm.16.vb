@@ -18,10 +18,12 @@ Partial Public Class voucherForm
                 ' The clearance lookup runs before any key is handled, so every shortcut below
                 ' sees whether this voucher is already reported. Quotes are doubled to keep the
                 ' SQL literals intact.
-                If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then obj.gettable("SELECT  [voucher_no] ,[clearanceStatus] FROM [reportingClearanceTable]  WHERE  voucher_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and invoicezatcacode ='" & invzatcacode.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
-                ' Any matching row locks the voucher: save, search, held list, quantity and price
-                ' changes are then skipped, while F5, F6, F11 and F12 still act.
-                If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server AndAlso obj.dt.Rows.Count > 0 Then isCleared = True
+                If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
+                    obj.gettable("SELECT  [voucher_no] ,[clearanceStatus] FROM [reportingClearanceTable]  WHERE  voucher_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and invoicezatcacode ='" & invzatcacode.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
+                    ' Any matching row locks the voucher: save, search, held list, quantity and price
+                    ' changes are then skipped, while F5, F6, F11 and F12 still act.
+                    If obj.dt.Rows.Count > 0 Then isCleared = True
+                End If
             End If
 
             Select Case keyData

@@ -236,14 +236,7 @@ Partial Public Class voucherForm
                     ' "deny" and "read" also disable back, forward and history, so these users
                     ' cannot browse earlier vouchers from this form.
                     Case "deny", "read"
-                        savebtn.Enabled = False
-                        deletebtn.Enabled = False
-                        holdbtn.Enabled = False
-                        recallbtn.Enabled = False
-                        edit.Enabled = False
-                        backbtn.Enabled = False
-                        forwardbtn.Enabled = False
-                        history_btn.Enabled = False
+                        DisableEditing()
                     Case "modify"
                         deletebtn.Enabled = False
                         history_btn.Enabled = False
@@ -262,14 +255,7 @@ Partial Public Class voucherForm
 
                 Select Case userPermission
                     Case "deny", "read"
-                        savebtn.Enabled = False
-                        deletebtn.Enabled = False
-                        holdbtn.Enabled = False
-                        recallbtn.Enabled = False
-                        edit.Enabled = False
-                        backbtn.Enabled = False
-                        forwardbtn.Enabled = False
-                        history_btn.Enabled = False
+                        DisableEditing()
 
                     ' In this branch "modify" also sets permission to "Full Permission" while
                     ' keeping delete and history disabled.
@@ -286,15 +272,23 @@ Partial Public Class voucherForm
                 postgresqlPermissionHelper.ApplyVoucherFormPermissions(Me)
             End If
         Catch ex As Exception
-            savebtn.Enabled = False
-            deletebtn.Enabled = False
-            holdbtn.Enabled = False
-            recallbtn.Enabled = False
-            edit.Enabled = False
-            backbtn.Enabled = False
-            forwardbtn.Enabled = False
-            history_btn.Enabled = False
+            DisableEditing()
         End Try
+    End Sub
+    ''' <summary>
+    ''' The button states of a "deny" or "read" user, and of a permission lookup that failed:
+    ''' nothing can be saved, deleted, held, recalled or edited, and earlier vouchers can't be
+    ''' browsed.
+    ''' </summary>
+    Private Sub DisableEditing()
+        savebtn.Enabled = False
+        deletebtn.Enabled = False
+        holdbtn.Enabled = False
+        recallbtn.Enabled = False
+        edit.Enabled = False
+        backbtn.Enabled = False
+        forwardbtn.Enabled = False
+        history_btn.Enabled = False
     End Sub
 
 #End Region
