@@ -429,11 +429,11 @@ Partial Friend Class PgSession
 
     ' ---- errors ----
     Friend Shared Function MapError(ex As PostgresException) As SqlEngineException
-        Dim e = MapError1(ex)
+        Dim e = SqlServerError(ex)
         Return New PgMappedException(e.Number, e.Message, e.ErrorClass) With {.SqlState = ex.SqlState}
     End Function
 
-    Private Shared Function MapError1(ex As PostgresException) As SqlEngineException
+    Private Shared Function SqlServerError(ex As PostgresException) As SqlEngineException
         Dim m = ex.MessageText
         Dim q = Regex.Match(m, """([^""]*)""")
         Dim name = If(q.Success, q.Groups(1).Value, "")

@@ -383,7 +383,7 @@ Partial Friend Class PgSession
                 If sv.CursorDefinition IsNot Nothing Then Throw New SqlEngineException(16916, "Cursor variables are not supported by the stand-in.")
                 Dim v = Eval(sv.Expression, fr)
                 If sv.AssignmentKind <> AssignmentKind.Equals Then
-                    Dim op = Select1(sv.AssignmentKind)
+                    Dim op = CompoundOperator(sv.AssignmentKind)
                     v = Scalar("SELECT " & fr.VarLiteral(sv.Variable.Name) & " " & op & " " & Wr(sv.Expression, fr).Emit(sv.Expression))
                 End If
                 fr.Assign(sv.Variable.Name, v)
@@ -468,7 +468,7 @@ Partial Friend Class PgSession
         Return Flow.Normal
     End Function
 
-    Private Shared Function Select1(k As AssignmentKind) As String
+    Private Shared Function CompoundOperator(k As AssignmentKind) As String
         Select Case k
             Case AssignmentKind.AddEquals : Return "+"
             Case AssignmentKind.SubtractEquals : Return "-"
@@ -588,10 +588,10 @@ Partial Friend Class PgSession
             Dim meta = TableInfo(tgt)
             If meta.Identity IsNot Nothing Then cols = " (" & String.Join(", ", meta.Columns.Where(Function(c) c <> meta.Identity).Select(Function(c) PgWriter.Q(c))) & ")"
         End If
-        Dim sub1 As New Frame(Me, New List(Of ResultItem)) With {.Vars = fr.Vars, .TableVars = fr.TableVars, .Cursors = fr.Cursors}
-        ExecExecute(CType(spec.InsertSource, ExecuteInsertSource).Execute, sub1, Nothing)
+        Dim execFrame As New Frame(Me, New List(Of ResultItem)) With {.Vars = fr.Vars, .TableVars = fr.TableVars, .Cursors = fr.Cursors}
+        ExecExecute(CType(spec.InsertSource, ExecuteInsertSource).Execute, execFrame, Nothing)
         Dim n = 0
-        For Each r In sub1.Results
+        For Each r In execFrame.Results
             If r.Kind = ResultKind.ErrorInfo Then Throw New SqlEngineException(r.ErrorNumber, r.ErrorMessage, r.ErrorClass)
             If r.Kind <> ResultKind.ResultSet Then Continue For
             For Each row In r.Rows
@@ -639,19 +639,19 @@ Partial Friend Class PgSession
 
     ' Runs text built at run time (EXEC(@sql), sp_executesql) in a scope of its own.
     Private Sub RunDynamic(text As String, paramDecl As String, args As List(Of KeyValuePair(Of String, Object)), fr As Frame)
-        Dim sub1 As New Frame(Me, fr.Results)
+        Dim scope As New Frame(Me, fr.Results)
         Try
             If Not String.IsNullOrWhiteSpace(paramDecl) Then
                 Dim ps = Parse("CREATE PROCEDURE ss_dyn " & paramDecl & " AS RETURN")
                 Dim proc = CType(ps.Batches(0).Statements(0), CreateProcedureStatement)
-                BindParams(proc.Parameters, args, sub1, fr)
+                BindParams(proc.Parameters, args, scope, fr)
             End If
             Dim script = Parse(text)
             For Each b In script.Batches
-                ExecList(b.Statements, sub1)
+                ExecList(b.Statements, scope)
             Next
         Finally
-            DropFrame(sub1)
+            DropFrame(scope)
         End Try
     End Sub
 

@@ -11,7 +11,7 @@ Friend Class PgWriter
     Private ReadOnly toks As IList(Of TSqlParserToken)
     Private ReadOnly starts As New Dictionary(Of Integer, List(Of TSqlFragment))
     Private ReadOnly ord As New Dictionary(Of TSqlFragment, Integer)(ReferenceEqualityComparer.Instance)
-    Private ReadOnly vars As Frame
+    Private ReadOnly fr As Frame
     Private ReadOnly setBranches As New HashSet(Of TSqlFragment)(ReferenceEqualityComparer.Instance)
     Private ReadOnly resultLits As New Dictionary(Of TSqlFragment, KeyValuePair(Of QuerySpecification, Integer))(ReferenceEqualityComparer.Instance)
 
@@ -24,7 +24,7 @@ Friend Class PgWriter
 
     Sub New(root As TSqlFragment, frame As Frame)
         toks = root.ScriptTokenStream
-        vars = frame
+        fr = frame
         Dim c As New Collector()
         root.Accept(c)
         For i = 0 To c.Items.Count - 1
@@ -306,9 +306,9 @@ Friend Class PgWriter
             Case TypeOf f Is BinaryLiteral
                 Dim v = CType(f, BinaryLiteral).Value
                 Return "'\x" & If(v.StartsWith("0x", StringComparison.OrdinalIgnoreCase), v.Substring(2), v) & "'::bytea"
-            Case TypeOf f Is VariableReference : Return vars.VarLiteral(CType(f, VariableReference).Name)
-            Case TypeOf f Is GlobalVariableExpression : Return vars.GlobalLiteral(CType(f, GlobalVariableExpression).Name)
-            Case TypeOf f Is FunctionCall : Return Func(CType(f, FunctionCall))
+            Case TypeOf f Is VariableReference : Return fr.VarLiteral(CType(f, VariableReference).Name)
+            Case TypeOf f Is GlobalVariableExpression : Return fr.GlobalLiteral(CType(f, GlobalVariableExpression).Name)
+            Case TypeOf f Is FunctionCall : Return FunctionSql(CType(f, FunctionCall))
             Case TypeOf f Is ParameterlessCall
                 Select Case CType(f, ParameterlessCall).ParameterlessCallType
                     Case ParameterlessCallType.CurrentTimestamp : Return "localtimestamp(3)"
@@ -360,7 +360,7 @@ Friend Class PgWriter
                 Return Emit(t.SchemaObject) & If(t.Alias IsNot Nothing, " AS " & Q(t.Alias.Value), "")
             Case TypeOf f Is VariableTableReference
                 Dim t = CType(f, VariableTableReference)
-                Return vars.TableVar(t.Variable.Name) & If(t.Alias IsNot Nothing, " AS " & Q(t.Alias.Value), " AS " & Q(t.Variable.Name.TrimStart("@"c)))
+                Return fr.TableVar(t.Variable.Name) & If(t.Alias IsNot Nothing, " AS " & Q(t.Alias.Value), " AS " & Q(t.Variable.Name.TrimStart("@"c)))
             Case TypeOf f Is WithCtesAndXmlNamespaces
                 Dim w = CType(f, WithCtesAndXmlNamespaces)
                 Return "WITH RECURSIVE " & String.Join(", ", w.CommonTableExpressions.Select(Function(c) Raw(c)))
@@ -416,7 +416,7 @@ Friend Class PgWriter
     Function ObjName(n As SchemaObjectName) As String
         Dim sch = If(n.SchemaIdentifier IsNot Nothing, n.SchemaIdentifier.Value.ToLowerInvariant(), "")
         Dim b = n.BaseIdentifier.Value
-        If b.StartsWith("#") Then Return vars.TempTable(b)
+        If b.StartsWith("#") Then Return fr.TempTable(b)
         If sch = "sys" Then Return "ss_sys." & Q(b)
         If sch = "information_schema" Then Return "ss_is." & Q(b)
         Return Q(b)
@@ -475,7 +475,7 @@ Friend Class PgWriter
         If TypeOf e Is StringLiteral Then Return CType(e, StringLiteral).Value = ""
         If TypeOf e Is VariableReference Then
             Dim v As SqlVar = Nothing
-            Return vars.Vars.TryGetValue(CType(e, VariableReference).Name, v) AndAlso TypeOf v.Value Is String AndAlso CStr(v.Value).Trim() = ""
+            Return fr.Vars.TryGetValue(CType(e, VariableReference).Name, v) AndAlso TypeOf v.Value Is String AndAlso CStr(v.Value).Trim() = ""
         End If
         Return False
     End Function
@@ -490,7 +490,7 @@ Friend Class PgWriter
         For Each t In ord.Keys.OfType(Of NamedTableReference)()
             If qual IsNot Nothing AndAlso Not String.Equals(If(t.Alias?.Value, t.SchemaObject.BaseIdentifier.Value), qual, StringComparison.OrdinalIgnoreCase) Then Continue For
             Dim ty As String = Nothing
-            If Not vars.Session.TableInfo(ObjName(t.SchemaObject)).Types.TryGetValue(col, ty) Then Continue For
+            If Not fr.Session.TableInfo(ObjName(t.SchemaObject)).Types.TryGetValue(col, ty) Then Continue For
             If qual IsNot Nothing Then Return ty
             ' unqualified: the tables of the statement must agree on its type
             If found IsNot Nothing AndAlso found <> ty Then Return Nothing
@@ -529,7 +529,7 @@ Friend Class PgWriter
             Case TypeOf e Is ConvertCall : Return PgType(CType(e, ConvertCall).DataType)
             Case TypeOf e Is VariableReference
                 Dim v As SqlVar = Nothing
-                If vars.Vars.TryGetValue(CType(e, VariableReference).Name, v) Then Return PgTypeOf(v.Spec)
+                If fr.Vars.TryGetValue(CType(e, VariableReference).Name, v) Then Return PgTypeOf(v.Spec)
             Case TypeOf e Is FunctionCall
                 Dim fc = CType(e, FunctionCall)
                 If fc.Parameters.Count = 0 Then Return Nothing
@@ -601,7 +601,7 @@ Friend Class PgWriter
         Return s.ToLowerInvariant()
     End Function
 
-    Private Function Func(fc As FunctionCall) As String
+    Private Function FunctionSql(fc As FunctionCall) As String
         Dim name = fc.FunctionName.Value.ToLowerInvariant()
         Select Case name
             Case "isnull", "coalesce"
@@ -631,10 +631,10 @@ Friend Class PgWriter
             Case "datepart" : Return "ss_sys.datepart('" & DatePartName(fc.Parameters(0)) & "', " & Emit(fc.Parameters(1)) & ")"
             Case "datename" : Return "ss_sys.datename('" & DatePartName(fc.Parameters(0)) & "', " & Emit(fc.Parameters(1)) & ")"
             Case "format" : Dim a = Args(fc) : Return "ss_sys.fmt(" & a(0) & ", " & a(1) & ")"
-            Case "scope_identity" : Return vars.GlobalLiteral("@@IDENTITY")
+            Case "scope_identity" : Return fr.GlobalLiteral("@@IDENTITY")
             Case "ident_current" : Return "(SELECT last_value FROM pg_sequences WHERE schemaname = 'public' AND sequencename = pg_get_serial_sequence(ss_sys.basename(" & Emit(fc.Parameters(0)) & "), 'id'))"
             Case "error_message", "error_number", "error_severity", "error_state", "error_line", "error_procedure"
-                Return vars.ErrorLiteral(name)
+                Return fr.ErrorLiteral(name)
             Case "char", "nchar" : Return "chr(" & Emit(fc.Parameters(0)) & ")"
             Case "unicode" : Return "ascii(" & Emit(fc.Parameters(0)) & ")"
             Case "log" : Return "ln(" & Emit(fc.Parameters(0)) & ")"
@@ -775,7 +775,7 @@ Friend Class PgWriter
                 " WHERE ss_t.ctid = " & Q(aliasName) & ".ctid" & If(w <> "", " AND (" & w & ")", "")
         End If
         Dim tgt = Emit(u.Target)
-        If TypeOf u.Target Is VariableTableReference Then tgt = vars.TableVar(CType(u.Target, VariableTableReference).Variable.Name)
+        If TypeOf u.Target Is VariableTableReference Then tgt = fr.TableVar(CType(u.Target, VariableTableReference).Variable.Name)
         Return "UPDATE " & tgt & " SET " & String.Join(", ", sets) &
             If(u.FromClause IsNot Nothing, " FROM " & String.Join(", ", u.FromClause.TableReferences.Select(Function(r) Emit(r))), "") &
             If(w <> "", " WHERE " & w, "")
@@ -791,7 +791,7 @@ Friend Class PgWriter
                 " WHERE ss_t.ctid = " & Q(aliasName) & ".ctid" & If(w <> "", " AND (" & w & ")", "")
         End If
         Dim tgt = Emit(d.Target)
-        If TypeOf d.Target Is VariableTableReference Then tgt = vars.TableVar(CType(d.Target, VariableTableReference).Variable.Name)
+        If TypeOf d.Target Is VariableTableReference Then tgt = fr.TableVar(CType(d.Target, VariableTableReference).Variable.Name)
         UpdatedTable = If(TypeOf d.Target Is NamedTableReference, Emit(CType(d.Target, NamedTableReference).SchemaObject), Nothing)
         Dim s = "DELETE FROM " & tgt
         If d.FromClause IsNot Nothing Then s &= " USING " & String.Join(", ", d.FromClause.TableReferences.Select(Function(r) Emit(r)))
@@ -805,7 +805,7 @@ Friend Class PgWriter
     Private Function InsertSql(i As InsertSpecification) As String
         Dim tgt As String
         If TypeOf i.Target Is VariableTableReference Then
-            tgt = vars.TableVar(CType(i.Target, VariableTableReference).Variable.Name)
+            tgt = fr.TableVar(CType(i.Target, VariableTableReference).Variable.Name)
             UpdatedTable = tgt
         Else
             tgt = Emit(CType(i.Target, NamedTableReference).SchemaObject)
@@ -816,7 +816,7 @@ Friend Class PgWriter
         If i.Columns.Count = 0 AndAlso UpdatedTable IsNot Nothing AndAlso Not TypeOf i.InsertSource Is ValuesInsertSource OrElse
            i.Columns.Count = 0 AndAlso UpdatedTable IsNot Nothing AndAlso Not CType(i.InsertSource, ValuesInsertSource).IsDefaultValues Then
             ' without a column list SQL Server fills every column but the identity and the computed ones
-            Dim meta = vars.Session.TableInfo(UpdatedTable)
+            Dim meta = fr.Session.TableInfo(UpdatedTable)
             If meta.Identity IsNot Nothing OrElse meta.Computed.Count > 0 Then InsertColumns = meta.Columns.Where(Function(c) c <> meta.Identity AndAlso Not meta.Computed.Contains(c)).ToList()
         End If
         If InsertColumns.Count > 0 Then s &= " (" & String.Join(", ", InsertColumns.Select(Function(c) Q(c))) & ")"
@@ -843,7 +843,7 @@ Friend Class PgWriter
     Private Function ValueFor(e As ScalarExpression, col As String, pos As Integer) As String
         Dim s = Emit(e)
         If UpdatedTable Is Nothing OrElse Not (s = "''" OrElse IsStrValue(e)) Then Return s
-        Dim ColumnTypes = vars.Session.TableInfo(UpdatedTable).Types
+        Dim ColumnTypes = fr.Session.TableInfo(UpdatedTable).Types
         Dim t As String = Nothing
         If col IsNot Nothing Then
             ColumnTypes.TryGetValue(col, t)
@@ -865,7 +865,7 @@ Friend Class PgWriter
         If TypeOf e Is StringLiteral Then Return True
         If TypeOf e Is VariableReference Then
             Dim v As SqlVar = Nothing
-            Return vars.Vars.TryGetValue(CType(e, VariableReference).Name, v) AndAlso TypeOf v.Value Is String
+            Return fr.Vars.TryGetValue(CType(e, VariableReference).Name, v) AndAlso TypeOf v.Value Is String
         End If
         Return False
     End Function
