@@ -295,8 +295,7 @@ Partial Friend Class PgSession
             End If
             If pg <> cur.Replace("timestamp", "timestamp(3)").Replace("timestamp(3)(3)", "timestamp(3)") OrElse True Then parts.Add("ALTER COLUMN " & qc & " TYPE " & pg & " USING " & usingExpr)
             Dim oldComment = Scalar("SELECT col_description(to_regclass(" & PgWriter.Lit("public." & tn) & "), attnum) FROM pg_attribute WHERE attrelid = to_regclass(" & PgWriter.Lit("public." & tn) & ") AND attname = " & PgWriter.Lit(col.ToLowerInvariant()))
-            Dim oc = If(TypeOf oldComment Is String, CStr(oldComment), col & "|")
-            Dim bits = oc.Split("|"c)
+            Dim bits = If(TypeOf oldComment Is String, CStr(oldComment), col & "|").Split("|"c)
             bits(0) = If(bits(0) = "", col, bits(0))
             If bits.Length > 1 Then bits(1) = spec
             Dim newComment = If(bits.Length > 1, String.Join("|", bits), bits(0) & "|" & spec)
@@ -329,8 +328,6 @@ Partial Friend Class PgSession
     ' Runs a change that PostgreSQL refuses while views depend on the object: the views (and views on
     ' them) are dropped, the change is made, and the views are made again from their definitions.
     Friend Sub WithDependentViews(tn As String, action As Action)
-        Dim saved As List(Of String()) = Nothing
-        Dim sp = TranCount > 0
         Try
             action()
             Return
@@ -419,7 +416,6 @@ Partial Friend Class PgSession
 
     Private Sub Dbcc(d As DbccStatement, fr As Frame)
         If d.Command <> DbccCommand.CheckIdent Then Return
-        Dim w = Wr(d, fr)
         Dim table = Convert.ToString(Eval(d.Literals(0).Value, fr))
         Dim tn = PgWriter.Q(table.Split("."c).Last().Trim("["c, "]"c))
         Dim meta = TableInfo(tn)

@@ -383,8 +383,7 @@ Partial Friend Class PgSession
                 If sv.CursorDefinition IsNot Nothing Then Throw New SqlEngineException(16916, "Cursor variables are not supported by the stand-in.")
                 Dim v = Eval(sv.Expression, fr)
                 If sv.AssignmentKind <> AssignmentKind.Equals Then
-                    Dim op = CompoundOperator(sv.AssignmentKind)
-                    v = Scalar("SELECT " & fr.VarLiteral(sv.Variable.Name) & " " & op & " " & Wr(sv.Expression, fr).Emit(sv.Expression))
+                    v = Scalar("SELECT " & fr.VarLiteral(sv.Variable.Name) & " " & CompoundOperator(sv.AssignmentKind) & " " & Wr(sv.Expression, fr).Emit(sv.Expression))
                 End If
                 fr.Assign(sv.Variable.Name, v)
             Case TypeOf s Is SelectStatement
@@ -499,8 +498,7 @@ Partial Friend Class PgSession
                 Dim rest = CType(sv.Expression, BinaryExpression).SecondExpression
                 Dim spec = fr.Vars(sv.Variable.Name).Spec
                 Dim agg = If(PgWriter.PgTypeOf(spec) = "citext", "string_agg((" & w.Emit(rest) & ")::text, '')", "sum(" & w.Emit(rest) & ")")
-                Dim inner = "SELECT " & agg & " AS v " & w.EmitRange(qs.FromClause.FirstTokenIndex, qs.LastTokenIndex, -1)
-                Dim v = Scalar(inner)
+                Dim v = Scalar("SELECT " & agg & " AS v " & w.EmitRange(qs.FromClause.FirstTokenIndex, qs.LastTokenIndex, -1))
                 If v IsNot Nothing AndAlso Not TypeOf v Is DBNull Then
                     Dim cur = fr.Vars(sv.Variable.Name).Value
                     If PgWriter.PgTypeOf(spec) = "citext" Then
@@ -574,8 +572,7 @@ Partial Friend Class PgSession
                 Return
             End If
         End If
-        Dim res = Run(sql, Nothing, False)
-        AddCount(fr, res.RowCount)
+        AddCount(fr, Run(sql, Nothing, False).RowCount)
     End Sub
 
     Private Sub InsertExec(s As InsertStatement, fr As Frame)
@@ -642,8 +639,7 @@ Partial Friend Class PgSession
         Dim scope As New Frame(Me, fr.Results)
         Try
             If Not String.IsNullOrWhiteSpace(paramDecl) Then
-                Dim ps = Parse("CREATE PROCEDURE ss_dyn " & paramDecl & " AS RETURN")
-                Dim proc = CType(ps.Batches(0).Statements(0), CreateProcedureStatement)
+                Dim proc = CType(Parse("CREATE PROCEDURE ss_dyn " & paramDecl & " AS RETURN").Batches(0).Statements(0), CreateProcedureStatement)
                 BindParams(proc.Parameters, args, scope, fr)
             End If
             Dim script = Parse(text)
@@ -707,8 +703,7 @@ Partial Friend Class PgSession
         Dim body As ProcedureStatementBody = Nothing
         Dim key = CStr(def2)
         If Not procCache.TryGetValue(key, body) Then
-            Dim sc = Parse(key)
-            body = sc.Batches.SelectMany(Function(b) b.Statements).OfType(Of ProcedureStatementBody)().First()
+            body = Parse(key).Batches.SelectMany(Function(b) b.Statements).OfType(Of ProcedureStatementBody)().First()
             procCache(key) = body
         End If
         Dim pf As New Frame(Me, fr.Results)
