@@ -69,9 +69,8 @@ Public Class ClassDatabaseCredentials
             csb.Password = DbPassword
             csb.InitialCatalog = DatabaseName
             csb.ConnectTimeout = 2
-            Dim testString As String = csb.ConnectionString
 
-            Using con As New SqlClient.SqlConnection(testString)
+            Using con As New SqlClient.SqlConnection(csb.ConnectionString)
                 con.Open() ' This will throw if authentication fails
             End Using
 

@@ -1346,8 +1346,7 @@ Public Class ClassPdfPurchaseParser
                     Catch
                     End Try
                 End If
-                Dim output As String = outputTask.Result
-                Return output
+                Return outputTask.Result
             End Using
 
         Finally

@@ -82,8 +82,7 @@ Public Class accountLedgerForm
         If String.IsNullOrEmpty(CompanyId) Then InitializeSharedData()
         obj.cmd.Parameters.Clear()
         obj.cmd.Parameters.AddWithValue("@company", CompanyId)
-        Dim dt As DataTable = obj.gettable("SELECT [Id], [account_group_name], [account_group_name_ar] FROM [account_group] WHERE company = @company ORDER BY [account_group_name]")
-        parentGroupCombo.DataSource = dt
+        parentGroupCombo.DataSource = obj.gettable("SELECT [Id], [account_group_name], [account_group_name_ar] FROM [account_group] WHERE company = @company ORDER BY [account_group_name]")
         parentGroupCombo.DisplayMember = If(language = "AR", "account_group_name_ar", "account_group_name")
         parentGroupCombo.ValueMember = "Id"
     End Sub
