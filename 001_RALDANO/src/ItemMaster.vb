@@ -129,7 +129,7 @@ Public Class ItemMaster
         If groupCombo.Items.Count = 1 Then groupCombo.SelectedIndex = 0
         variationsGrid.Rows.Clear()
         variationsGrid.Rows.Add("", "", "", "0", "0", "0", "0", "0", "0", "0", False, True)
-        Me.ActiveControl = If(language = "AR", CType(item_name_ar_txt, Control), item_name_en_txt)
+        Me.ActiveControl = If(language = "AR", item_name_ar_txt, item_name_en_txt)
     End Sub
 
     Private Sub getData(itemId As String)

@@ -143,7 +143,7 @@ Public Class accountLedgerForm
             Next
         End If
         city_list()
-        Me.ActiveControl = If(language = "AR", CType(ledger_name_ar_txt, Control), ledger_name_txt)
+        Me.ActiveControl = If(language = "AR", ledger_name_ar_txt, ledger_name_txt)
     End Sub
 
     ''' <summary>
