@@ -114,7 +114,7 @@ Partial Public Class Client_account_ledger
 
 
     ' Calculate and display balance in DataGridView2
-    Private Sub clinetBalanceDetails()
+    Private Sub clientBalanceDetails()
         ' Ensure shared values are available
         If String.IsNullOrEmpty(CompanyId) Then
             ' CompanyId is filled on demand here. If it is still empty afterwards, or the form is
@@ -180,19 +180,19 @@ Partial Public Class Client_account_ledger
 
                     Dim ledgerNameAr As String = obj.dt.Rows(i)("ledger_name_ar").ToString()
                     Dim ledger_name As String = obj.dt.Rows(i)("ledger_name").ToString()
-                    Dim arabic As String
+                    Dim displayName As String
                     If language = "AR" AndAlso Not String.IsNullOrWhiteSpace(ledgerNameAr) Then
-                        arabic = ledgerNameAr
+                        displayName = ledgerNameAr
                     Else
-                        arabic = ledger_name
+                        displayName = ledger_name
                     End If
 
-                    If String.IsNullOrWhiteSpace(arabic) Then
-                        arabic = ledger_name
+                    If String.IsNullOrWhiteSpace(displayName) Then
+                        displayName = ledger_name
                     End If
 
                     ' Add row to DataGridView2 with 2 columns only
-                    Dim rowIndex As Integer = DataGridView2.Rows.Add({arabic, balance})
+                    Dim rowIndex As Integer = DataGridView2.Rows.Add({displayName, balance})
                     DataGridView2.Rows(rowIndex).Height = 38
 
                     ' The ledger id travels in the row Tag. The click and Enter handlers load by
@@ -233,7 +233,7 @@ Partial Public Class Client_account_ledger
                 loadClientDetailsById(selectedId)
             Else
                 clientnameTxt.Text = DataGridView2.Rows(e.RowIndex).Cells(0).Value.ToString()
-                A = clientnameTxt.Text
+                selectedClientName = clientnameTxt.Text
                 datafetch()
             End If
 
@@ -255,7 +255,7 @@ Partial Public Class Client_account_ledger
                 loadClientDetailsById(selectedId)
             Else
                 clientnameTxt.Text = DataGridView2.CurrentRow.Cells(0).Value.ToString()
-                A = clientnameTxt.Text
+                selectedClientName = clientnameTxt.Text
                 datafetch()
             End If
 
@@ -279,14 +279,14 @@ Partial Public Class Client_account_ledger
         ' CheckedChanged also fires on the radio button being unchecked. Reloading only for the
         ' checked one avoids a second query per switch.
         If PendingClientsRad.Checked Then
-            clinetBalanceDetails()
+            clientBalanceDetails()
         End If
     End Sub
 
     Private Sub All_rad_btn_CheckedChanged(sender As Object, e As EventArgs) Handles All_rad_btn.CheckedChanged
         If isLoading OrElse String.IsNullOrEmpty(CompanyId) Then Return
         If All_rad_btn.Checked Then
-            clinetBalanceDetails()
+            clientBalanceDetails()
         End If
     End Sub
 
@@ -333,7 +333,7 @@ Partial Public Class Client_account_ledger
         cr_no_txt.Text = ""
         license_no_txt.Text = ""
         mobile_no_txt.Text = ""
-        A = ""
+        selectedClientName = ""
 
 
         ' Clear all grids
@@ -346,14 +346,14 @@ Partial Public Class Client_account_ledger
         bal_lbl.Text = "0.00"
 
         ' Reload client list with the new mode
-        clinetBalanceDetails()
+        clientBalanceDetails()
 
     End Sub
 
     Private Sub RefreshBtn_Click(sender As Object, e As EventArgs) Handles RefreshBtn.Click
         Try
             ' Clear all input fields
-            A = ""
+            selectedClientName = ""
             clientnameTxt.Text = ""
             ledgerIdtxt.Text = ""
             tax_no_txt.Text = ""
@@ -380,7 +380,7 @@ Partial Public Class Client_account_ledger
             bal_lbl.Text = "0.00"
 
             ' Reload client list to show refreshed data
-            clinetBalanceDetails()
+            clientBalanceDetails()
 
             ' Force UI refresh
             Me.Refresh()
@@ -405,7 +405,7 @@ Partial Public Class Client_account_ledger
 
             ' The column chosen by language is matched, but so are both name columns. A name in
             ' either language finds the ledger.
-            Dim xx = If(language = "AR", "ledger_name_ar", "ledger_name")
+            Dim nameColumn = If(language = "AR", "ledger_name_ar", "ledger_name")
             ' Single quotes are doubled so a name containing an apostrophe stays one string
             ' literal.
             Dim cleanName = clientName.Replace("'", "''")
@@ -417,7 +417,7 @@ Partial Public Class Client_account_ledger
                               "FROM [account_ledger] A " &
                               "INNER JOIN [account_group] B ON A.parent_group = B.Id " &
                               "WHERE " & GetCompanyBranchFilter("A") & " AND B.[account_group_name] = '" & ledgerMode & "' " &
-                              "AND (A.[" & xx & "] = N'" & cleanName & "' OR A.[ledger_name] = N'" & cleanName & "' OR A.[ledger_name_ar] = N'" & cleanName & "')"
+                              "AND (A.[" & nameColumn & "] = N'" & cleanName & "' OR A.[ledger_name] = N'" & cleanName & "' OR A.[ledger_name_ar] = N'" & cleanName & "')"
 
             ' A separate instance is used here instead of obj.
             Dim ob As New Class1()
@@ -485,7 +485,7 @@ Partial Public Class Client_account_ledger
                 mobile_no_txt.Text = ob.dt.Rows(0)("Mob_no").ToString()
 
                 ' All detail fields are filled before datafetch runs.
-                A = displayName
+                selectedClientName = displayName
                 datafetch()
             Else
                 ' No record found with this ID in the current tab type
@@ -494,7 +494,7 @@ Partial Public Class Client_account_ledger
                 cr_no_txt.Text = ""
                 license_no_txt.Text = ""
                 mobile_no_txt.Text = ""
-                A = ""
+                selectedClientName = ""
 
 
                 ' Reset grids and labels

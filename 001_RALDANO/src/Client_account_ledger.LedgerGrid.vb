@@ -15,8 +15,8 @@ Partial Public Class Client_account_ledger
         End If
 
 
-        ' There is nothing to look up without a client key in A.
-        If String.IsNullOrWhiteSpace(A) Then
+        ' There is nothing to look up without a client key in selectedClientName.
+        If String.IsNullOrWhiteSpace(selectedClientName) Then
             Return
         End If
 
@@ -26,7 +26,7 @@ Partial Public Class Client_account_ledger
 
         If ledgerid <= 0 Then
             ' Load ledger details if not already loaded
-            loadClientDetails(A)
+            loadClientDetails(selectedClientName)
             ledgerid = CInt(Val(ledgerIdtxt.Text))
         End If
 
@@ -50,8 +50,8 @@ Partial Public Class Client_account_ledger
         old_credit_amt = 0
         old_balance_amt = 0
         TotalopeningBalance = 0
-        total_debit_str = 0
-        total_credit_str = 0
+        total_debit_amt = 0
+        total_credit_amt = 0
         With DataGridView1
             .Rows.Clear()
 
@@ -111,7 +111,7 @@ Partial Public Class Client_account_ledger
                     Dim rowType As String = ledgerRow("row_type").ToString()
 
                     Dim voucherName As String = ledgerRow("voucher_name").ToString()
-                    Dim Arabic_la As String = ledgerRow("voucher_name_ar").ToString()
+                    Dim voucherNameAr As String = ledgerRow("voucher_name_ar").ToString()
                     Dim stdName As String = ledgerRow("std_voucher_name").ToString()
                     Dim Billnumber As String = ledgerRow("voucher_no").ToString()
 
@@ -176,7 +176,7 @@ Partial Public Class Client_account_ledger
 
                     ElseIf rowType = "Transaction" Then
                         ' Add transaction rows with header as voucherName and custom common button
-                        Dim invoiceNo As String = If(language = "AR", Arabic_la, voucherName)
+                        Dim invoiceNo As String = If(language = "AR", voucherNameAr, voucherName)
 
                         ' Falls back to the English voucher name when the Arabic one is empty.
                         If String.IsNullOrEmpty(invoiceNo) Then
@@ -245,8 +245,8 @@ Partial Public Class Client_account_ledger
 
             ' Calculate totals from all rows
             TotalopeningBalance = 0
-            total_debit_str = 0
-            total_credit_str = 0
+            total_debit_amt = 0
+            total_credit_amt = 0
 
             ' Determine if this is Sundry Debtors row
             Dim isSundryDebtorsRow As Boolean = (ledgertype = "Sundry Debtors")
@@ -283,12 +283,12 @@ Partial Public Class Client_account_ledger
                     If isSummaryLedger Then
                         If voucherStdName = "Credit Note" Then
                             ' Credit Note: subtract Credit from Debit Total, Debit from Credit Total
-                            total_debit_str -= creditVal
-                            total_credit_str -= debitVal
+                            total_debit_amt -= creditVal
+                            total_credit_amt -= debitVal
                         Else
                             ' Add Debit to Debit total, Credit to Credit total
-                            total_debit_str += debitVal
-                            total_credit_str += creditVal
+                            total_debit_amt += debitVal
+                            total_credit_amt += creditVal
                         End If
                     Else
                         ' Normal Ledger
@@ -296,16 +296,16 @@ Partial Public Class Client_account_ledger
                         If voucherStdName = "Credit Note" Then
                             ' Use the value that is present
                             Dim valForCn As Decimal = If(creditVal <> 0, creditVal, debitVal)
-                            total_debit_str -= valForCn
+                            total_debit_amt -= valForCn
                         ElseIf voucherStdName = "Payment" Then
                             ' Whichever column holds the Payment amount is subtracted from the
                             ' credit total.
                             Dim valForPay As Decimal = If(debitVal <> 0, debitVal, creditVal)
-                            total_credit_str -= valForPay
+                            total_credit_amt -= valForPay
                         Else
                             ' For other transactions: Add debit to debit total, credit to credit total
-                            total_debit_str += debitVal
-                            total_credit_str += creditVal
+                            total_debit_amt += debitVal
+                            total_credit_amt += creditVal
                         End If
                     End If
                 Else
@@ -315,25 +315,25 @@ Partial Public Class Client_account_ledger
 
                     If isSummaryLedger Then
                         If voucherStdName = "Debit Note" Then
-                            total_credit_str -= debitVal
-                            total_debit_str -= creditVal
+                            total_credit_amt -= debitVal
+                            total_debit_amt -= creditVal
                         Else
-                            total_debit_str += debitVal
-                            total_credit_str += creditVal
+                            total_debit_amt += debitVal
+                            total_credit_amt += creditVal
                         End If
                     Else
                         If voucherStdName = "Debit Note" Then
                             ' Use the value that is present
                             Dim valForDn As Decimal = If(debitVal <> 0, debitVal, creditVal)
-                            total_credit_str -= valForDn
+                            total_credit_amt -= valForDn
                         ElseIf voucherStdName = "Receipt" Then
                             ' Whichever column holds the Receipt amount is subtracted from the
                             ' debit total.
                             Dim valForRec As Decimal = If(creditVal <> 0, creditVal, debitVal)
-                            total_debit_str -= valForRec
+                            total_debit_amt -= valForRec
                         Else
-                            total_debit_str += debitVal
-                            total_credit_str += creditVal
+                            total_debit_amt += debitVal
+                            total_credit_amt += creditVal
                         End If
                     End If
                 End If
@@ -342,22 +342,22 @@ Partial Public Class Client_account_ledger
             'Balance total calculation
             'Format Totaal Before balance calculation
             If Math.Abs(TotalopeningBalance) < 0.001D Then TotalopeningBalance = 0
-            If Math.Abs(total_debit_str) < 0.001D Then total_debit_str = 0
-            If Math.Abs(total_credit_str) < 0.001D Then total_credit_str = 0
+            If Math.Abs(total_debit_amt) < 0.001D Then total_debit_amt = 0
+            If Math.Abs(total_credit_amt) < 0.001D Then total_credit_amt = 0
 
 
             openingBalTxt.Text = Format(Val(TotalopeningBalance), "0.00")
-            debit_lbl.Text = Format(Val(total_debit_str), "0.00")
-            credit_lbl.Text = Format(Val(total_credit_str), "0.00")
+            debit_lbl.Text = Format(Val(total_debit_amt), "0.00")
+            credit_lbl.Text = Format(Val(total_credit_amt), "0.00")
 
             Dim balanceTotal As Decimal = 0
 
             ' Debtors: balance = opening + debit - credit, e.g. 1000 + 400 - 0 = 1400. Creditors
             ' use opening + credit - debit instead.
             If isSundryDebtorsRow Then
-                balanceTotal = TotalopeningBalance + total_debit_str - total_credit_str
+                balanceTotal = TotalopeningBalance + total_debit_amt - total_credit_amt
             Else
-                balanceTotal = TotalopeningBalance + total_credit_str - total_debit_str
+                balanceTotal = TotalopeningBalance + total_credit_amt - total_debit_amt
             End If
 
 

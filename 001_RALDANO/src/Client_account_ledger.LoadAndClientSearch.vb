@@ -11,15 +11,15 @@ Partial Public Class Client_account_ledger
 
     Private ReadOnly obj As New Class1
     Dim isLoading As Boolean = True
-    Dim A As String = ""
+    Dim selectedClientName As String = ""
     Dim openingBalanceAmount As Decimal = 0
     Dim oldBalanceAmount As Decimal = 0
     Dim old_debit_amt As Decimal = 0
     Dim old_credit_amt As Decimal = 0
     Dim old_balance_amt As Decimal = 0
     Dim TotalopeningBalance As Decimal = 0
-    Dim total_debit_str As Decimal = 0
-    Dim total_credit_str As Decimal = 0
+    Dim total_debit_amt As Decimal = 0
+    Dim total_credit_amt As Decimal = 0
     Dim edit_btn_lbl As String = "Edit"
     Dim print_btn_lbl As String = "Print"
     Friend printer_type_str As String = ""
@@ -143,7 +143,7 @@ Partial Public Class Client_account_ledger
         Finally
             isLoading = False
         End Try
-        clinetBalanceDetails()
+        clientBalanceDetails()
 
         ' A clientId set by the caller takes precedence over the id box. Blank or "0" means no
         ' account is loaded.
@@ -325,7 +325,7 @@ Partial Public Class Client_account_ledger
         End If
     End Sub
 
-    Private Sub getproductsearch()
+    Private Sub searchClientByName()
         SearchClient(clientnameTxt, "name")
     End Sub
 
@@ -459,7 +459,7 @@ Partial Public Class Client_account_ledger
             cr_no_txt.Text = row.Cells(3).Value.ToString()
             license_no_txt.Text = row.Cells(4).Value.ToString()
             mobile_no_txt.Text = row.Cells(5).Value.ToString()
-            A = clientnameTxt.Text
+            selectedClientName = clientnameTxt.Text
 
             itemgrid.Visible = False
             datafetch()

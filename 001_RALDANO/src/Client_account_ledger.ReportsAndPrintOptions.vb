@@ -11,7 +11,7 @@ Partial Class Client_account_ledger
             ' A non-numeric ID makes the client details reload once before parsing again. If that
             ' parse also fails, ledgerId stays 0 and the check below stops the report.
             If Not Integer.TryParse(ledgerIdtxt.Text, ledgerId) Then
-                loadClientDetails(A)
+                loadClientDetails(selectedClientName)
                 Integer.TryParse(ledgerIdtxt.Text, ledgerId)
             End If
             If ledgerId <= 0 Then
@@ -51,7 +51,7 @@ Partial Class Client_account_ledger
                 headerTitle = If(voucherModeBase = "Sundry Creditors", "Supplier Account Statement / كشف حساب المورد", "Customer Account Statement / كشف حساب عميل")
             End If
             SetReportParamIfExists(cryRpt, "header", headerTitle)
-            SetReportParamIfExists(cryRpt, "customer", A)
+            SetReportParamIfExists(cryRpt, "customer", selectedClientName)
             SetReportParamIfExists(cryRpt, "fromdate", firstTxnDate)
             ' An open end date is shown as today, although the query still runs up to 9999-12-31.
             SetReportParamIfExists(cryRpt, "todate", If(todate.Checked, todate.Text, ClassFormControls.FormatDate(DateTime.Now)))
@@ -160,13 +160,13 @@ Partial Class Client_account_ledger
         End Try
     End Sub
 
-    Private Sub fromdate1_ValueChanged(sender As Object, e As EventArgs) Handles fromdate.ValueChanged
+    Private Sub fromdate_ValueChanged(sender As Object, e As EventArgs) Handles fromdate.ValueChanged
         ' Date changes made during loading must not trigger a fetch.
         If isLoading Then Exit Sub
         previewbtn.Enabled = True
         Try
             ' Data is refetched only once a client is set.
-            If Not String.IsNullOrWhiteSpace(A) Then datafetch()
+            If Not String.IsNullOrWhiteSpace(selectedClientName) Then datafetch()
 
 
         Catch Exception As Exception
@@ -180,7 +180,7 @@ Partial Class Client_account_ledger
         If isLoading Then Exit Sub
         previewbtn.Enabled = True
         Try
-            If Not String.IsNullOrWhiteSpace(A) Then datafetch()
+            If Not String.IsNullOrWhiteSpace(selectedClientName) Then datafetch()
 
 
         Catch Exception As Exception
@@ -221,12 +221,12 @@ Partial Class Client_account_ledger
         ' Switching radios fires both handlers. Only the one becoming checked fetches, so each
         ' switch fetches once.
         If isLoading Then Exit Sub
-        If detailedReport_rad.Checked AndAlso Not String.IsNullOrWhiteSpace(A) Then datafetch()
+        If detailedReport_rad.Checked AndAlso Not String.IsNullOrWhiteSpace(selectedClientName) Then datafetch()
     End Sub
 
     Private Sub SummaryReport_rad_CheckedChanged(sender As Object, e As EventArgs) Handles SummaryReport_rad.CheckedChanged
         If isLoading Then Exit Sub
-        If SummaryReport_rad.Checked AndAlso Not String.IsNullOrWhiteSpace(A) Then datafetch()
+        If SummaryReport_rad.Checked AndAlso Not String.IsNullOrWhiteSpace(selectedClientName) Then datafetch()
     End Sub
     Private Sub dueRpt_btn_Click(sender As Object, e As EventArgs) Handles dueRpt_btn.Click
 
