@@ -53,8 +53,8 @@ inner join user_master D on a.username=D.userID
         If obj.dt.Rows.Count > 0 Then
             For p = 0 To obj.dt.Rows.Count - 1
 
-                Dim branchs As Object = obj.dt.Rows(p)
-                Dim formattedDate As String = CDate(branchs(3)).ToString("yyyy-MM-dd")
+                Dim registerRow As Object = obj.dt.Rows(p)
+                Dim formattedDate As String = CDate(registerRow(3)).ToString("yyyy-MM-dd")
                 ' Columns 4 to 12 are shown with two decimals. Empty or null values appear as
                 ' 0.00, and 1234.5 becomes 1234.50.
                 recordGrid.Rows.Add(obj.dt.Rows(p)(0).ToString, obj.dt.Rows(p)(1).ToString, obj.dt.Rows(p)(2).ToString,

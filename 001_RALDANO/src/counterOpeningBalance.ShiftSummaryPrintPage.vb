@@ -29,23 +29,23 @@ Partial Public Class counterOpeningBalance
             Dim rectf As New RectangleF
             Dim rectf1 As New RectangleF
             'center rectangle
-            Dim rectf1_center As New RectangleF(0, 0, 297, 0)
+            Dim rectf1_center As New RectangleF(0, 0, pageWidth, 0)
 
 
             ' Font Sizes
             Dim FontSize As Integer = 5
             Dim FontSizeHeader As Integer = 10
             Dim x As Integer
-            Dim y As Integer
-            ' y holds the horizontal position of the colon and x that of the value. In Arabic the
+            Dim colonX As Integer
+            ' colonX holds the horizontal position of the colon and x that of the value. In Arabic the
             ' colon is at 150 and values end at 140, to its left. In English the colon is at 130
             ' and values start at 140, to its right.
             If language = "AR" Then
-                y = 150
+                colonX = 150
                 x = 140
 
             Else
-                y = 130
+                colonX = 130
                 x = 140
 
             End If
@@ -145,13 +145,13 @@ Partial Public Class counterOpeningBalance
                 End If
 
 
-                ' The rectangle spans the 297-unit printable width, so the centred format puts the
+                ' The rectangle spans the printable width (pageWidth), so the centred format puts the
                 ' street line in the middle of the receipt.
                 If Len(streenName_ar) > 0 Then
-                    rectf1 = New RectangleF(0, yRowPos, 297, 0)
+                    rectf1 = New RectangleF(0, yRowPos, pageWidth, 0)
                 End If
                 If Len(streenName) > 0 Then
-                    rectf = New RectangleF(0, yRowPos, 297, 0)
+                    rectf = New RectangleF(0, yRowPos, pageWidth, 0)
                 End If
                 If language = "AR" Then
                     If Len(streenName_ar) > 0 Then
@@ -172,10 +172,10 @@ Partial Public Class counterOpeningBalance
 
                 If language = "AR" Then
                     e.Graphics.DrawString("تاريخ الافتتاح", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Opening Date", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(openingDate, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
@@ -187,10 +187,10 @@ Partial Public Class counterOpeningBalance
 
                 If language = "AR" Then
                     e.Graphics.DrawString("تاريخ إغلاق الحساب", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Closing Date", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(closingDate, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
@@ -198,117 +198,117 @@ Partial Public Class counterOpeningBalance
                 yRowPos += 20
                 If language = "AR" Then
                     e.Graphics.DrawString("اسم الكاشير", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Cashier", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(user, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString("رقم المبيعات", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("No. Sales", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(numberofsalesInvoice, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString("عدد مرتجعات المبيعات", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("No. Return", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(numberofsalesReturnInvoice, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
                 If language = "AR" Then
                     e.Graphics.DrawString("الرصيد الافتتاحي", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Opening Balance", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(openingBalance, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString("المبيعات النقدية", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Cash Sales", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(total_cash_sales, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
                 If language = "AR" Then
                     e.Graphics.DrawString("مبيعات البطاقات", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Card Sales", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(total_bank_sales, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString("المبيعات عبر الإنترنت", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Online Sales", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(total_online_sales, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString("مبيعات الدائنين", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Credit Sales", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(total_credit_sales, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString("إجمالي المبيعات", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Total Sales", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(total_sales, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
                 If language = "AR" Then
                     e.Graphics.DrawString("النقد مرتجعات المبيعات", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Cash Sales Return", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(total_cash_sales_return, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString(" المبيعات بعد الإرجاع", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Sales After Return", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 e.Graphics.DrawString(total_after_return, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
                 yRowPos += 20
 
                 If language = "AR" Then
                     e.Graphics.DrawString("الرصيد الختامي", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Closing Balance", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
                 ' The closing balance uses a larger bold font and is boxed to stand out from the
                 ' other rows.
@@ -327,10 +327,10 @@ Partial Public Class counterOpeningBalance
 
                 If language = "AR" Then
                     e.Graphics.DrawString("مبلغ الفرق", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 Else
                     e.Graphics.DrawString("Defference", New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                    e.Graphics.DrawString(":", New Font("arial", FontSizeHeader, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
                 End If
 
                 e.Graphics.DrawString(differenceAmount, New Font("arial", FontSizeHeader, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
@@ -342,10 +342,10 @@ Partial Public Class counterOpeningBalance
             yRowPos += 5
             If language = "AR" Then
                 e.Graphics.DrawString("تاريخ الطباعة", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, yRowPos, printLeftAlign)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
             Else
                 e.Graphics.DrawString("Print Date", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, yRowPos)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, y, yRowPos)
+                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, colonX, yRowPos)
             End If
             ' Date.Now is turned into text with the current culture's date and time format.
             e.Graphics.DrawString(Date.Now, New Font("arial", 9, FontStyle.Regular), Brushes.Black, x, yRowPos, textAlign)
