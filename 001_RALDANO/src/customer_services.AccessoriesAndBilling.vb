@@ -640,7 +640,7 @@ Partial Public Class customer_services
         End If
 
     End Sub
-    Private Sub customercombo_SelectedValueChanged(sender As Object, e As EventArgs) Handles client_combobox.SelectedValueChanged
+    Private Sub client_combobox_SelectedValueChanged(sender As Object, e As EventArgs) Handles client_combobox.SelectedValueChanged
 
     End Sub
     Public Sub clientData()

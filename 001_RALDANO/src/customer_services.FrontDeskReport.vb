@@ -157,21 +157,21 @@ Partial Public Class customer_services
             ' The loop runs only when rows came back, so an empty result adds nothing and leaves
             ' the cleared grid as it is.
             For a As Integer = 0 To obj.dt.Rows.Count - 1
-                Dim saadd As String
+                Dim balanceText As String
                 ' The balance must be numeric text here, since CDbl of an empty or non-numeric
                 ' string throws. Only a positive balance is shown as read: 120.5 shows "120.5",
                 ' while -40 or 0 shows "0".
                 If CDbl(obj.dt.Rows(a)(15).ToString) > 0 Then
-                    saadd = obj.dt.Rows(a)(15).ToString
+                    balanceText = obj.dt.Rows(a)(15).ToString
                 Else
                     ' Assigning the number 0 to a String stores "0".
-                    saadd = 0
+                    balanceText = 0
 
                 End If
                 ' Sixteen values are passed in select-list order, so the grid needs at least
                 ' sixteen columns laid out the same way. Every cell goes in as text, including
                 ' dates and the balance.
-                front_desk_rpt_grig.Rows.Add(obj.dt.Rows(a)(0).ToString, obj.dt.Rows(a)(1).ToString, obj.dt.Rows(a)(2).ToString, obj.dt.Rows(a)(3).ToString, obj.dt.Rows(a)(4).ToString, obj.dt.Rows(a)(5).ToString, obj.dt.Rows(a)(6).ToString, obj.dt.Rows(a)(7).ToString, obj.dt.Rows(a)(8).ToString, obj.dt.Rows(a)(9).ToString, obj.dt.Rows(a)(10).ToString, obj.dt.Rows(a)(11).ToString, obj.dt.Rows(a)(12).ToString, obj.dt.Rows(a)(13).ToString, obj.dt.Rows(a)(14).ToString, saadd)
+                front_desk_rpt_grig.Rows.Add(obj.dt.Rows(a)(0).ToString, obj.dt.Rows(a)(1).ToString, obj.dt.Rows(a)(2).ToString, obj.dt.Rows(a)(3).ToString, obj.dt.Rows(a)(4).ToString, obj.dt.Rows(a)(5).ToString, obj.dt.Rows(a)(6).ToString, obj.dt.Rows(a)(7).ToString, obj.dt.Rows(a)(8).ToString, obj.dt.Rows(a)(9).ToString, obj.dt.Rows(a)(10).ToString, obj.dt.Rows(a)(11).ToString, obj.dt.Rows(a)(12).ToString, obj.dt.Rows(a)(13).ToString, obj.dt.Rows(a)(14).ToString, balanceText)
                 ' Green takes priority. A billed row is never checked for red, whatever its
                 ' status. "Billed" is matched exactly, so any other spelling or case in the data
                 ' gets no colour.

@@ -423,11 +423,11 @@ Partial Public Class customer_services
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim tet As String = complaint_rich_txt.Text
+        Dim complaintText As String = complaint_rich_txt.Text
 
         ' Contains is a substring match. "Screen" is rejected if "Screen broken" is already
         ' listed, and empty text always counts as already available.
-        If tet.Contains(complaint_comb.Text) Then
+        If complaintText.Contains(complaint_comb.Text) Then
             MsgBox("Already Available")
         Else
             complaint_rich_txt.AppendText(complaint_comb.Text & Environment.NewLine)
@@ -617,13 +617,13 @@ Partial Public Class customer_services
         Panel5.Visible = False
     End Sub
 
-    Private Sub customercombo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles client_combobox.SelectedIndexChanged
+    Private Sub client_combobox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles client_combobox.SelectedIndexChanged
 
 
 
     End Sub
 
-    Private Sub customercombo_KeyDown(sender As Object, e As KeyEventArgs) Handles client_combobox.KeyDown
+    Private Sub client_combobox_KeyDown(sender As Object, e As KeyEventArgs) Handles client_combobox.KeyDown
 
 
     End Sub
