@@ -163,25 +163,25 @@ Partial Public Class foodCourt
                     Dim first_voucher_no As String = tblcheck.dt.Rows(0)("voucher_no").ToString()
 
                     ' Fetch metadata from the first record
-                    Dim TblEx As New Class1
-                    TblEx.gettable("SELECT [token_no], [serve_type], [report_date], [table_no] FROM [KOT_ExtraFields] WHERE voucher_no='" & first_voucher_no & "' and " & GetCompanyBranchFilter(""))
-                    If TblEx.dt.Rows.Count > 0 Then
+                    Dim kotExtraFields As New Class1
+                    kotExtraFields.gettable("SELECT [token_no], [serve_type], [report_date], [table_no] FROM [KOT_ExtraFields] WHERE voucher_no='" & first_voucher_no & "' and " & GetCompanyBranchFilter(""))
+                    If kotExtraFields.dt.Rows.Count > 0 Then
                         table_no_lable.Text = t_no.ToString()
-                        token_no.Text = TblEx.dt.Rows(0)("token_no").ToString
-                        report_date.Value = TblEx.dt.Rows(0)("report_date").ToString
-                        serveType = TblEx.dt.Rows(0)("serve_type").ToString
+                        token_no.Text = kotExtraFields.dt.Rows(0)("token_no").ToString
+                        report_date.Value = kotExtraFields.dt.Rows(0)("report_date").ToString
+                        serveType = kotExtraFields.dt.Rows(0)("serve_type").ToString
                     End If
 
                     Dim clientid As String = tblcheck.dt.Rows(0)("client").ToString()
 
                     If Not String.IsNullOrEmpty(clientid) Then
-                        Dim fechcombo As New Class1
-                        fechcombo.gettable("SELECT ledger_name, ledger_name_ar FROM [account_ledger] WHERE id='" & clientid & "'")
-                        If fechcombo.dt.Rows.Count > 0 Then
+                        Dim clientLedger As New Class1
+                        clientLedger.gettable("SELECT ledger_name, ledger_name_ar FROM [account_ledger] WHERE id='" & clientid & "'")
+                        If clientLedger.dt.Rows.Count > 0 Then
                             If language = "AR" Then
-                                client_combobox.Text = fechcombo.dt.Rows(0)("ledger_name_ar").ToString()
+                                client_combobox.Text = clientLedger.dt.Rows(0)("ledger_name_ar").ToString()
                             Else
-                                client_combobox.Text = fechcombo.dt.Rows(0)("ledger_name").ToString()
+                                client_combobox.Text = clientLedger.dt.Rows(0)("ledger_name").ToString()
                             End If
                         End If
                     End If
@@ -280,10 +280,10 @@ Partial Public Class foodCourt
 
                 ' Resolve voucher type ID for the specific parentcaption
                 If parentcaption <> Parent_Voucher Then
-                    Dim getVId As New Class1
-                    getVId.gettable("SELECT id FROM [voucher_type_master] WHERE voucher_name = N'" & parentcaption.Replace("'", "''") & "' AND " & GetCompanyBranchFilter(""))
-                    If getVId.dt IsNot Nothing AndAlso getVId.dt.Rows.Count > 0 Then
-                        targetVoucherTypeId = getVId.dt.Rows(0)("id").ToString()
+                    Dim voucherTypeLookup As New Class1
+                    voucherTypeLookup.gettable("SELECT id FROM [voucher_type_master] WHERE voucher_name = N'" & parentcaption.Replace("'", "''") & "' AND " & GetCompanyBranchFilter(""))
+                    If voucherTypeLookup.dt IsNot Nothing AndAlso voucherTypeLookup.dt.Rows.Count > 0 Then
+                        targetVoucherTypeId = voucherTypeLookup.dt.Rows(0)("id").ToString()
                     End If
                 End If
 
@@ -313,15 +313,15 @@ Partial Public Class foodCourt
                     Dim discount_by_point As String = "0"
                     Dim inv_point As String = ""
                     If Parent_Voucher = "Sales Invoice" Then
-                        Dim TblEx As New Class1
-                        TblEx.gettable("SELECT [token_no], [serve_type], [report_date], [table_no], [discount_by_point], [inv_point] FROM [Sales_invoice_FoodCourt_ExtraFields] WHERE voucher_no='" & Replace(voucherNumber, "'", "''") & "' and " & GetCompanyBranchFilter(""))
-                        If TblEx.dt.Rows.Count > 0 Then
-                            tokenno = TblEx.dt.Rows(0)("token_no").ToString
-                            serveType = TblEx.dt.Rows(0)("serve_type").ToString
-                            reportdate = TblEx.dt.Rows(0)("report_date").ToString
-                            tblno = TblEx.dt.Rows(0)("table_no").ToString
-                            discount_by_point = TblEx.dt.Rows(0)("discount_by_point").ToString
-                            inv_point = TblEx.dt.Rows(0)("inv_point").ToString
+                        Dim invoiceExtraFields As New Class1
+                        invoiceExtraFields.gettable("SELECT [token_no], [serve_type], [report_date], [table_no], [discount_by_point], [inv_point] FROM [Sales_invoice_FoodCourt_ExtraFields] WHERE voucher_no='" & Replace(voucherNumber, "'", "''") & "' and " & GetCompanyBranchFilter(""))
+                        If invoiceExtraFields.dt.Rows.Count > 0 Then
+                            tokenno = invoiceExtraFields.dt.Rows(0)("token_no").ToString
+                            serveType = invoiceExtraFields.dt.Rows(0)("serve_type").ToString
+                            reportdate = invoiceExtraFields.dt.Rows(0)("report_date").ToString
+                            tblno = invoiceExtraFields.dt.Rows(0)("table_no").ToString
+                            discount_by_point = invoiceExtraFields.dt.Rows(0)("discount_by_point").ToString
+                            inv_point = invoiceExtraFields.dt.Rows(0)("inv_point").ToString
                         End If
                         token_no.Text = tokenno
                         report_date.Value = reportdate

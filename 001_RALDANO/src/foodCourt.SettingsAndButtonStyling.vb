@@ -496,38 +496,38 @@ Partial Public Class foodCourt
         Else
 
         End If
-        Dim datt_ As Date
+        Dim lastReportDate As Date
         ' Latest report date by id across the whole table, with no company or branch filter. When
-        ' it is NULL or there is no row, datt_ keeps its default Date value.
+        ' it is NULL or there is no row, lastReportDate keeps its default Date value.
         obj.gettable("SELECT TOP (1) report_date FROM Sales_invoice_FoodCourt_ExtraFields ORDER BY id DESC; ")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
 
 
             Else
-                datt_ = obj.dt.Rows(0)(0).ToString
+                lastReportDate = obj.dt.Rows(0)(0).ToString
             End If
 
         End If
 
         obj.gettable("SELECT   date,default_token_no FROM [token_master] where " & GetCompanyBranchFilter(""))
 
-        Dim data_ As Date
+        Dim tokenDate As Date
         Dim token As Integer
         ' Rows(0) throws when token_master has no row for this company and branch. A NULL date
         ' skips the token reset entirely.
         If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-            data_ = Date.Now.ToString
+            tokenDate = Date.Now.ToString
         Else
 
-            data_ = obj.dt.Rows(0)(0).ToString
+            tokenDate = obj.dt.Rows(0)(0).ToString
             token = obj.dt.Rows(0)(1).ToString
 
             ' The running token goes back to default_token_no only when the token date is later
             ' than the last report date, so the date update above must run first. For example, a
             ' token date of today after the shift end against a last report of yesterday resets
             ' it.
-            If data_ > datt_ Then
+            If tokenDate > lastReportDate Then
                 obj.cmd.Parameters.Clear()
                 obj.cmd.Parameters.AddWithValue("@token", token)
                 obj.execon("update [token_master] set token_no = @token  where " & GetCompanyBranchFilter(""))

@@ -289,20 +289,20 @@ Partial Public Class foodCourt
                 net_taxable += amount_exclude_vat
                 t_net = t_net + line_total
             Next
-            Dim Fnet As Decimal = 0D
+            Dim gross_discount As Decimal = 0D
             If t_net > 0 Then
                 ' This converts a discount on the VAT-inclusive total into the same share of the
                 ' taxable value. For example, a cart of 115.00 at 15% has a taxable value of
                 ' 100.00, so 23.00 off the net becomes 20.00 off the gross. With an empty cart or
                 ' a zero total the result stays 0.
-                Fnet = Val(disc_from_net_txt.Text) * (net_taxable / t_net)
+                gross_discount = Val(disc_from_net_txt.Text) * (net_taxable / t_net)
             End If
 
             ' The guard is dropped before setting the gross discount so that its TextChanged
             ' handler runs and recomputes the totals. Finally resets the guard again if an error
             ' skips this line.
             isCalculatingTxt = False
-            disc_from_gross_txt.Text = Format(Fnet, "0.00")
+            disc_from_gross_txt.Text = Format(gross_discount, "0.00")
 
         Catch ex As Exception
             MsgBox("Error in disc_from_net_txt_TextChanged: " & ex.Message, MsgBoxStyle.Critical)
