@@ -23,13 +23,13 @@ Partial Public Class InvoiceFormat_settings
             SetupInvoiceFontSettingsGrid()
 
 
-            ' ADDED: Load saved font settings from database
+            ' Load saved font settings from database
             Dim isSqlite As Boolean = default_Db_server = selected_Db_server
 
             ' Get selected voucher id
             Dim voucherId As Integer = GetSelectedVoucherId()
 
-            ' FIXED: Load settings with proper key field and SELECT column aliases
+            ' Load settings with their Id key field and SELECT column aliases
             Dim SavedFontSettingsTable As DataTable = Nothing
 
             ' obj.cmd is reused for every query, so parameters left from an earlier call would be
@@ -108,7 +108,7 @@ Partial Public Class InvoiceFormat_settings
                     ' Set the display name
                     newRow.Cells("fieldNameCol").Value = row("field_name")?.ToString()
 
-                    ' FIXED: Set font cell value and ensure it's in dropdown items
+                    ' Set font cell value and ensure it's in dropdown items
                     Dim fontValue As String = row("font")?.ToString()
 
                     If Not String.IsNullOrEmpty(fontValue) Then
@@ -121,7 +121,7 @@ Partial Public Class InvoiceFormat_settings
                     ' Empty or NULL values fall back to Arial, 10, Regular, Black and Transparent.
                     newRow.Cells("fontCol").Value = If(Not String.IsNullOrEmpty(fontValue), fontValue, "Arial")
 
-                    ' FIXED: Set font size cell value and ensure it's in dropdown items
+                    ' Set font size cell value and ensure it's in dropdown items
                     Dim fontSizeValue As String = row("fontSize")?.ToString()
 
                     If Not String.IsNullOrEmpty(fontSizeValue) Then
@@ -136,7 +136,7 @@ Partial Public Class InvoiceFormat_settings
 
                     newRow.Cells("fontStyleCol").Value = If(Not String.IsNullOrEmpty(fontStyleValue), fontStyleValue, "Regular")
 
-                    ' FIXED: Set font color cell value and ensure it's in dropdown items
+                    ' Set font color cell value and ensure it's in dropdown items
                     Dim fontColorValue As String = row("fontColor")?.ToString()
 
                     If Not String.IsNullOrEmpty(fontColorValue) Then
@@ -146,7 +146,7 @@ Partial Public Class InvoiceFormat_settings
                     End If
                     newRow.Cells("fontColorCol").Value = If(Not String.IsNullOrEmpty(fontColorValue), fontColorValue, "Black")
 
-                    ' FIXED: Set back color cell value and ensure it's in dropdown items
+                    ' Set back color cell value and ensure it's in dropdown items
                     Dim backColorValue As String = row("BackColor")?.ToString()
 
                     If Not String.IsNullOrEmpty(backColorValue) Then
