@@ -1,4 +1,4 @@
-' Account vouchers, the counter register and the reports (JOBS.md §7, §8) through the program's own
+' Account vouchers, the counter register and the reports through the program's own
 ' screens, signed in as admin on the SQL Server stand-in; reports are read from the report viewer.
 Imports System.Reflection
 Imports CrystalDecisions.Windows.Forms

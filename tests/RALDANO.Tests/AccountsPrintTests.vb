@@ -1,5 +1,5 @@
 ' The ledger report's print without Crystal, the VAT calculation's receipt print and the restaurant sales
-' report's print (issue 18 §2-4), and a voucher reprinted from the client statement's print preview, through
+' report's print, and a voucher reprinted from the client statement's print preview, through
 ' the program's own screens, signed in as admin on the SQL Server stand-in. The prints go to the PDF printer (CUPS queue PDF, files in $HOME/PDF) and are read with pdftotext.
 
 Public Class AccountsPrintTests

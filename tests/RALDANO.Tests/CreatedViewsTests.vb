@@ -1,4 +1,4 @@
-' The screens that read the views and tables the create code makes for them (issue 15, issue 18.1): cash in
+' The screens that read the views and tables the create code makes for them: cash in
 ' hand, stock account, expiry alert, documents register and account processing, reached from the
 ' inventory_management menus on products, purchases and sales entered through the program's own screens.
 Public Class CreatedViewsTests

@@ -1,5 +1,5 @@
-' Reports whose rows the Crystal stand-in reads through the program's own selection formula (issue 14,
-' part 2), from the program's screens signed in as admin on the SQL Server stand-in.
+' Reports whose rows the Crystal stand-in reads through the program's own selection formula, from the
+' program's screens signed in as admin on the SQL Server stand-in.
 
 Public Class CrystalReportRowsTests
 

@@ -1,5 +1,5 @@
 ' Users, HR and payroll, the older staff salary slip and the licence activator through the program's own
-' screens on the SQL Server stand-in (JOBS.md §1, §9, §16).
+' screens on the SQL Server stand-in.
 Imports System.Reflection
 
 Public Class HrSettingsTests

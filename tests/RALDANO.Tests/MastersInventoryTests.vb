@@ -1,4 +1,4 @@
-' Other masters and inventory screens (JOBS.md §3, §6) through the program's own handlers, signed in as admin
+' Other masters and inventory screens through the program's own handlers, signed in as admin
 ' on the SQL Server stand-in and reached from the inventory_management menus.
 Imports System.Reflection
 

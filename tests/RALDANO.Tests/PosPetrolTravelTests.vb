@@ -1,5 +1,5 @@
-' The parents chosen by shop type and theme, and the restaurant, petrol-station and travels jobs (JOBS.md
-' §2, §10-§12), signed in as admin on the SQL Server stand-in, as a person would reach them.
+' The parents chosen by shop type and theme, and the restaurant, petrol-station and travels jobs, signed
+' in as admin on the SQL Server stand-in, as a person would reach them.
 Imports System.Reflection
 
 Public Class PosPetrolTravelTests

@@ -1,4 +1,4 @@
-' The POS sales screen and the documents around a sale and a purchase (JOBS.md §4, §5), signed in as admin
+' The POS sales screen and the documents around a sale and a purchase, signed in as admin
 ' on the SQL Server stand-in and reached from the inventory_management menus, as a person would reach them.
 Imports System.Reflection
 

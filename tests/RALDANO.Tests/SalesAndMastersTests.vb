@@ -1,4 +1,4 @@
-' Masters, sales, purchases and stock through the program's own screens (JOBS.md §3-§6), signed in as admin
+' Masters, sales, purchases and stock through the program's own screens, signed in as admin
 ' on the SQL Server stand-in and reached from the inventory_management menus, as a person would reach them.
 Imports System.Reflection
 

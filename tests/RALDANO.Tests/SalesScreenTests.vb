@@ -1,4 +1,4 @@
-' The sales screens as a person uses them under Mono (issue 17): a saved invoice opened again, a split payment
+' The sales screens as a person uses them under Mono: a saved invoice opened again, a split payment
 ' with decimals, a held invoice recalled by double-click, item history, price check and the user type list,
 ' signed in as admin on the SQL Server stand-in and reached from the inventory_management menus.
 Imports System.Reflection

@@ -1,5 +1,5 @@
 ' The customer service centre (theme2 parent's service button), bill entry and the PDF purchase invoice
-' import (JOBS.md §4, §6) through the program's own handlers, signed in as admin on the SQL Server stand-in.
+' import through the program's own handlers, signed in as admin on the SQL Server stand-in.
 Imports System.Reflection
 
 Public Class ServiceBillPdfTests

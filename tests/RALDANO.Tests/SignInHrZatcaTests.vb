@@ -1,5 +1,5 @@
 ' Licence registration, ZATCA submit-on-save, invoice print settings, the payroll menu, the travel invoice's
-' supplier ledger and tax report, and the assembly's name and version (issue 16), signed in as admin on the SQL Server
+' supplier ledger and tax report, and the assembly's name and version, signed in as admin on the SQL Server
 ' stand-in and reached from the menus, as a person would reach them.
 
 Public Class SignInHrZatcaTests

@@ -1,4 +1,4 @@
-' Stock transfer between branches, goods transfer and bill entry (issue 15): the screens read
+' Stock transfer between branches, goods transfer and bill entry: the screens read
 ' the views and tables the create code makes for them, on masters and stock entered through the program's
 ' own screens, signed in as admin and reached from the inventory_management menus and toolbar.
 Public Class TransferViewsTests
