@@ -49,7 +49,7 @@ Public Class HrSettingsTests
             End Using
             Assert.IsType(Of inventory_management)(Class_sharedData.MainForm)
             Assert.Equal("hr_clerk", Class_sharedData.Username)
-            Assert.Equal(71, CInt(Class_sharedData.UserId))
+            Assert.Equal(71, Class_sharedData.UserId)
         Finally
             If Class_sharedData.MainForm IsNot Nothing Then Class_sharedData.MainForm.Hide()
             f.Dispose()
