@@ -19,9 +19,7 @@ Public Class OwnClassesTests
     <InlineData("10.005", "فقط عشرة ريالات سعودية وهللة لا غير")>
     <InlineData("0.00", "فقط صفر ريال سعودي لا غير")>
     Public Sub NetAmountInArabicWords(netAmountLabel As String, words As String)
-        Dim currencies As New List(Of CurrencyInfo)
-        currencies.Add(New CurrencyInfo(CurrencyInfo.Currencies.SaudiArabia))
-        Assert.Equal(words, New ToWord(CDec(Val(netAmountLabel)), currencies(0)).ConvertToArabic())
+        Assert.Equal(words, New ToWord(CDec(Val(netAmountLabel)), New CurrencyInfo(CurrencyInfo.Currencies.SaudiArabia)).ConvertToArabic())
     End Sub
 
     <Fact>

@@ -22,8 +22,7 @@ Public Class PrintingTests
                             NewProduct(im, "PR501", "4", "6")
                             no = Save(Voucher(im, "SalesInvoiceToolStripMenuItem", "PR501", Nothing))
                         End Sub)
-        Dim text = PrintedPdf(since, "Item PR501")
-        Assert.Matches(New Regex("Bill No\s+:\s+" & no & "\s"), text)
+        Assert.Matches(New Regex("Bill No\s+:\s+" & no & "\s"), PrintedPdf(since, "Item PR501"))
     End Sub
 
     <Fact>
@@ -51,7 +50,6 @@ Public Class PrintingTests
                                 Raise(grid.FindForm(), "records_Gridview_CellMouseClick", New DataGridViewCellMouseEventArgs(col, 0, x, y, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)))
                             End Using
                         End Sub)
-        Dim text = PrintedPdf(since, "Rana Fakhoury")
-        Assert.Contains("4,321.00", text)
+        Assert.Contains("4,321.00", PrintedPdf(since, "Rana Fakhoury"))
     End Sub
 End Class
