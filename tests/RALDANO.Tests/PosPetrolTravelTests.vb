@@ -5,7 +5,7 @@ Imports System.Reflection
 Public Class PosPetrolTravelTests
 
     ''' <summary>The button whose caption (its first line) is text.</summary>
-    Private Shared Function ButtonText(root As Control, text As String) As Control
+    Private Shared Function ButtonCaptioned(root As Control, text As String) As Control
         Return Controls(root).OfType(Of Button)().First(Function(b) b.Text.Split(ChrW(13), ChrW(10))(0).Trim() = text)
     End Function
 
@@ -117,11 +117,11 @@ Public Class PosPetrolTravelTests
                                              Click(Field(Of Button)(p, "saleButton"))
                                              Dim fc = Opened(Of foodCourt)()
                                              Dim order = Sub(addItem As Boolean)
-                                                             Using OnShown(Of Table_selection)(Sub(t) Click(ButtonText(t, tableNo & " - Window FC1")))
+                                                             Using OnShown(Of Table_selection)(Sub(t) Click(ButtonCaptioned(t, tableNo & " - Window FC1")))
                                                                  Click(Field(Of Button)(fc, "table_sel_btn"))
                                                              End Using
                                                              If addItem Then
-                                                                 Click(ButtonText(Field(Of Control)(fc, "SideButtonFlowLayoutPanel"), "Grill FC1"))
+                                                                 Click(ButtonCaptioned(Field(Of Control)(fc, "SideButtonFlowLayoutPanel"), "Grill FC1"))
                                                                  Dim card = Field(Of Control)(fc, "itemPanel").Controls.Cast(Of Control)().First(Function(c) c.Controls.Cast(Of Control)().Any(Function(l) l.Text = "Tikka FC1"))
                                                                  Click(card)
                                                                  Click(card)
@@ -148,7 +148,7 @@ Public Class PosPetrolTravelTests
     ''' <summary>Opens a screen of the petrol parent's side menu section.</summary>
     Private Shared Function Menu(Of T As Form)(p As Form, section As String, item As String) As T
         Click(Field(Of Button)(p, section))
-        Click(ButtonText(p, item))
+        Click(ButtonCaptioned(p, item))
         Return Opened(Of T)()
     End Function
 
@@ -166,7 +166,7 @@ Public Class PosPetrolTravelTests
             End Using
             Field(Of ComboBox)(s, "clientCombo").Text = "Fleet " & tag
         End If
-        Click(ButtonText(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
+        Click(ButtonCaptioned(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
         Field(Of ComboBox)(s, "pumpCombo").Text = "Pump " & tag
         Field(Of ComboBox)(s, "nozzleCombo").Text = "Nozzle " & tag
         Field(Of TextBox)(s, "qtytxt").Text = "10"
