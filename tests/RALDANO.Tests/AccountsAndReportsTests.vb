@@ -77,7 +77,7 @@ Public Class AccountsAndReportsTests
     End Function
 
     ''' <summary>What the last report window shows: its lines and the cells of its tables.</summary>
-    Private Shared Function Viewer(f As Form) As String
+    Private Shared Function ViewerText(f As Form) As String
         Dim v = Field(Of CrystalReportViewer)(f, "CrystalReportViewer1")
         Return String.Join(vbLf, AllControls(v).OfType(Of TextBox)().Select(Function(b) b.Text)) & vbLf &
                String.Join(vbLf, AllControls(v).OfType(Of DataGridView)().SelectMany(Function(g) g.Rows.Cast(Of DataGridViewRow)()).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
@@ -167,7 +167,7 @@ Public Class AccountsAndReportsTests
         Field(Of RadioButton)(due, "PendingClientsRad").Checked = True
         Click(due, "searchBtn")
         Dim rpt = Application.OpenForms.OfType(Of report)().Last()
-        Dim shown = Viewer(rpt)
+        Dim shown = ViewerText(rpt)
         rpt.Close()
         Assert.Contains("Report: client_statement_summary_report_en.rpt", shown)
         ' the row that sp_client_due_list returns for the customer: debit 400, nothing paid
@@ -219,7 +219,7 @@ Public Class AccountsAndReportsTests
 
         Dim t = Date.Today
         Dim at = Function(h As String) "DateTime(" & t.Year & "," & t.Month & "," & t.Day & "," & h & ")"
-        Dim view = Viewer(Screen(Of report)())
+        Dim view = ViewerText(Screen(Of report)())
         Assert.Contains("Report: day_book_report_En_1.rpt", view)
         Assert.Contains("Selection formula: (Date({day_book.date}) + TimeValue(Left(CStr({day_book.time}), 8))) >= " & at("0,0,0") &
                         " AND (Date({day_book.date}) + TimeValue(Left(CStr({day_book.time}), 8))) <= " & at("23,59,59") &
