@@ -64,9 +64,9 @@ Public Class AccountsPrintTests
                                           Dim r = Screen(Of ReportLedger)()
                                           Field(Of ComboBox)(r, "ledgercombobox").Text = "Office Rent"
                                           Field(Of ComboBox)(r, "vouchertypeCombo").Text = "Expenses"
-                                          Dim all = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-                                          r.GetType().GetMethod("LoadInvoiceData", all).Invoke(r, Nothing)
-                                          rows = CType(r.GetType().GetField("transactionData", all).GetValue(r), DataTable)
+                                          Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                                          r.GetType().GetMethod("LoadInvoiceData", flags).Invoke(r, Nothing)
+                                          rows = CType(r.GetType().GetField("transactionData", flags).GetValue(r), DataTable)
                                           DisposeScreen(r)
                                       End Sub)
         ' the entries, then the Total, closing balance and Total Amount rows of their sums
