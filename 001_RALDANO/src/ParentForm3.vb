@@ -216,8 +216,7 @@ Public Class ParentForm3
                 ' F1 opens the sales invoice unless its permission is denied.
                 Case Keys.F1
                     ' Sales invoice
-                    Dim objPermission As New ClassPermission()
-                    If objPermission.GetPermission("Sales Invoice") <> "deny" Then
+                    If New ClassPermission().GetPermission("Sales Invoice") <> "deny" Then
                         Class_sharedData.ParentVoucher = "Sales Invoice"
                         Voucherform_open()
                     End If

@@ -47,8 +47,7 @@ Public Class PetrolStation_TankReadingForm
                 clearbtn.Text = "جديد"
                 exitbtn.Text = "خروج"
             End If
-            Dim cp As New ClassPermission()
-            userPermission = cp.GetPermission("Stock Adjustment")
+            userPermission = New ClassPermission().GetPermission("Stock Adjustment")
             savebtn.Enabled = Not (userPermission = "deny" OrElse userPermission = "read")
             LoadTanks()
             clear()

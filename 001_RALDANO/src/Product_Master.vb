@@ -42,8 +42,7 @@ Public Class Product_Master
     End Sub
 
     Private Sub LoadPermission()
-        Dim permission As New ClassPermission
-        userPermission = permission.GetPermission("Product Master")
+        userPermission = New ClassPermission().GetPermission("Product Master")
         savebtn.Enabled = Not (userPermission = "deny" OrElse userPermission = "read")
     End Sub
 

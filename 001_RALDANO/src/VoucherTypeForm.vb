@@ -65,8 +65,7 @@ Public Class VoucherTypeForm
     End Sub
 
     Private Sub LoadPermission()
-        Dim clsper As New ClassPermission()
-        userPermission = clsper.GetPermission("Settings")
+        userPermission = New ClassPermission().GetPermission("Settings")
         Select Case userPermission
             Case "deny", "read"
                 savebtn.Enabled = False

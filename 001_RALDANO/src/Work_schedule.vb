@@ -39,8 +39,7 @@ Public Class Work_schedule
                 savebtn.Text = "حفظ"
                 exit_btn.Text = "خروج"
             End If
-            Dim clsper As New ClassPermission()
-            userPermission = clsper.GetPermission("Duty Schedule")
+            userPermission = New ClassPermission().GetPermission("Duty Schedule")
             savebtn.Enabled = Not (userPermission = "deny" OrElse userPermission = "read")
             getData()
         Catch ex As Exception

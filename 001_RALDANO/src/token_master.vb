@@ -41,8 +41,7 @@ Public Class token_master
                 resetbtn.Text = "إعادة تعيين"
                 exit_btn.Text = "خروج"
             End If
-            Dim clsper As New ClassPermission()
-            userPermission = clsper.GetPermission("Settings")
+            userPermission = New ClassPermission().GetPermission("Settings")
             If userPermission = "deny" OrElse userPermission = "read" Then
                 savebtn.Enabled = False
                 resetbtn.Enabled = False

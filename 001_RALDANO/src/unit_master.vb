@@ -33,8 +33,7 @@ Public Class unit_master
     End Sub
 
     Private Sub LoadPermission()
-        Dim permission As New ClassPermission
-        userPermission = permission.GetPermission("Unit Master")
+        userPermission = New ClassPermission().GetPermission("Unit Master")
         ' Any other value (no row gives "allow") leaves Save enabled.
         Select Case userPermission
             Case "deny", "read"
