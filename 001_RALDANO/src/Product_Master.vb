@@ -162,7 +162,7 @@ Public Class Product_Master
         If categoryCombo.Items.Count = 1 Then categoryCombo.SelectedIndex = 0
         unitsGrid.Rows.Clear()
         unitsGrid.Rows.Add("", "", Nothing, "1", "0", "0", "0", "0", "0")
-        Me.ActiveControl = If(language = "AR", CType(name_ar_txt, Control), name_en_txt)
+        Me.ActiveControl = If(language = "AR", name_ar_txt, name_en_txt)
     End Sub
 
     Private Sub getData(productId As String)

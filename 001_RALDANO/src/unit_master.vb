@@ -100,7 +100,7 @@ Public Class unit_master
         unitNameAr_txt.Text = ""
         statuscheckbox.Checked = True
         id_number = ""
-        Me.ActiveControl = If(language = "AR", CType(unitNameAr_txt, Control), unitNameEn_txt)
+        Me.ActiveControl = If(language = "AR", unitNameAr_txt, unitNameEn_txt)
     End Sub
 
     Private Sub savebtn_Click(sender As Object, e As EventArgs) Handles savebtn.Click
