@@ -39,7 +39,7 @@ Public Class ZatcaXmlcreation
     Public Const FirstPIH As String = "NWZlY2ViNjZmZmM4NmYzOGQ5NTI3ODZjNmQ2OTZjNzljMmRiYzIzOWRkNGU5MWI0NjcyOWQ3M2EyN2ZiNTdlOQ=="
 
     Dim obj As New Class1
-    Shared ReadOnly inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+    Shared ReadOnly invariant As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
 
     ' The same address columns for the seller (branch_profile) and the buyer (account_ledger), X
     ' being the main table. Pick takes the Arabic column when it is filled.
@@ -82,14 +82,14 @@ Public Class ZatcaXmlcreation
                 result.ResponseCode = "Invoice " & VoucherNo & " is not queued for ZATCA."
                 Return result
             End If
-            Dim q As DataRow = queue.Rows(0)
-            Dim h As DataRow = head.Rows(0)
-            Dim standard As Boolean = q("invoiceTypeid").ToString() = "0100000"
-            Dim issued As DateTime = CDate(h("date")).Date
+            Dim queueRow As DataRow = queue.Rows(0)
+            Dim headRow As DataRow = head.Rows(0)
+            Dim standard As Boolean = queueRow("invoiceTypeid").ToString() = "0100000"
+            Dim issued As DateTime = CDate(headRow("date")).Date
             Dim ts As TimeSpan
-            If TypeOf h("time") Is DateTime Then
-                issued = issued.Add(CDate(h("time")).TimeOfDay)
-            ElseIf TimeSpan.TryParse(h("time").ToString(), inv, ts) Then
+            If TypeOf headRow("time") Is DateTime Then
+                issued = issued.Add(CDate(headRow("time")).TimeOfDay)
+            ElseIf TimeSpan.TryParse(headRow("time").ToString(), invariant, ts) Then
                 issued = issued.Add(ts)
             End If
 
@@ -105,25 +105,25 @@ Public Class ZatcaXmlcreation
             Dim pih As String = If(last.Rows.Count > 0, last.Rows(0)(0).ToString(), FirstPIH)
 
             Dim seller As DataRow = SellerData()
-            Dim buyer As DataRow = BuyerData(q("client"))
+            Dim buyer As DataRow = BuyerData(queueRow("client"))
             If seller Is Nothing Then
                 result.ResponseCode = "The branch profile (seller address and VAT number) is missing."
                 Return result
             End If
-            Dim buyerName As String = q("walkin_client").ToString().Trim()
+            Dim buyerName As String = queueRow("walkin_client").ToString().Trim()
             If (standard OrElse buyerName = "") AndAlso buyer IsNot Nothing Then buyerName = Pick(buyer, "ledger_name")
 
             Dim uuid As String = Guid.NewGuid().ToString()
-            Dim doc As XDocument = ComposeXml(uuid, icv, pih, VoucherNo, issued, q("invoiceTypeid").ToString(), zatcaCode,
-                                             h("originalInvoice_no").ToString(), h("narration").ToString(), seller,
-                                             If(standard, buyer, Nothing), buyerName, lines, Num(h("discount")))
+            Dim doc As XDocument = ComposeXml(uuid, icv, pih, VoucherNo, issued, queueRow("invoiceTypeid").ToString(), zatcaCode,
+                                             headRow("originalInvoice_no").ToString(), headRow("narration").ToString(), seller,
+                                             If(standard, buyer, Nothing), buyerName, lines, Num(headRow("discount")))
             Dim certificateText As String = Encoding.UTF8.GetString(Convert.FromBase64String(File.ReadAllText(certPath & "PCSIDString.txt").Trim()))
             Dim invoiceHash As String = SignXml(doc, certificateText, ReadPrivateKey(certPath & "PrivateKey.pem"), Not standard)
 
             ' Reporting reads the signed file and writes a cleared one under Standard\ by the same name.
             Dim xmlFolder As String = folder & "\clearanceReportingXML\"
             Directory.CreateDirectory(xmlFolder & "Standard")
-            Dim fileName As String = Pick(seller, "tax_no") & "_" & issued.ToString("yyyyMMdd'T'HHmmss", inv) & "_" & String.Join("_", VoucherNo.Split(Path.GetInvalidFileNameChars())) & ".xml"
+            Dim fileName As String = Pick(seller, "tax_no") & "_" & issued.ToString("yyyyMMdd'T'HHmmss", invariant) & "_" & String.Join("_", VoucherNo.Split(Path.GetInvalidFileNameChars())) & ".xml"
             Dim signedBytes As Byte() = XmlBytes(doc)
             File.WriteAllBytes(xmlFolder & fileName, signedBytes)
 
@@ -148,12 +148,12 @@ Public Class ZatcaXmlcreation
             obj.cmd.Parameters.AddWithValue("@reportStatus", answer("status").ToString())
             obj.cmd.Parameters.AddWithValue("@responseCode", result.ResponseCode)
             obj.cmd.Parameters.AddWithValue("@responseText", answer("response_text").ToString())
-            obj.cmd.Parameters.AddWithValue("@invoiceType", q("invoiceType").ToString())
-            obj.cmd.Parameters.AddWithValue("@invoiceTypeid", q("invoiceTypeid").ToString())
+            obj.cmd.Parameters.AddWithValue("@invoiceType", queueRow("invoiceType").ToString())
+            obj.cmd.Parameters.AddWithValue("@invoiceTypeid", queueRow("invoiceTypeid").ToString())
             obj.cmd.Parameters.AddWithValue("@company", Class_sharedData.company_id)
             obj.cmd.Parameters.AddWithValue("@branch", Class_sharedData.branch_id)
             obj.cmd.Parameters.AddWithValue("@username", Class_sharedData.UserId)
-            obj.cmd.Parameters.AddWithValue("@editeddate", DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss", inv))
+            obj.cmd.Parameters.AddWithValue("@editeddate", DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss", invariant))
             obj.cmd.Parameters.AddWithValue("@date", issued)
             obj.execon("UPDATE [pihTable] SET [status]=@status WHERE [voucher_no]=@voucher_no AND [invoicezatcacode]=@code AND " & filter)
             obj.execon("DELETE FROM [reportingClearanceTable] WHERE [voucher_no]=@voucher_no AND [invoicezatcacode]=@code AND " & filter)
@@ -209,7 +209,7 @@ Public Class ZatcaXmlcreation
             taxable(rate) = If(taxable.ContainsKey(rate), taxable(rate), 0D) + net
             invoiceLines.Add(<cac:InvoiceLine>
                                  <cbc:ID><%= invoiceLines.Count + 1 %></cbc:ID>
-                                 <cbc:InvoicedQuantity unitCode="PCE"><%= qty.ToString("0.######", inv) %></cbc:InvoicedQuantity>
+                                 <cbc:InvoicedQuantity unitCode="PCE"><%= qty.ToString("0.######", invariant) %></cbc:InvoicedQuantity>
                                  <cbc:LineExtensionAmount currencyID="SAR"><%= Amt(net) %></cbc:LineExtensionAmount>
                                  <cac:TaxTotal>
                                      <cbc:TaxAmount currencyID="SAR"><%= Amt(vat) %></cbc:TaxAmount>
@@ -336,8 +336,8 @@ Public Class ZatcaXmlcreation
                    <cbc:ProfileID>reporting:1.0</cbc:ProfileID>
                    <cbc:ID><%= invoiceNo %></cbc:ID>
                    <cbc:UUID><%= uuid %></cbc:UUID>
-                   <cbc:IssueDate><%= issued.ToString("yyyy-MM-dd", inv) %></cbc:IssueDate>
-                   <cbc:IssueTime><%= issued.ToString("HH:mm:ss", inv) %></cbc:IssueTime>
+                   <cbc:IssueDate><%= issued.ToString("yyyy-MM-dd", invariant) %></cbc:IssueDate>
+                   <cbc:IssueTime><%= issued.ToString("HH:mm:ss", invariant) %></cbc:IssueTime>
                    <cbc:InvoiceTypeCode name=<%= typeName %>><%= typeCode %></cbc:InvoiceTypeCode>
                    <cbc:DocumentCurrencyCode>SAR</cbc:DocumentCurrencyCode>
                    <cbc:TaxCurrencyCode>SAR</cbc:TaxCurrencyCode>
@@ -360,7 +360,7 @@ Public Class ZatcaXmlcreation
                    </cac:Signature>
                    <cac:AccountingSupplierParty><%= Party(seller, Pick(seller, "ledger_name")) %></cac:AccountingSupplierParty>
                    <cac:AccountingCustomerParty><%= Party(buyer, buyerName) %></cac:AccountingCustomerParty>
-                   <cac:Delivery><cbc:ActualDeliveryDate><%= issued.ToString("yyyy-MM-dd", inv) %></cbc:ActualDeliveryDate></cac:Delivery>
+                   <cac:Delivery><cbc:ActualDeliveryDate><%= issued.ToString("yyyy-MM-dd", invariant) %></cbc:ActualDeliveryDate></cac:Delivery>
                    <cac:PaymentMeans>
                        <cbc:PaymentMeansCode>10</cbc:PaymentMeansCode>
                        <%= If(note, <cbc:InstructionNote><%= If(reason.Trim() = "", "Return of goods", reason.Trim()) %></cbc:InstructionNote>, Nothing) %>
@@ -416,7 +416,7 @@ Public Class ZatcaXmlcreation
         digests(0).Value = invoiceHash
         doc...<ds:SignatureValue>.Value = signature
         doc...<ds:X509Certificate>.Value = certificateText
-        doc...<xades:SigningTime>.Value = DateTime.UtcNow.ToString("yyyy-MM-dd'T'HH:mm:ss'Z'", inv)
+        doc...<xades:SigningTime>.Value = DateTime.UtcNow.ToString("yyyy-MM-dd'T'HH:mm:ss'Z'", invariant)
         digests(2).Value = Base64Hex(Encoding.UTF8.GetBytes(certificateText))
         doc...<ds:X509IssuerName>.Value = cert.IssuerDN.ToString(True, X509Name.DefaultSymbols).Replace(",", ", ")
         doc...<ds:X509SerialNumber>.Value = cert.SerialNumber.ToString()
@@ -425,8 +425,8 @@ Public Class ZatcaXmlcreation
         Dim supplier As IEnumerable(Of XElement) = root.<cac:AccountingSupplierParty>.<cac:Party>
         Dim tlv As New TLVCls(supplier.<cac:PartyLegalEntity>.<cbc:RegistrationName>.Value, supplier.<cac:PartyTaxScheme>.<cbc:CompanyID>.Value,
                               root.<cbc:IssueDate>.Value & "T" & root.<cbc:IssueTime>.Value,
-                              CDbl(Decimal.Parse(root.<cac:LegalMonetaryTotal>.<cbc:TaxInclusiveAmount>.Value, inv)),
-                              CDbl(Decimal.Parse(root.<cac:TaxTotal>.<cbc:TaxAmount>.Value, inv)))
+                              CDbl(Decimal.Parse(root.<cac:LegalMonetaryTotal>.<cbc:TaxInclusiveAmount>.Value, invariant)),
+                              CDbl(Decimal.Parse(root.<cac:TaxTotal>.<cbc:TaxAmount>.Value, invariant)))
         Using qr As New MemoryStream()
             Dim fields As Byte() = Convert.FromBase64String(tlv.ToBase64())
             qr.Write(fields, 0, fields.Length)
@@ -564,6 +564,6 @@ Public Class ZatcaXmlcreation
     End Function
 
     Private Shared Function Amt(ByVal value As Decimal) As String
-        Return value.ToString("0.00", inv)
+        Return value.ToString("0.00", invariant)
     End Function
 End Class
