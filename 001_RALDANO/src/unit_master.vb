@@ -126,9 +126,9 @@ Public Class unit_master
 
             If MsgBox(Class_MessageHelper.SaveMessage, MsgBoxStyle.OkCancel) <> MsgBoxResult.Ok Then Exit Sub
 
-            Dim newId As Integer = If(id_number = "", new_code(), CInt(Val(id_number)))
+            Dim unitId As Integer = If(id_number = "", new_code(), CInt(Val(id_number)))
             obj.cmd.Parameters.Clear()
-            obj.cmd.Parameters.AddWithValue("@id", newId)
+            obj.cmd.Parameters.AddWithValue("@id", unitId)
             obj.cmd.Parameters.AddWithValue("@company", CompanyId)
             obj.cmd.Parameters.AddWithValue("@branch", BranchId)
             obj.cmd.Parameters.AddWithValue("@Unit_name_EN", nameEn)
