@@ -68,8 +68,7 @@ Public Class Product_Master
     End Sub
 
     Private Sub bind_combo(combo As ComboBox, query As String, idColumn As String, nameEn As String, nameAr As String)
-        Dim cls As New Class1
-        combo.DataSource = cls.gettable(query)
+        combo.DataSource = New Class1().gettable(query)
         combo.DisplayMember = If(language = "AR", nameAr, nameEn)
         combo.ValueMember = idColumn
         combo.SelectedIndex = -1
@@ -97,8 +96,7 @@ Public Class Product_Master
         unitsGrid.Columns("itemId").Visible = False
         unitsGrid.Columns.Add("barcode", If(language = "AR", "الباركود", "Barcode"))
         Dim unitColumn As New DataGridViewComboBoxColumn With {.Name = "unit", .HeaderText = If(language = "AR", "الوحدة", "Unit"), .FlatStyle = FlatStyle.Flat}
-        Dim cls As New Class1
-        For Each row As DataRow In cls.gettable("SELECT [Unit_name_EN] FROM [unit_master] WHERE " & GetCompanyBranchFilter("") & " ORDER BY id ASC").Rows
+        For Each row As DataRow In New Class1().gettable("SELECT [Unit_name_EN] FROM [unit_master] WHERE " & GetCompanyBranchFilter("") & " ORDER BY id ASC").Rows
             If Not unitColumn.Items.Contains(row(0).ToString()) Then unitColumn.Items.Add(row(0).ToString())
         Next
         unitsGrid.Columns.Add(unitColumn)
