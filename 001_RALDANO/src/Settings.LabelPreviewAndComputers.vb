@@ -378,7 +378,7 @@ Partial Public Class Settings
         PreviewLabel()
     End Sub
 
-    Private Sub TextBox1_TextChanged(sender As System.Object, e As System.EventArgs) Handles SambleBarcodeNumberTxt.TextChanged
+    Private Sub SambleBarcodeNumberTxt_TextChanged(sender As System.Object, e As System.EventArgs) Handles SambleBarcodeNumberTxt.TextChanged
 
     End Sub
 

@@ -6,7 +6,7 @@ Imports System.Runtime.CompilerServices
 Partial Public Class Settings
     Inherits System.Windows.Forms.Form
 
-    Private Sub fe()
+    Private Sub general_settings()
 
         obj.cmd.Parameters.Clear()
 
@@ -522,7 +522,7 @@ Partial Public Class Settings
                 obj.cmd.Parameters.AddWithValue("@date", DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss"))
 
                 barcode_settings()
-                fe()
+                general_settings()
                 computer_settings()
                 screen_licence()
                 sms_settings()
