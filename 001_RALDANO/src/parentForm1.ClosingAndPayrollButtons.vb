@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Public Class parentForm1
     Inherits System.Windows.Forms.Form
 
-    Private Sub GunaButton1_Click(sender As Object, e As EventArgs) Handles updateBtn.Click
+    Private Sub updateBtn_Click(sender As Object, e As EventArgs) Handles updateBtn.Click
         AboutBox1.MdiParent = Me
         AboutBox1.Show()
     End Sub

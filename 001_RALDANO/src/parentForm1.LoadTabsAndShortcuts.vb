@@ -121,7 +121,7 @@ Partial Public Class parentForm1
         End If
     End Sub
 
-    Private Sub TabControl1_DrawItem22(sender As Object, e As DrawItemEventArgs) Handles TabControl1.DrawItem
+    Private Sub TabControl1_DrawItem(sender As Object, e As DrawItemEventArgs) Handles TabControl1.DrawItem
         ' Get the Tab and determine background colors
         Dim tab As TabPage = TabControl1.TabPages(e.Index)
         Dim backColor As Color
