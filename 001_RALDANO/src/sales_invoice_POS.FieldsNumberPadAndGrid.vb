@@ -13,8 +13,6 @@ Partial Public Class sales_invoice_POS
     Dim isLoadingData As Boolean = False
     Dim obj As New Class1
     Dim obj_posgress As New Class_postgresqlConnection
-    Dim value2 As String
-    Dim winsp As DataGridViewCellStyle
     Dim saveImage As Image
     Dim searchBtn_backColor As Color
     Dim minWidth As Integer
@@ -28,7 +26,6 @@ Partial Public Class sales_invoice_POS
     Dim Modifier As String
     Dim permission_str As String
     Dim Barcode_str As String
-    Dim nexyt_voucherID As Integer
     Dim QRcode As String
     Public Shared saleprint As Boolean
     Dim mybitmap As Bitmap
@@ -223,7 +220,7 @@ Partial Public Class sales_invoice_POS
         End If
     End Sub
 
-    Private Sub qty_txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles value_txt.KeyPress
+    Private Sub value_txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles value_txt.KeyPress
         Try
 
             ' This lets through only control keys (such as backspace), digits and the point. A
@@ -238,7 +235,7 @@ Partial Public Class sales_invoice_POS
         End Try
     End Sub
 
-    Private Sub qty_txt_TextChanged(sender As Object, e As EventArgs) Handles value_txt.TextChanged
+    Private Sub value_txt_TextChanged(sender As Object, e As EventArgs) Handles value_txt.TextChanged
 
     End Sub
 
@@ -357,7 +354,7 @@ Partial Public Class sales_invoice_POS
         amount_insert_to_grid()
     End Sub
 
-    Private Sub Label1_Click(sender As Object, e As EventArgs) Handles totalqtyLable.Click
+    Private Sub totalqtyLable_Click(sender As Object, e As EventArgs) Handles totalqtyLable.Click
 
     End Sub
 

@@ -261,8 +261,8 @@ Partial Public Class sales_invoice_POS
                         comboBoxCell.Items.Clear()
                         ' Empty and repeated units are skipped, so each unit appears once.
                         For Each item_list As DataRow In obj.dt.Rows
-                            Dim ab = item_list("unit").ToString
-                            If Not String.IsNullOrEmpty(ab) AndAlso Not comboBoxCell.Items.Contains(ab) Then comboBoxCell.Items.Add(ab)
+                            Dim unit_name = item_list("unit").ToString
+                            If Not String.IsNullOrEmpty(unit_name) AndAlso Not comboBoxCell.Items.Contains(unit_name) Then comboBoxCell.Items.Add(unit_name)
                         Next
 
                         ' The product's own unit is added when missing. The combo cell value must

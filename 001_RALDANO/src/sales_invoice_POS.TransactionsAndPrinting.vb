@@ -464,7 +464,7 @@ Partial Public Class sales_invoice_POS
     End Sub
 
 
-    Private Sub salesdate_ValueChanged(sender As Object, e As EventArgs) Handles entrydate.ValueChanged
+    Private Sub entrydate_ValueChanged(sender As Object, e As EventArgs) Handles entrydate.ValueChanged
 
         If language = "AR" Then
 
