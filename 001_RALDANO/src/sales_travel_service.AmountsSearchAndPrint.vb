@@ -66,11 +66,11 @@ Partial Public Class sales_travel_service
         End Try
     End Sub
 
-    Private Sub purchase_net_amt_TextChanged(sender As Object, e As EventArgs) Handles airline_gross_amt.TextChanged
+    Private Sub airline_gross_amt_TextChanged(sender As Object, e As EventArgs) Handles airline_gross_amt.TextChanged
 
     End Sub
 
-    Private Sub purchase_net_amt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles airline_gross_amt.KeyPress
+    Private Sub airline_gross_amt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles airline_gross_amt.KeyPress
         ' Control keys such as Backspace pass. Other keys are accepted only if they are digits or
         ' a decimal point.
         If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "."c Then
@@ -489,7 +489,7 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
         End Try
     End Sub
 
-    Private Sub purchase_net_amt_KeyUp(sender As Object, e As KeyEventArgs) Handles airline_gross_amt.KeyUp
+    Private Sub airline_gross_amt_KeyUp(sender As Object, e As KeyEventArgs) Handles airline_gross_amt.KeyUp
         ' Airline net is airline gross plus airline tax, and the sale gross is that plus the
         ' service amount. Setting gross_amt.Text fires gross_amt_TextChanged, which recomputes VAT
         ' and net. For example, 1000 + 50 = 1050, plus 100 service = 1150, so VAT is 15.00 and net

@@ -211,7 +211,7 @@ Partial Public Class sales_travel_service
             ' An existing line for the same invoice and passenger is found by the name column of
             ' the current language. A match means saving replaces that line instead of adding a
             ' second one.
-            Dim xp As String = ""
+            Dim existing_passenger_id As String = ""
             obj.cmd.Parameters.Clear()
             obj.cmd.Parameters.AddWithValue("@bill_no", invoicenotxt.Text)
             obj.cmd.Parameters.AddWithValue("@passenger_name", Passenger_name_txt.Text)
@@ -221,15 +221,15 @@ Partial Public Class sales_travel_service
                 obj.gettable("SELECT  A.Passenger_id FROM [sales_travel_agency]A inner join [passenger_master]B on a.Passenger_id=b.[passenger_id]  WHERE  Bill_no = @bill_no and  [passenger_name_EN] = @passenger_name  ")
             End If
             If obj.dt.Rows.Count > 0 Then
-                xp = obj.dt.Rows(0).Item(0).ToString
+                existing_passenger_id = obj.dt.Rows(0).Item(0).ToString
 
-                Dim dp As String = ""
-                dp = Class_MessageHelper.updateMessage
-                Dim result = MsgBox(dp, MsgBoxStyle.OkCancel)
+                Dim update_msg As String = ""
+                update_msg = Class_MessageHelper.updateMessage
+                Dim result = MsgBox(update_msg, MsgBoxStyle.OkCancel)
                 If result = MsgBoxResult.Ok Then
                     ' @bill_no is still on the command from the lookup above, so the delete
                     ' removes only this passenger's line on this invoice.
-                    obj.cmd.Parameters.AddWithValue("@passenger_id", xp)
+                    obj.cmd.Parameters.AddWithValue("@passenger_id", existing_passenger_id)
                     obj.execon("delete [sales_travel_agency] where Bill_no = @bill_no and  Passenger_id = @passenger_id")
                     ' Parameters are cleared so the delete's parameters do not carry into save().
                     obj.cmd.Parameters.Clear()
@@ -250,9 +250,9 @@ Partial Public Class sales_travel_service
             Else
                 ' With no existing line, the lookup parameters are dropped before a plain save.
                 obj.cmd.Parameters.Clear()
-                Dim dk As String = ""
-                dk = Class_MessageHelper.SaveMessage
-                Dim result = MsgBox(dk, MsgBoxStyle.OkCancel)
+                Dim save_msg As String = ""
+                save_msg = Class_MessageHelper.SaveMessage
+                Dim result = MsgBox(save_msg, MsgBoxStyle.OkCancel)
                 If result = MsgBoxResult.Ok Then
                     save()
                     clear_sub()
