@@ -2,7 +2,7 @@ Imports BarcodeLib
 Imports System.Data.SqlClient
 Imports System.Data.Sql
 Partial Public Class UpdateClass2
-    Private Sub creatrFinancialYear()
+    Private Sub createFinancialYear()
         ' One row comes back per column of the table, so an empty result means the table is
         ' missing. Only then are the table created and its seed data inserted, which keeps
         ' repeated runs from seeding twice.
@@ -150,7 +150,7 @@ Partial Public Class UpdateClass2
             End Try
         End If
     End Sub
-    Private Sub TempUpdate()
+    Private Sub drop_obsolete_columns()
 
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Sales_Return' and COLUMN_NAME ='old_balance'")
         ' The test is inverted: a column is dropped only when the query finds it.
@@ -164,10 +164,10 @@ Partial Public Class UpdateClass2
 
             End Try
         End If
-        Dim columnsToDrop1 As String() = {"bank_holder_code", "bank_ref_no", "supp_purch_date", "old_balance"}
+        Dim purchaseInvoiceColumnsToDrop As String() = {"bank_holder_code", "bank_ref_no", "supp_purch_date", "old_balance"}
 
         ' Loop through each column and drop it if it exists
-        For Each column As String In columnsToDrop1
+        For Each column As String In purchaseInvoiceColumnsToDrop
             ' The Try sits inside the loop, so a failed drop does not skip the remaining columns.
             ' The interpolated names come only from the fixed array above.
             Try
@@ -183,10 +183,10 @@ Partial Public Class UpdateClass2
             Catch ex As Exception
             End Try
         Next
-        Dim columnsToDrop As String() = {"bank_holder_code", "bank_ref_no", "old_balance"}
+        Dim purchaseReturnColumnsToDrop As String() = {"bank_holder_code", "bank_ref_no", "old_balance"}
 
         ' Loop through each column and drop it if it exists
-        For Each column As String In columnsToDrop
+        For Each column As String In purchaseReturnColumnsToDrop
             Try
                 ' Check if the column exists
                 obj.gettable($"SELECT 1 FROM INFORMATION_SCHEMA.COLUMNS WHERE table_name = 'purchase_return' AND COLUMN_NAME = '{column}'")

@@ -194,15 +194,15 @@ GROUP BY Product_master.sub_barcode, Product_master.product_name_EN, Product_mas
     ''' </summary>
     Private Sub voucherNumberUpdate()
         Dim sinvoice As String = ""
-        Dim sinvoiceyr As String = ""
+        Dim sinvoicePrefix As String = ""
         Dim sreturn As String = ""
-        Dim sreturnyr As String = ""
+        Dim sreturnPrefix As String = ""
         Dim quotation As String = ""
-        Dim quotationyr As String = ""
+        Dim quotationPrefix As String = ""
         Dim pinvoice As String = ""
-        Dim pinvoiceyr As String = ""
+        Dim pinvoicePrefix As String = ""
         Dim preturn As String = ""
-        Dim preturnyr As String = ""
+        Dim preturnPrefix As String = ""
         Dim openingstock As String = ""
         Dim damage As String = ""
 
@@ -220,11 +220,11 @@ GROUP BY Product_master.sub_barcode, Product_master.product_name_EN, Product_mas
         ' counters. An empty table leaves every prefix "".
         obj.gettable("SELECT [sales_inv_no],[sales_return_no]  ,[Quota_no] ,[purchase_inv_no],[Purchase_return_no]  FROM [Branch_Abbreviation]")
         If obj.dt.Rows.Count > 0 Then
-            sinvoiceyr = obj.dt.Rows(0)("sales_inv_no").ToString
-            sreturnyr = obj.dt.Rows(0)("sales_return_no").ToString
-            quotationyr = obj.dt.Rows(0)("Quota_no").ToString
-            pinvoiceyr = obj.dt.Rows(0)("purchase_inv_no").ToString
-            preturnyr = obj.dt.Rows(0)("Purchase_return_no").ToString
+            sinvoicePrefix = obj.dt.Rows(0)("sales_inv_no").ToString
+            sreturnPrefix = obj.dt.Rows(0)("sales_return_no").ToString
+            quotationPrefix = obj.dt.Rows(0)("Quota_no").ToString
+            pinvoicePrefix = obj.dt.Rows(0)("purchase_inv_no").ToString
+            preturnPrefix = obj.dt.Rows(0)("Purchase_return_no").ToString
         End If
         ' The next opening-stock number is the highest existing number plus one, so a highest
         ' voucher of 57 starts the counter at 58. An empty table gives NULL and falls back to "0".
@@ -248,19 +248,19 @@ GROUP BY Product_master.sub_barcode, Product_master.product_name_EN, Product_mas
         ' added.
         obj.cmd.Parameters.Clear()
         obj.cmd.Parameters.AddWithValue("@salesVoucherNumber", sinvoice)
-        obj.cmd.Parameters.AddWithValue("@salesVoucherPrefix", sinvoiceyr)
+        obj.cmd.Parameters.AddWithValue("@salesVoucherPrefix", sinvoicePrefix)
 
         obj.cmd.Parameters.AddWithValue("@salesReturnVoucherNumber", sreturn)
-        obj.cmd.Parameters.AddWithValue("@salesReturnVoucherPrefix", sreturnyr)
+        obj.cmd.Parameters.AddWithValue("@salesReturnVoucherPrefix", sreturnPrefix)
 
         obj.cmd.Parameters.AddWithValue("@quatationVoucherNumber", quotation)
-        obj.cmd.Parameters.AddWithValue("@quatationVoucherPrefix", quotationyr)
+        obj.cmd.Parameters.AddWithValue("@quatationVoucherPrefix", quotationPrefix)
 
         obj.cmd.Parameters.AddWithValue("@purchaseVoucherNumber", pinvoice)
-        obj.cmd.Parameters.AddWithValue("@purchaseVoucherPrefix", pinvoiceyr)
+        obj.cmd.Parameters.AddWithValue("@purchaseVoucherPrefix", pinvoicePrefix)
 
         obj.cmd.Parameters.AddWithValue("@purchaseReturnVoucherNumber", preturn)
-        obj.cmd.Parameters.AddWithValue("@purchaseReturnVoucherPrefix", preturnyr)
+        obj.cmd.Parameters.AddWithValue("@purchaseReturnVoucherPrefix", preturnPrefix)
 
         obj.cmd.Parameters.AddWithValue("@openingstockVoucherNumber", openingstock)
         obj.cmd.Parameters.AddWithValue("@damageVoucherNumber", damage)

@@ -5,7 +5,7 @@ Partial Public Class UpdateClass2
     ''' Replaces the definition of item_stock_exipre_view_search with a 16-branch union of stock
     ''' movements. ALTER VIEW requires the view to exist already; this method never creates it.
     ''' </summary>
-    Private Sub pitem_stock_exipre_view_search_view_alter()
+    Private Sub item_stock_exipre_view_search_view_alter()
 
         ' UNION ALL matches columns by position, not by name, so the first branch fixes all 35
         ' column names. Aliases in later branches such as P_RETURN_QTY_IN_UPC or
