@@ -15,12 +15,6 @@ Partial Public Class UpdateClass2
 
     End Sub
     Private Sub accounts_table()
-        Dim branchID = ""
-        Dim usercode = ""
-        Dim vnos = ""
-        Dim entry_modeQ = ""
-        Dim invoice_dateTime = ClassFormControls.FormatDbDateTime(Date.Now)
-        Dim timeS = ClassFormControls.FormatDbDateTime(Date.Now)
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'nature_of_group'")
         If obj.dt.Rows.Count > 0 Then
         Else

@@ -124,7 +124,7 @@ Partial Public Class UpdateClass2
             obj_new.CommandText = strSQL
             ' A failed CREATE is ignored, and the default inserts below still run.
             Try
-                Dim i As Integer = obj_new.ExecuteNonQuery
+                obj_new.ExecuteNonQuery()
             Catch ex As Exception
 
             End Try
@@ -191,7 +191,7 @@ Partial Public Class UpdateClass2
                 "                "
             obj_new.CommandText = strSQL
             Try
-                Dim i As Integer = obj_new.ExecuteNonQuery
+                obj_new.ExecuteNonQuery()
             Catch ex As Exception
 
             End Try
@@ -208,7 +208,7 @@ Partial Public Class UpdateClass2
 
             obj_new.CommandText = strSQL
             Try
-                Dim i As Integer = obj_new.ExecuteNonQuery
+                obj_new.ExecuteNonQuery()
                 ' This sits inside the Try after the ALTER, so it runs only on the one startup
                 ' when the columns are actually added. It turns NULL into 0 for existing
                 ' registers. Moving it outside the Try would reset every register's totals to 0 on
@@ -251,7 +251,7 @@ Partial Public Class UpdateClass2
 
             obj_new.CommandText = strSQL
             Try
-                Dim i As Integer = obj_new.ExecuteNonQuery
+                obj_new.ExecuteNonQuery()
             Catch ex As Exception
 
             End Try
@@ -278,7 +278,7 @@ Partial Public Class UpdateClass2
 
             obj_new.CommandText = strSQL
             Try
-                Dim i As Integer = obj_new.ExecuteNonQuery
+                obj_new.ExecuteNonQuery()
             Catch ex As Exception
 
             End Try
