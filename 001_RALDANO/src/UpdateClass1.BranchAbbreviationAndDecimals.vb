@@ -205,7 +205,7 @@ Partial Public Class UpdateClass1
         End Try
 
     End Sub
-    Private Sub supplier_account()
+    Private Sub purchase_return_invoice_type_column()
         ' An empty result from INFORMATION_SCHEMA.COLUMNS means the column is absent. Only then is
         ' it added and filled.
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'purchase_return' and COLUMN_NAME ='invoice_type'")
@@ -258,7 +258,7 @@ Partial Public Class UpdateClass1
             End If
         End If
     End Sub
-    Private Sub alter_stock_view()
+    Private Sub warehouse_stock_return_table()
 
         ' The table is created only when INFORMATION_SCHEMA.TABLES has no row for it. An existing
         ' table keeps whatever columns it already has.

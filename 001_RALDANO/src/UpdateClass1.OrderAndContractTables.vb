@@ -345,7 +345,7 @@ Partial Public Class UpdateClass1
 
     End Sub
 
-    Private Sub Computer_settings_alter2()
+    Private Sub Computer_settings_additional_printer_columns()
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Computer_settings' and COLUMN_NAME ='aditional_Printer_type'")
         If obj.dt.Rows.Count > 0 Then
 
@@ -439,7 +439,7 @@ Partial Public Class UpdateClass1
     ''' <summary>
     ''' Adds Beep_sound and Themes in one statement, so Beep_sound alone marks both as present.
     ''' </summary>
-    Private Sub Computer_settings_alter1()
+    Private Sub Computer_settings_beep_sound_themes_columns()
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Computer_settings' and COLUMN_NAME ='Beep_sound'")
         If obj.dt.Rows.Count > 0 Then
 
