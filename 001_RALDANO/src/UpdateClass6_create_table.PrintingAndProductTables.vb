@@ -266,12 +266,12 @@ CREATE TABLE [dbo].[price](
             ' Renames reciept_printer1 to reciept_printer5 into receipt_printerN. For example, i =
             ' 3 turns reciept_printer3 into receipt_printer3.
             For i = 1 To 5
-                Dim oldROW = "reciept_printer" & i
+                Dim OldColumn = "reciept_printer" & i
                 Dim NewColumn = "receipt_printer" & i
 
                 ' This query replaces obj.dt, so from here on the outer table check can no longer
                 ' be read from it.
-                obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name = 'printer_settings' and COLUMN_NAME = '" & oldROW & "'")
+                obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name = 'printer_settings' and COLUMN_NAME = '" & OldColumn & "'")
                 If obj.dt.Rows.Count > 0 Then
                     obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name = 'printer_settings' and COLUMN_NAME = '" & NewColumn & "'")
                     ' The rename runs only when the old column exists and the new one does not. If
@@ -281,7 +281,7 @@ CREATE TABLE [dbo].[price](
 
                         ' The names come only from the loop, and 'COLUMN' tells sp_rename the
                         ' target is a column, not a table.
-                        strSQL = "EXEC sp_rename 'dbo.printer_settings." & oldROW & "', '" & NewColumn & "', 'COLUMN'"
+                        strSQL = "EXEC sp_rename 'dbo.printer_settings." & OldColumn & "', '" & NewColumn & "', 'COLUMN'"
                         obj_new.CommandText = strSQL
                         Try
                             obj_new.ExecuteNonQuery()
