@@ -59,8 +59,6 @@ Partial Public Class UpdateClass6_create_table
         MainFormShared = Class_sharedData.MainForm
         CompanyId = Class_sharedData.company_id
         BranchId = Class_sharedData.branch_id
-        Dim screenDate As String = ClassFormControls.FormatDbDateTime(Date.Now)
-        Dim dateToday As String = ClassFormControls.FormatDbDateTime(Date.Now)
         InitializeConnection()
         account_group()
         account_ledger()
