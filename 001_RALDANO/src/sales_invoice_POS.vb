@@ -72,7 +72,6 @@ Partial Public Class sales_invoice_POS
     Private qty_total As String
     Private total_items_count As String
     Private B As String
-    Private BB As String
     ''' <summary>
     ''' An unassigned Date field holds Date.MinValue, so comparing it against a real date always
     ''' finds it earlier.
@@ -125,7 +124,6 @@ Partial Public Class sales_invoice_POS
     Private disc As Decimal
     Private vat_percentage As Decimal
     Private vat_percentage_after_discount As Decimal
-    Private AA As Integer
     Private tot_disc As Decimal
     Private exp As Integer
     Private stock_taking As String
