@@ -128,7 +128,7 @@ Partial Public Class voucherForm
 
                         If first = "." Then
                             number = CInt(result.Remove(0, 1))
-                            AA = number
+                            targetQty = number
                             ' The stock check runs only when stock keeping is "Yes" and the
                             ' voucher is a Sales Invoice, Debit Note or Damage; other vouchers add
                             ' the line without checking.

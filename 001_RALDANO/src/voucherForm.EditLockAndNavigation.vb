@@ -151,13 +151,13 @@ Partial Public Class voucherForm
             cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
 
 
-            ABR = cleanNumber
+            inv_number_part = cleanNumber
             ' Stops at zero or below, so stepping back never goes under zero.
-            If ABR <= 0 Then
+            If inv_number_part <= 0 Then
                 Exit Sub
             End If
-            ABR = ABR - 1
-            invoicenotxt.Text = INV_ABR & ABR
+            inv_number_part = inv_number_part - 1
+            invoicenotxt.Text = INV_ABR & inv_number_part
 
             DATA_FETCH("Edit", invoicenotxt.Text)
         Else
@@ -195,14 +195,14 @@ Partial Public Class voucherForm
                 cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
 
 
-                ABR = cleanNumber
+                inv_number_part = cleanNumber
                 ' Steps forward while the number does not exceed the limit, so it can reach one
                 ' past it, e.g. limit 50 allows going from 50 to 51.
-                If ABR > obj.dt.Rows(0)(0) Then
+                If inv_number_part > obj.dt.Rows(0)(0) Then
                     Exit Sub
                 End If
-                ABR = (cleanNumber) + 1
-                invoicenotxt.Text = INV_ABR & ABR
+                inv_number_part = (cleanNumber) + 1
+                invoicenotxt.Text = INV_ABR & inv_number_part
                 DATA_FETCH("Edit", invoicenotxt.Text)
 
             Else

@@ -15,8 +15,8 @@ Partial Public Class voucherForm
         End If
 
         If r IsNot Nothing Then
-            ' AA replaces whatever quantity the row held before Amount is worked out.
-            r.Cells("Qty").Value = AA
+            ' targetQty replaces whatever quantity the row held before Amount is worked out.
+            r.Cells("Qty").Value = targetQty
             Dim Amt As Decimal = Val(r.Cells("Qty").Value) * Val(r.Cells("Price").Value)
             r.Cells("Amount").Value = Format(Val(Amt), DecimalPoint)
 
@@ -96,11 +96,11 @@ Partial Public Class voucherForm
         ' Enter in the price box applies both the quantity and the price to the grid row and
         ' closes the panel.
         If Asc(e.KeyChar) = 13 Then
-            AA = CInt(Val(qty_non_borcode_txt.Text))
+            targetQty = CInt(Val(qty_non_borcode_txt.Text))
             ' A blank, non-numeric or zero quantity becomes 1, so the line never has a quantity of
             ' zero.
-            If Val(AA) = 0 Then
-                AA = "1"
+            If Val(targetQty) = 0 Then
+                targetQty = "1"
             End If
 
             ' Determine the current row based on search type
@@ -165,7 +165,7 @@ Partial Public Class voucherForm
 
                 ' Update the grid
                 currentRow.Cells("Price").Value = Format(Finallap, "")
-                currentRow.Cells("Qty").Value = AA
+                currentRow.Cells("Qty").Value = targetQty
 
                 add_btn_func() 'grid update 
                 netamount() 'net amount update

@@ -64,10 +64,9 @@ Partial Public Class voucherForm
                     If barcode_txt.Focused OrElse barcode_txt.ContainsFocus OrElse DataGridView1.Focused OrElse DataGridView1.ContainsFocus OrElse Me.ActiveControl Is barcode_txt OrElse Me.ActiveControl Is DataGridView1 Then
                         If (productSearchBy = "TextBox" OrElse productSearchBy = "FullTextBox") AndAlso Not isCleared Then
                             If CDbl(total_item.Text) > 0 Then
-                                ' AA carries the target quantity and is set before add_btn_func
-                                ' runs, e.g. qty 3 becomes 4.
-                                AA = CInt(DataGridView1.SelectedRows(0).Cells("qty").Value)
-                                AA = AA + 1
+                                ' targetQty is set before add_btn_func runs, e.g. qty 3 becomes 4.
+                                targetQty = CInt(DataGridView1.SelectedRows(0).Cells("qty").Value)
+                                targetQty = targetQty + 1
                                 ' Stock is checked only for outgoing vouchers with stock keeping
                                 ' on, against the increased quantity; with too little stock the
                                 ' row stays unchanged.
@@ -76,7 +75,7 @@ Partial Public Class voucherForm
                                     Dim rowBarcode As String = If(DataGridView1.SelectedRows(0).Cells("barcode").Value IsNot Nothing, DataGridView1.SelectedRows(0).Cells("barcode").Value.ToString(), "")
                                     Dim rowItemId As String = If(DataGridView1.SelectedRows(0).Cells("itemId").Value IsNot Nothing, DataGridView1.SelectedRows(0).Cells("itemId").Value.ToString(), "")
                                     stockBarcode = rowBarcode
-                                    hasStock = Balancestock_func(stockBarcode, CDec(Val(AA)), rowItemId)
+                                    hasStock = Balancestock_func(stockBarcode, CDec(Val(targetQty)), rowItemId)
                                     If hasStock Then
                                         add_btn_func()
                                         netamount()
@@ -98,8 +97,8 @@ Partial Public Class voucherForm
                                 ' Minus only acts on a positive quantity, so qty 1 can reach 0 but
                                 ' never go below it.
                                 If DataGridView1.SelectedRows(0).Cells("qty").Value > 0 Then
-                                    AA = CInt(DataGridView1.SelectedRows(0).Cells("qty").Value)
-                                    AA = AA - 1
+                                    targetQty = CInt(DataGridView1.SelectedRows(0).Cells("qty").Value)
+                                    targetQty = targetQty - 1
                                     add_btn_func()
                                     netamount()
                                 End If

@@ -129,8 +129,8 @@ Partial Public Class voucherForm
     Dim ad_streenName_ar As String
     Dim licenseNo As String
     ''' <summary>
-    ''' logo is a plain field, so Handles clauses cannot bind to its events, and it is Nothing until
-    ''' assigned.
+    ''' logo is a plain field, so Handles clauses cannot bind to its events. It starts as an empty
+    ''' PictureBox.
     ''' </summary>
     Dim logo As New PictureBox
     Dim logo_type As String
@@ -205,7 +205,7 @@ Partial Public Class voucherForm
     ''' </summary>
     Public ar_cultur As CultureInfo
     Public en_cultur As CultureInfo
-    Dim AA As Integer    '   check which button clicked
+    Dim targetQty As Integer    '   quantity add_btn_func puts on the selected row
     Dim tot_disc As Decimal
     Dim exp As Integer
     Dim stock_taking As String
@@ -256,7 +256,7 @@ Partial Public Class voucherForm
     Dim Auto_batch_no As String
     Dim print_copy_str As String
     Dim INV_ABR As String
-    Dim ABR As String
+    Dim inv_number_part As String
     Dim branch_name As String
     Dim enter_key_move As String
     Dim footer_line_1_str As String
