@@ -17,20 +17,20 @@ Partial Public Class voucherForm
             Dim Multi_barcode1 As String = ""
             Dim exist_row As Boolean = False
             Dim is_row_exist As Boolean = False
-            Dim row_index As Integer
+            Dim column_index As Integer
             Dim IsFocusChange As Boolean
             Dim inclusiveQtyTotal As Decimal
             Dim focusQtyTotal As Decimal
-            Dim k As Decimal
-            ' Despite its name, row_index holds the column index. The branches below compare
-            ' it with column positions 0, 3, 5, 6 and 8, where column 0 holds the barcode.
-            row_index = e.ColumnIndex
+            Dim lineAmount As Decimal
+            ' The branches below compare column_index with column positions 0, 3, 5, 6 and 8,
+            ' where column 0 holds the barcode.
+            column_index = e.ColumnIndex
 
 
             ' Nothing is done unless the grid has more than one row.
             If DataGridView1.Rows.Count > 1 Then
-                Dim ret_row = DataGridView1.Rows(CInt(e.RowIndex))
-                If ret_row.Cells(0).Value IsNot Nothing AndAlso ret_row.Cells(0).Value.ToString() <> "" Then
+                Dim editedRow = DataGridView1.Rows(CInt(e.RowIndex))
+                If editedRow.Cells(0).Value IsNot Nothing AndAlso editedRow.Cells(0).Value.ToString() <> "" Then
 
                     ' With stock keeping off, any edit first merges rows that share a barcode.
                     ' Only the first matching pair is merged on each edit, and the method then
@@ -108,13 +108,13 @@ Partial Public Class voucherForm
                                         DataGridView1.Rows(a).Cells("cessAmt").Value = Format(cess_perunit, DecimalPoint)
                                         DataGridView1.Rows(a).Cells("Item_total").Value = Format(inclusiveQtyTotal, DecimalPoint)
 
-                                        ret_row.Cells("Qty").Value = "0"
+                                        editedRow.Cells("Qty").Value = "0"
 
                                         If productSearchBy <> "Grid" Then
                                             SendKeys.Send("{down}")
                                         End If
 
-                                        Dim barcodeRet = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
+                                        Dim barcodeRet = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
 
                                         ' Row b is only removed when the edited row has a
                                         ' barcode. Without one, row a has already been
@@ -147,8 +147,8 @@ Partial Public Class voucherForm
                 End If
 
                 If DataGridView1.Columns(e.ColumnIndex).Name = "Unit" Then
-                    Dim productIdValue = If(ret_row.Cells("productId").Value IsNot Nothing, ret_row.Cells("productId").Value.ToString(), "")
-                    Dim unitValue = If(ret_row.Cells("Unit").Value IsNot Nothing, ret_row.Cells("Unit").Value.ToString(), "")
+                    Dim productIdValue = If(editedRow.Cells("productId").Value IsNot Nothing, editedRow.Cells("productId").Value.ToString(), "")
+                    Dim unitValue = If(editedRow.Cells("Unit").Value IsNot Nothing, editedRow.Cells("Unit").Value.ToString(), "")
 
                     If productIdValue <> "" AndAlso unitValue <> "" Then
                         ' The connection class is chosen at run time. Casting one branch to
@@ -167,8 +167,8 @@ Partial Public Class voucherForm
 
 
                         If (obj.dt.Rows.Count > 0) Then
-                            Dim ba_rcode As String = obj.dt.Rows(0).Item("barcode").ToString()
-                            Dim prod_uct1 As String = obj.dt.Rows(0).Item("itemId").ToString()
+                            Dim unitBarcode As String = obj.dt.Rows(0).Item("barcode").ToString()
+                            Dim unitItemId As String = obj.dt.Rows(0).Item("itemId").ToString()
                             Dim duplicate = False
                             For r As Integer = 0 To DataGridView1.Rows.Count - 1
                                 ' The edited row is skipped, otherwise it would always match
@@ -177,7 +177,7 @@ Partial Public Class voucherForm
                                 If r = e.RowIndex Then Continue For ' Skip the current row being edited
 
                                 Dim item2 = If(DataGridView1.Rows(r).Cells("itemId").Value IsNot Nothing, DataGridView1.Rows(r).Cells("itemId").Value.ToString(), "")
-                                If item2 <> "" AndAlso item2 = prod_uct1 Then
+                                If item2 <> "" AndAlso item2 = unitItemId Then
                                     duplicate = True
                                     Exit For
                                 End If
@@ -194,22 +194,22 @@ Partial Public Class voucherForm
                                 ' On a duplicate, the unit is reset to the unit of the row's
                                 ' current itemId. The method then exits, so the row keeps its
                                 ' earlier price and totals.
-                                Dim ups As String = If(ret_row.Cells("itemId").Value IsNot Nothing, ret_row.Cells("itemId").Value.ToString(), "")
+                                Dim editedItemId As String = If(editedRow.Cells("itemId").Value IsNot Nothing, editedRow.Cells("itemId").Value.ToString(), "")
                                 Dim s = If(Class_db_selection.default_Db_server <> Class_db_selection.selected_Db_server, New Class_postgresqlConnection(), CType(New Class1(), Object))
                                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-                                    s.gettable("SELECT [unit] FROM [product_master_quick_search] WHERE itemId = '" & ups.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
+                                    s.gettable("SELECT [unit] FROM [product_master_quick_search] WHERE itemId = '" & editedItemId.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
                                 Else
-                                    s.gettable("SELECT unit FROM product_master_quick_search WHERE itemId = '" & ups.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
+                                    s.gettable("SELECT unit FROM product_master_quick_search WHERE itemId = '" & editedItemId.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
                                 End If
                                 If (s.dt.Rows.Count > 0) Then
-                                    ret_row.Cells("Unit").Value = s.dt.Rows(0).Item("unit").ToString()
+                                    editedRow.Cells("Unit").Value = s.dt.Rows(0).Item("unit").ToString()
 
                                 End If
                                 Exit Sub
                             Else
-                                ret_row.Cells("Barcode").Value = ba_rcode
+                                editedRow.Cells("Barcode").Value = unitBarcode
 
-                                ret_row.Cells("itemId").Value = obj.dt.Rows(0).Item("itemId").ToString()
+                                editedRow.Cells("itemId").Value = obj.dt.Rows(0).Item("itemId").ToString()
 
                                 Dim purchase_cost As Decimal = Val(obj.dt.Rows(0).Item("cost").ToString())
                                 Dim sale_price As Decimal = Val(obj.dt.Rows(0).Item("sale_price").ToString())
@@ -228,22 +228,22 @@ Partial Public Class voucherForm
                                     End If
                                 End If
 
-                                ret_row.Cells("disctype").Value = obj.dt.Rows(0).Item("disc_type").ToString()
-                                ret_row.Cells("Discount").Value = Val(obj.dt.Rows(0).Item("discount").ToString())
+                                editedRow.Cells("disctype").Value = obj.dt.Rows(0).Item("disc_type").ToString()
+                                editedRow.Cells("Discount").Value = Val(obj.dt.Rows(0).Item("discount").ToString())
                                 Dim vat_pct As Decimal = Val(obj.dt.Rows(0).Item("vat_cgst_rate").ToString())
-                                ret_row.Cells("vat_cgst_rate").Value = vat_pct
-                                ret_row.Cells("sgst_rate").Value = Val(obj.dt.Rows(0).Item("sgst_rate").ToString())
-                                ret_row.Cells("igstrate").Value = Val(obj.dt.Rows(0).Item("igst_rate").ToString())
-                                ret_row.Cells("cessRate").Value = Val(obj.dt.Rows(0).Item("cess_rate").ToString())
+                                editedRow.Cells("vat_cgst_rate").Value = vat_pct
+                                editedRow.Cells("sgst_rate").Value = Val(obj.dt.Rows(0).Item("sgst_rate").ToString())
+                                editedRow.Cells("igstrate").Value = Val(obj.dt.Rows(0).Item("igst_rate").ToString())
+                                editedRow.Cells("cessRate").Value = Val(obj.dt.Rows(0).Item("cess_rate").ToString())
                                 ' All four tax rates are added to build a tax-inclusive
                                 ' price. With a price of 100 and a combined rate of 5, the
                                 ' price shown is 105.
-                                Dim taxAmount As Decimal = (selectedUnitPrice * (vat_pct + Val(ret_row.Cells("sgst_rate").Value) + Val(ret_row.Cells("igstrate").Value) + Val(ret_row.Cells("cessRate").Value))) / 100
+                                Dim taxAmount As Decimal = (selectedUnitPrice * (vat_pct + Val(editedRow.Cells("sgst_rate").Value) + Val(editedRow.Cells("igstrate").Value) + Val(editedRow.Cells("cessRate").Value))) / 100
                                 Dim totalUnitPrice As Decimal = selectedUnitPrice + taxAmount
                                 If inclusiveTaxPrice_checkbox.Checked Then
-                                    ret_row.Cells("Price").Value = Format(Val(totalUnitPrice), DecimalPoint)
+                                    editedRow.Cells("Price").Value = Format(Val(totalUnitPrice), DecimalPoint)
                                 Else
-                                    ret_row.Cells("Price").Value = selectedUnitPrice
+                                    editedRow.Cells("Price").Value = selectedUnitPrice
                                 End If
 
                             End If
@@ -251,10 +251,10 @@ Partial Public Class voucherForm
                     End If
 
 
-                ElseIf row_index = 0 Then
+                ElseIf column_index = 0 Then
 
                     If Not exist_row Then
-                        Dim barcode_scale As String = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
+                        Dim barcode_scale As String = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
                         If String.IsNullOrWhiteSpace(barcode_scale) Then Exit Sub
                         ' The first character is only read from codes of two or more
                         ' characters. A lone "." leaves itemtype empty and is looked up as an
@@ -355,15 +355,15 @@ Partial Public Class voucherForm
                             Exit Sub
                         End If
                         If Parent_Voucher = "Sales Invoice" Then
-                            Dim barcode_lenth As String
-                            barcode_lenth = If(ret_row.Cells(0).Value IsNot Nothing, ret_row.Cells(0).Value.ToString(), "")
+                            Dim scannedCode As String
+                            scannedCode = If(editedRow.Cells(0).Value IsNot Nothing, editedRow.Cells(0).Value.ToString(), "")
                             If Weighing_Machine = "Yes" Then
 
                                 ' Scale barcodes are only decoded when the code is at least 13
                                 ' characters long. Inside this test the Length > 11 conditions
                                 ' below are always true, so the substring parts are the ones
                                 ' that run.
-                                If barcode_lenth.Length > 12 Then
+                                If scannedCode.Length > 12 Then
                                     If Weighing_Read_type = "Weight" Then
 
                                         ' In weight mode, the first 7 characters are the item
@@ -371,11 +371,11 @@ Partial Public Class voucherForm
                                         ' the weight, and characters 10 to 12 are the
                                         ' fraction. For "1234567012345" this gives barcode
                                         ' "1234567" and quantity "01.234".
-                                        barcode1 = If(barcode_lenth.Length > 11, barcode_lenth.Substring(0, 7), barcode_lenth.Substring(0, barcode_lenth.Length))
-                                        Dim BarCodePro1 = If(barcode_lenth.Length > 11, barcode_lenth.Substring(7, 2), barcode_lenth.Substring(0, barcode_lenth.Length))
+                                        barcode1 = If(scannedCode.Length > 11, scannedCode.Substring(0, 7), scannedCode.Substring(0, scannedCode.Length))
+                                        Dim weightWhole = If(scannedCode.Length > 11, scannedCode.Substring(7, 2), scannedCode.Substring(0, scannedCode.Length))
 
-                                        Dim BarCodePric1 = If(barcode_lenth.Length > 11, barcode_lenth.Substring(9, 3), barcode_lenth.Substring(0, barcode_lenth.Length))
-                                        quantity = BarCodePro1 + "." + BarCodePric1
+                                        Dim weightFraction = If(scannedCode.Length > 11, scannedCode.Substring(9, 3), scannedCode.Substring(0, scannedCode.Length))
+                                        quantity = weightWhole + "." + weightFraction
 
                                     ElseIf Weighing_Read_type = "Price" Then
 
@@ -383,10 +383,10 @@ Partial Public Class voucherForm
                                         ' a price. For "1234567012345" this is "0123.45". The
                                         ' quantity is that price divided by the item's sale
                                         ' price, so 123.45 / 50 gives about 2.469.
-                                        barcode1 = If(barcode_lenth.Length > 11, barcode_lenth.Substring(0, 7), barcode_lenth.Substring(0, barcode_lenth.Length))
+                                        barcode1 = If(scannedCode.Length > 11, scannedCode.Substring(0, 7), scannedCode.Substring(0, scannedCode.Length))
 
-                                        Dim BarCodePric1 = If(barcode_lenth.Length > 11, barcode_lenth.Substring(7, 4), barcode_lenth.Substring(0, barcode_lenth.Length))
-                                        Dim BarCodeNet1 = If(barcode_lenth.Length > 11, barcode_lenth.Substring(11, 2), barcode_lenth.Substring(0, barcode_lenth.Length))
+                                        Dim BarCodePric1 = If(scannedCode.Length > 11, scannedCode.Substring(7, 4), scannedCode.Substring(0, scannedCode.Length))
+                                        Dim BarCodeNet1 = If(scannedCode.Length > 11, scannedCode.Substring(11, 2), scannedCode.Substring(0, scannedCode.Length))
                                         Dim mainBarcodePric1 = BarCodePric1 + "." + BarCodeNet1
                                         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                                             obj.gettable("select [sale_price] from [product_master_quick_search] where barcode = '" & barcode1.Replace("'", "''") & "' and " & GetCompanyBranchFilter("") & " ")
@@ -428,7 +428,7 @@ Partial Public Class voucherForm
                             ' A failed batch lookup is swallowed, ifbarcode stays False, and
                             ' the plain barcode lookup in the Else branch is used instead.
                             Try
-                                Dim ssbarcode As String = If(ret_row.Cells(0).Value IsNot Nothing, ret_row.Cells(0).Value.ToString(), "")
+                                Dim ssbarcode As String = If(editedRow.Cells(0).Value IsNot Nothing, editedRow.Cells(0).Value.ToString(), "")
                                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                                     obj.gettable("select top 1 [barcode], exp_date,[batch_no] from item_exipre_view_search where barcode = '" & ssbarcode.Replace("'", "''") & "' and batch_no <> '' and [sku_stock]>0 order by batch_no asc")
 
@@ -475,7 +475,7 @@ Partial Public Class voucherForm
                                     obj.dt.Rows(0)("batch_no") = sub_barcodeforsubbarcode
                                 End If
                             Else
-                                Dim ssbarcode As String = If(ret_row.Cells(0).Value IsNot Nothing, ret_row.Cells(0).Value.ToString(), "")
+                                Dim ssbarcode As String = If(editedRow.Cells(0).Value IsNot Nothing, editedRow.Cells(0).Value.ToString(), "")
                                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                                     obj.gettable("SELECT [barcode] ,[product_name_EN] ,[product_name_AR],[exp_date],[batch_no] ,[unit] ,[cost] ,[sale_price] ,[wholesale_price] ,[discount] ,[disc_type] ,[tax_status],[vat_cgst_rate] ,[sgst_rate] ,[igst_rate] ,[cess_rate],[status] , warehouse,[category_en],[category_ar],[itemId] ,[size],[color],ProductId FROM [product_master_quick_search] where barcode = '" & barcode1.Replace("'", "''") & "' and " & GetCompanyBranchFilter(""))
                                 Else
@@ -550,14 +550,14 @@ Partial Public Class voucherForm
                                 product_name = prod_uct_name
                                 product_name_2 = prod_uct_name_ar
                             End If
-                            ret_row.Cells("itemId").Value = item_id
-                            ret_row.Cells("Description").Value = product_name
-                            ret_row.Cells("productId").Value = pro_id
+                            editedRow.Cells("itemId").Value = item_id
+                            editedRow.Cells("Description").Value = product_name
+                            editedRow.Cells("productId").Value = pro_id
 
                             ' The unit list is rebuilt from every unit stored for this
                             ' ProductId. The row's own unit is added if it is missing, so
                             ' setting Value never holds an item the combo box lacks.
-                            Dim unitCell1 = TryCast(ret_row.Cells("Unit"), DataGridViewComboBoxCell)
+                            Dim unitCell1 = TryCast(editedRow.Cells("Unit"), DataGridViewComboBoxCell)
                             If unitCell1 IsNot Nothing Then
                                 unitCell1.Items.Clear()
                                 Dim obj2 = If(Class_db_selection.default_Db_server <> Class_db_selection.selected_Db_server, New Class_postgresqlConnection(), CType(New Class1(), Object))
@@ -608,10 +608,10 @@ Partial Public Class voucherForm
                             End If
 
 
-                            ret_row.Cells("vat_cgst_rate").Value = vat_cgst_Percentage
-                            ret_row.Cells("sgst_rate").Value = sgst_Percentage
-                            ret_row.Cells("igstrate").Value = igst_Percentage
-                            ret_row.Cells("cessRate").Value = cess_Percentage
+                            editedRow.Cells("vat_cgst_rate").Value = vat_cgst_Percentage
+                            editedRow.Cells("sgst_rate").Value = sgst_Percentage
+                            editedRow.Cells("igstrate").Value = igst_Percentage
+                            editedRow.Cells("cessRate").Value = cess_Percentage
                             ' The tax-inclusive price adds all four tax rates. With a
                             ' price of 50 and a combined rate of 10, the price is 55.
                             Dim totalUnitPriceWithTax As Decimal = Val(selected_Unit_Price) + Val(selected_Unit_Price) * (Val(vat_cgst_Percentage) + Val(sgst_Percentage) + Val(igst_Percentage) + Val(cess_Percentage)) / 100
@@ -622,23 +622,23 @@ Partial Public Class voucherForm
                                 selected_Unit_Price = selected_Unit_Price
 
                             End If
-                            ret_row.Cells("Price").Value = selected_Unit_Price
+                            editedRow.Cells("Price").Value = selected_Unit_Price
 
                             If disc_type = System.DBNull.Value.ToString() Then
-                                ret_row.Cells("disctype").Value = "Fixed"
+                                editedRow.Cells("disctype").Value = "Fixed"
                             Else
-                                ret_row.Cells("disctype").Value = disc_type
+                                editedRow.Cells("disctype").Value = disc_type
                             End If
                             Dim item_discount As Decimal = prod_disc
-                            ret_row.Cells("Discount").Value = prod_disc
-                            ret_row.Cells("Qty").Value = quantity
+                            editedRow.Cells("Discount").Value = prod_disc
+                            editedRow.Cells("Qty").Value = quantity
                             batch_no1 = Trim(sub_batchno)
                             Dim newRowIndex = DataGridView1.Rows.Count() - 1
-                            ret_row.Cells("sl").Value = newRowIndex
+                            editedRow.Cells("sl").Value = newRowIndex
                             If expire_check = "1" And Parent_Voucher = "Sales Invoice" Then
                                 If Multi_barcode1 = "1" Then
-                                    ret_row.Cells("Expiry_Date").Value = ""
-                                    ret_row.Cells("Batch_No").Value = ""
+                                    editedRow.Cells("Expiry_Date").Value = ""
+                                    editedRow.Cells("Batch_No").Value = ""
 
                                 Else
                                     If Not batch_no1 = "" AndAlso Not String.IsNullOrWhiteSpace(exp_date) Then
@@ -660,8 +660,8 @@ Partial Public Class voucherForm
                                         expiry = "" ' if batch_no is null or exp_date is null
                                     End If
 
-                                    ret_row.Cells("Expiry_Date").Value = expiry
-                                    ret_row.Cells("Batch_No").Value = batch_no1
+                                    editedRow.Cells("Expiry_Date").Value = expiry
+                                    editedRow.Cells("Batch_No").Value = batch_no1
 
                                 End If
 
@@ -670,8 +670,8 @@ Partial Public Class voucherForm
 
 
                             Else
-                                ret_row.Cells("Expiry_Date").Value = ""
-                                ret_row.Cells("Batch_No").Value = ""
+                                editedRow.Cells("Expiry_Date").Value = ""
+                                editedRow.Cells("Batch_No").Value = ""
                                 ' Outside batch tracking, the caret moves right when Enter
                                 ' acts as Tab and down otherwise, unless products are searched
                                 ' from the grid.
@@ -686,7 +686,7 @@ Partial Public Class voucherForm
                             End If
 
 
-                            ret_row.Cells("warehouse").Value = pro_warehouse
+                            editedRow.Cells("warehouse").Value = pro_warehouse
 
 
                             ' This is the same merge as the stock-keeping-off loop above, but
@@ -771,7 +771,7 @@ Partial Public Class voucherForm
                                                 DataGridView1.Rows(a).Cells("IgstAmt").Value = Format(igst_perunit, DecimalPoint)
                                                 DataGridView1.Rows(a).Cells("cessAmt").Value = Format(cess_perunit, DecimalPoint)
                                                 DataGridView1.Rows(a).Cells("Item_total").Value = Format(inclusiveQtyTotal, DecimalPoint)
-                                                ret_row.Cells("Qty").Value = "0"
+                                                editedRow.Cells("Qty").Value = "0"
 
                                                 If productSearchBy <> "Grid" Then
                                                     SendKeys.Send("{down}")
@@ -849,7 +849,7 @@ Partial Public Class voucherForm
                                             DataGridView1.Rows(a).Cells("IgstAmt").Value = Format(igst_perunit, DecimalPoint)
                                             DataGridView1.Rows(a).Cells("cessAmt").Value = Format(cess_perunit, DecimalPoint)
                                             DataGridView1.Rows(a).Cells("Item_total").Value = Format(inclusiveQtyTotal, DecimalPoint)
-                                            ret_row.Cells("Qty").Value = "0"
+                                            editedRow.Cells("Qty").Value = "0"
 
                                             If productSearchBy <> "Grid" Then
                                                 SendKeys.Send("{down}")
@@ -858,7 +858,7 @@ Partial Public Class voucherForm
                                         End If
 
 
-                                        Dim barcodeRet = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
+                                        Dim barcodeRet = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
 
                                         If barcodeRet <> "" Then
                                             DataGridView1.Rows.RemoveAt(b)
@@ -906,12 +906,12 @@ Partial Public Class voucherForm
                     End If
 
 
-                ElseIf row_index = 3 Then
+                ElseIf column_index = 3 Then
 
                     SendKeys.Send("{HOME}")
-                ElseIf row_index = 5 Then
+                ElseIf column_index = 5 Then
                     Dim qty_barcode As String
-                    qty_barcode = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
+                    qty_barcode = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
                     If qty_barcode = "" Then
                         DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
                     Else
@@ -942,9 +942,9 @@ Partial Public Class voucherForm
                         End If
                     End If
 
-                ElseIf row_index = 6 Then
+                ElseIf column_index = 6 Then
                     Dim barcode1 As String
-                    barcode1 = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
+                    barcode1 = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
                     If barcode1 = "" Then
                         DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
                     Else
@@ -958,9 +958,9 @@ Partial Public Class voucherForm
                         End If
                     End If
 
-                ElseIf row_index = 8 Then
+                ElseIf column_index = 8 Then
                     Dim b1 As String
-                    b1 = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
+                    b1 = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
                     If b1 = "" Then
                         DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
                     Else
@@ -986,10 +986,10 @@ Partial Public Class voucherForm
                 Dim row_sgst_amt As Decimal
                 Dim row_igst_amt As Decimal
                 Dim row_cess_amt As Decimal
-                row_vat_rate = Val(ret_row.Cells("vat_cgst_rate").Value)
-                row_sgst_rate = Val(ret_row.Cells("sgst_rate").Value)
-                row_igst_rate = Val(ret_row.Cells("igstrate").Value)
-                row_cess_rate = Val(ret_row.Cells("cessRate").Value)
+                row_vat_rate = Val(editedRow.Cells("vat_cgst_rate").Value)
+                row_sgst_rate = Val(editedRow.Cells("sgst_rate").Value)
+                row_igst_rate = Val(editedRow.Cells("igstrate").Value)
+                row_cess_rate = Val(editedRow.Cells("cessRate").Value)
                 Dim row_tax_rate As Decimal = row_vat_rate + row_sgst_rate + row_igst_rate + row_cess_rate
                 row_vat_amt = 0
                 row_sgst_amt = 0
@@ -997,43 +997,43 @@ Partial Public Class voucherForm
                 row_cess_amt = 0
                 inclusiveQtyTotal = 0
                 ' Editing Item_total runs the calculation backwards: the typed total is taken
-                ' as fixed, and the net amount k and the unit Price are derived from it. The
+                ' as fixed, and the net amount lineAmount and the unit Price are derived from it. The
                 ' forward path in the Else branch derives the total from Qty and Price
                 ' instead.
                 If IsFocusChange = True Then
-                    inclusiveQtyTotal = Val((If(ret_row.Cells("Item_total").Value, "")).ToString())
+                    inclusiveQtyTotal = Val((If(editedRow.Cells("Item_total").Value, "")).ToString())
                     If inclusiveTaxPrice_checkbox.Checked Then
-                        k = inclusiveQtyTotal
+                        lineAmount = inclusiveQtyTotal
                     Else
                         ' Without tax-inclusive prices, the tax is stripped out of the typed
-                        ' total. With a combined rate of 15, a total of 115 gives k = 115 *
+                        ' total. With a combined rate of 15, a total of 115 gives lineAmount = 115 *
                         ' 100 / 115 = 100.
-                        k = (inclusiveQtyTotal * 100) / (100 + row_tax_rate)
+                        lineAmount = (inclusiveQtyTotal * 100) / (100 + row_tax_rate)
 
                     End If
 
-                    Dim unitQty As Decimal = Val((If(ret_row.Cells("Qty").Value, "0")).ToString())
+                    Dim unitQty As Decimal = Val((If(editedRow.Cells("Qty").Value, "0")).ToString())
                     Dim unitTotal As Decimal = 0
 
-                    If ret_row.Cells("disctype").Value IsNot Nothing AndAlso
-                           Not IsDBNull(ret_row.Cells("disctype").Value) AndAlso
-                           ret_row.Cells("disctype").Value.ToString() = "%" Then
+                    If editedRow.Cells("disctype").Value IsNot Nothing AndAlso
+                           Not IsDBNull(editedRow.Cells("disctype").Value) AndAlso
+                           editedRow.Cells("disctype").Value.ToString() = "%" Then
 
-                        Dim discountPercent As Decimal = Val((If(ret_row.Cells("Discount").Value, "")).ToString())
+                        Dim discountPercent As Decimal = Val((If(editedRow.Cells("Discount").Value, "")).ToString())
                         If discountPercent < 100 Then
                             ' A percentage discount is undone by dividing by the remaining
-                            ' fraction. With k = 90 and a discount of 10, calc = 90 / 0.9 =
-                            ' 100. At 100 or above the divisor would be zero or negative, so k
+                            ' fraction. With lineAmount = 90 and a discount of 10, calc = 90 / 0.9 =
+                            ' 100. At 100 or above the divisor would be zero or negative, so lineAmount
                             ' is kept as the gross amount.
-                            calc = k / ((1 - (discountPercent / 100)))
+                            calc = lineAmount / ((1 - (discountPercent / 100)))
                         Else
-                            calc = k
+                            calc = lineAmount
                         End If
 
                     Else
                         ' A fixed discount is an amount on the whole line, so it is added back
                         ' once rather than per unit.
-                        calc = k + Val((If(ret_row.Cells("Discount").Value, "")).ToString())
+                        calc = lineAmount + Val((If(editedRow.Cells("Discount").Value, "")).ToString())
                     End If
 
 
@@ -1047,46 +1047,46 @@ Partial Public Class voucherForm
                     End If
 
 
-                    ret_row.Cells("Price").Value = Format(Val(unitTotal), "")
-                    ret_row.Cells("Amount").Value = Format(Val(k), DecimalPoint)
+                    editedRow.Cells("Price").Value = Format(Val(unitTotal), "")
+                    editedRow.Cells("Amount").Value = Format(Val(lineAmount), DecimalPoint)
                 Else
-                    calc = Val((If(ret_row.Cells("Qty").Value, "")).ToString()) * Val((If(ret_row.Cells("Price").Value, "")).ToString())
-                    If ret_row.Cells("disctype").Value IsNot Nothing AndAlso
-                       Not IsDBNull(ret_row.Cells("disctype").Value) AndAlso
-                       ret_row.Cells("disctype").Value.ToString() = "%" Then
-                        item_disc = (calc * Val((If(ret_row.Cells("Discount").Value, "")).ToString()) / 100)
+                    calc = Val((If(editedRow.Cells("Qty").Value, "")).ToString()) * Val((If(editedRow.Cells("Price").Value, "")).ToString())
+                    If editedRow.Cells("disctype").Value IsNot Nothing AndAlso
+                       Not IsDBNull(editedRow.Cells("disctype").Value) AndAlso
+                       editedRow.Cells("disctype").Value.ToString() = "%" Then
+                        item_disc = (calc * Val((If(editedRow.Cells("Discount").Value, "")).ToString()) / 100)
                     Else
 
-                        item_disc = Val((If(ret_row.Cells("Discount").Value, "")).ToString())
+                        item_disc = Val((If(editedRow.Cells("Discount").Value, "")).ToString())
                     End If
-                    k = calc - item_disc
-                    ret_row.Cells("Amount").Value = Format(Val(k), DecimalPoint)
+                    lineAmount = calc - item_disc
+                    editedRow.Cells("Amount").Value = Format(Val(lineAmount), DecimalPoint)
                 End If
 
                 ' An inclusive amount already contains the tax, so each share is taken out of
-                ' it. With k = 115, vat 10 and sgst 5, vat = 115 * 10 / 115 = 10 and sgst = 5.
-                ' Exclusive amounts add tax on top: k = 100 with vat 10 gives 10, and
+                ' it. With lineAmount = 115, vat 10 and sgst 5, vat = 115 * 10 / 115 = 10 and sgst = 5.
+                ' Exclusive amounts add tax on top: lineAmount = 100 with vat 10 gives 10, and
                 ' Item_total is 110.
                 If inclusiveTaxPrice_checkbox.Checked Then
                     If row_tax_rate > 0 Then
-                        row_vat_amt = (k * row_vat_rate) / (100 + row_tax_rate)
-                        row_sgst_amt = (k * row_sgst_rate) / (100 + row_tax_rate)
-                        row_igst_amt = (k * row_igst_rate) / (100 + row_tax_rate)
-                        row_cess_amt = (k * row_cess_rate) / (100 + row_tax_rate)
+                        row_vat_amt = (lineAmount * row_vat_rate) / (100 + row_tax_rate)
+                        row_sgst_amt = (lineAmount * row_sgst_rate) / (100 + row_tax_rate)
+                        row_igst_amt = (lineAmount * row_igst_rate) / (100 + row_tax_rate)
+                        row_cess_amt = (lineAmount * row_cess_rate) / (100 + row_tax_rate)
                     End If
                     ' On the Item_total path the typed total is kept as entered and is not
                     ' overwritten by the recomputed sum.
                     If IsFocusChange = False Then
-                        inclusiveQtyTotal = k
+                        inclusiveQtyTotal = lineAmount
 
                     End If
                 Else
-                    row_vat_amt = (k * row_vat_rate) / 100
-                    row_sgst_amt = (k * row_sgst_rate) / 100
-                    row_igst_amt = (k * row_igst_rate) / 100
-                    row_cess_amt = (k * row_cess_rate) / 100
+                    row_vat_amt = (lineAmount * row_vat_rate) / 100
+                    row_sgst_amt = (lineAmount * row_sgst_rate) / 100
+                    row_igst_amt = (lineAmount * row_igst_rate) / 100
+                    row_cess_amt = (lineAmount * row_cess_rate) / 100
                     If IsFocusChange = False Then
-                        inclusiveQtyTotal = k + row_vat_amt + row_sgst_amt + row_igst_amt + row_cess_amt
+                        inclusiveQtyTotal = lineAmount + row_vat_amt + row_sgst_amt + row_igst_amt + row_cess_amt
                     End If
                 End If
 
@@ -1094,8 +1094,8 @@ Partial Public Class voucherForm
                 ' accepted price leaves them unchanged. A rejected price makes the block below
                 ' rebuild Amount, the tax shares and Item_total from the floor price.
                 If Parent_Voucher = "Sales Invoice" AndAlso min_sell_price_alert = "1" Then
-                    Dim ssbarcode As String = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
-                    Dim curItemId As String = If(ret_row.Cells("itemId").Value IsNot Nothing, ret_row.Cells("itemId").Value.ToString(), "")
+                    Dim ssbarcode As String = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
+                    Dim curItemId As String = If(editedRow.Cells("itemId").Value IsNot Nothing, editedRow.Cells("itemId").Value.ToString(), "")
                     Dim minSalePrice As Decimal = GetMinSalePriceForItem(curItemId, ssbarcode)
                     If minSalePrice > 0 Then
                         ' Tax-inclusive floor: scale by (1 + taxRate/100) when inclusiveTaxPrice is on
@@ -1107,11 +1107,11 @@ Partial Public Class voucherForm
                         ' tax-inclusive rate of 15, the comparable floor is 115.00.
                         minSalePriceComparable = Math.Round(minSalePriceComparable, 2)
 
-                        Dim rowUnitPrice As Decimal = Val((If(ret_row.Cells("Price").Value, "0")).ToString())
-                        Dim rowDiscountType As String = If(ret_row.Cells("disctype").Value IsNot Nothing, ret_row.Cells("disctype").Value.ToString(), "")
-                        Dim rowDiscount As Decimal = Val((If(ret_row.Cells("Discount").Value, "0")).ToString())
+                        Dim rowUnitPrice As Decimal = Val((If(editedRow.Cells("Price").Value, "0")).ToString())
+                        Dim rowDiscountType As String = If(editedRow.Cells("disctype").Value IsNot Nothing, editedRow.Cells("disctype").Value.ToString(), "")
+                        Dim rowDiscount As Decimal = Val((If(editedRow.Cells("Discount").Value, "0")).ToString())
 
-                        Dim rowQty As Decimal = Val((If(ret_row.Cells("Qty").Value, "1")).ToString())
+                        Dim rowQty As Decimal = Val((If(editedRow.Cells("Qty").Value, "1")).ToString())
                         ' A missing or non-positive quantity is treated as 1, so the fixed
                         ' discount per unit below never divides by zero.
                         If rowQty <= 0 Then rowQty = 1
@@ -1131,7 +1131,7 @@ Partial Public Class voucherForm
                         ' rounding pass. With a floor of 115.00, 114.995 passes and 114.99
                         ' fails.
                         If rowUnitPrice < minSalePriceComparable - 0.009 OrElse effectiveUnitPrice < minSalePriceComparable - 0.009 Then
-                            Dim itemDescription As String = If(ret_row.Cells("Description").Value IsNot Nothing, ret_row.Cells("Description").Value.ToString(), ssbarcode)
+                            Dim itemDescription As String = If(editedRow.Cells("Description").Value IsNot Nothing, editedRow.Cells("Description").Value.ToString(), ssbarcode)
 
                             If language = "AR" Then
                                 MessageBox.Show("لا يمكن البيع بأقل من سعر البيع المحدد (" & Format(minSalePriceComparable, "0.00") & ")..!!", "تنبيه", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -1139,17 +1139,17 @@ Partial Public Class voucherForm
                                 MessageBox.Show("Cannot sell below the minimum sale price (" & Format(minSalePriceComparable, "0.00") & ")..!!", "Validation Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             End If
 
-                            ret_row.Cells("Price").Value = Format(minSalePriceComparable, DecimalPoint)
+                            editedRow.Cells("Price").Value = Format(minSalePriceComparable, DecimalPoint)
 
                             ' When the price is forced up to the floor, a percentage discount
                             ' is cleared, because it would push the effective price below the
                             ' floor again.
                             If rowDiscountType = "%" AndAlso rowDiscount > 0 Then
-                                ret_row.Cells("Discount").Value = 0
+                                editedRow.Cells("Discount").Value = 0
                             End If
 
                             If rowDiscountType <> "%" AndAlso effectiveUnitPrice < minSalePriceComparable Then
-                                ret_row.Cells("Discount").Value = 0
+                                editedRow.Cells("Discount").Value = 0
                             End If
 
                             ' The line is rebuilt from the floor price. Qty 2 at a floor of
@@ -1158,39 +1158,39 @@ Partial Public Class voucherForm
                             Dim adjustedGross As Decimal = rowQty * minSalePriceComparable
 
                             Dim netDisc As Decimal = 0
-                            If ret_row.Cells("disctype").Value IsNot Nothing AndAlso ret_row.Cells("disctype").Value.ToString() = "%" Then
-                                netDisc = adjustedGross * Val((If(ret_row.Cells("Discount").Value, "0")).ToString()) / 100
+                            If editedRow.Cells("disctype").Value IsNot Nothing AndAlso editedRow.Cells("disctype").Value.ToString() = "%" Then
+                                netDisc = adjustedGross * Val((If(editedRow.Cells("Discount").Value, "0")).ToString()) / 100
                             Else
-                                netDisc = Val((If(ret_row.Cells("Discount").Value, "0")).ToString())
+                                netDisc = Val((If(editedRow.Cells("Discount").Value, "0")).ToString())
                             End If
 
-                            k = adjustedGross - netDisc
-                            ret_row.Cells("Amount").Value = Format(Val(k), DecimalPoint)
+                            lineAmount = adjustedGross - netDisc
+                            editedRow.Cells("Amount").Value = Format(Val(lineAmount), DecimalPoint)
 
                             If inclusiveTaxPrice_checkbox.Checked Then
                                 If row_tax_rate > 0 Then
-                                    row_vat_amt = (k * row_vat_rate) / (100 + row_tax_rate)
-                                    row_sgst_amt = (k * row_sgst_rate) / (100 + row_tax_rate)
-                                    row_igst_amt = (k * row_igst_rate) / (100 + row_tax_rate)
-                                    row_cess_amt = (k * row_cess_rate) / (100 + row_tax_rate)
+                                    row_vat_amt = (lineAmount * row_vat_rate) / (100 + row_tax_rate)
+                                    row_sgst_amt = (lineAmount * row_sgst_rate) / (100 + row_tax_rate)
+                                    row_igst_amt = (lineAmount * row_igst_rate) / (100 + row_tax_rate)
+                                    row_cess_amt = (lineAmount * row_cess_rate) / (100 + row_tax_rate)
                                 End If
-                                inclusiveQtyTotal = k
+                                inclusiveQtyTotal = lineAmount
                             Else
-                                row_vat_amt = (k * row_vat_rate) / 100
-                                row_sgst_amt = (k * row_sgst_rate) / 100
-                                row_igst_amt = (k * row_igst_rate) / 100
-                                row_cess_amt = (k * row_cess_rate) / 100
-                                inclusiveQtyTotal = k + row_vat_amt + row_sgst_amt + row_igst_amt + row_cess_amt
+                                row_vat_amt = (lineAmount * row_vat_rate) / 100
+                                row_sgst_amt = (lineAmount * row_sgst_rate) / 100
+                                row_igst_amt = (lineAmount * row_igst_rate) / 100
+                                row_cess_amt = (lineAmount * row_cess_rate) / 100
+                                inclusiveQtyTotal = lineAmount + row_vat_amt + row_sgst_amt + row_igst_amt + row_cess_amt
                             End If
                         End If
 
                     End If
                 End If
-                ret_row.Cells("vat_cgst_amount").Value = Format(Val(row_vat_amt), DecimalPoint)
-                ret_row.Cells("sgstAmt").Value = Format(Val(row_sgst_amt), DecimalPoint)
-                ret_row.Cells("IgstAmt").Value = Format(Val(row_igst_amt), DecimalPoint)
-                ret_row.Cells("cessAmt").Value = Format(Val(row_cess_amt), DecimalPoint)
-                ret_row.Cells("Item_total").Value = Format(inclusiveQtyTotal, DecimalPoint)
+                editedRow.Cells("vat_cgst_amount").Value = Format(Val(row_vat_amt), DecimalPoint)
+                editedRow.Cells("sgstAmt").Value = Format(Val(row_sgst_amt), DecimalPoint)
+                editedRow.Cells("IgstAmt").Value = Format(Val(row_igst_amt), DecimalPoint)
+                editedRow.Cells("cessAmt").Value = Format(Val(row_cess_amt), DecimalPoint)
+                editedRow.Cells("Item_total").Value = Format(inclusiveQtyTotal, DecimalPoint)
 
 
                 additionalItemdetail(barcode_number)
@@ -1199,9 +1199,9 @@ Partial Public Class voucherForm
                 ' and Item_total, and the line stays in the grid.
                 If stock_keeping = "Yes" AndAlso (Parent_Voucher = "Sales Invoice" OrElse Parent_Voucher = "Debit Note" OrElse Parent_Voucher = "Damage") Then
                     Dim isStockAllowed As Boolean = False
-                    Dim rowBarcode As String = If(ret_row.Cells("Barcode").Value IsNot Nothing, ret_row.Cells("Barcode").Value.ToString(), "")
-                    Dim rowItemId As String = If(ret_row.Cells("itemId").Value IsNot Nothing, ret_row.Cells("itemId").Value.ToString(), "")
-                    Dim enteredQty As Decimal = Val(If(ret_row.Cells("Qty").Value IsNot Nothing, ret_row.Cells("Qty").Value.ToString(), "0"))
+                    Dim rowBarcode As String = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
+                    Dim rowItemId As String = If(editedRow.Cells("itemId").Value IsNot Nothing, editedRow.Cells("itemId").Value.ToString(), "")
+                    Dim enteredQty As Decimal = Val(If(editedRow.Cells("Qty").Value IsNot Nothing, editedRow.Cells("Qty").Value.ToString(), "0"))
                     stockBarcode = rowBarcode
                     isStockAllowed = Balancestock_func(stockBarcode, enteredQty, rowItemId)
                     If isStockAllowed Then
@@ -1209,20 +1209,20 @@ Partial Public Class voucherForm
                             SendKeys.Send("{HOME}")
                         End If
                     Else
-                        ret_row.Cells("Qty").Value = 0
-                        ret_row.Cells("Amount").Value = Format(0, DecimalPoint)
-                        ret_row.Cells("vat_cgst_amount").Value = Format(0, DecimalPoint)
-                        ret_row.Cells("sgstAmt").Value = Format(0, DecimalPoint)
-                        ret_row.Cells("IgstAmt").Value = Format(0, DecimalPoint)
-                        ret_row.Cells("cessAmt").Value = Format(0, DecimalPoint)
-                        ret_row.Cells("Item_total").Value = Format(0, DecimalPoint)
+                        editedRow.Cells("Qty").Value = 0
+                        editedRow.Cells("Amount").Value = Format(0, DecimalPoint)
+                        editedRow.Cells("vat_cgst_amount").Value = Format(0, DecimalPoint)
+                        editedRow.Cells("sgstAmt").Value = Format(0, DecimalPoint)
+                        editedRow.Cells("IgstAmt").Value = Format(0, DecimalPoint)
+                        editedRow.Cells("cessAmt").Value = Format(0, DecimalPoint)
+                        editedRow.Cells("Item_total").Value = Format(0, DecimalPoint)
                     End If
                 Else
                     If Not productSearchBy = "Grid" Then
                         SendKeys.Send("{HOME}")
                     End If
                 End If
-                ret_row = Nothing
+                editedRow = Nothing
                 ' netamount runs after every path that changes a line, so the voucher totals
                 ' follow the grid.
                 netamount()
