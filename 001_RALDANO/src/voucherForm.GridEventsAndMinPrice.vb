@@ -9,9 +9,9 @@ Partial Public Class voucherForm
                 ' first. Otherwise handlers pile up, and the numeric filter stays on when editing
                 ' a text column.
                 RemoveHandler tb.KeyPress, AddressOf tb_KeyPress
-                Dim gridName As String = DataGridView1.CurrentCell.OwningColumn.Name.ToLower()
+                Dim columnName As String = DataGridView1.CurrentCell.OwningColumn.Name.ToLower()
 
-                If gridName = "qty" OrElse gridName = "price" OrElse gridName = "discount" OrElse gridName = "item_total" Then
+                If columnName = "qty" OrElse columnName = "price" OrElse columnName = "discount" OrElse columnName = "item_total" Then
                     AddHandler tb.KeyPress, AddressOf tb_KeyPress
                 End If
 
@@ -20,8 +20,8 @@ Partial Public Class voucherForm
                 ' Same reuse rule as the TextBox branch: detach first, then attach only for the
                 ' unit column.
                 RemoveHandler cb.SelectionChangeCommitted, AddressOf combo_SelectionChangeCommitted
-                Dim gridName As String = DataGridView1.CurrentCell.OwningColumn.Name.ToLower()
-                If gridName = "unit" Then
+                Dim columnName As String = DataGridView1.CurrentCell.OwningColumn.Name.ToLower()
+                If columnName = "unit" Then
                     AddHandler cb.SelectionChangeCommitted, AddressOf combo_SelectionChangeCommitted
                 End If
             End If
@@ -247,9 +247,9 @@ Partial Public Class voucherForm
     Private Sub min_sell_price()
         Dim i As Integer
         Dim j As Decimal
-        Dim sell As Decimal
+        Dim stockQty As Decimal
         Dim last_price As Decimal
-        Dim add As Integer = 0
+        Dim priceFound As Integer = 0
 
         obj.cmd.Parameters.Clear()
         obj.gettable("SELECT [CurrentStock],conversion,[min_stock],[max_stock]   FROM [STOCK] where barcode = '" & Convert.ToString(DataGridView1.CurrentRow.Cells(0).Value).Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
@@ -268,13 +268,13 @@ Partial Public Class voucherForm
         ' the 15 picks the average of the two newest prices. If stock exceeds every total,
         ' last_price stays 0.
         For i = 0 To obj.dt.Rows.Count - 1
-            sell = Convert.ToDecimal(stock)
+            stockQty = Convert.ToDecimal(stock)
             j = obj.dt.Rows(i)(5).ToString
-            If add = 0 Then
-                If sell > j Then
+            If priceFound = 0 Then
+                If stockQty > j Then
                 Else
                     last_price = obj.dt.Rows(i)(7).ToString
-                    add = 1
+                    priceFound = 1
                 End If
             Else
             End If

@@ -134,7 +134,7 @@ Partial Public Class voucherForm
                     totalTaxRate = Val(ItemTax)
                 End If
 
-                Dim Finallap As Decimal
+                Dim finalPrice As Decimal
 
                 ' The Price cell must match the grid's tax mode. For example, at 18%, an exclusive
                 ' 100 becomes 118 in inclusive mode, and an inclusive 118 becomes 100 in exclusive
@@ -143,28 +143,28 @@ Partial Public Class voucherForm
                     ' Inclusive tax mode
                     If non_barcode_incl_price_check.Checked Then
                         ' Price already includes tax - use as is
-                        Finallap = nonBarcodePrice
+                        finalPrice = nonBarcodePrice
                     Else
                         ' Price doesn't include tax - add tax to make it inclusive
-                        Finallap = nonBarcodePrice * (1 + (totalTaxRate / 100))
+                        finalPrice = nonBarcodePrice * (1 + (totalTaxRate / 100))
                     End If
                 Else
                     ' Exclusive tax mode
                     If non_barcode_incl_price_check.Checked Then
                         ' Price includes tax - subtract tax to make it exclusive
                         If totalTaxRate > 0 Then
-                            Finallap = nonBarcodePrice / (1 + (totalTaxRate / 100))
+                            finalPrice = nonBarcodePrice / (1 + (totalTaxRate / 100))
                         Else
-                            Finallap = nonBarcodePrice
+                            finalPrice = nonBarcodePrice
                         End If
                     Else
                         ' Price is already exclusive - use as is
-                        Finallap = nonBarcodePrice
+                        finalPrice = nonBarcodePrice
                     End If
                 End If
 
                 ' Update the grid
-                currentRow.Cells("Price").Value = Format(Finallap, "")
+                currentRow.Cells("Price").Value = Format(finalPrice, "")
                 currentRow.Cells("Qty").Value = targetQty
 
                 add_btn_func() 'grid update 
