@@ -4,7 +4,7 @@ Imports System.Runtime
 Partial Public Class voucherForm
     Inherits System.Windows.Forms.Form
 
-#Region "Auro-povulate No"
+#Region "Auto-populate No"
 
 
 
@@ -59,15 +59,15 @@ Partial Public Class voucherForm
             ' closed-account check is skipped.
             obj.gettable("SELECT  [voucher_no] ,[clearanceStatus] FROM [reportingClearanceTable]  WHERE  voucher_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and invoicezatcacode ='" & Replace(invzatcacode, "'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
             If obj.dt.Rows.Count > 0 Then
-                buttondesabl()
+                lockEntryForPrint()
                 Exit Sub
             End If
             obj.gettable("SELECT   [accountStatus] FROM [transactionVoucher]  WHERE  voucher_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and voucher_type='" & Replace(voucherId, "'", "''") & "' and [accountStatus]='close' and  " & GetCompanyBranchFilter("") & " ")
             If obj.dt.Rows.Count > 0 Then
-                buttondesabl()
+                lockEntryForPrint()
             Else
                 If returned = "Returned" Then
-                    buttondesabl()
+                    lockEntryForPrint()
                 Else
                     resetFields()
                 End If
@@ -76,7 +76,7 @@ Partial Public Class voucherForm
             ' Off the default server, only a full return can lock the form; the clearance and
             ' account checks do not run.
             If returned = "Returned" Then
-                buttondesabl()
+                lockEntryForPrint()
             Else
                 resetFields()
             End If
@@ -87,7 +87,7 @@ Partial Public Class voucherForm
     ''' <summary>
     ''' Setting the save button to the print text makes savebtn_Click print instead of save.
     ''' </summary>
-    Private Sub buttondesabl()
+    Private Sub lockEntryForPrint()
         DataGridView1.Enabled = False
         barcode_txt.Enabled = False
         descrtxt.Enabled = False
