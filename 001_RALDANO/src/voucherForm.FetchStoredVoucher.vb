@@ -304,8 +304,8 @@ Partial Public Class voucherForm
                     Else
                         cl1 = New Class1
                     End If
-                    Dim total_datalist_count As Integer = obj.dt.Rows.Count - 1
-                    For i As Integer = 0 To total_datalist_count Step 1
+                    Dim lastRowIndex As Integer = obj.dt.Rows.Count - 1
+                    For i As Integer = 0 To lastRowIndex Step 1
                         Dim dataTransRowData As DataRow = obj.dt.Rows(i)
                         Dim bar_code_txt As String = dataTransRowData("barcode").ToString
                         Dim descrip_txt As String

@@ -252,11 +252,11 @@ Partial Public Class voucherForm
             ' Invoice, Debit Note or Damage. Every other case adds the line directly.
             If (stock_keeping = "Yes") AndAlso ((Parent_Voucher = "Sales Invoice" OrElse Parent_Voucher = "Debit Note") _
             OrElse Parent_Voucher = "Damage") Then
-                Dim exitBool As Boolean = False
+                Dim hasStock As Boolean = False
                 stockBarcode = If(barcode_txt.Text <> "", barcode_txt.Text, barcode_number)
                 ' The line is added only when Balancestock_func returns True.
-                exitBool = Balancestock_func(stockBarcode, 0, product_itemId)
-                If exitBool = True Then
+                hasStock = Balancestock_func(stockBarcode, 0, product_itemId)
+                If hasStock = True Then
                     insertTogrid()
                 End If
             Else

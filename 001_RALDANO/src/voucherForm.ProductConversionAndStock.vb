@@ -74,7 +74,7 @@ Partial Public Class voucherForm
         Dim db = If(Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server, New Class1, New Class_postgresqlConnection)
         Dim proId As String = String.Empty
         Dim stockQty As Decimal = 0
-        Dim conversionIndex As Decimal = 1
+        Dim conversionFactor As Decimal = 1
         Dim resultQty As Decimal = 0
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             If Not String.IsNullOrEmpty(stockItemId) Then
@@ -94,8 +94,8 @@ Partial Public Class voucherForm
             End If
             If db.dt.Rows.Count = 0 Then Return 0
             proId = db.dt.Rows(0)(0).ToString
-            conversionIndex = Val(db.dt.Rows(0)(1).ToString)
-            If conversionIndex <= 0 Then conversionIndex = 1
+            conversionFactor = Val(db.dt.Rows(0)(1).ToString)
+            If conversionFactor <= 0 Then conversionFactor = 1
             ' Each stock row is scaled by its own conversion, summed and rounded to an integer in
             ' base units.
             db.gettable("SELECT CAST(ROUND(SUM(ISNULL(CurrentStock,0) * ISNULL(conversion,1)),0) AS INT) FROM [STOCK] WHERE ProductId = '" & proId.Replace("'", "''") & "' and " & GetCompanyBranchFilter("") & " ")
@@ -108,8 +108,8 @@ Partial Public Class voucherForm
             End If
             If db.dt.Rows.Count = 0 Then Return 0
             proId = db.dt.Rows(0)(0).ToString
-            conversionIndex = Val(db.dt.Rows(0)(1).ToString)
-            If conversionIndex <= 0 Then conversionIndex = 1
+            conversionFactor = Val(db.dt.Rows(0)(1).ToString)
+            If conversionFactor <= 0 Then conversionFactor = 1
             db.gettable("SELECT CAST(ROUND(COALESCE(SUM(CurrentStock * COALESCE(conversion, 1)), 0), 0) AS INTEGER) FROM stock WHERE ProductId = '" & proId.Replace("'", "''") & "' AND " & GetCompanyBranchFilter(""))
         End If
         If db.dt.Rows.Count > 0 Then
@@ -118,12 +118,12 @@ Partial Public Class voucherForm
         End If
         ' Conversions between 0 and 1 are not applied, and the base quantity is returned
         ' unchanged.
-        If conversionIndex <= 1 Then
+        If conversionFactor <= 1 Then
             resultQty = stockQty
         Else
             ' Only whole units are counted. For example, 25 base units with a conversion of 12
             ' gives 2. Floor rounds negatives down, so -5 gives -1.
-            resultQty = Math.Floor(stockQty / conversionIndex)
+            resultQty = Math.Floor(stockQty / conversionFactor)
         End If
         Return resultQty
     End Function

@@ -160,9 +160,9 @@ Partial Public Class voucherForm
                 End If
 
 
-                Dim tableManually As DataTable = obj.gettable(invoiceCheckQuery)
+                Dim existingInvoices As DataTable = obj.gettable(invoiceCheckQuery)
 
-                If tableManually IsNot Nothing AndAlso tableManually.Rows.Count > 0 Then
+                If existingInvoices IsNot Nothing AndAlso existingInvoices.Rows.Count > 0 Then
                     'check other invoices are saved while entering
                     Dim originalVoucherNo = invoicenotxt.Text
                     ' The typed number is already stored for this company and branch, so a fresh

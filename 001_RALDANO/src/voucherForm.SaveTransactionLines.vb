@@ -85,12 +85,12 @@ Partial Public Class voucherForm
 
                 disc_type = DataGridView1("disctype", RowIndex).Value
                 Dim headerDiscValue As Decimal = DataGridView1("Discount", RowIndex).Value
-                Dim headerDiscountedQty As Decimal
+                Dim headerDiscountedAmount As Decimal
                 ' A "%" discount is a percentage of qty * price, and any other type is a flat
                 ' amount. Example: qty 2, price 50, discount 10 "%" gives 10, so
-                ' headerDiscountedQty is 100 - 10 = 90.
+                ' headerDiscountedAmount is 100 - 10 = 90.
                 item_discount = If(disc_type = "%", (qty * price * headerDiscValue) / 100, headerDiscValue)
-                headerDiscountedQty = Val(qty * price) - item_discount
+                headerDiscountedAmount = Val(qty * price) - item_discount
 
                 vat_cgst_percentage = DataGridView1("vat_cgst_rate", RowIndex).Value
                 sgst_percentage = DataGridView1("sgst_rate", RowIndex).Value
@@ -102,7 +102,7 @@ Partial Public Class voucherForm
                 igst_amount = 0
                 cess_amount = 0
                 Dim displayPrice As Decimal = price
-                Dim displayTotal As Decimal = headerDiscountedQty
+                Dim displayTotal As Decimal = headerDiscountedAmount
                 Dim displayDiscount As Decimal = item_discount
                 Dim totalInclusiveTaxes As Decimal = 0
 
@@ -116,28 +116,28 @@ Partial Public Class voucherForm
                     ' discount pass through unchanged.
                     If taxRate > 0D Then
                         displayPrice = price / (1D + (taxRate / 100D))
-                        displayTotal = headerDiscountedQty / (1D + (taxRate / 100D))
+                        displayTotal = headerDiscountedAmount / (1D + (taxRate / 100D))
                         displayDiscount = item_discount / (1D + (taxRate / 100D))
 
                         ' Dividing by (100 + taxRate) gives each rate's share of the gross amount,
-                        ' so the four amounts add up to headerDiscountedQty minus displayTotal.
-                        vat_cgst_amount = (headerDiscountedQty * vat_cgst_percentage) / (100 + taxRate)
-                        sgst_amount = (headerDiscountedQty * sgst_percentage) / (100 + taxRate)
-                        igst_amount = (headerDiscountedQty * igst_percentage) / (100 + taxRate)
-                        cess_amount = (headerDiscountedQty * cess_percentage) / (100 + taxRate)
+                        ' so the four amounts add up to headerDiscountedAmount minus displayTotal.
+                        vat_cgst_amount = (headerDiscountedAmount * vat_cgst_percentage) / (100 + taxRate)
+                        sgst_amount = (headerDiscountedAmount * sgst_percentage) / (100 + taxRate)
+                        igst_amount = (headerDiscountedAmount * igst_percentage) / (100 + taxRate)
+                        cess_amount = (headerDiscountedAmount * cess_percentage) / (100 + taxRate)
                     End If
-                    totalInclusiveTaxes = headerDiscountedQty
+                    totalInclusiveTaxes = headerDiscountedAmount
                 Else
                     ' Tax-exclusive prices: tax is added on top of the discounted total. Example:
                     ' 90 at cgst 9% and sgst 9% gives 8.10 each and an item total of 106.20.
-                    vat_cgst_amount = (headerDiscountedQty * vat_cgst_percentage) / 100
-                    sgst_amount = (headerDiscountedQty * sgst_percentage) / 100
-                    igst_amount = (headerDiscountedQty * igst_percentage) / 100
-                    cess_amount = (headerDiscountedQty * cess_percentage) / 100
+                    vat_cgst_amount = (headerDiscountedAmount * vat_cgst_percentage) / 100
+                    sgst_amount = (headerDiscountedAmount * sgst_percentage) / 100
+                    igst_amount = (headerDiscountedAmount * igst_percentage) / 100
+                    cess_amount = (headerDiscountedAmount * cess_percentage) / 100
                     displayPrice = price
-                    displayTotal = headerDiscountedQty
+                    displayTotal = headerDiscountedAmount
                     displayDiscount = item_discount
-                    totalInclusiveTaxes = headerDiscountedQty + vat_cgst_amount + sgst_amount + igst_amount + cess_amount
+                    totalInclusiveTaxes = headerDiscountedAmount + vat_cgst_amount + sgst_amount + igst_amount + cess_amount
                 End If
 
                 expDateCell = DataGridView1("Expiry_Date", RowIndex).Value

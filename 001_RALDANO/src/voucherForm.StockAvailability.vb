@@ -49,8 +49,8 @@ Partial Public Class voucherForm
 
 
         If db.dt.Rows.Count > 0 Then
-            Dim iteme As String = If(db.dt.Columns.Contains("item_type"), db.dt.Rows(0)("item_type").ToString(), "")
-            If iteme.Equals("service", StringComparison.OrdinalIgnoreCase) Then
+            Dim itemType As String = If(db.dt.Columns.Contains("item_type"), db.dt.Rows(0)("item_type").ToString(), "")
+            If itemType.Equals("service", StringComparison.OrdinalIgnoreCase) Then
                 Return True
             End If
             ' The value is read by position, so it depends on the SELECT order: column 0 is
