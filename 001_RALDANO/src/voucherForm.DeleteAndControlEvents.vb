@@ -88,15 +88,15 @@ Partial Public Class voucherForm
     End Sub
     Private Sub clientIdTxt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles clientIdTxt.KeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
-            Dim account_ledger As String
+            Dim ledgerGroupName As String
             ' Vouchers listed for sundry creditors look up suppliers, and all others look up
             ' customers.
-            If (Class_sharedData.parentVouchers_for_Sundry_Creditors.Contains(Parent_Voucher)) Then account_ledger = "Sundry Creditors" Else account_ledger = "Sundry Debtors"
+            If (Class_sharedData.parentVouchers_for_Sundry_Creditors.Contains(Parent_Voucher)) Then ledgerGroupName = "Sundry Creditors" Else ledgerGroupName = "Sundry Debtors"
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-                obj.gettable("SELECT   [ledger_name]  ,[ledger_name_ar] FROM [account_ledger] A inner join [account_group] B on A.[parent_group]=b.id   where a.status=1 and a.id = '" & clientIdTxt.Text.Replace("'", "''") & "' and [account_group_name] = '" & account_ledger & "' and  " & GetCompanyBranchFilter("a") & " ")
+                obj.gettable("SELECT   [ledger_name]  ,[ledger_name_ar] FROM [account_ledger] A inner join [account_group] B on A.[parent_group]=b.id   where a.status=1 and a.id = '" & clientIdTxt.Text.Replace("'", "''") & "' and [account_group_name] = '" & ledgerGroupName & "' and  " & GetCompanyBranchFilter("a") & " ")
             Else
                 ' Val turns non-numeric text into 0, so such input matches no ledger id.
-                obj.gettable("SELECT ledger_name, ledger_name_ar FROM public.account_ledger A inner join public.account_group B on A.parent_group_id=b.id where a.status=1 and a.id = '" & Val(clientIdTxt.Text).ToString & "' and account_group_name = '" & account_ledger & "' and " & GetCompanyBranchFilter("a") & " ")
+                obj.gettable("SELECT ledger_name, ledger_name_ar FROM public.account_ledger A inner join public.account_group B on A.parent_group_id=b.id where a.status=1 and a.id = '" & Val(clientIdTxt.Text).ToString & "' and account_group_name = '" & ledgerGroupName & "' and " & GetCompanyBranchFilter("a") & " ")
             End If
             If obj.dt.Rows.Count > 0 Then
                 If language = "AR" Then client_combobox.Text = obj.dt.Rows(0).Item(1).ToString() Else client_combobox.Text = obj.dt.Rows(0).Item(0).ToString()

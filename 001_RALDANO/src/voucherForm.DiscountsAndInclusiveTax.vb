@@ -177,42 +177,42 @@ Partial Public Class voucherForm
             ' the row rates.
             If Not String.IsNullOrEmpty(pricetxt.Text) OrElse Not String.IsNullOrEmpty(salesPriceTxt.Text) Then
 
-                Dim ppcr As Decimal = 0
+                Dim entryPrice As Decimal = 0
                 Dim discnt_Amount As Decimal = 0
-                Dim sleprice As Decimal = 0
+                Dim salePrice As Decimal = 0
                 Dim disc_type As String = discTypeCombo.Text
                 Dim vat As Decimal = Val(vattxt.Text)
 
-                Decimal.TryParse(pricetxt.Text, ppcr)
+                Decimal.TryParse(pricetxt.Text, entryPrice)
                 Decimal.TryParse(item_disc_amt.Text, discnt_Amount)
-                Decimal.TryParse(salesPriceTxt.Text, sleprice)
+                Decimal.TryParse(salesPriceTxt.Text, salePrice)
 
                 If inclusiveTaxPrice_checkbox.Checked Then
 
-                    ppcr = Format(ppcr * (1 + (vat / 100)), DecimalPoint)
+                    entryPrice = Format(entryPrice * (1 + (vat / 100)), DecimalPoint)
 
                     ' Discount amount should also be adjusted for tax
                     If Not disc_type = "%" Then
                         discnt_Amount = Format(discnt_Amount * (1 + (vat / 100)), DecimalPoint)
                     End If
                     ' A sale price is only converted when positive, so an empty box stays empty.
-                    If sleprice > 0 Then
-                        sleprice = Format(sleprice * (1 + (vat / 100)), DecimalPoint)
+                    If salePrice > 0 Then
+                        salePrice = Format(salePrice * (1 + (vat / 100)), DecimalPoint)
                     End If
                 Else
                     ' Exclusive tax: Divide by (1 + tax rate) and adjust discounts too
-                    ppcr = ppcr / (1 + (vat / 100))
+                    entryPrice = entryPrice / (1 + (vat / 100))
                     If Not disc_type = "%" Then
                         discnt_Amount = discnt_Amount / (1 + (vat / 100))
                     End If
-                    If sleprice > 0 Then
-                        sleprice = sleprice / (1 + (vat / 100))
+                    If salePrice > 0 Then
+                        salePrice = salePrice / (1 + (vat / 100))
                     End If
                 End If
 
                 ' Update pricetxt
                 If Not String.IsNullOrEmpty(pricetxt.Text) Then
-                    pricetxt.Text = ppcr
+                    pricetxt.Text = entryPrice
                 End If
 
                 ' Update item_disc_amt
@@ -221,8 +221,8 @@ Partial Public Class voucherForm
                 End If
 
                 ' Update salesPriceTxt
-                If sleprice > 0 Then
-                    salesPriceTxt.Text = sleprice
+                If salePrice > 0 Then
+                    salesPriceTxt.Text = salePrice
                 End If
 
             End If

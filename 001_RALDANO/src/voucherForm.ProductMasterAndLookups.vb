@@ -121,21 +121,21 @@ Partial Public Class voucherForm
 
             Dim ItemId As String = accessMaster.dt.Rows(0)("itemId").ToString()
             ' Val reads only the leading number, so empty or non-numeric text becomes 0.
-            Dim costpricetxt As Decimal = Val(pricetxt.Text)
-            Dim salepricetxt As Decimal = Val(salesPriceTxt.Text)
+            Dim costPrice As Decimal = Val(pricetxt.Text)
+            Dim salePrice As Decimal = Val(salesPriceTxt.Text)
             Dim vatRate As Decimal = Val(vattxt.Text)
 
             If inclusiveTaxPrice_checkbox.Checked AndAlso vatRate > 0 Then
                 ' Prices entered tax-inclusive are stored without VAT, rounded to 5 places. For
                 ' example, 115 at 15% becomes 100.
-                costpricetxt = Math.Round(costpricetxt / (1 + (vatRate / 100)), 5)
-                salepricetxt = Math.Round(salepricetxt / (1 + (vatRate / 100)), 5)
+                costPrice = Math.Round(costPrice / (1 + (vatRate / 100)), 5)
+                salePrice = Math.Round(salePrice / (1 + (vatRate / 100)), 5)
             End If
 
             ' Update
             Dim accessUpdate As New Class1
-            accessUpdate.cmd.Parameters.AddWithValue("@costUpdate", costpricetxt)
-            accessUpdate.cmd.Parameters.AddWithValue("@sale_priceUpdate", salepricetxt)
+            accessUpdate.cmd.Parameters.AddWithValue("@costUpdate", costPrice)
+            accessUpdate.cmd.Parameters.AddWithValue("@sale_priceUpdate", salePrice)
             accessUpdate.cmd.Parameters.AddWithValue("@targetItemId", ItemId)
             ' Quotations never change the stored cost or sale price, though the history row below
             ' is still written.
@@ -208,13 +208,13 @@ Partial Public Class voucherForm
             obj.gettable("select [barcodeAbbreviation] ,[barcodeNumberStart] FROM barcodeNumberSettings where " & GetCompanyBranchFilter("") & " ")
             If obj.dt.Rows.Count > 0 Then
 
-                Dim resultString1 As String = obj.dt.Rows(0)(0).ToString()
+                Dim barcodePrefix As String = obj.dt.Rows(0)(0).ToString()
                 ' Val drops leading zeros, so a stored start of 00120 gives 121, shown directly
                 ' after the abbreviation.
-                Dim resultString2 As String = (Val(obj.dt.Rows(0)(1).ToString()) + 1).ToString()
+                Dim nextBarcodeNumber As String = (Val(obj.dt.Rows(0)(1).ToString()) + 1).ToString()
 
-                ' Concatenate the two result strings
-                Dim barcode_number1 As String = resultString1 & resultString2
+                ' Concatenate the prefix and the next number
+                Dim barcode_number1 As String = barcodePrefix & nextBarcodeNumber
                 barcode_txt.Text = barcode_number1
                 barcode_txt.Enabled = False
                 descrtxt.Focus()
@@ -232,8 +232,8 @@ Partial Public Class voucherForm
             If obj.dt.Rows.Count > 0 Then
 
                 ' Only the numeric part is stored back; the abbreviation is left as it is.
-                Dim resultString2 As String = (Val(obj.dt.Rows(0)(1).ToString()) + 1).ToString()
-                obj.cmd.Parameters.AddWithValue("@barcode", resultString2)
+                Dim nextBarcodeNumber As String = (Val(obj.dt.Rows(0)(1).ToString()) + 1).ToString()
+                obj.cmd.Parameters.AddWithValue("@barcode", nextBarcodeNumber)
                 obj.execon("update [barcodeNumberSettings] set [barcodeNumberStart] = @barcode where " & GetCompanyBranchFilter("") & " ")
 
             End If
@@ -400,8 +400,8 @@ Partial Public Class voucherForm
         End If
     End Sub
     Private Sub inv_recall_msg()
-        Dim valid As Date
-        Dim date1 As Date
+        Dim returnDeadline As Date
+        Dim currentTime As Date
         Dim returnform As New ReturnForm
         returnform.origin_voucherNo = origin_invoice_no.Text
         returnform.inclusiveTaxPrice = inclusiveTaxPrice_checkbox.Checked
@@ -449,13 +449,13 @@ Partial Public Class voucherForm
                 ' kept if it is not midnight.
                 datePart = originalDateTime
             End If
-            date1 = Date.Now
+            currentTime = Date.Now
             ' The return window ends this many hours after the invoice. With an invoice at 10:30
             ' and hours = 48, returns open without a password until 10:30 two days later.
-            valid = datePart.AddHours(hours)
+            returnDeadline = datePart.AddHours(hours)
 
             If hours > 0 Then
-                If date1 > valid Then
+                If currentTime > returnDeadline Then
                     Dim msg As String
                     If language = "AR" Then
                         msg = "عودة البند غير ممكن بعد   " & hours & "   ساعات --- تاريخ الفاتورة :    " & ClassFormControls.FormatLongDateTime(datePart)

@@ -3,15 +3,15 @@ Partial Public Class voucherForm
     Inherits Form
 
     Private Sub getproductsearch()
-        Dim cellWidth As Integer
-        Dim cellTop As Integer
+        Dim popupLeft As Integer
+        Dim popupTop As Integer
         ' The popup's left edge is 200 for Arabic and 20 otherwise. The top is 10 either way.
         If language = "AR" Then
-            cellWidth = 200
-            cellTop = 10
+            popupLeft = 200
+            popupTop = 10
         Else
-            cellWidth = 20
-            cellTop = 10
+            popupLeft = 20
+            popupTop = 10
         End If
         Dim query As String = ""
         ' Single quotes are doubled so the typed text stays inside the quoted SQL literal.
@@ -212,7 +212,7 @@ Partial Public Class voucherForm
                     Next
                 End If
             End If
-            product_grid.Location = New Point(cellWidth, cellTop)
+            product_grid.Location = New Point(popupLeft, popupTop)
             product_grid.Size = New Size(1000, 244)
             product_grid.Visible = True
             product_grid.BringToFront()
