@@ -104,7 +104,7 @@ Partial Public Class voucherForm
         clientSearchbtn.Enabled = False
     End Sub
 
-    Private Sub product_name_txt_KeyDown(sender As Object, e As KeyEventArgs) Handles descrtxt.KeyDown
+    Private Sub descrtxt_KeyDown(sender As Object, e As KeyEventArgs) Handles descrtxt.KeyDown
         Try
             If e.KeyCode = Keys.Down Then
                 ' Down only moves focus when there are visible results to move into.
