@@ -345,14 +345,14 @@ Partial Public Class foodCourt
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj.gettable("SELECT  [voucher_no] ,[clearanceStatus] FROM [reportingClearanceTable]  WHERE  voucher_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and invoicezatcacode ='" & invzatcacode & "' and " & GetCompanyBranchFilter("") & " ")
             If obj.dt.Rows.Count > 0 Then
-                buttondesabl()
+                lockEntryForPrint()
             Else
                 obj.gettable("SELECT   [accountStatus] FROM [transactionVoucher]  WHERE  voucher_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and voucher_type='" & voucherId & "' and [accountStatus]='close' and " & GetCompanyBranchFilter("") & " ")
                 If obj.dt.Rows.Count > 0 Then
-                    buttondesabl()
+                    lockEntryForPrint()
                 Else
                     If return_status = "Returned" Then
-                        buttondesabl()
+                        lockEntryForPrint()
                     Else
                         resetFields()
                     End If
@@ -362,7 +362,7 @@ Partial Public Class foodCourt
         Else
 
             If return_status = "Returned" Then
-                buttondesabl()
+                lockEntryForPrint()
             Else
                 resetFields()
             End If
@@ -371,7 +371,7 @@ Partial Public Class foodCourt
 
     End Sub
 
-    Private Sub buttondesabl()
+    Private Sub lockEntryForPrint()
         ' Discounts and client choice are locked, and the save button becomes a print button.
         disc_from_net_txt.Enabled = False
         disc_from_gross_txt.Enabled = False

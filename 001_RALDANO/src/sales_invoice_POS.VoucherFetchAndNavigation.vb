@@ -426,16 +426,16 @@ Partial Public Class sales_invoice_POS
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj.gettable($"SELECT [voucher_no], [clearanceStatus] FROM [reportingClearanceTable] WHERE voucher_no ='" + invoicenotxt.Text.Replace("'", "''") + "' and invoicezatcacode ='" + invzatcacode + $"' and {GetCompanyBranchFilter("")}")
             If obj.dt.Rows.Count > 0 Then
-                buttondesabl()
+                lockEntryForPrint()
             Else
                 obj.gettable($"SELECT [accountStatus] FROM [transactionVoucher] WHERE voucher_no ='" + invoicenotxt.Text.Replace("'", "''") + "' and voucher_type='" + voucherId + $"' and [accountStatus]='close' and {GetCompanyBranchFilter("")}")
                 If obj.dt.Rows.Count > 0 Then
-                    buttondesabl()
+                    lockEntryForPrint()
                 Else
                     ' checkreturn is only set for a Sales Invoice, so a Credit Note is never
                     ' locked by this test.
                     If checkreturn = "Returned" Then
-                        buttondesabl()
+                        lockEntryForPrint()
                     Else
                         resetFields()
                     End If
@@ -443,7 +443,7 @@ Partial Public Class sales_invoice_POS
             End If
         Else
             If checkreturn = "Returned" Then
-                buttondesabl()
+                lockEntryForPrint()
             Else
                 resetFields()
             End If
@@ -453,7 +453,7 @@ Partial Public Class sales_invoice_POS
     ''' Locks editing and turns the save button into a print button. Nothing here enables the
     ''' controls again.
     ''' </summary>
-    Private Sub buttondesabl()
+    Private Sub lockEntryForPrint()
         Me.DataGridView1.Enabled = False
         Barcode_txt.Enabled = False
         disc_from_net_txt.Enabled = False
