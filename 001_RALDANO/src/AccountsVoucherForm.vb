@@ -11,7 +11,7 @@ Public Class AccountsVoucherForm
     ''' </summary>
     Private obj As New Class1
     Private INV_ABR As String
-    Private ABR As String
+    Private inv_number_part As String
     ''' <summary>
     ''' Holds the counter value plus one. With prefix "R-" and voucher_no_start 41, the next voucher
     ''' shows as "R-42", and updateInv_no then stores 42.
@@ -1127,13 +1127,13 @@ Public Class AccountsVoucherForm
             stringToCleanUp = vouchernotxt.Text
             characterToRemove = INV_ABR
             cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
-            ABR = cleanNumber
+            inv_number_part = cleanNumber
             ' Stepping back stops once the numeric part reaches 0. Replace removes every
             ' occurrence of the prefix from the text, not only a leading one.
-            If ABR <= 0 Then
+            If inv_number_part <= 0 Then
             Else
-                ABR = ABR - 1
-                vouchernotxt.Text = INV_ABR & ABR
+                inv_number_part = inv_number_part - 1
+                vouchernotxt.Text = INV_ABR & inv_number_part
                 A = vouchernotxt.Text
                 getData()
             End If
@@ -1290,14 +1290,14 @@ Public Class AccountsVoucherForm
                 stringToCleanUp = vouchernotxt.Text
                 characterToRemove = INV_ABR
                 cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
-                ABR = cleanNumber
+                inv_number_part = cleanNumber
                 ' voucher_no_start holds the last issued number, so forward stops one past it.
                 ' With start 41, "R-41" steps to "R-42", the number a new voucher would get, where
                 ' getData finds no rows. At "R-42", 42 > 41 and nothing happens.
-                If ABR > obj.dt.Rows(0)(0) Then
+                If inv_number_part > obj.dt.Rows(0)(0) Then
                 Else
-                    ABR = cleanNumber + 1
-                    vouchernotxt.Text = INV_ABR & ABR
+                    inv_number_part = cleanNumber + 1
+                    vouchernotxt.Text = INV_ABR & inv_number_part
                     A = vouchernotxt.Text
                     getData()
                 End If

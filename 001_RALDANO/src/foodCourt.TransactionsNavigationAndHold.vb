@@ -378,15 +378,15 @@ Partial Public Class foodCourt
             stringToCleanUp = invoicenotxt.Text
             characterToRemove = INV_ABR
             cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
-            ABR = cleanNumber
+            inv_number_part = cleanNumber
 
 
             ' Stepping back stops at zero. The prefix is removed and the rest is compared as a
             ' number.
-            If ABR <= 0 Then
+            If inv_number_part <= 0 Then
             Else
-                ABR = ABR - 1
-                invoicenotxt.Text = INV_ABR & ABR
+                inv_number_part = inv_number_part - 1
+                invoicenotxt.Text = INV_ABR & inv_number_part
                 ' A is kept equal to the voucher number about to be loaded.
                 A = invoicenotxt.Text
                 DATA_FETCH("Edit", invoicenotxt.Text)
@@ -413,15 +413,15 @@ Partial Public Class foodCourt
                 stringToCleanUp = invoicenotxt.Text
                 characterToRemove = INV_ABR
                 cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
-                ABR = cleanNumber
+                inv_number_part = cleanNumber
                 ' Moves forward only while the current number is not above voucher_no_start, so
                 ' the last step can land one past it. For example, with a start of 50, moving from
                 ' 50 reaches 51 and then stops.
-                If ABR > obj.dt.Rows(0)(0) Then
+                If inv_number_part > obj.dt.Rows(0)(0) Then
                 Else
 
-                    ABR = cleanNumber + 1
-                    invoicenotxt.Text = INV_ABR & ABR
+                    inv_number_part = cleanNumber + 1
+                    invoicenotxt.Text = INV_ABR & inv_number_part
                     A = invoicenotxt.Text
                     DATA_FETCH("Edit", invoicenotxt.Text)
                 End If

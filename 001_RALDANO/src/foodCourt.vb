@@ -209,7 +209,7 @@ Partial Public Class foodCourt
     Dim InvoiceEditTableName As String
     Dim TransactionEditTableName As String
     Dim Barcode_pic As PictureBox
-    Dim INV_ABR, ABR, stringToCleanUp, characterToRemove, cleanNumber As String
+    Dim INV_ABR, inv_number_part, stringToCleanUp, characterToRemove, cleanNumber As String
     Dim invoiceType As String
     Dim client_id As String
     Dim invzatcacode, tax_id As String

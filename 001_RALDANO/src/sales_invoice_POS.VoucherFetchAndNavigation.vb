@@ -481,11 +481,11 @@ Partial Public Class sales_invoice_POS
             stringToCleanUp = invoicenotxt.Text
             characterToRemove = INV_ABR
             cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
-            ABR = cleanNumber
-            If ABR <= 0 Then
+            inv_number_part = cleanNumber
+            If inv_number_part <= 0 Then
             Else
-                ABR = ABR - 1
-                invoicenotxt.Text = INV_ABR + ABR
+                inv_number_part = inv_number_part - 1
+                invoicenotxt.Text = INV_ABR + inv_number_part
                 DATA_FETCH("Edit", invoicenotxt.Text)
             End If
         Else
@@ -512,11 +512,11 @@ Partial Public Class sales_invoice_POS
                 stringToCleanUp = invoicenotxt.Text
                 characterToRemove = INV_ABR
                 cleanNumber = Replace(stringToCleanUp, characterToRemove, "")
-                ABR = cleanNumber
-                If ABR > obj.dt.Rows(0)(0) Then
+                inv_number_part = cleanNumber
+                If inv_number_part > obj.dt.Rows(0)(0) Then
                 Else
-                    ABR = cleanNumber + 1
-                    invoicenotxt.Text = INV_ABR + ABR
+                    inv_number_part = cleanNumber + 1
+                    invoicenotxt.Text = INV_ABR + inv_number_part
                     DATA_FETCH("Edit", invoicenotxt.Text)
                 End If
             Else

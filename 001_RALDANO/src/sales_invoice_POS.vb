@@ -164,7 +164,7 @@ Partial Public Class sales_invoice_POS
     Private print_copy_str As String
     Private stock_keeping_str As String
     Private INV_ABR As String
-    Private ABR As String
+    Private inv_number_part As String
     Private vat_cgst_Percentage As Decimal
     Private sgst_Percentage As Decimal
     Private igst_Percentage As Decimal
