@@ -23,8 +23,8 @@ deps() {
 }
 
 build() {
-    dotnet build "$top/001_RALDANO/src/RALDANO.vbproj" -nologo -v q
-    dotnet build "$top/002_activator/src/activator.vbproj" -nologo -v q
+    dotnet build "$top/RALDANO/src/RALDANO.vbproj" -nologo -v q
+    dotnet build "$top/activator/src/activator.vbproj" -nologo -v q
     dotnet build "$top/stubs/sqlserver/sqlserver.vbproj" -nologo -v q
 }
 
@@ -89,12 +89,12 @@ test)
     exit "$rc" ;;
 raldano)
     deps; build; services; printer
-    bin="$top/001_RALDANO/src/bin/Debug/net48"; config "$bin"
+    bin="$top/RALDANO/src/bin/Debug/net48"; config "$bin"
     cd "$bin"
     if [ -n "${DISPLAY:-}" ]; then exec mono RALDANO.exe; else exec xvfb-run -a mono RALDANO.exe; fi ;;
 activator)
     deps; build; services
-    bin="$top/002_activator/src/bin/Debug/net48"; config "$bin"
+    bin="$top/activator/src/bin/Debug/net48"; config "$bin"
     cd "$bin"
     if [ -n "${DISPLAY:-}" ]; then exec mono activator.exe; else exec xvfb-run -a mono activator.exe; fi ;;
 *)

@@ -320,7 +320,7 @@ Public Class HrSettingsTests
         Dim here As String = Path.GetDirectoryName(GetType(HrSettingsTests).Assembly.Location)
         Dim exe As String = {Path.Combine(here, "activator.exe"),
                              Path.GetFullPath(Path.Combine(here, "../../../../activator/bin/Debug/net48/activator.exe")),
-                             Path.GetFullPath(Path.Combine(here, "../../../../../002_activator/src/bin/Debug/net48/activator.exe"))}.FirstOrDefault(Function(p) File.Exists(p))
+                             Path.GetFullPath(Path.Combine(here, "../../../../../activator/src/bin/Debug/net48/activator.exe"))}.FirstOrDefault(Function(p) File.Exists(p))
         Assert.True(exe IsNot Nothing, "activator.exe not found from " & here)
 
         Dim saved As New Class1
