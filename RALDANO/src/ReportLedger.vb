@@ -467,8 +467,6 @@ FROM FilteredData
 
         ' The total is this page number plus the pages the remaining rows need, laid out the same
         ' way as the later pages, group headers included.
-        Dim remainIItem As Integer
-        remainIItem = totalItems - transactionItemslimit
         If totalItems > 0 Then
             totalPages = currentPage + CountRemainingPages(currentItemIndex, invoiceFooter)
         Else

@@ -1,4 +1,4 @@
-﻿Public Class werehouse
+Public Class werehouse
     ''' <summary>
     ''' One shared helper runs every query, and each gettable call replaces obj.dt, so read the rows
     ''' before issuing the next query.
