@@ -1,4 +1,4 @@
-﻿Imports Npgsql
+Imports Npgsql
 
 Public Class location_master
     Dim obj As New Class1
