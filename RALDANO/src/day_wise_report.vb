@@ -8,11 +8,6 @@ Public Class day_wise_report
     Sub reportshow()
         Try
             Dim rptCryDoc As New ReportDocument
-            Dim myTables As Tables
-            Dim myTable As Table
-            Dim myTableLogonInfos As New TableLogOnInfos
-            Dim myTableLogonInfo As New TableLogOnInfo
-            Dim myConnectionInfo As New ConnectionInfo
 
             If sales_rad.Checked = True Then
                 If day_rad.Checked = True Then
