@@ -30,11 +30,6 @@ Public Class Deleted_sales_invoice_rpt
         Try
             Dim MyReportDocument As New ReportDocument()
 
-            ' Prepare Crystal Report Connection Info 
-            Dim MyTableLogOnInfos As New TableLogOnInfos()
-            Dim MyTableLogOnInfo As New TableLogOnInfo()
-            Dim MyConnectionInfo As New ConnectionInfo
-
             ' Load the Crystal Report 
             If (inventory_management.ToolStripStatusLabel5.Text = "AR") Then
                 ' Arabic layout only when the main window's status label reads exactly "AR"; any
@@ -71,11 +66,6 @@ Public Class Deleted_sales_invoice_rpt
 
         Try
             Dim MyReportDocument As New ReportDocument()
-
-            ' Prepare Crystal Report Connection Info 
-            Dim MyTableLogOnInfos As New TableLogOnInfos()
-            Dim MyTableLogOnInfo As New TableLogOnInfo()
-            Dim MyConnectionInfo As New ConnectionInfo
 
             ' Load the Crystal Report 
             If (inventory_management.ToolStripStatusLabel5.Text = "AR") Then
