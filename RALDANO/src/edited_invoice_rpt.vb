@@ -28,14 +28,6 @@ Public Class edited_invoice_rpt
         Try
 
             Dim report1 As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim Tables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim Table As CrystalDecisions.CrystalReports.Engine.Table
-
-            Dim crtableLogoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-
-            Dim crtableLogoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-
-            Dim crConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
 
             ' Only "AR" loads the Arabic layout. Any other value loads English.
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
@@ -70,14 +62,6 @@ Public Class edited_invoice_rpt
         Try
 
             Dim report1 As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim Tables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim Table As CrystalDecisions.CrystalReports.Engine.Table
-
-            Dim crtableLogoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-
-            Dim crtableLogoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-
-            Dim crConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
 
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
                 report1.Load(Application.StartupPath & "\reports\Deleted_purchase_invoice_AR.rpt")
