@@ -65,11 +65,6 @@ Public Class Expire_rpt
             End If
 
             Dim cryRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim crtableLogoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim crtableLogoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim CrConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
-            Dim CrTables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim CrTable As CrystalDecisions.CrystalReports.Engine.Table
 
 
             If language = "AR" Or inventory_management.ToolStripStatusLabel5.Text = "AR" Then
