@@ -66,11 +66,6 @@ Public Class ExpiryDateRpt
 
             ' Create CrystalReport object references
             Dim rptobj As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim crtableLogoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim crtableLogoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim crConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
-            Dim CrTables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim CrTable As CrystalDecisions.CrystalReports.Engine.Table
 
             ' Load report file
             If language = "AR" Then
