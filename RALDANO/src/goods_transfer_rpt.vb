@@ -119,9 +119,6 @@ Public Class goods_transfer_rpt
     Public Sub reportshow()
         Try
             Dim mrd As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim myTableLogOnInfos As CrystalDecisions.Shared.TableLogOnInfos = New CrystalDecisions.Shared.TableLogOnInfos
-            Dim myTableLogOnInfo As CrystalDecisions.Shared.TableLogOnInfo = New CrystalDecisions.Shared.TableLogOnInfo
-            Dim myConnectionInfo As CrystalDecisions.Shared.ConnectionInfo = New CrystalDecisions.Shared.ConnectionInfo
 
             ' The same report file is loaded in either language.
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
