@@ -10,11 +10,6 @@ Public Class day_book_rpt
     Public Sub reportshow()
         Try
             Dim rptDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim tables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim table As CrystalDecisions.CrystalReports.Engine.Table
-            Dim logoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim logoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim connectioninfo As New CrystalDecisions.Shared.ConnectionInfo
             If (RadioButton1.Checked = True) Then
                 If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
                     rptDoc.Load(Application.StartupPath & "\reports\Day_Book_AR.rpt")
