@@ -404,9 +404,6 @@ Public Class daybook
     Public Sub reportshow()
         Try
             Dim report As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim logoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim logoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim ConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
 
 
             ' report1 and report2 share the _1 layout; report3 uses the _2 ledger layout.
