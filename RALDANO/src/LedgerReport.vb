@@ -232,9 +232,6 @@ Public Class LedgerReport
     Sub reportshow()
         Try
             Dim objrep As New ReportDocument()
-            Dim TableLogOnInfos As TableLogOnInfos = New TableLogOnInfos()
-            Dim TableLogOnInfo As TableLogOnInfo = New TableLogOnInfo()
-            Dim ConnectionInfo As ConnectionInfo = New ConnectionInfo()
 
             If format1_comb.Checked = True Then
                 If language = "AR" Then
