@@ -293,9 +293,6 @@ Public Class foudcourt_voucher_reports
             ' On this path summary_A4_rad is always checked, because the other modes returned
             ' above.
             Dim crReport = New ReportDocument()
-            Dim crtableLogoninfos = New TableLogOnInfos()
-            Dim crtableLogoninfo = New TableLogOnInfo()
-            Dim crConnectionInfo = New ConnectionInfo()
             If language = "AR" Then
 
 
