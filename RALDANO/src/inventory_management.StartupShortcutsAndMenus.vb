@@ -368,11 +368,6 @@ Partial Public Class inventory_management
     Private Sub CategoryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CategoryToolStripMenuItem.Click
         Try
             Dim rptDoc As ReportDocument
-            Dim crConnInfo As New ConnectionInfo()
-            Dim crTabless As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim crTables As CrystalDecisions.CrystalReports.Engine.Table
-            Dim crtableLogoninfos As New TableLogOnInfos()
-            Dim crtableLogoninfo As New TableLogOnInfo()
 
             rptDoc = New ReportDocument
             rptDoc.Load(Application.StartupPath & "\reports\Category.rpt")
@@ -482,11 +477,6 @@ Partial Public Class inventory_management
     Private Sub UserMasterToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles UserMasterToolStripMenuItem1.Click
         Try
             Dim rptDoc As ReportDocument
-            Dim crConnInfo As New ConnectionInfo()
-            Dim crTabless As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim crTables As CrystalDecisions.CrystalReports.Engine.Table
-            Dim crtableLogoninfos As New TableLogOnInfos()
-            Dim crtableLogoninfo As New TableLogOnInfo()
 
             rptDoc = New ReportDocument
             rptDoc.Load(Application.StartupPath & "\reports\User_master.rpt")
