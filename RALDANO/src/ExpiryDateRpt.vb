@@ -93,7 +93,7 @@ Public Class ExpiryDateRpt
         End Try
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
+    Private Sub exitbtn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
         Close()
     End Sub
 
