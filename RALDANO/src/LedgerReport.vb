@@ -312,11 +312,11 @@ Public Class LedgerReport
             itemgrid.DataSource = Nothing
             Exit Sub
         End If
-        getproductsearch()
+        getledgersearch()
 
     End Sub
 
-    Private Sub getproductsearch()
+    Private Sub getledgersearch()
         Dim query As String = ""
         Dim searchText As String = ledger_name_txt.Text.Trim()
         ' Quotes are doubled for the SQL literal, while % and _ typed by the user still act as
