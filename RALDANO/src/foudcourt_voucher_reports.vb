@@ -125,7 +125,7 @@ Public Class foudcourt_voucher_reports
 
             End If
 
-            ' Runs before the default mode is checked. ClearAndDisableFields keeps username_txt
+            ' Runs before the default mode is checked. ClearAndEnableFields keeps username_txt
             ' disabled for "deny" and "read", so the read-only lock set here survives mode changes.
             LoadPermission()
 
@@ -357,34 +357,34 @@ Public Class foudcourt_voucher_reports
 
             Dim fromDateStr As String = ClassFormControls.FormatCrystalReportsDate(fromdate.Value)
             Dim toDateStr As String = ClassFormControls.FormatCrystalReportsDate(todate.Value)
-            Dim DateStr As String
+            Dim selectionFormula As String
             ' Date() drops the time part, so both ends are whole days. From 01/03 to 01/03
             ' includes every voucher of that day.
-            DateStr = "Date({voucher_invoice_view.date}) >= Date(" & fromDateStr & ") and Date({voucher_invoice_view.date}) <= Date(" & toDateStr & ")"
+            selectionFormula = "Date({voucher_invoice_view.date}) >= Date(" & fromDateStr & ") and Date({voucher_invoice_view.date}) <= Date(" & toDateStr & ")"
 
             ' "No" restricts to company and branch. Any other value restricts to company only, so
             ' branches share data. Val gives 0 for a non-numeric id.
             If DataSharing = "No" Then
                 ' Quotes are doubled so the name stays inside the Crystal string literal.
-                DateStr = DateStr & " and {voucher_invoice_view.company} = " & Val(CompanyId) & "  and {voucher_invoice_view.branch} = " & Val(BranchId) & " and  {voucher_invoice_view.voucherName} = '" & If(report_VoucherName, "").Replace("'", "''") & "'"
+                selectionFormula = selectionFormula & " and {voucher_invoice_view.company} = " & Val(CompanyId) & "  and {voucher_invoice_view.branch} = " & Val(BranchId) & " and  {voucher_invoice_view.voucherName} = '" & If(report_VoucherName, "").Replace("'", "''") & "'"
             Else
-                DateStr = DateStr & " and {voucher_invoice_view.company} = " & Val(CompanyId) & " and  {voucher_invoice_view.voucherName} = '" & If(report_VoucherName, "").Replace("'", "''") & "'"
+                selectionFormula = selectionFormula & " and {voucher_invoice_view.company} = " & Val(CompanyId) & " and  {voucher_invoice_view.voucherName} = '" & If(report_VoucherName, "").Replace("'", "''") & "'"
             End If
 
 
             If invnotxt.Text <> "" Then
-                DateStr = DateStr & " and {voucher_invoice_view.voucher_no} = '" & invnotxt.Text.Replace("'", "''") & "' "
+                selectionFormula = selectionFormula & " and {voucher_invoice_view.voucher_no} = '" & invnotxt.Text.Replace("'", "''") & "' "
             End If
 
             If username_txt.Text <> "" Then
-                DateStr = DateStr & " and {user_master.Username} = '" & username_txt.Text.Replace("'", "''") & "' "
+                selectionFormula = selectionFormula & " and {user_master.Username} = '" & username_txt.Text.Replace("'", "''") & "' "
             End If
 
             If paytypecomb.Text <> "" Then
                 If language = "AR" Then
-                    DateStr = DateStr & " and {voucher_payment_details.payment_type_name} = '" & paytypecomb.Text.Replace("'", "''") & "' "
+                    selectionFormula = selectionFormula & " and {voucher_payment_details.payment_type_name} = '" & paytypecomb.Text.Replace("'", "''") & "' "
                 Else
-                    DateStr = DateStr & " and {voucher_payment_details.payment_type_name} = '" & paytypecomb.Text.Replace("'", "''") & "' "
+                    selectionFormula = selectionFormula & " and {voucher_payment_details.payment_type_name} = '" & paytypecomb.Text.Replace("'", "''") & "' "
                 End If
             End If
 
@@ -393,14 +393,14 @@ Public Class foudcourt_voucher_reports
             ' IsNumeric guards CInt. A value such as "12" adds "{voucher_invoice_view.client} =
             ' 12".
             If IsNumeric(ledgerIdtxt.Text) Then
-                DateStr = DateStr & " AND {voucher_invoice_view.client} = " & CInt(ledgerIdtxt.Text)
+                selectionFormula = selectionFormula & " AND {voucher_invoice_view.client} = " & CInt(ledgerIdtxt.Text)
             End If
 
             If foodtypecomp.Text <> "" Then
                 If language = "AR" Then
-                    DateStr = DateStr & " and {Item_group_master.Group_name_ar} = '" & foodtypecomp.Text.Replace("'", "''") & "' "
+                    selectionFormula = selectionFormula & " and {Item_group_master.Group_name_ar} = '" & foodtypecomp.Text.Replace("'", "''") & "' "
                 Else
-                    DateStr = DateStr & " and {Item_group_master.Group_name_en} = '" & foodtypecomp.Text.Replace("'", "''") & "' "
+                    selectionFormula = selectionFormula & " and {Item_group_master.Group_name_en} = '" & foodtypecomp.Text.Replace("'", "''") & "' "
 
                 End If
             End If
@@ -408,11 +408,11 @@ Public Class foudcourt_voucher_reports
             ' itemidTxt is only filled from item_master Ids. If it ever held a non-integer, CInt
             ' would raise and the outer handler would show the error box.
             If itemidTxt.Text <> "" Then
-                DateStr = DateStr & " and {item_master.Id} =" & CInt(itemidTxt.Text)
+                selectionFormula = selectionFormula & " and {item_master.Id} =" & CInt(itemidTxt.Text)
             End If
 
 
-            report.CrystalReportViewer1.SelectionFormula = DateStr
+            report.CrystalReportViewer1.SelectionFormula = selectionFormula
 
             reportshow()
         Catch ex As Exception
@@ -474,7 +474,7 @@ Public Class foudcourt_voucher_reports
     ''' <summary>
     ''' Same scheme as Foodtxt_SelectedIndexChanged, for the customer ledger.
     ''' </summary>
-    Private Sub customercomp_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ledger_name_txt.SelectedIndexChanged
+    Private Sub ledger_name_txt_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ledger_name_txt.SelectedIndexChanged
         Try
             ' Handle ledger selection from combo box
             If ledger_name_txt.SelectedIndex >= 0 AndAlso ledger_name_txt.SelectedValue IsNot Nothing Then
@@ -522,7 +522,7 @@ Public Class foudcourt_voucher_reports
         End If
     End Sub
 
-    Private Sub customercomp_TextChanged(sender As Object, e As EventArgs) Handles ledger_name_txt.TextChanged
+    Private Sub ledger_name_txt_TextChanged(sender As Object, e As EventArgs) Handles ledger_name_txt.TextChanged
         ' This event handles when user types directly in the combo box
         If String.IsNullOrWhiteSpace(ledger_name_txt.Text) Then
             ledgerIdtxt.Text = ""
@@ -532,7 +532,7 @@ Public Class foudcourt_voucher_reports
     Private Sub detail_1_rad_CheckedChanged(sender As Object, e As EventArgs) Handles detail_1_rad.CheckedChanged
         If detail_1_rad.Checked Then
             ' Clear and enable necessary fields for detail view
-            ClearAndDisableFields()
+            ClearAndEnableFields()
             ledgerIdtxt.Enabled = True
             ledger_name_txt.Enabled = True
 
@@ -543,7 +543,7 @@ Public Class foudcourt_voucher_reports
     Private Sub detail_2_rad_CheckedChanged(sender As Object, e As EventArgs) Handles detail_2_rad.CheckedChanged
         If detail_2_rad.Checked Then
             ' Clear fields related to detail_2
-            ClearAndDisableFields()
+            ClearAndEnableFields()
             ledgerIdtxt.Enabled = True
             ledger_name_txt.Enabled = True
 
@@ -558,7 +558,7 @@ Public Class foudcourt_voucher_reports
 
         If sumryradbtn.Checked Then
             ' Clear fields related to sumryradbtn
-            ClearAndDisableFields()
+            ClearAndEnableFields()
             foodtypecomp.Enabled = False
             Foodtxt.Enabled = False
 
@@ -569,19 +569,19 @@ Public Class foudcourt_voucher_reports
     Private Sub summary_A4_rad_CheckedChanged(sender As Object, e As EventArgs) Handles summary_A4_rad.CheckedChanged
         If summary_A4_rad.Checked Then
             ' Clear fields related to summary_A4_rad
-            ClearAndDisableFields()
+            ClearAndEnableFields()
             foodtypecomp.Enabled = False
             Foodtxt.Enabled = False
         End If
     End Sub
 
     ''' <summary>
-    ''' Despite the name, this re-enables every filter control, and username_txt unless the
+    ''' This re-enables every filter control, and username_txt unless the
     ''' permission is "deny" or "read". Each mode
     ''' handler then disables what it does not use. The customer combo keeps its text while
     ''' ledgerIdtxt is cleared, so no customer filter applies until a customer is picked again.
     ''' </summary>
-    Private Sub ClearAndDisableFields()
+    Private Sub ClearAndEnableFields()
         ' Clears ID fields
         ledgerIdtxt.Clear()
         itemidTxt.Clear()
@@ -609,7 +609,7 @@ Public Class foudcourt_voucher_reports
     Private Sub GroupWiseRpt_Rad_CheckedChanged(sender As Object, e As EventArgs) Handles GroupWiseRpt_Rad.CheckedChanged
         If GroupWiseRpt_Rad.Checked Then
             ' Clear fields related to GroupWiseRpt_Rad
-            ClearAndDisableFields()
+            ClearAndEnableFields()
             invnotxt.Enabled = False
             paytypecomb.Enabled = False
             username_txt.Enabled = False
