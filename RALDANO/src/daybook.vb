@@ -547,9 +547,9 @@ Public Class daybook
             Dim datebanktxt As String = ""
             Dim datecashtxt As String = ""
             Dim dateonlinetxt As String = ""
-            Dim cashintxt As Decimal = 0D
-            Dim bankaccounttxt As Decimal = 0D
-            Dim onlinecredittxt As Decimal = 0D
+            Dim cashInHandAmount As Decimal = 0D
+            Dim bankAccountsAmount As Decimal = 0D
+            Dim creditTotalAmount As Decimal = 0D
             Dim startYheight As Integer = 10
 
             ' This first pass only reserves space. y moves 30 after the Arabic name and 20 after
@@ -782,14 +782,14 @@ Public Class daybook
             y += 20
 
             ' declare cash in bank label 
-            bankaccounttxt = Format(Val(BankAccountstxt.Text), "0.00")
+            bankAccountsAmount = Format(Val(BankAccountstxt.Text), "0.00")
             ' Bank, cash and total come from the on-screen textboxes, so the receipt repeats the
             ' totals of the last load.
-            e.Graphics.DrawString("Cash in Bank : " & bankaccounttxt, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 285, y, rightAlignFormat)
+            e.Graphics.DrawString("Cash in Bank : " & bankAccountsAmount, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 285, y, rightAlignFormat)
             y += 20
             ' declare cash in hand label 
-            cashintxt = Format(Val(cashinhand_txt.Text), "0.00")
-            e.Graphics.DrawString("Cash in Hand : " & cashintxt, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 285, y, rightAlignFormat)
+            cashInHandAmount = Format(Val(cashinhand_txt.Text), "0.00")
+            e.Graphics.DrawString("Cash in Hand : " & cashInHandAmount, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 285, y, rightAlignFormat)
             y += 20
 
 
@@ -845,9 +845,9 @@ Public Class daybook
             Dim datebanktxt As String = ""
             Dim datecashtxt As String = ""
             Dim dateonlinetxt As String = ""
-            Dim cashintxt As Decimal = 0D
-            Dim bankaccounttxt As Decimal = 0D
-            Dim onlinecredittxt As Decimal = 0D
+            Dim cashInHandAmount As Decimal = 0D
+            Dim bankAccountsAmount As Decimal = 0D
+            Dim creditTotalAmount As Decimal = 0D
             Dim startYheight As Integer = 10
 
             y = startYheight
@@ -1068,18 +1068,18 @@ Public Class daybook
             y += 20
 
             ' declare cash in bank label 
-            bankaccounttxt = Format(Val(BankAccountstxt.Text), "0.00")
+            bankAccountsAmount = Format(Val(BankAccountstxt.Text), "0.00")
             ' The label ends at 150, the colon at 60 and the value at 50.
             e.Graphics.DrawString("النقود في البنك ", New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 150, y, rightAlignFormat)
             e.Graphics.DrawString(":", New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 60, y, rightAlignFormat)
-            e.Graphics.DrawString(bankaccounttxt, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 50, y, rightAlignFormat)
+            e.Graphics.DrawString(bankAccountsAmount, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 50, y, rightAlignFormat)
 
             ' declare cash in hand label 
             y += 20
-            cashintxt = Format(Val(cashinhand_txt.Text), "0.00")
+            cashInHandAmount = Format(Val(cashinhand_txt.Text), "0.00")
             e.Graphics.DrawString("نقد في اليد", New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 150, y, rightAlignFormat)
             e.Graphics.DrawString(":", New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 60, y, rightAlignFormat)
-            e.Graphics.DrawString(cashintxt, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 50, y, rightAlignFormat)
+            e.Graphics.DrawString(cashInHandAmount, New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 50, y, rightAlignFormat)
             y += 20
             Dim sumNew As String = Format(Val(totalAmountTxt.Text), "0.00")
             e.Graphics.DrawString("المجموع", New Font("arial", 9, Drawing.FontStyle.Bold), Drawing.Brushes.Black, 150, y, rightAlignFormat)
@@ -1475,9 +1475,9 @@ Public Class daybook
             Dim datecashtxt As String = ""
             Dim dateonlinetxt As String = ""
 
-            Dim cashintxt As Decimal = 0D
-            Dim bankaccounttxt As Decimal = 0D
-            Dim onlinecredittxt As Decimal = 0D
+            Dim cashInHandAmount As Decimal = 0D
+            Dim bankAccountsAmount As Decimal = 0D
+            Dim creditTotalAmount As Decimal = 0D
 
             Dim startYheight As Integer = 10
             y = startYheight
@@ -1707,25 +1707,25 @@ Public Class daybook
 
             y += 20
 
-            cashintxt = Format(Val(cashinhand_txt.Text), "0.00")
-            bankaccounttxt = Format(Val(BankAccountstxt.Text), "0.00")
-            onlinecredittxt = Format(Val(CredittotalTxt.Text), "0.00")
+            cashInHandAmount = Format(Val(cashinhand_txt.Text), "0.00")
+            bankAccountsAmount = Format(Val(BankAccountstxt.Text), "0.00")
+            creditTotalAmount = Format(Val(CredittotalTxt.Text), "0.00")
 
             e.Graphics.DrawString(Cash1, body_font, Drawing.Brushes.Black, x1__, y, rightAlignFormat)
             e.Graphics.DrawString(":", body_font, Drawing.Brushes.Black, x2__, y, rightAlignFormat)
-            e.Graphics.DrawString(cashintxt, body_font, Drawing.Brushes.Black, x3__, y, rightAlignFormat)
+            e.Graphics.DrawString(cashInHandAmount, body_font, Drawing.Brushes.Black, x3__, y, rightAlignFormat)
 
 
             y += 20
             e.Graphics.DrawString(Bank, body_font, Drawing.Brushes.Black, x1__, y, rightAlignFormat)
             e.Graphics.DrawString(":", body_font, Drawing.Brushes.Black, x2__, y, rightAlignFormat)
-            e.Graphics.DrawString(bankaccounttxt, body_font, Drawing.Brushes.Black, x3__, y, rightAlignFormat)
+            e.Graphics.DrawString(bankAccountsAmount, body_font, Drawing.Brushes.Black, x3__, y, rightAlignFormat)
 
 
             y += 20
             e.Graphics.DrawString(Credit, body_font, Drawing.Brushes.Black, x1__, y, rightAlignFormat)
             e.Graphics.DrawString(":", body_font, Drawing.Brushes.Black, x2__, y, rightAlignFormat)
-            e.Graphics.DrawString(onlinecredittxt, body_font, Drawing.Brushes.Black, x3__, y, rightAlignFormat)
+            e.Graphics.DrawString(creditTotalAmount, body_font, Drawing.Brushes.Black, x3__, y, rightAlignFormat)
 
             y += 20
             Dim sumNew As String
@@ -2378,14 +2378,14 @@ INNER JOIN [user_master] AS c
 
                 ' Calculate totals
                 For i As Integer = 0 To productDataGrid.Rows.Count() - 1
-                    Dim debObj As Decimal = 0D
-                    Dim cretObj As Decimal = 0D
-                    If Decimal.TryParse(productDataGrid.Rows(i).Cells(4).Value.ToString(), debObj) Then
-                        totaldebitamount += debObj
+                    Dim debitValue As Decimal = 0D
+                    Dim creditValue As Decimal = 0D
+                    If Decimal.TryParse(productDataGrid.Rows(i).Cells(4).Value.ToString(), debitValue) Then
+                        totaldebitamount += debitValue
                     End If
 
-                    If Decimal.TryParse(productDataGrid.Rows(i).Cells(5).Value.ToString(), cretObj) Then
-                        total_credit_amount += cretObj
+                    If Decimal.TryParse(productDataGrid.Rows(i).Cells(5).Value.ToString(), creditValue) Then
+                        total_credit_amount += creditValue
                     End If
 
                 Next
