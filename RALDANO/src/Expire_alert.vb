@@ -6,8 +6,8 @@ Public Class expire_alert
     Public ar_cultur As System.Globalization.CultureInfo = New Globalization.CultureInfo("ar-sa")
     Public en_cultur As System.Globalization.CultureInfo = New Globalization.CultureInfo("en-gb")
 
-    Dim from_date_str As Date
-    Dim to_date_str As Date
+    Dim from_date As Date
+    Dim to_date As Date
 
     Private UserId As String
     Private username As String
@@ -66,25 +66,25 @@ Public Class expire_alert
             Dim int_date As Date = DateTimePicker1.Value.Date
             Dim st_date As Date = Trim(int_date.ToString)
             If System.Threading.Thread.CurrentThread.CurrentCulture.TwoLetterISOLanguageName = "ar" Then
-                from_date_str = st_date
+                from_date = st_date
             Else
-                from_date_str = st_date.ToString("yyyy-MM-dd", en_cultur)
+                from_date = st_date.ToString("yyyy-MM-dd", en_cultur)
 
             End If
 
-            obj.cmd.Parameters.AddWithValue("@fromDate", from_date_str)
+            obj.cmd.Parameters.AddWithValue("@fromDate", from_date)
 
 
             int_date = DateTimePicker2.Value.Date
             Dim en_date As Date = Trim(int_date.ToString)
             If System.Threading.Thread.CurrentThread.CurrentCulture.TwoLetterISOLanguageName = "ar" Then
-                to_date_str = en_date
+                to_date = en_date
             Else
-                to_date_str = en_date.ToString("yyyy-MM-dd", en_cultur)
+                to_date = en_date.ToString("yyyy-MM-dd", en_cultur)
 
             End If
 
-            obj.cmd.Parameters.AddWithValue("@toDate", to_date_str)
+            obj.cmd.Parameters.AddWithValue("@toDate", to_date)
             ' The names come from the AR or EN columns depending on the main form's status label.
             ' Date formatting depends on the thread culture instead, so the two can differ.
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
@@ -119,12 +119,12 @@ Public Class expire_alert
 
 
             If System.Threading.Thread.CurrentThread.CurrentCulture.TwoLetterISOLanguageName = "ar" Then
-                to_date_str = En_date
+                to_date = En_date
             Else
-                to_date_str = En_date.ToString("yyyy-MM-dd", en_cultur)
+                to_date = En_date.ToString("yyyy-MM-dd", en_cultur)
 
             End If
-            obj.cmd.Parameters.AddWithValue("@toDate", to_date_str)
+            obj.cmd.Parameters.AddWithValue("@toDate", to_date)
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
                 If Barcode_txt.Text = "" Then
                     ' Rows with an empty exp_date are left out here; the date-range queries need
@@ -150,10 +150,10 @@ Public Class expire_alert
         If obj.dt.Rows.Count > 0 Then
             For p = 0 To obj.dt.Rows.Count - 1
 
-                Dim sku_qty As String
-                Dim p_sku_qty As String
-                Dim s_sku_qty As String
-                Dim d_sku_qty As String
+                Dim purchase_qty As String
+                Dim sales_qty As String
+                Dim damage_qty As String
+                Dim stock_qty As String
                 ' Column 6 is the conversion value. When it is above 1, each quantity is shown as
                 ' two values joined by "/". For example, P_sku_qty 3 and P_upc_qty 5 show as
                 ' "3/5". Otherwise only the first value of each pair is shown.
@@ -161,17 +161,16 @@ Public Class expire_alert
 
 
                     ' The four strings fill the purchase, sales, damage and stock columns in that
-                    ' order. Their names do not match those columns: sku_qty holds the P pair and
-                    ' p_sku_qty holds the S pair.
-                    sku_qty = obj.dt.Rows(p)(7).ToString & "/" & obj.dt.Rows(p)(8).ToString
-                    p_sku_qty = obj.dt.Rows(p)(9).ToString & "/" & obj.dt.Rows(p)(10).ToString
-                    s_sku_qty = obj.dt.Rows(p)(11).ToString & "/" & obj.dt.Rows(p)(12).ToString
-                    d_sku_qty = obj.dt.Rows(p)(13).ToString & "/" & obj.dt.Rows(p)(14).ToString
+                    ' order.
+                    purchase_qty = obj.dt.Rows(p)(7).ToString & "/" & obj.dt.Rows(p)(8).ToString
+                    sales_qty = obj.dt.Rows(p)(9).ToString & "/" & obj.dt.Rows(p)(10).ToString
+                    damage_qty = obj.dt.Rows(p)(11).ToString & "/" & obj.dt.Rows(p)(12).ToString
+                    stock_qty = obj.dt.Rows(p)(13).ToString & "/" & obj.dt.Rows(p)(14).ToString
                 Else
-                    sku_qty = obj.dt.Rows(p)(7).ToString
-                    p_sku_qty = obj.dt.Rows(p)(9).ToString
-                    s_sku_qty = obj.dt.Rows(p)(11).ToString
-                    d_sku_qty = obj.dt.Rows(p)(13).ToString
+                    purchase_qty = obj.dt.Rows(p)(7).ToString
+                    sales_qty = obj.dt.Rows(p)(9).ToString
+                    damage_qty = obj.dt.Rows(p)(11).ToString
+                    stock_qty = obj.dt.Rows(p)(13).ToString
                 End If
 
                 Dim st_date As String
@@ -187,7 +186,7 @@ Public Class expire_alert
 
                 ' Values must follow the order of the eleven designer columns, barcode through
                 ' Stock.
-                DataGridView1.Rows.Add(obj.dt.Rows(p)(0).ToString(), obj.dt.Rows(p)(1).ToString(), obj.dt.Rows(p)(2).ToString(), obj.dt.Rows(p)(3).ToString(), st_date, obj.dt.Rows(p)(5).ToString(), obj.dt.Rows(p)(6).ToString(), sku_qty, p_sku_qty, s_sku_qty, d_sku_qty)
+                DataGridView1.Rows.Add(obj.dt.Rows(p)(0).ToString(), obj.dt.Rows(p)(1).ToString(), obj.dt.Rows(p)(2).ToString(), obj.dt.Rows(p)(3).ToString(), st_date, obj.dt.Rows(p)(5).ToString(), obj.dt.Rows(p)(6).ToString(), purchase_qty, sales_qty, damage_qty, stock_qty)
 
 
                 Dim today_date As Date = Today.Date
