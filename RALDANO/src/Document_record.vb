@@ -31,7 +31,7 @@ Public Class Document_record
     ''' </summary>
     Dim isLoadingOwners As Boolean = False
     ''' <summary>
-    ''' 0 means the next save inserts; a positive value is the Id that save10 updates instead.
+    ''' 0 means the next save inserts; a positive value is the Id that saveDocument updates instead.
     ''' </summary>
     Dim editingDocId As Integer = 0
     ''' <summary>
@@ -137,7 +137,7 @@ Public Class Document_record
             ' getdata runs before partial_clear so it still sees the selected owner; partial_clear
             ' keeps the owner and radio choice, so the next document can be entered for the same
             ' owner.
-            save10()
+            saveDocument()
             DataGridView1.Rows.Clear()
             getdata()
             partial_clear()
@@ -151,7 +151,7 @@ Public Class Document_record
     ''' same owner and number in the current scope and inserts a new one, so adding acts as
     ''' replace-by-owner-and-number and the replaced document gets a new Id.
     ''' </summary>
-    Public Sub save10()
+    Public Sub saveDocument()
         Try
             Dim isCompany As Boolean = company_rad.Checked
             Dim empId As Integer = If(isCompany, 0, GetSelectedOwnerId())
@@ -225,7 +225,7 @@ Public Class Document_record
             ' With no file, the insert leaves the file columns out; otherwise the bytes go into
             ' ImageData.
             If String.IsNullOrEmpty(selectedPath) Then
-                save11()
+                insertWithoutFile()
             Else
                 Dim fileExt As String = System.IO.Path.GetExtension(selectedPath)
                 upLoadImageOrFile(selectedPath, fileExt)
@@ -265,7 +265,7 @@ Public Class Document_record
     ''' Insert without an attachment; it uses the same column values as upLoadImageOrFile apart from
     ''' the file columns.
     ''' </summary>
-    Public Sub save11()
+    Public Sub insertWithoutFile()
         Try
             Dim empIdParam As Object = If(company_rad.Checked, CType(DBNull.Value, Object), CType(GetSelectedOwnerId(), Object))
             Dim sSave_str As String = "INSERT INTO [document_record] ([company], [branch], [employee_id], [document_name], [number], [expire], [alert_days], [hijri_date], [status], [username], [editeddate], [date]) VALUES (@company, @branch, @employee_id, @doc_name, @doc_no, @expire, @alert_days, @hijri_date, @status, @username, GETDATE(), GETDATE())"
@@ -649,7 +649,7 @@ Public Class Document_record
                     ' Setting the picker above has already refilled hijri_date_txt through
                     ' ValueChanged; this line runs afterwards so the stored Hijri text wins.
                     hijri_date_txt.Text = r("hijri_date").ToString()
-                    ' An empty path makes save10 keep the stored attachment.
+                    ' An empty path makes saveDocument keep the stored attachment.
                     txtFileToUpload.Text = ""
                     doc_name_comb.Focus()
                 End If
