@@ -12,11 +12,11 @@ Partial Public Class InvoiceFormat_settings
             "Are you sure you want to reset font settings to defaults? Current settings will be replaced.")
         If MessageBox.Show(confirmText, "Confirm Reset", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Try
-                Dim isCloud = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
+                Dim isDefaultServer = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
                 Dim selectedVoucherId As Integer = GetSelectedVoucherId()
 
                 obj.cmd.Parameters.Clear()
-                If isCloud Then
+                If isDefaultServer Then
                     obj.cmd.Parameters.AddWithValue("@company", CompanyId)
                     obj.cmd.Parameters.AddWithValue("@branch", BranchId)
                     obj.cmd.Parameters.AddWithValue("@voucher_name", If(selectedVoucherId <= 0, DBNull.Value, CType(selectedVoucherId, Object)))
@@ -162,11 +162,11 @@ Partial Public Class InvoiceFormat_settings
                                         String.Format("هل أنت متأكد من حذف إعدادات الخط للحقل ({0})؟", fieldName),
                                         String.Format("Are you sure you want to delete font settings for '{0}'?", fieldName))
                                 If MessageBox.Show(confirmText, "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-                                    Dim isCloud = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
+                                    Dim isDefaultServer = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
                                     Dim selectedVoucherId As Integer = GetSelectedVoucherId()
 
                                     obj.cmd.Parameters.Clear()
-                                    If isCloud Then
+                                    If isDefaultServer Then
                                         obj.cmd.Parameters.AddWithValue("@company", CompanyId)
                                         obj.cmd.Parameters.AddWithValue("@branch", BranchId)
                                         obj.cmd.Parameters.AddWithValue("@field_name", fieldName)

@@ -24,7 +24,7 @@ Partial Public Class InvoiceFormat_settings
 
 
             ' Load saved font settings from database
-            Dim isSqlite As Boolean = default_Db_server = selected_Db_server
+            Dim isDefaultServer As Boolean = default_Db_server = selected_Db_server
 
             ' Get selected voucher id
             Dim voucherId As Integer = GetSelectedVoucherId()
@@ -37,7 +37,7 @@ Partial Public Class InvoiceFormat_settings
             obj.cmd.Parameters.Clear()
 
 
-            If (isSqlite) Then
+            If (isDefaultServer) Then
 
 
                 obj.cmd.Parameters.AddWithValue("@company", CompanyId)
@@ -68,7 +68,7 @@ Partial Public Class InvoiceFormat_settings
                 ' reading again.
                 obj.cmd.Parameters.Clear()
 
-                If (isSqlite) Then
+                If (isDefaultServer) Then
 
 
                     obj.cmd.Parameters.AddWithValue("@company", CompanyId)

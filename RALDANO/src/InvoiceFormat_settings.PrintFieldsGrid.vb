@@ -240,11 +240,11 @@ End Sub
         ' no voucher. If several rows match, the first one wins.
         Try
             If String.IsNullOrWhiteSpace(voucherType_combo.Text) Then Return 0
-            Dim Accounting_db_selected As Boolean = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
+            Dim isDefaultServer As Boolean = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
             Dim selectedText As String = voucherType_combo.Text.Trim
             Dim dt As DataTable
             Dim sql As String
-            If Accounting_db_selected Then
+            If isDefaultServer Then
                 sql = "SELECT [id] FROM [voucher_type_master] WHERE (" & GetCompanyBranchFilter("") & ") AND ([voucher_name] = N'" & selectedText.Replace("'", "''") & "' OR [voucher_name_ar] = N'" & selectedText.Replace("'", "''") & "')"
             Else
                 sql = "SELECT id FROM public.voucher_type_master WHERE (" & GetCompanyBranchFilter("") & ") AND (voucher_name = '" & selectedText.Replace("'", "''") & "' OR voucher_name_ar = '" & selectedText.Replace("'", "''") & "')"

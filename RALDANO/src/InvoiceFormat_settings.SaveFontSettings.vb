@@ -29,7 +29,7 @@ Partial Class InvoiceFormat_settings
 
             ' When the default and selected servers match, bracket-quoted identifiers are used;
             ' otherwise schema-qualified, double-quoted identifiers.
-            Dim isPostgreSql As Boolean = Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server
+            Dim isDefaultServer As Boolean = Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server
             Dim savedCount As Integer = 0
 
             ' Get current date and time
@@ -62,7 +62,7 @@ Partial Class InvoiceFormat_settings
 
                 ' Check if the record exists (considering voucher)
                 obj.cmd.Parameters.Clear()
-                If isPostgreSql Then
+                If isDefaultServer Then
                     obj.cmd.Parameters.AddWithValue("@company", CompanyId)
                     obj.cmd.Parameters.AddWithValue("@branch", BranchId)
                     obj.cmd.Parameters.AddWithValue("@field_name", fieldName)
@@ -85,7 +85,7 @@ Partial Class InvoiceFormat_settings
                 ' parameters are added.
                 obj.cmd.Parameters.Clear()
 
-                If isPostgreSql Then
+                If isDefaultServer Then
                     obj.cmd.Parameters.AddWithValue("@company", CompanyId)
                     obj.cmd.Parameters.AddWithValue("@branch", BranchId)
                     obj.cmd.Parameters.AddWithValue("@voucher_name", If(voucherId <= 0, DBNull.Value, voucherId))

@@ -141,7 +141,7 @@ Partial Public Class InvoiceFormat_settings
             Dim targetVoucher As String = If(Not String.IsNullOrEmpty(voucherName), voucherName.Trim(), voucherType_combo.Text.Trim())
             If String.IsNullOrEmpty(targetVoucher) Then Return
 
-            Dim isLocal = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
+            Dim isDefaultServer = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
             ' A blank company, branch or user falls back to "1".
             Dim pCompanyId As String = If(Not String.IsNullOrWhiteSpace(CompanyId), CompanyId, "1")
             Dim pBranchId As String = If(Not String.IsNullOrWhiteSpace(BranchId), BranchId, "1")
@@ -151,7 +151,7 @@ Partial Public Class InvoiceFormat_settings
             ' branch before the id lookup below. Without it, KOT would get no id and no print
             ' elements would be seeded.
             If targetVoucher.Equals("KOT", StringComparison.OrdinalIgnoreCase) Then
-                If isLocal Then
+                If isDefaultServer Then
                     obj.execon("IF NOT EXISTS (SELECT 1 FROM [voucher_type_master] WHERE (" & GetCompanyBranchFilter("") & ") AND ([voucher_name] = 'KOT' OR [voucher_name_ar] = 'KOT')) BEGIN " &
                                "    INSERT INTO [voucher_type_master] ([company], [branch], [voucher_name], [voucher_name_ar], [recordType], [username]) " &
                                "    VALUES ('" & pCompanyId & "', '" & pBranchId & "', 'KOT', N'KOT', 'initial', '" & pUserId & "') " &
@@ -168,7 +168,7 @@ Partial Public Class InvoiceFormat_settings
             Dim voucherTypeId As Integer = 0
             Dim dtVoucher As DataTable
 
-            If isLocal Then
+            If isDefaultServer Then
                 ' Single quotes are doubled because the name is placed directly inside the SQL
                 ' literal. The name is compared against both the English and Arabic columns, so
                 ' either combo language finds the same row.
@@ -186,7 +186,7 @@ Partial Public Class InvoiceFormat_settings
             If voucherTypeId <= 0 Then Return
 
             Dim dtCount As DataTable
-            If isLocal Then
+            If isDefaultServer Then
                 dtCount = obj.gettable("SELECT COUNT(*) FROM [invoicePrintFields] WHERE [voucher_name] = " & voucherTypeId & " AND " & GetCompanyBranchFilter(""))
             Else
                 dtCount = obj.gettable("SELECT COUNT(*) FROM public.invoiceprintfields WHERE voucher_name = " & voucherTypeId & " AND " & GetCompanyBranchFilter(""))
@@ -255,7 +255,7 @@ Partial Public Class InvoiceFormat_settings
                 Dim fieldAr As String = defaultFields(i, 1)
                 Dim reqStatus As String = defaultFields(i, 2)
 
-                If isLocal Then
+                If isDefaultServer Then
                     ' Each insert is also guarded per element by English name, company and branch.
                     ' A rerun therefore adds no duplicates even if the count check above is
                     ' passed.
