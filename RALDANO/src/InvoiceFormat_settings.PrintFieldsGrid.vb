@@ -47,38 +47,38 @@ Partial Public Class InvoiceFormat_settings
             If obj.dt IsNot Nothing Then
                 If obj.dt.Rows.Count > 0 Then
                     For i As Integer = 0 To (obj.dt.Rows.Count - 1)
-                        Dim newrow As Boolean
-                        Dim select_value As Boolean
+                        Dim reportFormat As Boolean
+                        Dim showOnInvoice As Boolean
                         ' Only "yes" (trimmed, any case) in the require column gives Show on
                         ' Invoice. NULL or any other value gives Report Format.
-                        Dim tst1 As String = If(obj.dt.Rows(i)(2) Is Nothing, "", obj.dt.Rows(i)(2).ToString().Trim.ToLower())
-                        Select Case tst1
+                        Dim requireValue As String = If(obj.dt.Rows(i)(2) Is Nothing, "", obj.dt.Rows(i)(2).ToString().Trim.ToLower())
+                        Select Case requireValue
                             Case "yes"
-                                select_value = True
-                                newrow = False
+                                showOnInvoice = True
+                                reportFormat = False
                             Case Else
-                                select_value = False
-                                newrow = True
+                                showOnInvoice = False
+                                reportFormat = True
                         End Select
-                        Dim tst2 As String
+                        Dim fieldLabel As String
                         If language = "AR" Then
                             ' Falls back to the name in the other language when the preferred one
                             ' is NULL or blank.
                             If Not IsDBNull(obj.dt.Rows(i)(1)) AndAlso Not String.IsNullOrWhiteSpace(obj.dt.Rows(i)(1).ToString()) Then
-                                tst2 = obj.dt.Rows(i)(1).ToString()
+                                fieldLabel = obj.dt.Rows(i)(1).ToString()
                             Else
-                                tst2 = obj.dt.Rows(i)(0).ToString()
+                                fieldLabel = obj.dt.Rows(i)(0).ToString()
                             End If
                         Else
                             If Not IsDBNull(obj.dt.Rows(i)(0)) AndAlso Not String.IsNullOrWhiteSpace(obj.dt.Rows(i)(0).ToString()) Then
-                                tst2 = obj.dt.Rows(i)(0).ToString()
+                                fieldLabel = obj.dt.Rows(i)(0).ToString()
                             Else
-                                tst2 = obj.dt.Rows(i)(1).ToString()
+                                fieldLabel = obj.dt.Rows(i)(1).ToString()
                             End If
                         End If
                         ' Cell order must match the grid columns: name, Report Format, Show on
                         ' Invoice.
-                        records_Gridview.Rows.Add(tst2, newrow, select_value)
+                        records_Gridview.Rows.Add(fieldLabel, reportFormat, showOnInvoice)
                         records_Gridview.Rows(i).Height = 40
                     Next
                     records_Gridview.AllowUserToDeleteRows = False
