@@ -15,8 +15,6 @@ Partial Public Class InvoiceFormat_settings
             Dim selectedVoucherName As String = voucherType_combo.Text.Trim()
             ' An empty voucher leaves the grid empty, because the rows were already cleared.
             If String.IsNullOrEmpty(selectedVoucherName) Then Exit Sub
-            Dim companyIdValue As String = If(String.IsNullOrWhiteSpace(CompanyId), "1", CompanyId)
-            Dim branchIdValue As String = If(String.IsNullOrWhiteSpace(BranchId), "1", BranchId)
 
             ' The default server uses SQL Server syntax, with bracketed names and N'' Unicode
             ' literals. Any other server uses PostgreSQL's public schema with lower-case names.
