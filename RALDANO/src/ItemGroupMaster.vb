@@ -105,10 +105,10 @@ Public Class ItemGroupMaster
         vat_cgst_comp.ValueMember = "tax_name"
 
 
-        Dim g As String = ""
+        Dim printerQuery As String = ""
         If (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server) Then
             ' UNION ALL returns the four receipt printer columns as one list. Duplicates are kept.
-            g = "SELECT [receipt_printer2] AS [printer] FROM [printer_settings] WHERE " & GetCompanyBranchFilter() & " " &
+            printerQuery = "SELECT [receipt_printer2] AS [printer] FROM [printer_settings] WHERE " & GetCompanyBranchFilter() & " " &
                         "UNION ALL " &
                         "SELECT [receipt_printer3] FROM [printer_settings] WHERE " & GetCompanyBranchFilter() & " " &
                         "UNION ALL " &
@@ -116,7 +116,7 @@ Public Class ItemGroupMaster
                         "UNION ALL " &
                         "SELECT [receipt_printer5] FROM [printer_settings] WHERE " & GetCompanyBranchFilter()
         Else
-            g = "SELECT receipt_printer2 AS printer FROM public.printer_settings WHERE " & GetCompanyBranchFilter() & " " &
+            printerQuery = "SELECT receipt_printer2 AS printer FROM public.printer_settings WHERE " & GetCompanyBranchFilter() & " " &
             "UNION ALL " &
             "SELECT receipt_printer3 FROM public.printer_settings WHERE " & GetCompanyBranchFilter() & " " &
             "UNION ALL " &
@@ -124,7 +124,7 @@ Public Class ItemGroupMaster
             "UNION ALL " &
             "SELECT receipt_printer5 FROM public.printer_settings WHERE " & GetCompanyBranchFilter()
         End If
-        obj.gettable(g)
+        obj.gettable(printerQuery)
 
         ' With no printer settings, the printer combo keeps its designer items.
         If obj.dt.Rows.Count > 0 Then
@@ -333,10 +333,10 @@ Public Class ItemGroupMaster
     End Sub
 
     Private Sub datafetch()
-        Dim g As String = ""
+        Dim listQuery As String = ""
 
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
-            g = "SELECT A.id AS id, A.[Group_name_ar] AS [Group_name_ar], A.[Group_name_en] AS [Group_name_en], " &
+            listQuery = "SELECT A.id AS id, A.[Group_name_ar] AS [Group_name_ar], A.[Group_name_en] AS [Group_name_en], " &
             "B.tax_percentage AS vat_rate, C.tax_percentage AS sgst_rate, " &
             "D.tax_percentage AS igst_rate, F.tax_percentage AS cess_rate " &
             "FROM [Item_group_master] A " &
@@ -346,7 +346,7 @@ Public Class ItemGroupMaster
             "LEFT JOIN [tax_master] F ON A.cess_tax_id = F.id " &
             "WHERE " & GetCompanyBranchFilter("A")
         Else
-            g = "SELECT A.id AS id, A.""Group_name_ar"" AS ""Group_name_ar"", A.""Group_name_en"" AS ""Group_name_en"", " &
+            listQuery = "SELECT A.id AS id, A.""Group_name_ar"" AS ""Group_name_ar"", A.""Group_name_en"" AS ""Group_name_en"", " &
             "B.""Tax_percentage"" AS vat_rate, C.""Tax_percentage"" AS sgst_rate, " &
             "D.""Tax_percentage"" AS igst_rate, F.""Tax_percentage"" AS cess_rate " &
             "FROM ""Item_group_master"" A " &
@@ -358,7 +358,7 @@ Public Class ItemGroupMaster
         End If
 
         obj.cmd.Parameters.Clear()
-        obj.gettable(g)
+        obj.gettable(listQuery)
         If (obj.dt.Rows.Count > 0) Then
 
             With records_Gridview
@@ -397,7 +397,7 @@ Public Class ItemGroupMaster
         End If
     End Sub
 
-    Private Sub taxnamecomp_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles vat_cgst_comp.SelectedIndexChanged
+    Private Sub vat_cgst_comp_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles vat_cgst_comp.SelectedIndexChanged
         obj.cmd.Parameters.Clear()
 
         Dim sqlquery As String = ""
