@@ -209,7 +209,7 @@ Public Class Item_ModifierGroup
             Dim groupName As String = ModifierGroup_name_txt.Text.Trim()
             Dim statusValue As Integer = If(statuscheckbox.Checked, 1, 0)
             ' The two server branches differ in quoting ([x] vs "x") and in TOP vs LIMIT.
-            Dim isSQLite As Boolean = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
+            Dim isDefaultServer As Boolean = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
 
             ' A non-empty original_group_name means edit mode. The grid's edit button sets it and
             ' clear() resets it.
@@ -217,10 +217,10 @@ Public Class Item_ModifierGroup
                 ' Only a real rename is checked for duplicates, and a change of case alone is not
                 ' treated as a rename.
                 If Not String.Equals(original_group_name, groupName, StringComparison.OrdinalIgnoreCase) Then
-                    Dim ChkSQHyGroup As String = If(isSQLite,
+                    Dim duplicateNameQuery As String = If(isDefaultServer,
                         "SELECT 1 FROM [Item_modifier_group_master] WHERE modifier_group_name = N'" & groupName.Replace("'", "''") & "' AND " & GetCompanyBranchFilter(),
                         "SELECT 1 FROM ""Item_modifier_group_master"" WHERE modifier_group_name = '" & groupName.Replace("'", "''") & "' AND " & GetCompanyBranchFilter())
-                    obj.gettable(ChkSQHyGroup)
+                    obj.gettable(duplicateNameQuery)
                     If obj.dt.Rows.Count > 0 Then
                         MessageBox.Show("Group name already exists. Please choose a different name.")
                         ModifierGroup_name_txt.Focus()
@@ -233,10 +233,10 @@ Public Class Item_ModifierGroup
                     clear()
                 End If
             Else
-                Dim ChkSQHyGroup As String = If(isSQLite,
+                Dim duplicateNameQuery As String = If(isDefaultServer,
                     "SELECT 1 FROM [Item_modifier_group_master] WHERE modifier_group_name = N'" & groupName.Replace("'", "''") & "' AND " & GetCompanyBranchFilter(),
                     "SELECT 1 FROM ""Item_modifier_group_master"" WHERE modifier_group_name = '" & groupName.Replace("'", "''") & "' AND " & GetCompanyBranchFilter())
-                obj.gettable(ChkSQHyGroup)
+                obj.gettable(duplicateNameQuery)
                 If obj.dt.Rows.Count > 0 Then
                     MessageBox.Show("Group name already exists. Please choose a different name.")
                     ModifierGroup_name_txt.Focus()
@@ -294,7 +294,7 @@ Public Class Item_ModifierGroup
     End Function
 
     Private Sub upsertMappings(ByVal groupId As Integer, ByVal groupName As String, ByVal statusValue As Integer)
-        Dim isSQLite As Boolean = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
+        Dim isDefaultServer As Boolean = (Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server)
         Dim keptModifierIds As New List(Of Integer)()
         Dim editDate As String = ClassFormControls.FormatDbDateTime(DateTime.Now)
         For Each row As DataGridViewRow In DataGridView1.Rows
@@ -307,7 +307,7 @@ Public Class Item_ModifierGroup
             keptModifierIds.Add(modifierId)
 
             Dim existingRowSql As String
-            If isSQLite Then
+            If isDefaultServer Then
                 ' The row is matched by group id or by the old name, so rows with a null
                 ' modifier_group_id are still found and then get the id on update. modifier_name
                 ' holds the modifier's id, not its text.
@@ -335,7 +335,7 @@ Public Class Item_ModifierGroup
                 Dim existingRowId As Integer = Convert.ToInt32(dtRowLookup.Rows(0)(0))
                 obj.cmd.Parameters.AddWithValue("@rowId", existingRowId)
                 Dim updateQuery As String
-                If isSQLite Then
+                If isDefaultServer Then
                     updateQuery = "UPDATE [Item_modifier_group_master] SET [modifier_group_id] = @modifier_group_id, [modifier_group_name] = @modifier_group_name, [username] = @username, [editeddate] = @editeddate, [status] = @status WHERE [Id] = @rowId"
                 Else
                     ' This server also keeps username_id, filled from the same value as username.
@@ -344,7 +344,7 @@ Public Class Item_ModifierGroup
                 obj.execon(updateQuery)
             Else
                 Dim insertQuery As String
-                If isSQLite Then
+                If isDefaultServer Then
                     insertQuery = "INSERT INTO [Item_modifier_group_master] ([company], [branch], [modifier_group_id], [modifier_group_name], [modifier_name], [username], [editeddate], [date], [status]) VALUES (@company, @branch, @modifier_group_id, @modifier_group_name, @modifier_name, @username, @editeddate, @date, @status)"
                 Else
                     ' company_name_id and branch_name_id get the same values as company and
@@ -361,7 +361,7 @@ Public Class Item_ModifierGroup
         If original_group_name <> "" AndAlso keptModifierIds.Count > 0 Then
             Dim keptList As String = String.Join(",", keptModifierIds)
             Dim deleteStale As String
-            If isSQLite Then
+            If isDefaultServer Then
                 deleteStale = "DELETE FROM [Item_modifier_group_master] WHERE ([modifier_group_id] = " & groupId & " OR [modifier_group_name] = N'" & original_group_name.Replace("'", "''") & "') AND [modifier_name] NOT IN (" & keptList & ") AND " & GetCompanyBranchFilter()
             Else
                 deleteStale = "DELETE FROM ""Item_modifier_group_master"" WHERE (modifier_group_id = " & groupId & " OR modifier_group_name = '" & original_group_name.Replace("'", "''") & "') AND modifier_name NOT IN (" & keptList & ") AND " & GetCompanyBranchFilter()
