@@ -211,8 +211,8 @@ Public Class natureOfAccountsForm
                     ' turn the next save into an update of the clicked row.
                     Dim delete_id As String = CInt(records_Gridview.Rows(e.RowIndex).Cells("Id").Value)
 
-                    Dim ColumnName As String = "nature_of_group"
-                    ClassDelete.DelData(ColumnName, delete_id)
+                    Dim tableName As String = "nature_of_group"
+                    ClassDelete.DelData(tableName, delete_id)
                     datafetch()
 
                 Catch ex As Exception
