@@ -37,8 +37,8 @@ Public Class late_billing
         obj.cmd.Parameters.Clear()
         DataGridView1.Rows.Clear()
         DataGridView2.Rows.Clear()
-        Dim f As Date
-        Dim v As Date
+        Dim fromDate As Date
+        Dim toDate As Date
         Dim dis As Double
         Dim vat As Double
         Dim gross As Double
@@ -47,11 +47,11 @@ Public Class late_billing
         ' The from date is cut to midnight so that the whole first day is included. The to date
         ' keeps the time of day held by the picker.
         fd = fd.Date
-        f = Trim(fd.ToString)
+        fromDate = Trim(fd.ToString)
         Dim td As Date = todate1.Value
-        v = td.ToString
-        obj.cmd.Parameters.AddWithValue("@fromDate", (f))
-        obj.cmd.Parameters.AddWithValue("@toDate", (v))
+        toDate = td.ToString
+        obj.cmd.Parameters.AddWithValue("@fromDate", (fromDate))
+        obj.cmd.Parameters.AddWithValue("@toDate", (toDate))
         ' customer_id is Nothing until the customer box has lost focus with text in it, so an
         ' empty string is sent instead.
         obj.cmd.Parameters.AddWithValue("@customerId", If(customer_id, ""))
