@@ -283,7 +283,7 @@ Public Class holded_sales_invoice
     Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
     End Sub
 
-    Private Sub cancelbtn_Click(sender As Object, e As EventArgs) Handles Clearbtn.Click
+    Private Sub Clearbtn_Click(sender As Object, e As EventArgs) Handles Clearbtn.Click
         ' Lines are deleted before headers because the join needs the header rows to still exist.
         ' Swapping the two statements would leave the lines behind.
         If (MsgBox(inventory_management.del_msg, MsgBoxStyle.YesNo)) = MsgBoxResult.Yes Then
