@@ -158,7 +158,7 @@ Public Class orderInvoice_recall
         Me.Close()
     End Sub
 
-    Private Sub DataGridView1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellClick
+    Private Sub records_Gridview_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellClick
         Try
             ' Clicks on the header row (-1) or the row headers (-1) are ignored.
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
@@ -176,7 +176,7 @@ Public Class orderInvoice_recall
     End Sub
 
     '========================  KEY EVENT HANDLER FOR DELETE ===========================================
-    Private Sub DataGridView1_KeyDown(ByVal sender As Object,
+    Private Sub records_Gridview_KeyDown(ByVal sender As Object,
                             ByVal e As KeyEventArgs) _
                     Handles records_Gridview.KeyDown
         Try
@@ -250,9 +250,9 @@ Public Class orderInvoice_recall
             If records_Gridview.CurrentRow IsNot Nothing Then
                 ' Column 7 is table_no, and its value is passed to DATA_FETCH with the "KOT
                 ' Recall" mode.
-                Dim tokenNo As String = records_Gridview.CurrentRow.Cells(7).Value.ToString()
+                Dim tableNo As String = records_Gridview.CurrentRow.Cells(7).Value.ToString()
                 ' Call the DATA_FETCH method from foodCourt
-                foodCourt.DATA_FETCH("KOT Recall", tokenNo)
+                foodCourt.DATA_FETCH("KOT Recall", tableNo)
                 ' The form closes only when DATA_FETCH returns without throwing.
                 Me.Close()
             End If
