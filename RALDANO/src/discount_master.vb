@@ -126,9 +126,9 @@ Public Class discount_master
                     ' Money discounts are split per unit by the product's conversion. For example,
                     ' 10 with conversion 4 gives 2.5. The text and conversions were checked
                     ' before any update was written.
-                    Dim ss As Decimal = discount_txt.Text / obj.dt.Rows(i)(1).ToString
+                    Dim subDiscount As Decimal = discount_txt.Text / obj.dt.Rows(i)(1).ToString
 
-                    obj.cmd.Parameters.AddWithValue("@SUB_discount", ss)
+                    obj.cmd.Parameters.AddWithValue("@SUB_discount", subDiscount)
                     obj.cmd.Parameters.AddWithValue("@discount_type", discount_type.Text)
                     obj.cmd.Parameters.AddWithValue("@category_code", categorycodetxt.Text)
                     obj.cmd.Parameters.AddWithValue("@barcode", obj.dt.Rows(i)(0).ToString)
