@@ -65,10 +65,10 @@ Public Class Employee_department_masterForm
         Try
             Dim perm As New ClassPermission()
             userPermission = perm.GetPermission("Department Master")
-            Dim p = userPermission.Trim().ToLower()
-            If p = "deny" OrElse p = "read" Then
+            Dim currentPermission = userPermission.Trim().ToLower()
+            If currentPermission = "deny" OrElse currentPermission = "read" Then
                 savebtn.Enabled = False
-            ElseIf p = "modify" OrElse p = "full permission" Then
+            ElseIf currentPermission = "modify" OrElse currentPermission = "full permission" Then
                 savebtn.Enabled = True
             Else
                 savebtn.Enabled = True
@@ -202,11 +202,11 @@ Public Class Employee_department_masterForm
             End If
 
             Dim statusValue As Integer = If(statuscheckbox.Checked, 1, 0)
-            Dim p = If(String.IsNullOrEmpty(userPermission), "full permission", userPermission.Trim().ToLower())
+            Dim currentPermission = If(String.IsNullOrEmpty(userPermission), "full permission", userPermission.Trim().ToLower())
 
             If id_number > 0 Then
 
-                If p = "deny" OrElse p = "read" OrElse p = "add" Then
+                If currentPermission = "deny" OrElse currentPermission = "read" OrElse currentPermission = "add" Then
                     MessageBox.Show(Class_MessageHelper.EditNotAllowdMessage, "Permission Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
@@ -225,7 +225,7 @@ Public Class Employee_department_masterForm
                 End If
             Else
 
-                If p = "deny" OrElse p = "read" Then
+                If currentPermission = "deny" OrElse currentPermission = "read" Then
                     MessageBox.Show("Adding not allowed with current permissions", "Permission Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
@@ -250,8 +250,8 @@ Public Class Employee_department_masterForm
     End Sub
 
     Private Sub EditRecord(ByVal rowIndex As Integer)
-        Dim p = If(String.IsNullOrEmpty(userPermission), "full permission", userPermission.Trim().ToLower())
-        If p = "deny" OrElse p = "read" OrElse p = "add" Then
+        Dim currentPermission = If(String.IsNullOrEmpty(userPermission), "full permission", userPermission.Trim().ToLower())
+        If currentPermission = "deny" OrElse currentPermission = "read" OrElse currentPermission = "add" Then
             MessageBox.Show(Class_MessageHelper.EditNotAllowdMessage, "Permission Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If
@@ -267,8 +267,8 @@ Public Class Employee_department_masterForm
     End Sub
 
     Private Sub DeleteRecord(ByVal rowIndex As Integer)
-        Dim p = If(String.IsNullOrEmpty(userPermission), "full permission", userPermission.Trim().ToLower())
-        If p = "deny" OrElse p = "read" OrElse p = "add" OrElse p = "modify" Then
+        Dim currentPermission = If(String.IsNullOrEmpty(userPermission), "full permission", userPermission.Trim().ToLower())
+        If currentPermission = "deny" OrElse currentPermission = "read" OrElse currentPermission = "add" OrElse currentPermission = "modify" Then
             MessageBox.Show(Class_MessageHelper.DeleteNotAllowdMessage, "Permission Denied", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If
