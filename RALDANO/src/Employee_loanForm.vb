@@ -409,17 +409,17 @@ Public Class Employee_loanForm
             End If
 
             ' Filters
-            Dim feId As Integer = 0
+            Dim filterEmpId As Integer = 0
             If filterEmployee_comb.SelectedIndex > 0 AndAlso Not filterEmployee_comb.SelectedValue Is Nothing Then
-                If Integer.TryParse(filterEmployee_comb.SelectedValue.ToString(), feId) AndAlso feId > 0 Then
-                    obj.cmd.Parameters.AddWithValue("@filterEmpId", feId)
+                If Integer.TryParse(filterEmployee_comb.SelectedValue.ToString(), filterEmpId) AndAlso filterEmpId > 0 Then
+                    obj.cmd.Parameters.AddWithValue("@filterEmpId", filterEmpId)
                     query &= " AND el.[employee] = @filterEmpId"
                 End If
             End If
 
             If filterStatus_comb.SelectedIndex > 0 Then
-                Dim fst As String = ToDbStatus(filterStatus_comb.SelectedItem.ToString())
-                obj.cmd.Parameters.AddWithValue("@filterStatus", fst)
+                Dim filterStatus As String = ToDbStatus(filterStatus_comb.SelectedItem.ToString())
+                obj.cmd.Parameters.AddWithValue("@filterStatus", filterStatus)
                 obj.cmd.Parameters.AddWithValue("@filterStatusDisplay", filterStatus_comb.SelectedItem.ToString())
                 query &= " AND (el.[status] = @filterStatus OR el.[status] = @filterStatusDisplay)"
             End If
@@ -834,8 +834,8 @@ Public Class Employee_loanForm
                     status_comb.SelectedIndex = 0
                 End If
 
-                Dim metHod As String = If(IsDBNull(row("payment_method")), "Cash", row("payment_method").ToString())
-                Dim displayMet As String = ToDisplayPaymentMethod(metHod)
+                Dim storedMethod As String = If(IsDBNull(row("payment_method")), "Cash", row("payment_method").ToString())
+                Dim displayMet As String = ToDisplayPaymentMethod(storedMethod)
                 If paymentMethod_comb.Items.Contains(displayMet) Then
                     paymentMethod_comb.SelectedItem = displayMet
                 Else
