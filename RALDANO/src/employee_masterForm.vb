@@ -397,7 +397,7 @@ Public Class Employee_masterForm
 
             ' Get References from combos
             Dim deptVal As Object = If(department_comb.SelectedValue IsNot Nothing, department_comb.SelectedValue, DBNull.Value)
-            Dim destVal As Object = If(designation_comb.SelectedValue IsNot Nothing, designation_comb.SelectedValue, DBNull.Value)
+            Dim desigVal As Object = If(designation_comb.SelectedValue IsNot Nothing, designation_comb.SelectedValue, DBNull.Value)
             Dim locVal As Object = If(workingLocation_comb.SelectedValue IsNot Nothing, workingLocation_comb.SelectedValue, DBNull.Value)
 
             ' Parse financial amounts
@@ -425,7 +425,7 @@ Public Class Employee_masterForm
                     obj.cmd.Parameters.AddWithValue("@fistname_ar", fnAr)
                     obj.cmd.Parameters.AddWithValue("@lastname_ar", lnAr)
                     obj.cmd.Parameters.AddWithValue("@department", deptVal)
-                    obj.cmd.Parameters.AddWithValue("@designation", destVal)
+                    obj.cmd.Parameters.AddWithValue("@designation", desigVal)
                     obj.cmd.Parameters.AddWithValue("@workingLocation", locVal)
                     obj.cmd.Parameters.AddWithValue("@dateofbirth", dob_picker.Value.ToString("yyyy-MM-dd"))
                     obj.cmd.Parameters.AddWithValue("@joiningDate", joiningDate_picker.Value.ToString("yyyy-MM-dd"))
@@ -474,7 +474,7 @@ Public Class Employee_masterForm
                     obj.cmd.Parameters.AddWithValue("@fistname_ar", fnAr)
                     obj.cmd.Parameters.AddWithValue("@lastname_ar", lnAr)
                     obj.cmd.Parameters.AddWithValue("@department", deptVal)
-                    obj.cmd.Parameters.AddWithValue("@designation", destVal)
+                    obj.cmd.Parameters.AddWithValue("@designation", desigVal)
                     obj.cmd.Parameters.AddWithValue("@workingLocation", locVal)
                     obj.cmd.Parameters.AddWithValue("@dateofbirth", dob_picker.Value.ToString("yyyy-MM-dd"))
                     obj.cmd.Parameters.AddWithValue("@joiningDate", joiningDate_picker.Value.ToString("yyyy-MM-dd"))
