@@ -80,7 +80,7 @@ Public Class login
     Dim product As String
     Public U_name As String
     Public user_id As String
-    Dim windows_lisplay_language As String
+    Dim windows_display_language As String
 
     Public motherboard_SL_str As String
     Public strReturn As String = String.Empty
@@ -126,7 +126,7 @@ Public Class login
 
                     obj.gettable("select [Language],windows_display_language FROM [settings]")
                     If (obj.dt.Rows.Count > 0) Then
-                        windows_lisplay_language = obj.dt.Rows(0)(1).ToString
+                        windows_display_language = obj.dt.Rows(0)(1).ToString
 
                         If (obj.dt.Rows(0)(0).ToString = "عربى") Then
                             langcomb.Text = "عربى"
@@ -213,7 +213,7 @@ Public Class login
                 usernametxt1.DropDownStyle = ComboBoxStyle.Simple
                 usernametxt1.Text = ""
                 ' Set default language
-                windows_lisplay_language = "English"
+                windows_display_language = "English"
                 langcomb.Text = "English"
                 english_language()
 
@@ -252,8 +252,8 @@ Public Class login
     Private Sub PasswordText_KeyPress(sender As Object, e As KeyPressEventArgs) Handles PasswordText.KeyPress
         Try
             If (Asc(e.KeyChar) = 13) Then
-                ' the duty-shift check runs in ds() once the user's company and branch are known
-                ds()
+                ' the duty-shift check runs in SignIn() once the user's company and branch are known
+                SignIn()
             End If
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
@@ -267,7 +267,7 @@ Public Class login
     Private _selectedFinancialYearId As String = ""
 
 
-    Private Sub ds()
+    Private Sub SignIn()
         Try
             Cursor.Current = Cursors.WaitCursor
             OK.Enabled = False
@@ -648,8 +648,8 @@ Public Class login
 
     Private Sub OK_Click(sender As Object, e As EventArgs) Handles OK.Click
         Try
-            ' the duty-shift check (SQL Server only) runs in ds() once the user's company and branch are known
-            ds()
+            ' the duty-shift check (SQL Server only) runs in SignIn() once the user's company and branch are known
+            SignIn()
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try
@@ -707,7 +707,7 @@ Public Class login
     End Sub
     Public Sub arabic_language()
 
-        If windows_lisplay_language = "عربى" Then
+        If windows_display_language = "عربى" Then
             Thread.CurrentThread.CurrentUICulture = New CultureInfo("AR")
             InputLanguage.CurrentInputLanguage = InputLanguage.InstalledInputLanguages(0)
 
@@ -718,7 +718,7 @@ Public Class login
 
     End Sub
     Public Sub english_language()
-        If windows_lisplay_language = "English" Then
+        If windows_display_language = "English" Then
             Thread.CurrentThread.CurrentUICulture = New CultureInfo("EN")
             InputLanguage.CurrentInputLanguage = InputLanguage.InstalledInputLanguages(0)
         Else
