@@ -366,7 +366,6 @@ Partial Public Class foodCourt
     Private Sub sub_button()
         Dim top As Integer = 10
         Dim left As Integer = 5
-        Dim Screen_width As Integer = Screen.PrimaryScreen.Bounds.Width
         panel_size_str = itemPanel.Width
 
 
@@ -477,8 +476,6 @@ Partial Public Class foodCourt
                 End If
 
                 pnl.Tag = itemTagValue
-
-                Dim p_width As Integer = item_width + 5
 
                 ' Set properties from item_width and item_hieght
                 pnl.Height = item_hieght

@@ -25,7 +25,6 @@ Partial Public Class foodCourt
         ' Lookup is by English name; Rows(0) below throws when no drink matches.
         obj.gettable("SELECT [name_en],[price],name_ar,[tax_percentage],code  FROM [drinks] where [name_en]  =N'" & Replace(drink_name_str, "'", "''") & "' ")
         Dim itemName As String = obj.dt.Rows(0)(0).ToString
-        Dim itemName_ar As String = obj.dt.Rows(0)(2).ToString
         If vat_status.Text = "Item" Then
             ' Tax on top of the price: 10.00 at 15 % gives 1.50.
             item_tax = (Val(CDbl(obj.dt.Rows(0)(1).ToString) * Val(obj.dt.Rows(0)(3).ToString) / 100)).ToString("0.00")

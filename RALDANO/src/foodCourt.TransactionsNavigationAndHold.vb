@@ -75,7 +75,6 @@ Partial Public Class foodCourt
     Private Sub Save_Transaction(mode As String)
         Try
 
-            Dim l_branch_add As DateTime = Nothing
             Dim warehouseId As String = "1"
             ' The first warehouse found for this company and branch is used, and "1" is kept when
             ' none exists.

@@ -264,14 +264,6 @@ Partial Public Class foodCourt
                                                       selectedId = myInfo.Item3
                                                   End Sub
 
-            Dim clearSelect As Action = Sub()
-                                            For Each c In allCards
-                                                c.Tag = "UNSELECTED"
-                                                c.Invalidate()
-                                            Next
-                                            selectedId = ""
-                                        End Sub
-
             For cardIdx As Integer = 0 To db.dt.Rows.Count - 1
                 Dim row = db.dt.Rows(cardIdx)
                 Dim varItemId As String = row("itemId").ToString()
