@@ -516,10 +516,10 @@ Partial Public Class foodCourt
 
                 Dim pic As New Guna.UI.WinForms.GunaPictureBox()
 
-                Dim bool_str1 As Boolean = Val(obj.dt.Rows(i)("image_display_status").ToString) = 1
+                Dim imageDisplayOn As Boolean = Val(obj.dt.Rows(i)("image_display_status").ToString) = 1
                 ' An image is shown only when image_display_status is 1 and the image column is
                 ' non-null and non-empty.
-                Dim bool_img_str As Boolean = bool_str1 AndAlso Not IsDBNull(obj.dt.Rows(i)("image")) AndAlso obj.dt.Rows(i)("image").ToString <> ""
+                Dim showImage As Boolean = imageDisplayOn AndAlso Not IsDBNull(obj.dt.Rows(i)("image")) AndAlso obj.dt.Rows(i)("image").ToString <> ""
 
                 ' ────────────────────────────────────────────────────────────
                 ' LAYOUT CONSTANTS
@@ -529,7 +529,7 @@ Partial Public Class foodCourt
                 Dim GAP       As Integer = 4    ' vertical gap between zones
                 Dim MARGIN    As Integer = 5    ' panel inner margin
 
-                If bool_img_str Then
+                If showImage Then
                     ' Image is ON: image area takes about half of the card height
                     imgH = Math.Max(40, CInt(CDbl(item_hieght) * 0.48))
                     pic.Image = Nothing
@@ -558,7 +558,7 @@ Partial Public Class foodCourt
                 lbli.AutoSize = False
 
                 ' Name label geometry
-                If Not bool_img_str Then
+                If Not showImage Then
                     ' No image: name fills the panel above the price strip
                     lbli.Location = New Point(4, 4)
                     ' Without an image the name fills the card above the price strip. For a card

@@ -419,14 +419,14 @@ Partial Public Class foodCourt
             If Not IsDBNull(obj.dt.Rows(0)(0)) Then
                 submitStartDate = Convert.ToDateTime(obj.dt.Rows(0)(0).ToString)
             End If
-            Dim delteDate As Date
+            Dim currentDate As Date
 
-            delteDate = Date.Now
+            currentDate = Date.Now
 
             ' submitstart_status turns True once the current time reaches submitStartDate and is
             ' never set back to False here. A NULL start date compares against whatever
             ' submitStartDate already held.
-            If delteDate < submitStartDate Then
+            If currentDate < submitStartDate Then
             Else
                 submitstart_status = True
             End If
