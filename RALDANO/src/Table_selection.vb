@@ -4,10 +4,7 @@ Imports System.Text.RegularExpressions
 
 Public Class Table_selection
     Dim obj As New Class1
-    Dim A As String
-    Dim table1, table2, table3, table4, table5, table6, table7, table8, table9, table10, table11 As String
-    Dim table12, table13, table14, table15, table16, table17, table18, table19, table20 As String
-    Dim p As Integer
+    Dim selectedTableNo As String
     Dim UserId As String
     Dim username As String
     Dim language As String
@@ -92,19 +89,19 @@ Public Class Table_selection
             ' 2. FETCH TABLES AND SORT THEM NUMERICALLY
             ' -----------------------------------------------------------------
             Dim tableList As New List(Of TableConfig)
-            Dim class2 As New RALDANO.Class1
+            Dim tablesData As New RALDANO.Class1
             ' Sort by table_no (numeric) first, then by Id as tiebreaker
-            class2.gettable("SELECT [table_name], [status], [table_no] FROM [table_master] WHERE " & GetCompanyBranchFilter() & " ORDER BY [table_no] ASC, [Id] ASC")
-            For r As Integer = 0 To class2.dt.Rows.Count - 1
+            tablesData.gettable("SELECT [table_name], [status], [table_no] FROM [table_master] WHERE " & GetCompanyBranchFilter() & " ORDER BY [table_no] ASC, [Id] ASC")
+            For r As Integer = 0 To tablesData.dt.Rows.Count - 1
                 Dim config = New TableConfig()
-                config.TableName = class2.dt.Rows(r)("table_name").ToString().Trim()
-                config.Status = class2.dt.Rows(r)("status").ToString().Trim()
+                config.TableName = tablesData.dt.Rows(r)("table_name").ToString().Trim()
+                config.Status = tablesData.dt.Rows(r)("status").ToString().Trim()
 
                 Dim tNo As Integer = 0
                 ' A null or non-numeric table_no leaves TableNo at 0, which drops the number
                 ' prefix from the label.
-                If Not IsDBNull(class2.dt.Rows(r)("table_no")) Then
-                    Integer.TryParse(class2.dt.Rows(r)("table_no").ToString(), tNo)
+                If Not IsDBNull(tablesData.dt.Rows(r)("table_no")) Then
+                    Integer.TryParse(tablesData.dt.Rows(r)("table_no").ToString(), tNo)
                 End If
                 config.TableNo = tNo
                 tableList.Add(config)
@@ -194,9 +191,9 @@ Public Class Table_selection
             ' table_no gives "7". A name with no digits is passed whole.
             Dim matches As Object = System.Text.RegularExpressions.Regex.Matches(firstLine, "\d+")
             If matches.Count > 0 Then
-                A = matches(0).Value
+                selectedTableNo = matches(0).Value
             Else
-                A = firstLine
+                selectedTableNo = firstLine
             End If
 
             datafetch()
@@ -207,12 +204,12 @@ Public Class Table_selection
     End Sub
 
     ''' <summary>
-    ''' A must already be set by a table click before this runs.
+    ''' selectedTableNo must already be set by a table click before this runs.
     ''' </summary>
     Sub datafetch()
         Try
 
-            foodCourt.DATA_FETCH("KOT Recall", A)
+            foodCourt.DATA_FETCH("KOT Recall", selectedTableNo)
             Me.Close()
 
         Catch ex As Exception
