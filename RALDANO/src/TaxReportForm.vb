@@ -896,21 +896,21 @@ Public Class TaxReportForm
             Dim ar As Boolean = arabic_comp.Checked
 
             ' ── Company info ──────────────────────────────────────────────────
-            Dim EN As String = ""
+            Dim enName As String = ""
             Dim arName As String = ""
             Dim taxNo As String = ""
             ' Without a company id the query has no WHERE clause, so the first row the server
             ' returns is used. Empty names and an empty tax number are skipped, and yPos advances
             ' only for lines actually drawn.
-            Dim cq As String = "SELECT TOP 1 company_name_EN, company_name_AR, tax_no FROM [company_profile]"
+            Dim companyQuery As String = "SELECT TOP 1 company_name_EN, company_name_AR, tax_no FROM [company_profile]"
             obj.cmd.Parameters.Clear()
             If Not String.IsNullOrEmpty(CompanyId) Then
-                cq &= " WHERE id = @company_id"
+                companyQuery &= " WHERE id = @company_id"
                 obj.cmd.Parameters.AddWithValue("@company_id", CompanyId)
             End If
-            obj.gettable(cq)
+            obj.gettable(companyQuery)
             If obj.dt.Rows.Count > 0 Then
-                EN = obj.dt.Rows(0)("company_name_EN").ToString()
+                enName = obj.dt.Rows(0)("company_name_EN").ToString()
                 arName = obj.dt.Rows(0)("company_name_AR").ToString()
                 taxNo = obj.dt.Rows(0)("tax_no").ToString()
             End If
@@ -923,8 +923,8 @@ Public Class TaxReportForm
                     e.Graphics.DrawString(arName, headerFont, blackBrush, New RectangleF(10, yPos, receiptWidth, 40), centerFormat)
                     yPos += 20
                 End If
-                If Not String.IsNullOrEmpty(EN) Then
-                    e.Graphics.DrawString(EN, normalFont, blackBrush, New RectangleF(10, yPos, receiptWidth, 40), centerFormat)
+                If Not String.IsNullOrEmpty(enName) Then
+                    e.Graphics.DrawString(enName, normalFont, blackBrush, New RectangleF(10, yPos, receiptWidth, 40), centerFormat)
                     yPos += 20
                 End If
                 If Not String.IsNullOrEmpty(taxNo) Then
@@ -932,8 +932,8 @@ Public Class TaxReportForm
                     yPos += 15
                 End If
             Else
-                If Not String.IsNullOrEmpty(EN) Then
-                    e.Graphics.DrawString(EN, headerFont, blackBrush, New RectangleF(10, yPos, receiptWidth, 40), centerFormat)
+                If Not String.IsNullOrEmpty(enName) Then
+                    e.Graphics.DrawString(enName, headerFont, blackBrush, New RectangleF(10, yPos, receiptWidth, 40), centerFormat)
                     yPos += 20
                 End If
                 If Not String.IsNullOrEmpty(arName) Then
