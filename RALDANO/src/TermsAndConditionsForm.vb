@@ -367,7 +367,7 @@ Public Class TermsAndConditionsForm
                 obj.cmd.Parameters.AddWithValue("@branch", branch)
 
                 ' Check if record exists
-                Dim count As Boolean
+                Dim recordExists As Boolean
                 Dim sql As String = ""
                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                     sql = "SELECT [voucher_type] FROM [TermsAndConditions] WHERE [voucher_type] = @voucher_type AND " & GetCompanyBranchFilter()
@@ -376,7 +376,7 @@ Public Class TermsAndConditionsForm
                 End If
 
                 obj.gettable(sql)
-                count = obj.dt.Rows.Count > 0
+                recordExists = obj.dt.Rows.Count > 0
 
                 ' The parameters are rebuilt because the existence check bound only the filter
                 ' values. Insert and update also need the ten lines and the user.
@@ -400,7 +400,7 @@ Public Class TermsAndConditionsForm
 
                 ' If a row already matches this voucher type, company and branch, it is updated.
                 ' Otherwise a new row is inserted, so each key keeps a single row.
-                If count Then
+                If recordExists Then
                     ' Update existing record
                     obj.cmd.Parameters.AddWithValue("@edit_date", Date.Now.Date)
                     Dim sql1 As String = ""
