@@ -18,7 +18,7 @@ Public Class vat_details
     Public Function GetCompanyBranchFilter(Optional tableAlias As String = "") As String
         Return Class_db_selection.GetCompanyBranchFilter(tableAlias)
     End Function
-    Private Sub exit_btn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
+    Private Sub exitbtn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
         Me.Close()
     End Sub
     Private Sub themes()
@@ -85,7 +85,7 @@ Public Class vat_details
         End If
 
     End Sub
-    Private Sub display_btn_Click(sender As Object, e As EventArgs) Handles searchBtn.Click
+    Private Sub searchBtn_Click(sender As Object, e As EventArgs) Handles searchBtn.Click
         Try
             Dim filter As String = ""
             Dim fromDateText As String = ClassFormControls.FormatCrystalReportsDate(fromdate.Value)
