@@ -236,7 +236,7 @@ Public Class VAT_master
 
     End Sub
 
-    Private Sub vatnametxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles taxnametxt.KeyPress
+    Private Sub taxnametxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles taxnametxt.KeyPress
         ' Enter (13) moves focus to the percentage box.
         If (Asc(e.KeyChar) = 13) Then
             taxpertxt.Focus()
@@ -245,10 +245,10 @@ Public Class VAT_master
 
     End Sub
 
-    Private Sub vatnametxt_TextChanged(sender As Object, e As EventArgs) Handles taxnametxt.TextChanged
+    Private Sub taxnametxt_TextChanged(sender As Object, e As EventArgs) Handles taxnametxt.TextChanged
     End Sub
 
-    Private Sub vatpertxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles taxpertxt.KeyPress
+    Private Sub taxpertxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles taxpertxt.KeyPress
         ' Allow only digits, control characters (like backspace) and the decimal point
         If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "." Then
             e.Handled = True
@@ -260,7 +260,7 @@ Public Class VAT_master
         End If
 
     End Sub
-    Private Sub vatpertxt_TextChanged(sender As Object, e As EventArgs) Handles taxpertxt.TextChanged
+    Private Sub taxpertxt_TextChanged(sender As Object, e As EventArgs) Handles taxpertxt.TextChanged
     End Sub
 
     Private Sub records_Gridview_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellContentClick
