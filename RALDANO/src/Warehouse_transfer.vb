@@ -281,7 +281,7 @@ Public Class Warehouse_transfer
         Try
             obj.cmd.Parameters.Clear()
             Dim warehouse_from As Integer
-            Dim warehouse_id As String
+            Dim warehouse_to As String
             For p = 0 To DataGridView1.RowCount - 1
 
 
@@ -312,10 +312,10 @@ Public Class Warehouse_transfer
                     End If
                     If obj.dt.Rows.Count > 0 Then
 
-                        warehouse_id = obj.dt.Rows(0)(0).ToString()
+                        warehouse_to = obj.dt.Rows(0)(0).ToString()
 
                     Else
-                        warehouse_id = ""
+                        warehouse_to = ""
                     End If
                     If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
                         SetQueryParameter("@branch_name", branch_comp.Text)
@@ -337,7 +337,7 @@ Public Class Warehouse_transfer
                     obj.cmd.Parameters.AddWithValue("@Trxnotxt", Trxnotxt.Text)
                     obj.cmd.Parameters.AddWithValue("@refernotxt", refernotxt.Text)
                     obj.cmd.Parameters.AddWithValue("@from_warehouse", warehouse_from)
-                    obj.cmd.Parameters.AddWithValue("@to_warehouse", warehouse_id)
+                    obj.cmd.Parameters.AddWithValue("@to_warehouse", warehouse_to)
                     obj.cmd.Parameters.AddWithValue("@date", entrydate.Value)
 
                     SetQueryParameter("@user_name", inventory_management.ToolStripStatusLabel3.Text)
@@ -374,7 +374,7 @@ Public Class Warehouse_transfer
 
     Private Sub qtytxt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles qtytxt.KeyPress
 
-        Dim b = False
+        Dim alreadyInGrid = False
 
         If Asc(e.KeyChar) = Keys.Enter Then
 
@@ -406,7 +406,7 @@ Public Class Warehouse_transfer
 
             For Each r As DataGridViewRow In DataGridView1.Rows
                 If r.Cells(0).Value = Barcodetxt.Text And r.Cells(2).Value = Batchnocombo.Text Then
-                    b = True
+                    alreadyInGrid = True
 
                     total_qty = Val(r.Cells(4).Value) + Val(qtytxt.Text)
 
@@ -423,7 +423,7 @@ Public Class Warehouse_transfer
 
 
             If DataGridView1.Rows.Count > 0 Then
-                If b = True Then
+                If alreadyInGrid = True Then
                     Barcodetxt.Text = ""
                     descrtxt.Text = ""
                     Batchnocombo.Text = ""
@@ -555,7 +555,7 @@ Public Class Warehouse_transfer
             End If
 
 
-            product_amster_data()
+            product_master_data()
 
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
                 obj.gettable("select customer_name_ar FROM [customer_master] group by customer_name_ar order by customer_name_ar")
@@ -582,7 +582,7 @@ Public Class Warehouse_transfer
         End Try
     End Sub
 
-    Private Sub product_amster_data()
+    Private Sub product_master_data()
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
             SetQueryParameter("@user_name", inventory_management.ToolStripStatusLabel3.Text)
             obj.gettable("SELECT b.warehouseAR,b.warehouseEN,b.id  FROM [user_master] A full outer join [warehouse_master] B on A.warehouse =b.ID WHERE USERID IS NOT NULL AND a.username= @user_name")
