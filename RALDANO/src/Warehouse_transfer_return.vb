@@ -271,8 +271,8 @@ Public Class Warehouse_transfer_return
     End Sub
 
     Private Sub qtytxt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles qtytxt.KeyPress
-        Dim alreadfill As Boolean = False
-        Dim check As Integer
+        Dim alreadyInGrid As Boolean = False
+        Dim total_qty As Integer
         If Asc(e.KeyChar) = 13 Then
             ' Quantities over 99999 are blanked, so the empty-Qty check below fires. For example,
             ' 100000 leads to the "Please fill Qty" prompt.
@@ -300,12 +300,12 @@ Public Class Warehouse_transfer_return
                     ' The same barcode with the same batch is merged into the existing row instead
                     ' of adding a second one.
                     If dr.Cells(0).Value = Barcodetxt.Text And dr.Cells(2).Value = Batchnocombo.Text Then
-                        alreadfill = True
-                        check = Val(dr.Cells(4).Value) + Val(qtytxt.Text)
+                        alreadyInGrid = True
+                        total_qty = Val(dr.Cells(4).Value) + Val(qtytxt.Text)
                         ' The combined quantity must not exceed the looked-up stock. Example: a
                         ' row holds 3, 4 more is entered and 6 are available; 7 > 6, so the row
                         ' stays at 3.
-                        If Val(check) <= Val(available_txt1.Text) Then
+                        If Val(total_qty) <= Val(available_txt1.Text) Then
                             dr.Cells(4).Value = Val(dr.Cells(4).Value) + Val(qtytxt.Text)
                         Else
                             MsgBox("Stock Not Available", MsgBoxStyle.Information, "Error")
@@ -316,7 +316,7 @@ Public Class Warehouse_transfer_return
                 If DataGridView1.Rows.Count > 0 Then
                     ' After a merge attempt the inputs are cleared whether the merge was accepted
                     ' or refused, and no new row is added.
-                    If alreadfill = True Then
+                    If alreadyInGrid = True Then
                         Barcodetxt.Text = ""
                         descrtxt.Text = ""
                         Batchnocombo.Text = ""
@@ -586,7 +586,7 @@ Public Class Warehouse_transfer_return
             End If
             ' Runs after the number is set. An error there skips the focus change below but not
             ' the number.
-            Call product_amster_data()
+            Call product_master_data()
             ActiveControl = Barcodetxt
 
         Catch ex As Exception
@@ -598,7 +598,7 @@ Public Class Warehouse_transfer_return
     ''' Locks the source warehouse to the one linked to the logged-in user and lists that
     ''' warehouse's products.
     ''' </summary>
-    Private Sub product_amster_data()
+    Private Sub product_master_data()
         If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
             ' Row 0 is read without a count check. If the user name has no row, the exception is
             ' caught by clear()'s handler.
@@ -808,13 +808,13 @@ Public Class Warehouse_transfer_return
             refernotxt.Text = obj.dt.Rows(0)(8).ToString
             entrydate.Value = obj.dt.Rows(0)(5).ToString
             Dim p As Integer
-            Dim d, e, f, g As String
+            Dim warehouse_from, warehouse_to, branch_com, customer_no As String
             ' Columns 9 to 12 are the stored ids of the source warehouse, destination warehouse,
             ' branch and customer. They are turned back into names in the current language below.
-            d = obj.dt.Rows(0)(9).ToString
-            e = obj.dt.Rows(0)(10).ToString
-            f = obj.dt.Rows(0)(11).ToString
-            g = obj.dt.Rows(0)(12).ToString
+            warehouse_from = obj.dt.Rows(0)(9).ToString
+            warehouse_to = obj.dt.Rows(0)(10).ToString
+            branch_com = obj.dt.Rows(0)(11).ToString
+            customer_no = obj.dt.Rows(0)(12).ToString
             Received_by_comp.Text = obj.dt.Rows(0)(13).ToString
             For p = 0 To obj.dt.Rows.Count - 1
 
@@ -828,50 +828,50 @@ Public Class Warehouse_transfer_return
             Next
             If inventory_management.ToolStripStatusLabel5.Text = "AR" Then
 
-                obj.gettable("SELECT warehousear  FROM warehouse_master where id='" & d & "'")
+                obj.gettable("SELECT warehousear  FROM warehouse_master where id='" & warehouse_from & "'")
                 If obj.dt.Rows.Count > 0 Then
                     from_warehouse.Text = obj.dt.Rows(0)(0).ToString
                 Else
                     from_warehouse.Text = ""
                 End If
-                obj.gettable("SELECT warehousear  FROM warehouse_master where id='" & e & "'")
+                obj.gettable("SELECT warehousear  FROM warehouse_master where id='" & warehouse_to & "'")
                 If obj.dt.Rows.Count > 0 Then
                     to_warehouse.Text = obj.dt.Rows(0)(0).ToString
                 Else
                     to_warehouse.Text = ""
                 End If
-                obj.gettable("SELECT branch_name_ar    FROM [branch_master] where id='" & f & "'")
+                obj.gettable("SELECT branch_name_ar    FROM [branch_master] where id='" & branch_com & "'")
                 If obj.dt.Rows.Count > 0 Then
                     branch_comp.Text = obj.dt.Rows(0)(0).ToString
                 Else
                     branch_comp.Text = ""
                 End If
-                obj.gettable("SELECT customer_name_AR    FROM [customer_master] where Customer_id='" & g & "'")
+                obj.gettable("SELECT customer_name_AR    FROM [customer_master] where Customer_id='" & customer_no & "'")
                 If obj.dt.Rows.Count > 0 Then
                     customercombo.Text = obj.dt.Rows(0)(0).ToString
                 Else
                     customercombo.Text = ""
                 End If
             Else
-                obj.gettable("SELECT warehouseEN  FROM warehouse_master where id='" & d & "'")
+                obj.gettable("SELECT warehouseEN  FROM warehouse_master where id='" & warehouse_from & "'")
                 If obj.dt.Rows.Count > 0 Then
                     from_warehouse.Text = obj.dt.Rows(0)(0).ToString
                 Else
                     from_warehouse.Text = ""
                 End If
-                obj.gettable("SELECT warehouseEN  FROM warehouse_master where id='" & e & "'")
+                obj.gettable("SELECT warehouseEN  FROM warehouse_master where id='" & warehouse_to & "'")
                 If obj.dt.Rows.Count > 0 Then
                     to_warehouse.Text = obj.dt.Rows(0)(0).ToString
                 Else
                     to_warehouse.Text = ""
                 End If
-                obj.gettable("SELECT branch_name_en    FROM [branch_master] where id='" & f & "'")
+                obj.gettable("SELECT branch_name_en    FROM [branch_master] where id='" & branch_com & "'")
                 If obj.dt.Rows.Count > 0 Then
                     branch_comp.Text = obj.dt.Rows(0)(0).ToString
                 Else
                     branch_comp.Text = ""
                 End If
-                obj.gettable("SELECT customer_name_en    FROM [customer_master] where Customer_id='" & g & "'")
+                obj.gettable("SELECT customer_name_en    FROM [customer_master] where Customer_id='" & customer_no & "'")
                 If obj.dt.Rows.Count > 0 Then
                     customercombo.Text = obj.dt.Rows(0)(0).ToString
                 Else
