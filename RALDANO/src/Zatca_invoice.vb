@@ -361,14 +361,14 @@ Public Class Zatca_invoice
                     End If
 
                     If Not String.IsNullOrEmpty(Parent_Voucher) AndAlso Not String.IsNullOrEmpty(vno) Then
-                        Dim obj2 = zatcafunctionXmlCreation.ComposeSignXMLUBL(ZatcaIntegrationType, vno, Parent_Voucher)
-                        ' Always set Submitteddate for consistency, whether obj is Nothing or not
+                        Dim zatcaResult = zatcafunctionXmlCreation.ComposeSignXMLUBL(ZatcaIntegrationType, vno, Parent_Voucher)
+                        ' Always set Submitteddate for consistency, whether zatcaResult is Nothing or not
                         row.Cells("Submitteddate").Value = DateTime.Now
 
-                        If obj2 IsNot Nothing Then
-                            row.Cells("Status").Value = obj2.ClearanceStatus
-                            row.Cells("ResponseCode").Value = obj2.ResponseCode
-                            Select Case obj2.ClearanceStatus
+                        If zatcaResult IsNot Nothing Then
+                            row.Cells("Status").Value = zatcaResult.ClearanceStatus
+                            row.Cells("ResponseCode").Value = zatcaResult.ResponseCode
+                            Select Case zatcaResult.ClearanceStatus
                                 Case "PASSED", "CLEARED"
                                     row.DefaultCellStyle.BackColor = Color.LightGreen
                                     ' Unchecking a cleared row keeps it out of later bulk runs and
@@ -846,14 +846,14 @@ FORMAT(A.net_amt , 'N2')  AS net_amt
                         End If
                         If String.IsNullOrEmpty(Parent_Voucher) Then Exit Sub
                         Dim vno As String = CStr(records_Gridview.Rows(e.RowIndex).Cells("Voucherno").Value)
-                        Dim obj2 = zatcafunctionXmlCreation.ComposeSignXMLUBL(ZatcaIntegrationType, vno, Parent_Voucher)
+                        Dim zatcaResult = zatcafunctionXmlCreation.ComposeSignXMLUBL(ZatcaIntegrationType, vno, Parent_Voucher)
                         records_Gridview.Rows(e.RowIndex).Cells("Submitteddate").Value = DateTime.Now
-                        records_Gridview.Rows(e.RowIndex).Cells("Status").Value = obj2.ClearanceStatus
-                        records_Gridview.Rows(e.RowIndex).Cells("ResponseCode").Value = obj2.ResponseCode
+                        records_Gridview.Rows(e.RowIndex).Cells("Status").Value = zatcaResult.ClearanceStatus
+                        records_Gridview.Rows(e.RowIndex).Cells("ResponseCode").Value = zatcaResult.ResponseCode
 
 
                         ' Update the row color based on the status of the Clearance
-                        Select Case obj2.ClearanceStatus
+                        Select Case zatcaResult.ClearanceStatus
                             Case "PASSED", "CLEARED"
                                 records_Gridview.Rows(e.RowIndex).DefaultCellStyle.BackColor = Color.LightGreen
                             Case "FAILED"
