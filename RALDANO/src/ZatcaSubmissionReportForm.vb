@@ -233,7 +233,7 @@ FORMAT(A.net_amt , 'N2')  AS net_amt
 
                 ' A row with no ledger name, or with a cash ledger in either language, shows the
                 ' walk-in client name. If there is none, it shows the localized cash account name.
-                Dim chk As Boolean =
+                Dim isCashVoucher As Boolean =
    clientDisplayName = "" OrElse
    clientDisplayName.Equals("Cash A/c", StringComparison.OrdinalIgnoreCase) OrElse
    clientDisplayName.Equals("Cash", StringComparison.OrdinalIgnoreCase) OrElse
@@ -245,7 +245,7 @@ ledger_name.Equals("Cash A/c", StringComparison.OrdinalIgnoreCase) OrElse
    ledger_name_ar = "النقدية"
 
                 Dim finalClientName As String = ""
-                If Not chk Then
+                If Not isCashVoucher Then
                     finalClientName = clientDisplayName
                 Else
                     If walkin_client <> "" Then
