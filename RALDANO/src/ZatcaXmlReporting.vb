@@ -10,9 +10,9 @@ Public Class ZatcaXmlReporting
     Public Function DisconnectPortal(rest As Chilkat.Rest) As Tuple(Of Boolean, String)
         ' ClearAllHeaders runs whether or not Disconnect succeeds, so a reused Rest object
         ' starts again without the Authorization header.
-        Dim disconnectFailed = rest.Disconnect(100)
+        Dim disconnected = rest.Disconnect(100)
         rest.ClearAllHeaders()
-        If disconnectFailed = False Then
+        If disconnected = False Then
             Return Tuple.Create(False, "Failed to disconnect...Portal")
         End If
         Return Tuple.Create(True, "Disconnected")
@@ -111,7 +111,7 @@ Public Class ZatcaXmlReporting
     Public Function Reporting(fname As String, branchFolder As String, postCmdType As String, ZatcaIntegrationType As String) As String
 
         ' Cleared invoices are saved here under the original file name.
-        Dim reportingXml3 = branchFolder & "\clearanceReportingXML\Standard\"
+        Dim clearedInvoiceFolder = branchFolder & "\clearanceReportingXML\Standard\"
         certPath = branchFolder & "\GeneratedCCSID\"
 
         Dim fileName As String = System.IO.Path.GetFileName(fname)
@@ -205,7 +205,7 @@ Public Class ZatcaXmlReporting
                 ' base64 encoded xml invoice 
 
                 '---clearance  response
-                Dim newXmlPathFile = reportingXml3 & fileName
+                Dim newXmlPathFile = clearedInvoiceFolder & fileName
                 Dim UnEncodedBase64String As String = String.Empty
                 success = ComposeStdInvoices(newXmlPathFile, clearedInvoice)
 
@@ -233,7 +233,7 @@ Public Class ZatcaXmlReporting
 
 
             Else
-                Dim stdInvoiceClearance = reportingXml3 & fileName
+                Dim stdInvoiceClearance = clearedInvoiceFolder & fileName
                 Dim UnEncodedDecodedBase64String = String.Empty
                 responseResult = New With {
                 .status = "REPORTED",
