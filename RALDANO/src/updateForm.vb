@@ -5,8 +5,6 @@ Public Class updateForm
     Private objCon As New SqlConnection(obj.con.ConnectionString)
     Private obj_new As SqlCommand
     Dim strSQL As String
-    Dim cash_str As String
-    Dim payments_trx_no_str As String
     Dim Updation0 As New UpdateClass0_create_user
     Dim Updation1 As New UpdateClass1
     Dim Updation2 As New UpdateClass2
@@ -113,7 +111,7 @@ Public Class updateForm
         Try
         obj_new = objCon.CreateCommand
 
-        create_updattion_table()
+        create_update_details_table()
 
         ' When this marker row is present, steps 0 to 4 are skipped entirely.
         obj.gettable("select  [update_version] FROM [update_details] where update_version='ver-07-2026-DB-Creation' ")
@@ -158,8 +156,8 @@ Public Class updateForm
             End Try
         End If
 
-        Dim verNo2 As String = "ver-temp23-11-2026-28"
-        obj.gettable("select  [update_version] FROM [update_details] where update_version= '" & verNo2 & "'")
+        Dim verNo As String = "ver-temp23-11-2026-28"
+        obj.gettable("select  [update_version] FROM [update_details] where update_version= '" & verNo & "'")
         ' forceUpdate reruns these steps even when the marker exists. The marker is inserted only
         ' when it was absent, so forcing adds no duplicate row. That check relies on obj.dt still
         ' holding the marker lookup above.
@@ -170,7 +168,7 @@ Public Class updateForm
             Updation6.TermsAndConditions()
             Updation8.Table_Updation8()
             Updation11.Table_Updation11_Petrolstation()
-            If obj.dt.Rows.Count = 0 Then obj.execon("INSERT INTO [update_details] ([company], [branch], [update_version], [date], [username]) values (1, 1, '" & verNo2 & "', getdate(), 1)")
+            If obj.dt.Rows.Count = 0 Then obj.execon("INSERT INTO [update_details] ([company], [branch], [update_version], [date], [username]) values (1, 1, '" & verNo & "', getdate(), 1)")
 
         End If
 
@@ -182,7 +180,7 @@ Public Class updateForm
     ''' <summary>
     ''' update_details is created only when INFORMATION_SCHEMA lists no columns for it.
     ''' </summary>
-    Private Sub create_updattion_table()
+    Private Sub create_update_details_table()
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'update_details'")
         If obj.dt.Rows.Count = 0 Then
             strSQL = "  CREATE TABLE [update_details](    [Id] [int] IDENTITY(1,1) NOT NULL,  [company] [int] NULL,      [branch] [int] NULL,     [update_version] [nvarchar](50) NULL,
