@@ -437,12 +437,12 @@ Public Class user_master
         Try
 
             obj.gettable("SELECT MAX(USERID) FROM [user_master] where " & GetCompanyBranchFilter("") & " ")
-            Dim n As Integer = 1
+            Dim nextUserId As Integer = 1
             If obj.dt.Rows.Count > 0 AndAlso Not IsDBNull(obj.dt.Rows(0).Item(0)) Then
-                Integer.TryParse(obj.dt.Rows(0).Item(0).ToString(), n)
-                n += 1
+                Integer.TryParse(obj.dt.Rows(0).Item(0).ToString(), nextUserId)
+                nextUserId += 1
             End If
-            USERIDTXT.Text = n.ToString()
+            USERIDTXT.Text = nextUserId.ToString()
             usernametxt.Text = ""
             passwordtxt1.Text = ""
             passwordtxt2.Text = ""
