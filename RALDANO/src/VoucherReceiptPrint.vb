@@ -267,8 +267,8 @@ Public Class VoucherReceiptPrint
         e.Graphics.DrawString("Amount :", smallFont, brush, boxX, y + 5)
         RightAlignText(e, ": مبلغ", y + 5, smallFont)
 
-        Dim iAmounteX As Integer = boxX + (boxWidth / 2) - 65
-        e.Graphics.DrawString(amount & "  SR ", smallFont, brush, iAmounteX, y + 5)
+        Dim amountX As Integer = boxX + (boxWidth / 2) - 65
+        e.Graphics.DrawString(amount & "  SR ", smallFont, brush, amountX, y + 5)
 
         y += 40
 
@@ -664,9 +664,9 @@ Public Class VoucherReceiptPrint
         If Not String.IsNullOrEmpty(paymenttype_en) OrElse Not String.IsNullOrEmpty(paymenttype_ar) Then
             y += 2
             ' The English mode text is shown when present, otherwise the Arabic.
-            Dim pm As String = If(Not String.IsNullOrEmpty(paymenttype_en), paymenttype_en, paymenttype_ar)
+            Dim paymentType As String = If(Not String.IsNullOrEmpty(paymenttype_en), paymenttype_en, paymenttype_ar)
             rectF = New RectangleF(0, y, pageWidth, 18)
-            e.Graphics.DrawString(pm, fontSmallBold, Brushes.Black, rectF, sfCenter)
+            e.Graphics.DrawString(paymentType, fontSmallBold, Brushes.Black, rectF, sfCenter)
             e.Graphics.DrawString("Mode :", fontNormal, Brushes.Black, 5, y)
             e.Graphics.DrawString("الطريقة :", fontNormal, Brushes.Black, New RectangleF(5, y, pageWidth - 10, 18), sfRight)
             y += 20
