@@ -194,12 +194,12 @@ Public Class VoucherReportSummaryFilterForm
 
     End Sub
     Private Sub tableName_fetch()
-        Dim tabledt As New ClassTableNameData()
-        tabledt.TableName(ParentVoucher)
-        InvoiceTableName = tabledt.InvoiceTable
-        TransactionTableName = tabledt.TransactionTable
-        InvoiceQRTableName = tabledt.InvoiceQRTable
-        InvoiceFooterTableName = tabledt.InvoiceFooterTable
+        Dim tableNames As New ClassTableNameData()
+        tableNames.TableName(ParentVoucher)
+        InvoiceTableName = tableNames.InvoiceTable
+        TransactionTableName = tableNames.TransactionTable
+        InvoiceQRTableName = tableNames.InvoiceQRTable
+        InvoiceFooterTableName = tableNames.InvoiceFooterTable
 
     End Sub
     Private Sub AddCompanyBranchParameters()
@@ -536,9 +536,9 @@ Public Class VoucherReportSummaryFilterForm
 
             ' The company header and the report title box are printed on the first page only.
             ' Later pages start with the column header.
-            Dim newObj As New ClassPageHeader()
+            Dim pageHeader As New ClassPageHeader()
 
-            newObj.PrintHeader(e, y)
+            pageHeader.PrintHeader(e, y)
 
             PageSubHeader(e, y)
 
