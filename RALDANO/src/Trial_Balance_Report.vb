@@ -66,11 +66,6 @@ Public Class Trial_Balance_Report
             EnsureStoredProcedureExists()
 
             Dim cryRpt As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim crConnectionInfo As New ConnectionInfo
-            Dim CrTables As Tables
-            Dim CrTable As Table
 
             ' The transactional layout is used only when format2 is checked. Any other state loads
             ' the summary layout.
