@@ -286,11 +286,6 @@ Public Class Vat_calc
     Public Sub reportshow()
         Try
             Dim rptdoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
-            Dim myTables As Tables
-            Dim myTable As Table
-            Dim myConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
-            Dim myTableLogonInfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim myTableLogonInfo As New CrystalDecisions.Shared.TableLogOnInfo
             ' Only "Item" selects a report file. One of the two language radios is always checked
             ' after Load, so one of the two files is chosen.
             obj.gettable("select  [Vat_apply_type] FROM [settings] where " & GetCompanyBranchFilter())
@@ -624,8 +619,6 @@ Public Class Vat_calc
                 PrintDocument1.Print()
 
             Else
-                Dim Fdate = ClassFormControls.FormatCrystalReportsDate(fromdate1.Value)
-                Dim Tdate = ClassFormControls.FormatCrystalReportsDate(todate1.Value)
 
                 reportshow()
             End If
