@@ -646,8 +646,6 @@ Public Class Warehouse_transfer
                 Trxnotxt.Focus()
                 Exit Sub
             End If
-            Dim DeleteMessage As String
-            DeleteMessage = Class_MessageHelper.DeleteMessage
             SetQueryParameter("@trx_no", Trxnotxt.Text)
             obj.gettable("SELECT [Transaction_no] FROM [Warehouse_stock] WHERE Transaction_no=@trx_no")
             If obj.dt.Rows.Count > 0 Then
@@ -707,11 +705,6 @@ Public Class Warehouse_transfer
     Sub reportshow()
         Try
             Dim cryRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim crtableLogoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim crtableLogoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim crConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
-            Dim CrTables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim CrTable As CrystalDecisions.CrystalReports.Engine.Table
 
             cryRpt.Load(Application.StartupPath & "\reports\Invoice_EN_A4_Branch.rpt")
 
