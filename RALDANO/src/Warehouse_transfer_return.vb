@@ -736,9 +736,6 @@ Public Class Warehouse_transfer_return
         Try
             Dim rptDoc As ReportDocument
             rptDoc = New ReportDocument
-            Dim myTableLogOnInfos As TableLogOnInfos = New TableLogOnInfos()
-            Dim myTablelogOninfo As TableLogOnInfo = New TableLogOnInfo()
-            Dim myConnectionInfo As ConnectionInfo = New ConnectionInfo()
 
             rptDoc.Load(Application.StartupPath & "\reports\Invoice_EN_A4_Branch_return.rpt")
             ClassCrystalReport.ApplyReportLogon(rptDoc)
