@@ -206,7 +206,6 @@ Public Class ZatcaXmlReporting
 
                 '---clearance  response
                 Dim newXmlPathFile = clearedInvoiceFolder & fileName
-                Dim UnEncodedBase64String As String = String.Empty
                 success = ComposeStdInvoices(newXmlPathFile, clearedInvoice)
 
                 If (success = False) Then
@@ -233,8 +232,6 @@ Public Class ZatcaXmlReporting
 
 
             Else
-                Dim stdInvoiceClearance = clearedInvoiceFolder & fileName
-                Dim UnEncodedDecodedBase64String = String.Empty
                 responseResult = New With {
                 .status = "REPORTED",
                 .details = "PASSED",
