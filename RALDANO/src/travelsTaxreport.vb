@@ -76,8 +76,6 @@ Public Class travelsTaxreport
     Private Sub printbtn3_Click(sender As Object, e As EventArgs) Handles printbtn3.Click
         Try
             getdetails()
-            Dim fromDateStr As String = ClassFormControls.FormatCrystalReportsDate(fromdate1.Value)
-            Dim toDateStr As String = ClassFormControls.FormatCrystalReportsDate(todate1.Value)
             reportshow()
 
         Catch ex As Exception
@@ -89,11 +87,6 @@ Public Class travelsTaxreport
         Try
             Dim rptDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument
             rptDoc = New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim ConInfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim ConInfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim ConnectInfo As New CrystalDecisions.Shared.ConnectionInfo
-            Dim Table As CrystalDecisions.CrystalReports.Engine.Table
-            Dim Tables As CrystalDecisions.CrystalReports.Engine.Tables
             If arabic_comp.Checked Then
                 rptDoc.Load(Application.StartupPath & "\reports\item_vat_rpt_AR_travel.rpt")
 
