@@ -126,12 +126,6 @@ Public Class vat_details
     Public Sub reportshow()
         Try
             Dim objrpt As New ReportDocument
-            Dim myTablelogoninfos As New TableLogOnInfos
-            Dim myTablelogoninfo As New TableLogOnInfo
-            Dim myConnectionInfo As New ConnectionInfo
-
-            Dim myTables As Tables
-            Dim myTable As Table
 
             ' Any language other than "AR" gets the English layouts.
             If (language = "AR") Then
