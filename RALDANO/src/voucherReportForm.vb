@@ -264,9 +264,6 @@ Public Class voucherReportForm
         Try
 
             Dim cryRpt As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim crConnectionInfo As New ConnectionInfo
 
 
             ' Layouts are the files Invoice_details_{Ar|EN}_{1..5}.rpt under the startup folder's
