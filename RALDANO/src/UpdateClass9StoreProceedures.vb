@@ -55,8 +55,6 @@ Partial Public Class UpdateClass9StoreProceedures
         MainFormShared = Class_sharedData.MainForm
         CompanyId = Class_sharedData.company_id
         BranchId = Class_sharedData.branch_id
-        Dim from_Date As String = ClassFormControls.FormatDbDateTime(Date.Now)
-        Dim to_Date As String = ClassFormControls.FormatDbDateTime(Date.Now)
         ' Call initializeConnection to set up the database connection
         InitializeConnection()
         ' This step uses obj_new as set up by InitializeConnection above and does not open the
