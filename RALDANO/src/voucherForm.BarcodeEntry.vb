@@ -118,7 +118,6 @@ Partial Public Class voucherForm
                         Dim result As String
                         Dim number As Integer
                         Dim first As Char
-                        Dim appendon As Boolean = False
 
                         result = barcode_txt.Text
                         ' A leading "." marks a quantity entry rather than a barcode, so ".5" sets

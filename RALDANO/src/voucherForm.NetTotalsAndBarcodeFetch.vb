@@ -72,7 +72,6 @@ Partial Public Class voucherForm
                 cessval += (net_amt * cess_rate) / 100
             End If
 
-            Dim final_amt As Decimal = net_amt + cgstval + sgstval + igstval + cessval
 
             ''Adding Taxable Data Into getter
             If cgst_rate > 0 Then

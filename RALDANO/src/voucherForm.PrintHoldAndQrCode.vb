@@ -309,8 +309,6 @@ Partial Public Class voucherForm
     ''' numbered 105 gives "Sales Invoice-105.pdf".
     ''' </summary>
     Private Sub SaveInvoiceAsPDF()
-        ' Define the directory where the PDF will be saved
-        Dim savePath As String = Application.StartupPath
 
         ' Define the file path for the PDF
         Dim pdfFilePath As String = Application.StartupPath + "\invoice\" + Parent_Voucher + "-" + VoucherNo + ".pdf"

@@ -28,7 +28,6 @@ Partial Public Class voucherForm
         Dim vat_cgst_percentage, vat_cgst_amount, sgst_percentage, sgst_amount, igst_percentage, igst_amount,
             cess_percentage, cess_amount As Decimal
         Dim expDateCell As Object
-        Dim createdOn As Date = Nothing
         ' Both lookup caches live only for this call, and their keys ignore case.
         Dim pgStoreCache As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Dim pgBarcodeCache As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)

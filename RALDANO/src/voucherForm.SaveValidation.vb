@@ -21,7 +21,6 @@ Partial Public Class voucherForm
         savebtn.Enabled = False
 
         Try
-            Dim check As Boolean = True
             Dim cr_no As String = ""
 
             'purchase number correction 1/2
