@@ -309,13 +309,13 @@ Partial Public Class voucherForm
         End Try
     End Sub
     ''' <summary>
-    ''' When sales_return_duration_str is above zero, a Credit Note cannot add items, recall, change
+    ''' When sales_return_duration is above zero, a Credit Note cannot add items, recall, change
     ''' discounts or edit grid rows. This runs last in clear, after resetFields has enabled the same
     ''' controls.
     ''' </summary>
     Private Sub denyForCreditNote()
         If Parent_Voucher = "Credit Note" Then
-            If sales_return_duration_str > 0 Then
+            If sales_return_duration > 0 Then
                 barcode_txt.Enabled = False
                 descrtxt.Enabled = False
                 addbtn.Enabled = False

@@ -459,23 +459,23 @@ Partial Public Class voucherForm
 
                         ' The net total minus the discounted taxable amount gives the total tax
                         ' left after the discount.
-                        Dim total_gross_amt_2 As Decimal = Val(Netamttxt.Text) - Val(gross_amt_2.Text)
-                        Dim total_gross_amt_3 As Decimal = total_vat_amt + total_sgst_amt + total_igst_amt + total_cess_amt
+                        Dim remainingTax As Decimal = Val(Netamttxt.Text) - Val(gross_amt_2.Text)
+                        Dim preDiscountTax As Decimal = total_vat_amt + total_sgst_amt + total_igst_amt + total_cess_amt
 
                         Dim vat_Amt As Decimal = 0
                         Dim sgst_Amt As Decimal = 0
                         Dim igst_Amt As Decimal = 0
                         Dim cess_Amt As Decimal = 0
 
-                        If total_gross_amt_3 > 0 Then
+                        If preDiscountTax > 0 Then
                             ' Splits the remaining tax across the heads by each one's share of the
                             ' pre-discount tax. For example, with CGST 90 and SGST 90 (180 in all)
                             ' and 162 remaining, each head gets 81. If there is no tax at all,
                             ' every head stays 0.
-                            vat_Amt = total_gross_amt_2 * (total_vat_amt / total_gross_amt_3)
-                            sgst_Amt = total_gross_amt_2 * (total_sgst_amt / total_gross_amt_3)
-                            igst_Amt = total_gross_amt_2 * (total_igst_amt / total_gross_amt_3)
-                            cess_Amt = total_gross_amt_2 * (total_cess_amt / total_gross_amt_3)
+                            vat_Amt = remainingTax * (total_vat_amt / preDiscountTax)
+                            sgst_Amt = remainingTax * (total_sgst_amt / preDiscountTax)
+                            igst_Amt = remainingTax * (total_igst_amt / preDiscountTax)
+                            cess_Amt = remainingTax * (total_cess_amt / preDiscountTax)
 
                         End If
 

@@ -176,8 +176,8 @@ Partial Public Class voucherForm
                                 ' duplicate.
                                 If r = e.RowIndex Then Continue For ' Skip the current row being edited
 
-                                Dim item2 = If(DataGridView1.Rows(r).Cells("itemId").Value IsNot Nothing, DataGridView1.Rows(r).Cells("itemId").Value.ToString(), "")
-                                If item2 <> "" AndAlso item2 = unitItemId Then
+                                Dim rowItemId = If(DataGridView1.Rows(r).Cells("itemId").Value IsNot Nothing, DataGridView1.Rows(r).Cells("itemId").Value.ToString(), "")
+                                If rowItemId <> "" AndAlso rowItemId = unitItemId Then
                                     duplicate = True
                                     Exit For
                                 End If
@@ -385,9 +385,9 @@ Partial Public Class voucherForm
                                         ' price, so 123.45 / 50 gives about 2.469.
                                         barcode1 = If(scannedCode.Length > 11, scannedCode.Substring(0, 7), scannedCode.Substring(0, scannedCode.Length))
 
-                                        Dim BarCodePric1 = If(scannedCode.Length > 11, scannedCode.Substring(7, 4), scannedCode.Substring(0, scannedCode.Length))
-                                        Dim BarCodeNet1 = If(scannedCode.Length > 11, scannedCode.Substring(11, 2), scannedCode.Substring(0, scannedCode.Length))
-                                        Dim mainBarcodePric1 = BarCodePric1 + "." + BarCodeNet1
+                                        Dim priceWhole = If(scannedCode.Length > 11, scannedCode.Substring(7, 4), scannedCode.Substring(0, scannedCode.Length))
+                                        Dim priceFraction = If(scannedCode.Length > 11, scannedCode.Substring(11, 2), scannedCode.Substring(0, scannedCode.Length))
+                                        Dim scalePrice = priceWhole + "." + priceFraction
                                         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                                             obj.gettable("select [sale_price] from [product_master_quick_search] where barcode = '" & barcode1.Replace("'", "''") & "' and " & GetCompanyBranchFilter("") & " ")
                                         Else
@@ -396,7 +396,7 @@ Partial Public Class voucherForm
                                         ' When the item barcode is not found, quantity keeps
                                         ' whatever value it had before this edit.
                                         If (obj.dt.Rows.Count > 0) Then
-                                            quantity = Val(mainBarcodePric1) / Val(obj.dt.Rows(0).Item(0).ToString())
+                                            quantity = Val(scalePrice) / Val(obj.dt.Rows(0).Item(0).ToString())
                                         End If
 
 
@@ -943,9 +943,9 @@ Partial Public Class voucherForm
                     End If
 
                 ElseIf column_index = 6 Then
-                    Dim barcode1 As String
-                    barcode1 = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
-                    If barcode1 = "" Then
+                    Dim rowBarcode As String
+                    rowBarcode = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
+                    If rowBarcode = "" Then
                         DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
                     Else
                         If min_sell_price_alert = "1" Then
@@ -959,9 +959,9 @@ Partial Public Class voucherForm
                     End If
 
                 ElseIf column_index = 8 Then
-                    Dim b1 As String
-                    b1 = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
-                    If b1 = "" Then
+                    Dim rowBarcode As String
+                    rowBarcode = If(editedRow.Cells("Barcode").Value IsNot Nothing, editedRow.Cells("Barcode").Value.ToString(), "")
+                    If rowBarcode = "" Then
                         DataGridView1.Rows.Remove(DataGridView1.CurrentRow)
                     Else
                         ' An empty value in this column becomes 0, so it never feeds a blank

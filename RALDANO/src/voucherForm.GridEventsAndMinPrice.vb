@@ -246,7 +246,7 @@ Partial Public Class voucherForm
 
     Private Sub min_sell_price()
         Dim i As Integer
-        Dim j As Decimal
+        Dim runningQty As Decimal
         Dim stockQty As Decimal
         Dim last_price As Decimal
         Dim priceFound As Integer = 0
@@ -269,9 +269,9 @@ Partial Public Class voucherForm
         ' last_price stays 0.
         For i = 0 To obj.dt.Rows.Count - 1
             stockQty = Convert.ToDecimal(stock)
-            j = obj.dt.Rows(i)(5).ToString
+            runningQty = obj.dt.Rows(i)(5).ToString
             If priceFound = 0 Then
-                If stockQty > j Then
+                If stockQty > runningQty Then
                 Else
                     last_price = obj.dt.Rows(i)(7).ToString
                     priceFound = 1

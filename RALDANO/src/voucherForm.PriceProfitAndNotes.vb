@@ -255,7 +255,7 @@ Partial Public Class voucherForm
                 totalItemTaxableAmount += lineItemTaxableAmount ' Sum of Taxable Amounts on DataGridView
 
                 ' --- 5. Get Cost and Calculate COGS ---
-                Dim costTxt As Decimal = 0
+                Dim unitCost As Decimal = 0
                 Dim query As String = ""
 
                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then ' SQL Server 
@@ -280,12 +280,12 @@ Partial Public Class voucherForm
                     ' An item with no matching row or a null cost counts at cost 0, so its whole
                     ' value shows as profit.
                     If ClassObject.dt.Rows.Count > 0 AndAlso Not IsDBNull(ClassObject.dt.Rows(0).Item("cost")) Then
-                        costTxt = Val(ClassObject.dt.Rows(0).Item("cost").ToString())
+                        unitCost = Val(ClassObject.dt.Rows(0).Item("cost").ToString())
                     End If
                 End If
 
                 ' Calculate COGS for THIS line item
-                totalCostOfGoodsSold += (costTxt * currentQty)
+                totalCostOfGoodsSold += (unitCost * currentQty)
             Next
 
             ' --- 6. Final Calculations ---

@@ -408,7 +408,7 @@ Partial Public Class voucherForm
         returnform.Owner = Me  ' sets main form as parent
 
         ' A duration below 1 means no limit, so the form opens without looking up the invoice.
-        If sales_return_duration_str < 1 Then
+        If sales_return_duration < 1 Then
             returnform.ShowDialog()
             returnform.Dispose()
             Exit Sub

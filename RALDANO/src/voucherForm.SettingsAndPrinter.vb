@@ -49,7 +49,7 @@ Partial Public Class voucherForm
                     ' gives 48. The Decimal field converts the whole string, and a value it cannot
                     ' convert raises and jumps to the catch, leaving every field after it unset.
                     hours = Val(obj.dt.Rows(0).Item(16).ToString)
-                    sales_return_duration_str = obj.dt.Rows(0).Item(16).ToString
+                    sales_return_duration = obj.dt.Rows(0).Item(16).ToString
                     save_btn_type = obj.dt.Rows(0).Item(12).ToString
                     rounding_methed = obj.dt.Rows(0).Item(8).ToString
                     ' The query casts the tax percentage to int, so this string converts to an
@@ -77,7 +77,7 @@ Partial Public Class voucherForm
                 temp_table = ""
                 promotions = "0"
                 hours = 0
-                sales_return_duration_str = "0"
+                sales_return_duration = "0"
                 save_btn_type = "single"
                 rounding_methed = "Normal"
                 default_tax_perce = "15"

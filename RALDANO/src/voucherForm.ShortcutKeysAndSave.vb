@@ -41,7 +41,7 @@ Partial Public Class voucherForm
                 Case Keys.F3
                     ' A credit note with a positive return duration opens neither search nor the
                     ' held list.
-                    If Parent_Voucher = "Credit Note" And sales_return_duration_str > 0 Then
+                    If Parent_Voucher = "Credit Note" And sales_return_duration > 0 Then
                     Else
                         If Not isCleared Then
                             Class_sharedData.serach_id_str = ""
@@ -50,7 +50,7 @@ Partial Public Class voucherForm
                         End If
                     End If
                 Case Keys.F7
-                    If Parent_Voucher = "Credit Note" And sales_return_duration_str > 0 Then
+                    If Parent_Voucher = "Credit Note" And sales_return_duration > 0 Then
                     Else
                         If Not isCleared Then
                             My.Forms.holded_sales_invoice.formName = "NormalInvoice"

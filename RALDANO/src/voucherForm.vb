@@ -245,10 +245,6 @@ Partial Public Class voucherForm
     Dim vat_status_str As String
     Dim reciept_ptr_str As String
     Dim invoice_model_str As String
-    ''' <summary>
-    ''' price_str holds a Decimal, not a string.
-    ''' </summary>
-    Dim price_str As Decimal
     Dim taxable_total_position_y As Integer
     Dim btn_group_position_y As Integer
     Dim pbQrCodeImg As PictureBox
@@ -305,10 +301,7 @@ Partial Public Class voucherForm
     Dim total_vat_amt As Decimal
     Dim total_Disc_amt As Decimal
     Dim promotions As Decimal
-    ''' <summary>
-    ''' sales_return_duration_str holds a Decimal, not a string.
-    ''' </summary>
-    Dim sales_return_duration_str As Decimal
+    Dim sales_return_duration As Decimal
     Dim receipt_trx_no_str As String
     Dim client_id As String
     Dim receipt_user_id_str As String
