@@ -222,13 +222,10 @@ Partial Public Class voucherForm
                 unitCell.Value = currentUnit
             End If
 
-            Dim expiry_date1 As Date = Nothing
-
             ' The picker resets to one year ahead and is unchecked, so the next item carries no
             ' expiry unless one is picked again.
             expiry_datetPicker.Value = Date.Now.ToString
             expiry_datetPicker.Value = expiry_datetPicker.Value.AddYears(1)
-            expiry_date1 = expiry_datetPicker.Value.Date.ToString
             expiry_datetPicker.Checked = False
             item_count.Text = DataGridView1.RowCount
         End If
