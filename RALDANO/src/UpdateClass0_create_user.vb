@@ -132,17 +132,17 @@ Public Class UpdateClass0_create_user
 
 
         If update_table_Exist = True Then
-            Dim version_updater As Boolean = False
+            Dim version_exists As Boolean = False
             Try
                 ' This check means the version row is inserted at most once per database.
                 obj_new.CommandText = "select [update_version] FROM [update_details] where update_version='" & "ver-08-2026" & "'"
 
                 Dim dr_checker = obj_new.ExecuteReader
-                version_updater = dr_checker.HasRows
+                version_exists = dr_checker.HasRows
                 dr_checker.Close()
             Catch ex As Exception
             End Try
-            If version_updater = False Then
+            If version_exists = False Then
                 strSQL = "INSERT INTO [update_details] " &
         "([company] " &
         ",[branch] " &
