@@ -123,7 +123,7 @@ Partial Public Class UpdateClass2
             Updation6.zatca_settings()
         End If
     End Sub
-    Private Sub companyinfoAlter1()
+    Private Sub company_info_address_columns()
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'company_info' and COLUMN_NAME ='country'")
         If obj.dt.Rows.Count > 0 Then
         Else

@@ -22,7 +22,7 @@ Partial Public Class UpdateClass2
         themeUpdate()
         createCountrytableandState()
         drop_obsolete_columns()
-        companyinfoAlter1()
+        company_info_address_columns()
         createZatcaintegrationTable()
 
         taxExemptionTable()
@@ -77,16 +77,16 @@ Partial Public Class UpdateClass2
         transactionvoucherTable()
         column_visible_master()
         Computer_settings_column_alter()
-        taxmaster_alter1()
+        vat_master_category_E_to_O()
         taxexemtioncodecolumnalter()
         settings_decimal_column_alter()
         paymentType_column_alter()
-        jounral_table_alter_1()
+        journal_entry_invoice_type_column()
 
-        trading_and_p_and_L_view_alter_1()
-        trialBalance1()
+        drop_trading_and_profit_loss_views()
+        create_sp_TrialBalance()
 
-        buttonSize_alter_1()
+        buttonSize_itemGrid_row()
         trans_status_column_alter()
 
         insert_updation_detail()
@@ -139,7 +139,7 @@ Partial Public Class UpdateClass2
 
     End Sub
 
-    Private Sub buttonSize_alter_1()
+    Private Sub buttonSize_itemGrid_row()
 
 
         ' A row is inserted only when no itemGrid row exists, so reruns do not create duplicates.
@@ -153,7 +153,7 @@ Partial Public Class UpdateClass2
 
     End Sub
 
-    Private Sub trialBalance1()
+    Private Sub create_sp_TrialBalance()
 
         ' If sp_TrialBalance already exists, CREATE PROCEDURE fails and the error is ignored
         ' below, so a rerun keeps the existing definition rather than this text.
@@ -241,7 +241,7 @@ END
         End Try
     End Sub
 
-    Private Sub trading_and_p_and_L_view_alter_1()
+    Private Sub drop_trading_and_profit_loss_views()
 
         ' Both views are only dropped here. Nothing in this method recreates them.
         obj.gettable("SELECT *  FROM INFORMATION_SCHEMA.TABLES T WHERE T.TABLE_NAME = 'Profit_and_Loss_A/c_view'")
@@ -262,7 +262,7 @@ END
         End Try
 
     End Sub
-    Private Sub jounral_table_alter_1()
+    Private Sub journal_entry_invoice_type_column()
         ' The invoice_type backfill runs only in the pass that adds the column, so a rerun does
         ' not overwrite values written later. voucher_type 1 to 4 map to the four invoice tables.
         ' Rows with any other voucher_type, or with no matching voucher_no, stay NULL.
@@ -460,7 +460,7 @@ GROUP BY a.company, a.branch, a.voucher_no, a.voucher_type, b.voucher_name, b.vo
 
     End Sub
 
-    Private Sub taxmaster_alter1()
+    Private Sub vat_master_category_E_to_O()
         ' Code 'E' is remapped to 'O'. After one run no 'E' remains, so a rerun is a no-op.
         obj.execon("update [vat_master] set  [taxCategoryCode] = 'O' where  [taxCategoryCode] = 'E' ")
     End Sub
