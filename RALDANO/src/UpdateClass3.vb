@@ -67,9 +67,9 @@ Public Class UpdateClass3
         insert_data_into_voucher_table()
         update_discount_type()
         update_store_number()
-        alter_laderTable()
+        alter_ledgerTable()
         barcodeNumberSettings()
-        Delete_unnessorry_fields()
+        Delete_unnecessary_rows()
         printer_settings()
         createSubCategoryAndBrand()
 
@@ -192,7 +192,7 @@ Public Class UpdateClass3
         End Try
 
     End Sub
-    Private Sub Delete_unnessorry_fields()
+    Private Sub Delete_unnecessary_rows()
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'voucherSettings'")
         If obj.dt.Rows.Count > 0 Then
             ' Keeps the row with the lowest id for each company, branch and voucherType, and
@@ -258,7 +258,7 @@ Public Class UpdateClass3
             obj.execon("UPDATE barcodeNumberSettings SET barcodeAbbreviation = (SELECT TOP 1 barcode_no  FROM [Branch_Abbreviation_ver-06-2026])")
         End If
     End Sub
-    Private Sub alter_laderTable()
+    Private Sub alter_ledgerTable()
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'account_ledger' and COLUMN_NAME ='StreetName_ar'")
         If obj.dt.Rows.Count > 0 Then
         Else
