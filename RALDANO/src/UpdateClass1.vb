@@ -93,11 +93,11 @@ Partial Public Class UpdateClass1
         quatation_image_table()
         settings_accounts_type()
         payment_receipt_voucher_mode()
-        inv_qr_code_mod2()
+        inv_qr_code_barcode_column()
         order_supp_col()
         del_pay_rec()
         expense_entry_vat_col()
-        DOCUMENT_col1()
+        document_master_columns()
         settings_ac_keeping__col()
         client_cr_no()
         settings_windows_display_language()
@@ -303,7 +303,7 @@ Partial Public Class UpdateClass1
     ''' <summary>
     ''' The two ALTER COLUMN statements below have no check, so they run on every start.
     ''' </summary>
-    Private Sub DOCUMENT_col1()
+    Private Sub document_master_columns()
 
         strSQL = "ALTER TABLE document_master ALTER COLUMN document_owner [nvarchar](200) NULL"
         obj_new.CommandText = strSQL
@@ -402,7 +402,7 @@ Partial Public Class UpdateClass1
         End If
 
     End Sub
-    Private Sub inv_qr_code_mod2()
+    Private Sub inv_qr_code_barcode_column()
         obj.gettable("select data_type from INFORMATION_SCHEMA.COLUMNS where table_name  = 'Inv_QR_code' and COLUMN_NAME ='inv_barcode'")
         If obj.dt.Rows.Count > 0 Then
 
