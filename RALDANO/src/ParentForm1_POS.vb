@@ -589,17 +589,17 @@ Public Class ParentForm1_POS
                 ' without a higher bound is left out, and a bound past the entries throws
                 ' KeyNotFoundException. Index 1 is the Arabic text and index 0 the English; only
                 ' "AR" picks Arabic.
-                Dim lang As String = If(language = "AR", masterButtons("btn" & i)(1), masterButtons("btn" & i)(0))
+                Dim caption As String = If(language = "AR", masterButtons("btn" & i)(1), masterButtons("btn" & i)(0))
                 ' The 11 colours cycle, so buttons 12 to 15 reuse the first four.
                 Dim circleColor As Color = buttonColors((i - 1) Mod buttonColors.Length)
 
                 Dim btn As New Guna.UI.WinForms.GunaButton() With {
                 .Name = "dynamicMasterBtn" & i,
-                .Text = lang
+                .Text = caption
             }
 
                 flowPanel.Controls.Add(btn)
-                StyleSingleButtonUniform(btn, lang, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
+                StyleSingleButtonUniform(btn, caption, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
 
                 ' VB shares one For variable across all iterations, so a lambda capturing i would
                 ' see its final value (16) on every click. This per-iteration copy keeps each
@@ -752,13 +752,13 @@ Public Class ParentForm1_POS
             dynamicPanel.Controls.Add(flowPanel)
 
             ' --- Define buttons ---
-            Dim TestButtons As New Dictionary(Of String, String())
-            TestButtons.Add("btn1", New String() {"FOOD / ITEMS", "المواد / الأطعمة"})
-            TestButtons.Add("btn2", New String() {"ITEM GROUPS", "مجموعات المواد"})
-            TestButtons.Add("btn3", New String() {"Item Modifiers", "مُعدِّلات العناصر"})
-            TestButtons.Add("btn4", New String() {"Item Modifier Group", "مجموعة مُعدِّلات الصنف"})
-            TestButtons.Add("btn5", New String() {"FOOD DELIVERY CHANNEL", "قنوات التوصيل"})
-            TestButtons.Add("btn6", New String() {"MENU LIST", "قائمة الطعام"})
+            Dim itemButtons As New Dictionary(Of String, String())
+            itemButtons.Add("btn1", New String() {"FOOD / ITEMS", "المواد / الأطعمة"})
+            itemButtons.Add("btn2", New String() {"ITEM GROUPS", "مجموعات المواد"})
+            itemButtons.Add("btn3", New String() {"Item Modifiers", "مُعدِّلات العناصر"})
+            itemButtons.Add("btn4", New String() {"Item Modifier Group", "مجموعة مُعدِّلات الصنف"})
+            itemButtons.Add("btn5", New String() {"FOOD DELIVERY CHANNEL", "قنوات التوصيل"})
+            itemButtons.Add("btn6", New String() {"MENU LIST", "قائمة الطعام"})
             ' Button colors
             Dim buttonColors() As Color = {
             Color.FromArgb(0, 210, 180),
@@ -770,19 +770,19 @@ Public Class ParentForm1_POS
         }
 
             ' --- Create buttons with different colors ---
-            For i As Integer = 1 To TestButtons.Count
-                Dim lang As String = If(language = "AR", TestButtons("btn" & i)(1), TestButtons("btn" & i)(0))
+            For i As Integer = 1 To itemButtons.Count
+                Dim caption As String = If(language = "AR", itemButtons("btn" & i)(1), itemButtons("btn" & i)(0))
                 ' There are 6 buttons and 6 colours, one each; Mod only matters if entries are
                 ' added.
                 Dim circleColor As Color = buttonColors((i - 1) Mod buttonColors.Length) ' Cycle through colors
 
                 Dim btn As New Guna.UI.WinForms.GunaButton() With {
             .Name = "dynamicTestBtn" & i,
-            .Text = lang
+            .Text = caption
         }
 
                 flowPanel.Controls.Add(btn)
-                StyleSingleButtonUniform(btn, lang, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
+                StyleSingleButtonUniform(btn, caption, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
 
                 ' Add click handler for each button
                 Dim buttonIndex As Integer = i
@@ -1034,18 +1034,18 @@ Public Class ParentForm1_POS
 
             ' --- Create 9 buttons with different colors ---
             For i As Integer = 1 To 9
-                Dim lang As String = If(language = "AR", VoucherButtons("btn" & i)(1), VoucherButtons("btn" & i)(0))
+                Dim caption As String = If(language = "AR", VoucherButtons("btn" & i)(1), VoucherButtons("btn" & i)(0))
                 ' The colour is indexed directly, without Mod, so buttonColors needs at least as
                 ' many entries as the loop's 9 buttons.
                 Dim circleColor As Color = buttonColors(i - 1)
 
                 Dim btn As New Guna.UI.WinForms.GunaButton() With {
             .Name = "dynamicTest1Btn" & i,
-            .Text = lang
+            .Text = caption
         }
 
                 flowPanel.Controls.Add(btn)
-                StyleSingleButtonUniform(btn, lang, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
+                StyleSingleButtonUniform(btn, caption, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
 
                 ' Add click handler for each button
                 Dim buttonIndex As Integer = i
@@ -1197,18 +1197,18 @@ Public Class ParentForm1_POS
 
             ' --- Create 33 buttons with different colors ---
             For i As Integer = 1 To ReportsButtons.Count
-                Dim lang As String = If(language = "AR", ReportsButtons("btn" & i)(1), ReportsButtons("btn" & i)(0))
+                Dim caption As String = If(language = "AR", ReportsButtons("btn" & i)(1), ReportsButtons("btn" & i)(0))
                 ' 33 buttons share 11 colours, so each colour is used three times; button 12 gets
                 ' index 0 again.
                 Dim circleColor As Color = buttonColors((i - 1) Mod buttonColors.Length) ' Cycle through colors
 
                 Dim btn As New Guna.UI.WinForms.GunaButton() With {
         .Name = "dynamicReportsBtn" & i,
-        .Text = lang
+        .Text = caption
     }
 
                 flowPanel.Controls.Add(btn)
-                StyleSingleButtonUniform(btn, lang, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
+                StyleSingleButtonUniform(btn, caption, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
 
                 ' Add click handler for each button
                 Dim buttonIndex As Integer = i
@@ -1674,17 +1674,17 @@ Public Class ParentForm1_POS
 
             ' --- Create 6 buttons with different colors ---
             For i As Integer = 1 To 6
-                Dim lang As String = If(language = "AR", settingsButtons("btn" & i)(1), settingsButtons("btn" & i)(0))
+                Dim caption As String = If(language = "AR", settingsButtons("btn" & i)(1), settingsButtons("btn" & i)(0))
                 ' The colour is indexed directly, so buttonColors needs at least 6 entries.
                 Dim circleColor As Color = buttonColors(i - 1)
 
                 Dim btn As New Guna.UI.WinForms.GunaButton() With {
             .Name = "dynamicSettingsBtn" & i,
-            .Text = lang
+            .Text = caption
         }
 
                 flowPanel.Controls.Add(btn)
-                StyleSingleButtonUniform(btn, lang, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
+                StyleSingleButtonUniform(btn, caption, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
 
                 ' Add click handler for each button
                 Dim buttonIndex As Integer = i
@@ -1806,17 +1806,17 @@ Public Class ParentForm1_POS
 
             ' --- Create buttons ---
             For i As Integer = 1 To payrollHRButtons.Count
-                Dim lang As String = If(language = "AR", payrollHRButtons("btn" & i)(1), payrollHRButtons("btn" & i)(0))
+                Dim caption As String = If(language = "AR", payrollHRButtons("btn" & i)(1), payrollHRButtons("btn" & i)(0))
                 ' There are 11 buttons and 11 colours, one each.
                 Dim circleColor As Color = buttonColors((i - 1) Mod buttonColors.Length)
 
                 Dim btn As New Guna.UI.WinForms.GunaButton() With {
                 .Name = "dynamicPayrollHRBtn" & i,
-                .Text = lang
+                .Text = caption
             }
 
                 flowPanel.Controls.Add(btn)
-                StyleSingleButtonUniform(btn, lang, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
+                StyleSingleButtonUniform(btn, caption, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
 
                 ' Add click handler for each button
                 Dim buttonIndex As Integer = i
@@ -1906,17 +1906,17 @@ Public Class ParentForm1_POS
 
             ' --- Create 2 buttons ---
             For i As Integer = 1 To 2
-                Dim lang As String = If(language = "AR", ZatcaButtons("btn" & i)(1), ZatcaButtons("btn" & i)(0))
+                Dim caption As String = If(language = "AR", ZatcaButtons("btn" & i)(1), ZatcaButtons("btn" & i)(0))
                 ' The colour is indexed directly, so buttonColors needs at least 2 entries.
                 Dim circleColor As Color = buttonColors(i - 1)
 
                 Dim btn As New Guna.UI.WinForms.GunaButton() With {
             .Name = "dynamicZatcaBtn" & i,
-            .Text = lang
+            .Text = caption
         }
 
                 flowPanel.Controls.Add(btn)
-                StyleSingleButtonUniform(btn, lang, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
+                StyleSingleButtonUniform(btn, caption, circleColor, 230, New Font("Segoe UI", 10, FontStyle.Bold), 44, 75)
 
                 ' Add click handler for each button
                 Dim buttonIndex As Integer = i
