@@ -10,9 +10,6 @@ Public Class ParentForm1_POS
     ''' </summary>
     Public order_printing_type As String
 
-    Private ArabicInput As InputLanguage
-    Private EnglishInput As InputLanguage
-
     ' Menu button fonts by size, and each menu button's own image before the circle replaced it.
     Private menuButtonFonts As New Dictionary(Of Single, Font)
     Private originalButtonImages As New Dictionary(Of Guna.UI.WinForms.GunaButton, Image)
@@ -1946,13 +1943,8 @@ Public Class ParentForm1_POS
     ''' before the viewer gets it. A missing file or a logon failure is shown as a connection error.
     ''' </summary>
     Private Sub categoryRpt()
-        Dim CrTables As CrystalDecisions.CrystalReports.Engine.Tables
-        Dim CrTable As CrystalDecisions.CrystalReports.Engine.Table
         Try
             Dim repo As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
-            Dim TLI As New CrystalDecisions.Shared.TableLogOnInfos()
-            Dim TI As New CrystalDecisions.Shared.TableLogOnInfo()
-            Dim connInfo As New CrystalDecisions.Shared.ConnectionInfo()
 
             repo.Load(Application.StartupPath & "\reports\Category.rpt")
             ClassCrystalReport.ApplyReportLogon(repo)
