@@ -112,7 +112,6 @@ Partial Public Class ParentForm2
                 }
 
                 Dim quickTopY As Integer = 11
-                Dim quickButtonHeight As Integer = 36
                 Dim gap As Integer = 8
 
                 If isAr Then

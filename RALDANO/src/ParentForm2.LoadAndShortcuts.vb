@@ -13,8 +13,6 @@ Partial Public Class ParentForm2
     Dim columnVisibility As New Class_column_visibility()
     Dim MainButtonVisibility As New ClassMainButtonVisibilit()
 
-    Private Hist_Count As Integer = 0
-
     ' Shared data adapted for multi-tenant
 
     ' Company and branch of the current session

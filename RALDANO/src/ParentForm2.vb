@@ -33,8 +33,6 @@ Partial Public Class ParentForm2
     Friend WithEvents about_us_main_btn As GunaButton
     Friend WithEvents Settings_main_btn As GunaButton
 
-    Dim ArabicInput As InputLanguage
-    Dim EnglishInput As InputLanguage
     ''' <summary>
     ''' String fields with no initializer start as Nothing, not an empty string. Code that reads
     ''' them before they are assigned must allow for Nothing.
@@ -43,10 +41,8 @@ Partial Public Class ParentForm2
     Public accounts_type_str, barcode_column_type_str, Category_column_type_str, Batch_No_column_type_str, Expiry_Date_column_type_str As String
     Public sale_panel_str, Frieght_Amt_str, route_str, additional_barcode_str, item_total_col_str, Auto_Refresh_str, edited_rpt_str, deleted_rpt_str As String
     Public sales_adv_tot_str, copy_inv_str, disc_col_str, clients_data_str, save_msg, del_msg, shop_type_str As String
-    Private dynamicButton_text As String
     Private currentBtn As GunaButton
     Private subBtnPanelLayoutPanel As FlowLayoutPanel  ' Declare it at class level
-    Private vscroll As Guna.UI.Lib.ScrollBar.PanelScrollHelper
     ''' <summary>
     ''' company_id and user_id are separate fields from CompanyId and UserId. Writing to one pair
     ''' does not update the other.
