@@ -860,11 +860,6 @@ Public Class ParentForm3
         Try
             ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)
             Dim cryRpt As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim crConnectionInfo As New ConnectionInfo
-            Dim CrTables As Tables
-            Dim CrTable As Table
 
             cryRpt.Load(Application.StartupPath & "\reports\Category.rpt")
             ' Logon details are applied before the report is handed to the viewer.
