@@ -304,7 +304,7 @@ Public Class ParentForm_PetrolStation
             End Sub)
     End Sub
 
-    Private Sub master_main_btn_Click(sender As Object, e As EventArgs) Handles Fuel_master_main_btn.Click
+    Private Sub Fuel_master_main_btn_Click(sender As Object, e As EventArgs) Handles Fuel_master_main_btn.Click
         HighlightSidebarButton(Fuel_master_main_btn)
         Dim titles As New Dictionary(Of String, String()) From {
             {"btn1", New String() {"FUEL TYPE MASTER", "أنواع الوقود"}},
