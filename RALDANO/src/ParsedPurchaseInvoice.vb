@@ -1,5 +1,5 @@
 ''' <summary>
-''' Result of parsing a supplier PDF invoice (Phase 1: structured extraction).
+''' Result of parsing a supplier PDF invoice: the fields and line items read from it.
 ''' </summary>
 Public Class ParsedPurchaseInvoice
     Public Property SourceFile As String = ""
@@ -37,7 +37,7 @@ Public Class ParsedPurchaseItem
     Public Property VatAmount As Decimal = 0D
     Public Property LineTotal As Decimal = 0D
 
-    ' Phase 1: match against products table for preview
+    ' The product each line matches in the products table, shown in the preview
     Public Property MatchedBarcode As String = ""
     Public Property MatchedProductName As String = ""
     ''' <summary>
