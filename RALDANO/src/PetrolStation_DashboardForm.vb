@@ -76,7 +76,7 @@ Public Class PetrolStation_DashboardForm
         Try
             InitializeSharedData()
 
-            ' This choice must agree with isMysql in LoadDashboardData. The default server uses
+            ' This choice must agree with isPostgres in LoadDashboardData. The default server uses
             ' Class1, and any other server uses the PostgreSQL connection.
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
@@ -155,7 +155,7 @@ Public Class PetrolStation_DashboardForm
     Public Sub LoadDashboardData()
         ' This is True whenever the selected server differs from the default one. That branch uses
         ' PostgreSQL syntax: the public schema, COALESCE, quoted aliases and LIMIT.
-        Dim isMysql As Boolean = (Class_db_selection.default_Db_server <> Class_db_selection.selected_Db_server)
+        Dim isPostgres As Boolean = (Class_db_selection.default_Db_server <> Class_db_selection.selected_Db_server)
 
         ' The bounds cover today as text in the form yyyy-MM-dd HH:mm:ss, with both ends
         ' inclusive. The same strings are reused by the sales, purchases and recent-sales queries.
@@ -168,7 +168,7 @@ Public Class PetrolStation_DashboardForm
             ' cleared before each one.
             obj.cmd.Parameters.Clear()
             Dim qrySales As String
-            If Not isMysql Then
+            If Not isPostgres Then
                 qrySales = "SELECT ISNULL(SUM(net_amt), 0), ISNULL(SUM(QuantityLiters), 0) FROM [PetrolStation_Sales] WHERE " & GetCompanyBranchFilter() & " AND [Date] >= '" & startOfDay & "' AND [Date] <= '" & endOfDay & "'"
             Else
                 qrySales = "SELECT COALESCE(SUM(net_amt), 0), COALESCE(SUM(quantity_liters), 0) FROM public.petrol_station_sales WHERE " & GetCompanyBranchFilter() & " AND date >= '" & startOfDay & "' AND date <= '" & endOfDay & "'"
@@ -188,7 +188,7 @@ Public Class PetrolStation_DashboardForm
         Try
             obj.cmd.Parameters.Clear()
             Dim qryPurch As String
-            If Not isMysql Then
+            If Not isPostgres Then
                 qryPurch = "SELECT ISNULL(SUM(net_amt), 0), ISNULL(SUM(QuantityLiters), 0) FROM [PetrolStation_FuelPurchases] WHERE " & GetCompanyBranchFilter() & " AND [date] >= '" & startOfDay & "' AND [date] <= '" & endOfDay & "'"
             Else
                 qryPurch = "SELECT COALESCE(SUM(net_amt), 0), COALESCE(SUM(quantity_liters), 0) FROM public.petrol_station_fuel_purchases WHERE " & GetCompanyBranchFilter() & " AND date >= '" & startOfDay & "' AND date <= '" & endOfDay & "'"
@@ -205,7 +205,7 @@ Public Class PetrolStation_DashboardForm
         Try
             obj.cmd.Parameters.Clear()
             Dim qryPumps As String
-            If Not isMysql Then
+            If Not isPostgres Then
                 qryPumps = "SELECT COUNT(*) FROM [PetrolStation_Pumps] WHERE Status = 'Active' AND " & GetCompanyBranchFilter()
             Else
                 qryPumps = "SELECT COUNT(*) FROM public.petrol_station_pumps WHERE status = 'Active' AND " & GetCompanyBranchFilter()
@@ -218,7 +218,7 @@ Public Class PetrolStation_DashboardForm
 
             obj.cmd.Parameters.Clear()
             Dim qryNozzles As String
-            If Not isMysql Then
+            If Not isPostgres Then
                 qryNozzles = "SELECT COUNT(*) FROM [PetrolStation_Nozzles] WHERE Status = 'Active' AND " & GetCompanyBranchFilter()
             Else
                 qryNozzles = "SELECT COUNT(*) FROM public.petrol_station_nozzles WHERE status = 'Active' AND " & GetCompanyBranchFilter()
@@ -236,7 +236,7 @@ Public Class PetrolStation_DashboardForm
         Try
             obj.cmd.Parameters.Clear()
             Dim qryTanks As String
-            If Not isMysql Then
+            If Not isPostgres Then
                 ' Both tank queries must keep the aliases "Tank", "Fuel", "Level (L)", "Capacity
                 ' (L)" and "Min (L)". The grid highlight, the low-stock count and the gauge cards
                 ' all read these columns by name.
@@ -271,7 +271,7 @@ Public Class PetrolStation_DashboardForm
         Try
             obj.cmd.Parameters.Clear()
             Dim qryRecentSales As String
-            If Not isMysql Then
+            If Not isPostgres Then
                 qryRecentSales = "SELECT TOP 25 A.voucher_no AS [Voucher], ISNULL(P.PumpName, '') AS [Pump], ISNULL(F.FuelName, '') AS [Fuel], A.QuantityLiters AS [Qty (L)], A.net_amt AS [Net] FROM [PetrolStation_Sales] A LEFT JOIN [PetrolStation_Pumps] P ON A.PumpID = P.Id LEFT JOIN [PetrolStation_FuelTypes] F ON A.FuelTypeID = F.Id WHERE " & GetCompanyBranchFilter("A") & " AND A.[Date] >= '" & startOfDay & "' AND A.[Date] <= '" & endOfDay & "' ORDER BY A.Id DESC"
             Else
                 qryRecentSales = "SELECT A.voucher_no AS ""Voucher"", COALESCE(P.pump_name, '') AS ""Pump"", COALESCE(F.fuel_name, '') AS ""Fuel"", A.quantity_liters AS ""Qty (L)"", A.net_amt AS ""Net"" FROM public.petrol_station_sales A LEFT JOIN public.petrol_station_pumps P ON A.pump_id = P.id LEFT JOIN public.petrol_station_fuel_types F ON A.fuel_type_id = F.id WHERE " & GetCompanyBranchFilter("A") & " AND A.date >= '" & startOfDay & "' AND A.date <= '" & endOfDay & "' ORDER BY A.id DESC LIMIT 25"
