@@ -238,17 +238,17 @@ Partial Public Class PetrolStation_FuelPurchaseForm
     Sub save1()
         Try
             Class_sharedData.ParentVoucher = "Purchase Invoice"
-            Using myFrm2 As Checkout = New Checkout()
-            myFrm2.formName = "PetrolFuelPurchase"
+            Using checkoutForm As Checkout = New Checkout()
+            checkoutForm.formName = "PetrolFuelPurchase"
             Dim ledId As Object = GetSupplierLedgerId()
             ' A missing supplier is passed to checkout as an empty ledger id.
-            myFrm2.client_ledger_id = If(ledId Is DBNull.Value, "", ledId.ToString())
-            myFrm2.checkout_net_payable_lbl.Text = netAmttxt.Text
-            myFrm2.voucher_no = voucherNotxt.Text.Trim()
-            myFrm2.voucherId = voucherTypeId
-            myFrm2.checkout_save_btn.Focus()
-            myFrm2.Owner = Me
-            myFrm2.ShowDialog()
+            checkoutForm.client_ledger_id = If(ledId Is DBNull.Value, "", ledId.ToString())
+            checkoutForm.checkout_net_payable_lbl.Text = netAmttxt.Text
+            checkoutForm.voucher_no = voucherNotxt.Text.Trim()
+            checkoutForm.voucherId = voucherTypeId
+            checkoutForm.checkout_save_btn.Focus()
+            checkoutForm.Owner = Me
+            checkoutForm.ShowDialog()
             End Using
         Catch ex As Exception
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
