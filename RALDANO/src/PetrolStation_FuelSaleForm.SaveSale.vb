@@ -12,9 +12,9 @@ Partial Public Class PetrolStation_FuelSaleForm
     Sub save2()
         Try
             Dim Voucher_No As String = voucherNotxt.Text.Trim()
-            Dim POQty As Decimal = 0
+            Dim quantityLiters As Decimal = 0
             ' If the text does not parse, the sale is saved with 0 litres rather than stopped.
-            Decimal.TryParse(qtytxt.Text.Trim(), POQty)
+            Decimal.TryParse(qtytxt.Text.Trim(), quantityLiters)
             Dim unitPriceExcl As Decimal = currentUnitPriceWithoutTax
             Dim subTtl As Decimal = currentSubTotal
             ' Discount type and amount are always written as 0 in all four statements.
@@ -63,7 +63,7 @@ Partial Public Class PetrolStation_FuelSaleForm
                     obj.cmd.Parameters.AddWithValue("@FuelTypeID", fuelTypeIdValue)
                     obj.cmd.Parameters.AddWithValue("@clientID", clientLedgerId)
                     obj.cmd.Parameters.AddWithValue("@vehicle_no", vehicleNoValue)
-                    obj.cmd.Parameters.AddWithValue("@QuantityLiters", POQty)
+                    obj.cmd.Parameters.AddWithValue("@QuantityLiters", quantityLiters)
                     obj.cmd.Parameters.AddWithValue("@UnitPrice", unitPriceExcl)
                     obj.cmd.Parameters.AddWithValue("@sub_total", subTtl)
                     obj.cmd.Parameters.AddWithValue("@discount_type", discountType)
@@ -128,7 +128,7 @@ Partial Public Class PetrolStation_FuelSaleForm
                     obj.cmd.Parameters.AddWithValue("@FuelTypeID", fuelTypeIdValue)
                     obj.cmd.Parameters.AddWithValue("@clientID", clientLedgerId)
                     obj.cmd.Parameters.AddWithValue("@vehicle_no", vehicleNoValue)
-                    obj.cmd.Parameters.AddWithValue("@QuantityLiters", POQty)
+                    obj.cmd.Parameters.AddWithValue("@QuantityLiters", quantityLiters)
                     obj.cmd.Parameters.AddWithValue("@UnitPrice", unitPriceExcl)
                     obj.cmd.Parameters.AddWithValue("@sub_total", subTtl)
                     obj.cmd.Parameters.AddWithValue("@discount_type", discountType)
@@ -178,7 +178,7 @@ Partial Public Class PetrolStation_FuelSaleForm
                     obj.cmd.Parameters.AddWithValue("@fuel_type_id", fuelTypeIdValue)
                     obj.cmd.Parameters.AddWithValue("@client_id", clientLedgerId)
                     obj.cmd.Parameters.AddWithValue("@vehicle_no", vehicleNoValue)
-                    obj.cmd.Parameters.AddWithValue("@quantity_liters", POQty)
+                    obj.cmd.Parameters.AddWithValue("@quantity_liters", quantityLiters)
                     obj.cmd.Parameters.AddWithValue("@unit_price", unitPriceExcl)
                     obj.cmd.Parameters.AddWithValue("@sub_total", subTtl)
                     obj.cmd.Parameters.AddWithValue("@discount_type", discountType)
@@ -214,7 +214,7 @@ Partial Public Class PetrolStation_FuelSaleForm
                     obj.cmd.Parameters.AddWithValue("@fuel_type_id", fuelTypeIdValue)
                     obj.cmd.Parameters.AddWithValue("@client_id", clientLedgerId)
                     obj.cmd.Parameters.AddWithValue("@vehicle_no", vehicleNoValue)
-                    obj.cmd.Parameters.AddWithValue("@quantity_liters", POQty)
+                    obj.cmd.Parameters.AddWithValue("@quantity_liters", quantityLiters)
                     obj.cmd.Parameters.AddWithValue("@unit_price", unitPriceExcl)
                     obj.cmd.Parameters.AddWithValue("@sub_total", subTtl)
                     obj.cmd.Parameters.AddWithValue("@discount_type", discountType)
