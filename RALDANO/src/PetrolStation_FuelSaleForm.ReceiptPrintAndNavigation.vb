@@ -82,7 +82,6 @@ Partial Public Class PetrolStation_FuelSaleForm
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
 
         Dim colName As String = records_Gridview.Columns(e.ColumnIndex).Name
-        Dim actualPermission As String = If(String.IsNullOrEmpty(userPermission), "full permission", userPermission.Trim().ToLower())
 
         If colName = "btn" OrElse colName = "editBtn" Then
             ' If the id cell does not parse, TryParse leaves currentId at 0.
