@@ -114,7 +114,7 @@ Public Class PetrolStation_salesReportForm
 #Region "Load Filter Combos"
     Private Sub LoadFilters()
         ' True means the PostgreSQL queries are used.
-        Dim s As Boolean = (Class_db_selection.selected_Db_server <> Class_db_selection.default_Db_server)
+        Dim isPg As Boolean = (Class_db_selection.selected_Db_server <> Class_db_selection.default_Db_server)
         Dim q As String
 
         'Shift
@@ -124,7 +124,7 @@ Public Class PetrolStation_salesReportForm
             obj.cmd.Parameters.Clear()
             ' On PostgreSQL the aliases are quoted so they stay "Id" and "Name". Unquoted names
             ' would be folded to lowercase, and BindFilterCombo would not find the columns.
-            q = If(Not s, "SELECT Id, ShiftName AS Name FROM [PetrolStation_Shifts] WHERE " & GetCompanyBranchFilter("") & " ORDER BY Id DESC", "SELECT id AS ""Id"", shift_name AS ""Name"" FROM public.petrol_station_shifts WHERE " & GetCompanyBranchFilter("") & " ORDER BY id DESC")
+            q = If(Not isPg, "SELECT Id, ShiftName AS Name FROM [PetrolStation_Shifts] WHERE " & GetCompanyBranchFilter("") & " ORDER BY Id DESC", "SELECT id AS ""Id"", shift_name AS ""Name"" FROM public.petrol_station_shifts WHERE " & GetCompanyBranchFilter("") & " ORDER BY id DESC")
             obj.gettable(q)
             BindFilterCombo(shiftCombo, obj.dt, If(language = "AR", "الكل", "All"))
         Catch : End Try
@@ -132,7 +132,7 @@ Public Class PetrolStation_salesReportForm
         'Pump
         Try
             obj.cmd.Parameters.Clear()
-            q = If(Not s, "SELECT Id, PumpName AS Name FROM [PetrolStation_Pumps] WHERE " & GetCompanyBranchFilter("") & " ORDER BY PumpName", "SELECT id AS ""Id"", pump_name AS ""Name"" FROM public.petrol_station_pumps WHERE " & GetCompanyBranchFilter("") & " ORDER BY pump_name")
+            q = If(Not isPg, "SELECT Id, PumpName AS Name FROM [PetrolStation_Pumps] WHERE " & GetCompanyBranchFilter("") & " ORDER BY PumpName", "SELECT id AS ""Id"", pump_name AS ""Name"" FROM public.petrol_station_pumps WHERE " & GetCompanyBranchFilter("") & " ORDER BY pump_name")
             obj.gettable(q)
             BindFilterCombo(pumpCombo, obj.dt, If(language = "AR", "الكل", "All"))
         Catch : End Try
@@ -140,7 +140,7 @@ Public Class PetrolStation_salesReportForm
         'Fuel Type
         Try
             obj.cmd.Parameters.Clear()
-            q = If(Not s, "SELECT Id, FuelName AS Name FROM [PetrolStation_FuelTypes] WHERE " & GetCompanyBranchFilter("") & " ORDER BY FuelName", "SELECT id AS ""Id"", fuel_name AS ""Name"" FROM public.petrol_station_fuel_types WHERE " & GetCompanyBranchFilter("") & " ORDER BY fuel_name")
+            q = If(Not isPg, "SELECT Id, FuelName AS Name FROM [PetrolStation_FuelTypes] WHERE " & GetCompanyBranchFilter("") & " ORDER BY FuelName", "SELECT id AS ""Id"", fuel_name AS ""Name"" FROM public.petrol_station_fuel_types WHERE " & GetCompanyBranchFilter("") & " ORDER BY fuel_name")
             obj.gettable(q)
             BindFilterCombo(fuelTypeCombo, obj.dt, If(language = "AR", "الكل", "All"))
         Catch : End Try
@@ -149,7 +149,7 @@ Public Class PetrolStation_salesReportForm
         Try
             obj.cmd.Parameters.Clear()
             ' Clients are active ledgers whose parent group is named 'Sundry Debtors'.
-            q = If(Not s,
+            q = If(Not isPg,
                    "SELECT A.id AS Id, A.ledger_name AS Name FROM [account_ledger] A INNER JOIN [account_group] B ON A.[parent_group] = B.id WHERE A.status = 1 AND B.[account_group_name] = 'Sundry Debtors' AND " & GetCompanyBranchFilter("A") & " ORDER BY A.ledger_name",
                    "SELECT A.id AS ""Id"", A.ledger_name AS ""Name"" FROM public.account_ledger A INNER JOIN public.account_group B ON A.parent_group_id = B.id WHERE A.status = 1 AND B.account_group_name = 'Sundry Debtors' AND " & GetCompanyBranchFilter("A") & " ORDER BY A.ledger_name")
             obj.gettable(q)
@@ -159,7 +159,7 @@ Public Class PetrolStation_salesReportForm
         'User
         Try
             obj.cmd.Parameters.Clear()
-            q = If(Not s, "SELECT userID AS Id, Username AS Name FROM [user_master] WHERE status = 'Yes' AND " & GetCompanyBranchFilter("") & " ORDER BY Username", "SELECT id AS ""Id"", username AS ""Name"" FROM public.user_master WHERE " & GetCompanyBranchFilter("") & " ORDER BY username")
+            q = If(Not isPg, "SELECT userID AS Id, Username AS Name FROM [user_master] WHERE status = 'Yes' AND " & GetCompanyBranchFilter("") & " ORDER BY Username", "SELECT id AS ""Id"", username AS ""Name"" FROM public.user_master WHERE " & GetCompanyBranchFilter("") & " ORDER BY username")
             obj.gettable(q)
             BindFilterCombo(userCombo, obj.dt, If(language = "AR", "الكل", "All"))
         Catch : End Try
@@ -231,8 +231,8 @@ Public Class PetrolStation_salesReportForm
     Public Sub datafetch()
         Try
             obj.cmd.Parameters.Clear()
-            Dim s As Boolean = (Class_db_selection.selected_Db_server <> Class_db_selection.default_Db_server)
-            Dim whereClause As String = BuildWhereClause(s)
+            Dim isPg As Boolean = (Class_db_selection.selected_Db_server <> Class_db_selection.default_Db_server)
+            Dim whereClause As String = BuildWhereClause(isPg)
             Dim modeIdx As Integer = reportTypeCombo.SelectedIndex
             ' With no selection (-1), the line listing is shown.
             If modeIdx < 0 Then modeIdx = 0
@@ -241,7 +241,7 @@ Public Class PetrolStation_salesReportForm
             ' 0 lists sale lines, 1 groups by fuel type, 2 by pump, and any other value by shift.
             ' This order must match reportTypeCombo's Items.
             If modeIdx = 0 Then
-                If Not s Then
+                If Not isPg Then
                     ' Tax is the sum of four tax columns, each counted as 0 when null. For
                     ' example, VAT 5.00 and cess 0.50 with no SGST or IGST gives 5.50.
                     sql = "SELECT " &
@@ -284,7 +284,7 @@ Public Class PetrolStation_salesReportForm
                 Dim grpCol As String
                 Dim headerText As String
                 Dim ltLookup As String
-                If Not s Then
+                If Not isPg Then
                     If modeIdx = 1 Then
                         headerText = "Fuel Type"
                         ' The N prefix makes the fallback a Unicode literal. Both a null foreign
