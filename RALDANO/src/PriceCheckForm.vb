@@ -491,12 +491,12 @@ FROM FilteredData
     ''' </summary>
     Private Sub sales_priceCheck_CheckedChanged(sender As Object, e As EventArgs) Handles sales_priceCheck.CheckedChanged
         PriceDataGrid.DataSource = Nothing
-        enablefeild()
+        enableFields()
     End Sub
 
     Private Sub purchase_price_check_CheckedChanged(sender As Object, e As EventArgs) Handles purchase_price_check.CheckedChanged
         PriceDataGrid.DataSource = Nothing
-        enablefeild()
+        enableFields()
     End Sub
 
     Private Sub PriceCheckForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
@@ -530,10 +530,10 @@ FROM FilteredData
     ''' boxes too. Enabling them again is left to the sales and purchase handlers.
     ''' </summary>
     Private Sub product_master_rad_CheckedChanged(sender As Object, e As EventArgs) Handles product_master_rad.CheckedChanged
-        desablefeild()
+        disableFields()
     End Sub
     ''''' this function will desable from searching idnumber,clientnameTxt,tax_no_txt,cr_no_txt,license_no_txt and Mobo no
-    Private Sub desablefeild()
+    Private Sub disableFields()
         idnumbertxt.Text = ""
         clientnameTxt.Text = ""
         tax_no_txt.Text = ""
@@ -549,7 +549,7 @@ FROM FilteredData
         license_no_txt.Enabled = False
         mobile_no_txt.Enabled = False
     End Sub
-    Private Sub enablefeild()
+    Private Sub enableFields()
         idnumbertxt.Enabled = True
         clientnameTxt.Enabled = True
         tax_no_txt.Enabled = True
