@@ -538,8 +538,8 @@ Public Class ProductBulkUpdationForm
 
 
     Private Sub getproductsearch()
-        Dim mm As Integer
-        Dim nn As Integer
+        Dim popupX As Integer
+        Dim popupY As Integer
 
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             If Language = "AR" Then
@@ -552,9 +552,8 @@ FORMAT(([sale_price])+([sale_price]*[VAT_CGST_Rate]/100), 'N2') AS [سعر ال�
 FORMAT(([wholesale_price])+([wholesale_price]*[VAT_CGST_Rate]/100), 'N2') AS [سعر الجملة]
  from [product_master_quick_search] 
 where product_name_ar like N'%" & productNameTxt.Text.Replace("'", "''") & "%' and " & GetCompanyBranchFilter("") & " ")
-                ' mm and nn are the popup's x and y position. The Arabic layout starts further
-                ' right.
-                mm = 200 : nn = 150
+                ' The Arabic layout places the popup further right.
+                popupX = 200 : popupY = 150
             Else
                 obj.gettable("
 select top 100 barcode, [product_name_EN][Description], batch_no [Part Number], [unit] [UM],
@@ -563,7 +562,7 @@ FORMAT(([sale_price])+([sale_price]*[VAT_CGST_Rate]/100), 'N2') AS [Sale Price],
 FORMAT(([wholesale_price])+([wholesale_price]*[VAT_CGST_Rate]/100), 'N2') AS [Wholesale Price]
  from [product_master_quick_search] 
 where product_name_en like N'%" & productNameTxt.Text.Replace("'", "''") & "%' and " & GetCompanyBranchFilter("") & " ")
-                mm = 20 : nn = 150
+                popupX = 20 : popupY = 150
             End If
         Else
             If Language = "AR" Then
@@ -574,7 +573,7 @@ ROUND((sale_price + (sale_price * vat_cgst_rate / 100))::numeric, 2) AS ""سعر
 ROUND((wholesale_price + (wholesale_price * vat_cgst_rate / 100))::numeric, 2) AS ""سعر الجملة""
  FROM public.product_master_quick_search 
 WHERE product_name_ar ILIKE '%" & productNameTxt.Text.Replace("'", "''") & "%' AND " & GetCompanyBranchFilter("") & " LIMIT 100")
-                mm = 200 : nn = 150
+                popupX = 200 : popupY = 150
             Else
                 obj.gettable("
 SELECT barcode, product_name_EN AS ""Description"", batch_no AS ""Part Number"", unit AS ""UM"",
@@ -583,12 +582,12 @@ ROUND((sale_price + (sale_price * vat_cgst_rate / 100))::numeric, 2) AS ""Sale P
 ROUND((wholesale_price + (wholesale_price * vat_cgst_rate / 100))::numeric, 2) AS ""Wholesale Price""
  FROM public.product_master_quick_search 
 WHERE product_name_en ILIKE '%" & productNameTxt.Text.Replace("'", "''") & "%' AND " & GetCompanyBranchFilter("") & " LIMIT 100")
-                mm = 20 : nn = 150
+                popupX = 20 : popupY = 150
             End If
         End If
 
         If obj.dt.Rows.Count > 0 Then
-            product_grid.Location = New Point(mm, nn)
+            product_grid.Location = New Point(popupX, popupY)
             product_grid.Size = New Drawing.Size(1000, 244)
             product_grid.BringToFront()
             product_grid.Visible = True
