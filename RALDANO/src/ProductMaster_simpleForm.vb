@@ -85,15 +85,15 @@ Public Class ProductMaster_simpleForm
 
         Dim proDesc As String = ""
         Dim barcode As String = ""
-        Dim op As String = ""
+        Dim categoryName As String = ""
         Dim um As String = ""
 
-        Dim purcasePrice As Decimal = 0
+        Dim purchasePrice As Decimal = 0
         Dim retailSalePrice As Decimal = 0
 
         barcode = barcode_txt.Text.Trim
         proDesc = descrtxt.Text.Trim
-        op = categcombo.Text.Trim
+        categoryName = categcombo.Text.Trim
         um = umcombo.Text.Trim
 
 
@@ -108,7 +108,7 @@ Public Class ProductMaster_simpleForm
 
         End If
 
-        If String.IsNullOrWhiteSpace(op) Then
+        If String.IsNullOrWhiteSpace(categoryName) Then
             If language = "AR" Then
                 MessageBox.Show("اسم الفئة مفقود..!!", "خطأ في التحقق", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Else
@@ -142,12 +142,12 @@ Public Class ProductMaster_simpleForm
             Exit Sub
         End If
         ' The quick form has no purchase price field, so 0 is always sent.
-        purcasePrice = 0
+        purchasePrice = 0
         retailSalePrice = Val(salesPriceTxt.Text.Trim)
 
         ' "FromSimpleForm" tells the voucher which form the values came from. taxPercent is
         ' whatever the last category lookup left.
-        voucherForm.ProductMaster_parameters("FromSimpleForm", barcode, proDesc, op, um, purcasePrice, retailSalePrice, taxPercent)
+        voucherForm.ProductMaster_parameters("FromSimpleForm", barcode, proDesc, categoryName, um, purchasePrice, retailSalePrice, taxPercent)
 
         ' The form closes before the voucher grid takes focus, so focus goes back to the voucher.
         Me.Close()
