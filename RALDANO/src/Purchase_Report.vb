@@ -258,7 +258,7 @@ Public Class Purchase_Report
         Exit Sub
     End Sub
 
-    Private Sub productcodetxt_TextChanged(sender As Object, e As EventArgs) Handles barcodetxt.TextChanged
+    Private Sub barcodetxt_TextChanged(sender As Object, e As EventArgs) Handles barcodetxt.TextChanged
 
     End Sub
 
@@ -302,7 +302,7 @@ Public Class Purchase_Report
         End Try
         Exit Sub
     End Sub
-    Private Sub exit_Btn_Click(sender As Object, e As EventArgs) Handles exitBtn.Click
+    Private Sub exitBtn_Click(sender As Object, e As EventArgs) Handles exitBtn.Click
 
         Close()
     End Sub
