@@ -6,14 +6,6 @@ Imports CrystalDecisions.CrystalReports.Engine
 
 Public Class Purchase_Report
     Dim obj As New Class1
-    Dim rs As Integer = New Integer
-
-    Dim crConnectionInfo As New ConnectionInfo()
-    Private scAutoComplete As New AutoCompleteStringCollection()
-    Dim WH As String
-
-    Dim ar_cultur As New CultureInfo("ar-sa")
-    Dim en_cultur As New CultureInfo("en-gb")
     Dim UserId As String
     Dim username As String
     Dim language As String
@@ -28,9 +20,6 @@ Public Class Purchase_Report
 
         Try
             Dim cryRpt = New ReportDocument
-            Dim crtableLogoninfos = New TableLogOnInfos
-            Dim crtableLogoninfo = New TableLogOnInfo
-            Dim crConnectionInfo = New ConnectionInfo
             If language = "AR" Then
                 If vat_status.Text = "Item_Incl_tax" Then
                     If sumryradbtn.Checked = True Then
