@@ -208,7 +208,7 @@ Public Class Purchase_return_rpt
 
     End Sub
 
-    Private Sub exit_Btn_Click(sender As Object, e As EventArgs) Handles exitBtn.Click
+    Private Sub exitBtn_Click(sender As Object, e As EventArgs) Handles exitBtn.Click
         Me.Close()
     End Sub
 
