@@ -4,9 +4,6 @@ Imports CrystalDecisions.Shared
 
 Public Class Purchase_return_rpt
     Dim obj As New Class1
-    Dim WH As String
-    Dim ar_cultur As New System.Globalization.CultureInfo("ar-sa")
-    Dim en_cultur As New System.Globalization.CultureInfo("en-gb")
     Dim UserId As String
     Dim username As String
     Dim language As String
@@ -149,13 +146,6 @@ Public Class Purchase_return_rpt
     Sub reportshow()
         Dim rptDoc As ReportDocument = New ReportDocument
         Try
-            Dim DBLogonInfos As TableLogOnInfos = New TableLogOnInfos
-            Dim DBLogonInfo As TableLogOnInfo = New TableLogOnInfo
-            Dim DBConnectionInfo As ConnectionInfo = New ConnectionInfo
-
-            Dim DBTables As Tables
-            Dim DBTable As Table
-
             If language = "AR" Then
                 If vat_status.Text = "Item_Incl_tax" Then
                 Else
