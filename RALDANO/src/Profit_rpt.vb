@@ -3,8 +3,6 @@ Imports CrystalDecisions.Shared
 
 Public Class Profit_rpt
     Dim obj As New Class1
-    Dim ar_cultur As New System.Globalization.CultureInfo("ar-sa")
-    Dim en_cultur As New System.Globalization.CultureInfo("en-gb")
 
     ' Shared variables
     Private UserId As String
@@ -49,11 +47,6 @@ Public Class Profit_rpt
         Try
 
             Dim report As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim crConnectioninfo As New ConnectionInfo
-            Dim CrTables As Tables
-            Dim CrTable As Table
 
             ' If none of the three options is checked, no report file is loaded. The chart uses
             ' one file for both languages.
