@@ -270,12 +270,6 @@ Public Class ReportAccountVoucher
 
         Try
             Dim cryRpt As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim crConnectionInfo As New ConnectionInfo
-            Dim CrTables As Tables
-
-            Dim CrTable As Table
             ' Expenses use the payment report files. The selection formula alone separates them
             ' from payments.
             If ParentVoucher = "Receipt" Then
