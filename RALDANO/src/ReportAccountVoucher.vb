@@ -166,8 +166,8 @@ Public Class ReportAccountVoucher
     Private Sub searchBtn_Click(sender As Object, e As EventArgs) Handles searchBtn.Click
         Try
             Dim crystalformula As String = ""
-            Dim cdate1 As String = ClassFormControls.FormatCrystalReportsDate(fromdate.Value)
-            Dim cdate2 As String = ClassFormControls.FormatCrystalReportsDate(todate.Value)
+            Dim crystalFromDate As String = ClassFormControls.FormatCrystalReportsDate(fromdate.Value)
+            Dim crystalToDate As String = ClassFormControls.FormatCrystalReportsDate(todate.Value)
             ' Val gives 0 for an empty or non-numeric year. The year filter is then skipped and
             ' all years are shown.
             Dim finance_year As Integer = Val(Class_sharedData.financialYear)
@@ -175,7 +175,7 @@ Public Class ReportAccountVoucher
             If ParentVoucher = "Receipt" Then
                 ' Wrapping both sides in Date() drops the time of day, so the end date includes
                 ' that whole day.
-                crystalformula = "Date({receipt_voucher.date}) >= Date(" & cdate1 & ") and Date({receipt_voucher.date}) <= Date(" & cdate2 & ")"
+                crystalformula = "Date({receipt_voucher.date}) >= Date(" & crystalFromDate & ") and Date({receipt_voucher.date}) <= Date(" & crystalToDate & ")"
                 ' "No" limits rows to the current branch as well. Any other value shows every
                 ' branch of the company.
                 If DataSharing = "No" Then
@@ -197,7 +197,7 @@ Public Class ReportAccountVoucher
 
             ElseIf ParentVoucher = "Payment" Then
 
-                crystalformula = "Date({payments_voucher.date}) >= Date(" & cdate1 & ") and Date({payments_voucher.date}) <= Date(" & cdate2 & ")"
+                crystalformula = "Date({payments_voucher.date}) >= Date(" & crystalFromDate & ") and Date({payments_voucher.date}) <= Date(" & crystalToDate & ")"
                 If DataSharing = "No" Then
                     crystalformula &= " and {payments_voucher.company} = " & Val(CompanyId) & " and {payments_voucher.branch} = " & Val(BranchId)
                 Else
@@ -216,7 +216,7 @@ Public Class ReportAccountVoucher
                 crystalformula &= " and {account_group.account_group_name}<>'Indirect Expenses'"
 
             ElseIf ParentVoucher = "Expenses" Then
-                crystalformula = "Date({payments_voucher.date}) >= Date(" & cdate1 & ") and Date({payments_voucher.date}) <= Date(" & cdate2 & ")"
+                crystalformula = "Date({payments_voucher.date}) >= Date(" & crystalFromDate & ") and Date({payments_voucher.date}) <= Date(" & crystalToDate & ")"
                 If DataSharing = "No" Then
                     crystalformula &= " and {payments_voucher.company} = " & Val(CompanyId) & " and {payments_voucher.branch} = " & Val(BranchId)
                 Else
