@@ -6,14 +6,11 @@ Public Class ReportLedger
 
     Const pageWidth As Integer = 790
     ''' <summary>
-    ''' Field initializers run in declaration order. pageNumberHeight and margin must stay above the
-    ''' fields computed from them. Here pageHeight is 1100 - 20 = 1080.
+    ''' Field initializers run in declaration order, so pageNumberHeight must stay above pageHeight,
+    ''' which is computed from it: 1100 - 20 = 1080.
     ''' </summary>
     Dim pageHeight As Integer = 1100 - pageNumberHeight
-    Dim footerHieght As Integer = 0
     Dim margin As Integer = 10
-    Dim invoiceSummaryHeight As Integer = 130
-    Dim summaryLine As Integer = pageHeight - invoiceSummaryHeight
 
     Dim itemheaderfont As New Font("Arial", 9, FontStyle.Bold)
     Dim itemfont As New Font("Arial", 8, FontStyle.Regular)
@@ -23,31 +20,16 @@ Public Class ReportLedger
     Dim voucher_no As String
     Dim currentItemIndex As Integer = 0
     Dim totalItems As Integer = 0
-    Dim grouptransactionData As DataTable
     Dim transactionData As DataTable
-    Dim summaryFont As New Font("Arial", 11, FontStyle.Bold)
-    Dim smallFont As New Font("Arial", 11, FontStyle.Regular)
-    Dim descriptionfont As New Font("Arial", 7, FontStyle.Regular)
-    Dim boldFont As New Font("Arial", 14, FontStyle.Bold)
-    Dim arabicFont As New Font("Arial", 16, FontStyle.Bold)
     Const headergap As Integer = 25
     Const linegap As Integer = 20
     Const labelColonSpacing As Integer = 100
     Const labelColonSpacing_forrightside As Integer = 90
     Dim rightAlign As New StringFormat()
     Dim stringFormat As New StringFormat()
-    Dim dateValue As DateTime
-    Dim timeValue As TimeSpan
-    Dim labelX As Integer = margin
 
-    Dim printed As Boolean = False
     Dim height As Integer = headergap
     Dim pen As Pen = New Pen(Color.Black, 1)
-    Dim lineStartX As Integer = margin
-    ''' <summary>
-    ''' 790 - 10 = 780.
-    ''' </summary>
-    Dim lineEndX As Integer = pageWidth - margin
     Dim currentPage As Integer = 1
     Public ParentVoucher As String
 
@@ -60,12 +42,10 @@ Public Class ReportLedger
     Dim margin_voucherType As Integer
     Dim margin_debitAmount As Integer
     Dim margin_creditAmount As Integer
-    Dim debit, credit, totalDebit As Decimal, totalCredit As Decimal
-    Dim InvoiceTableName As String
+    Dim debit, credit As Decimal
     Dim oppsiteLedgerName As String
     Private from_datefilter, to_datefilter As DateTime
 
-    Dim Clientfilter As String
     Dim narration_str As String
     Dim VoucherDate As String
     Dim voucherType As String
@@ -366,14 +346,10 @@ FROM FilteredData
         ' The username is read again on every page for the footer.
         username = Class_sharedData.Username
 
-        Dim transactionItemslimit As Integer = 30
         Dim transactionItemsYlimit As Integer = 40
-        Dim availableSpaceItems As Integer = 30
-        Dim currentNumber As Integer = 0
         Dim totalPages As Integer = 0
         Dim invoiceFooter As Integer = 0
         Dim y As Integer = 0
-        Dim imageY = 0
         Dim y_initial As Integer = 10
         Dim currentRowIndex As Integer = 0
         ' The first page of every run reloads the data and the column positions. That is why
