@@ -37,13 +37,13 @@ Public Class ReportLedger
     Dim margin_voucherNo As Integer
     Dim margin_ledger As Integer
     Dim margin_date As Integer
-    Dim margin_particlars As Integer
+    Dim margin_particulars As Integer
     Dim margin_narration As Integer
     Dim margin_voucherType As Integer
     Dim margin_debitAmount As Integer
     Dim margin_creditAmount As Integer
     Dim debit, credit As Decimal
-    Dim oppsiteLedgerName As String
+    Dim oppositeLedgerName As String
     Private from_datefilter, to_datefilter As DateTime
 
     Dim narration_str As String
@@ -329,7 +329,7 @@ FROM FilteredData
         Else
             margin_ledger = linegap
             margin_date = linegap
-            margin_particlars = labelColonSpacing
+            margin_particulars = labelColonSpacing
             margin_narration = 300
             margin_voucherType = 400
             margin_voucherNo = 500
@@ -409,7 +409,7 @@ FROM FilteredData
 
             VoucherDate = If(dataRow("Display Date") IsNot DBNull.Value, dataRow("Display Date"), "")
             voucher_no = dataRow("Voucher No")
-            oppsiteLedgerName = dataRow("Particulars")
+            oppositeLedgerName = dataRow("Particulars")
             narration_str = If(dataRow("Narration") IsNot DBNull.Value, dataRow("Narration"), "")
 
             If language = "AR" Then
@@ -426,7 +426,7 @@ FROM FilteredData
 
             ' Print the item row (adjust the Y position as needed)
 
-            PrintRowData(e, VoucherDate, oppsiteLedgerName, narration_str, voucherType, voucher_no, debit, credit, y_initial)
+            PrintRowData(e, VoucherDate, oppositeLedgerName, narration_str, voucherType, voucher_no, debit, credit, y_initial)
             ' Every row advances by the same height, which is headergap (25).
             y_initial += height
 
@@ -503,7 +503,7 @@ FROM FilteredData
 
         ' Print the header text
         e.Graphics.DrawString("Date", itemheaderfont, brush, margin_date + itemHeaderTextYPadding, y, stringFormat)
-        e.Graphics.DrawString("Particulars", itemheaderfont, brush, margin_particlars, y + itemHeaderTextYPadding, stringFormat)
+        e.Graphics.DrawString("Particulars", itemheaderfont, brush, margin_particulars, y + itemHeaderTextYPadding, stringFormat)
         e.Graphics.DrawString("Narration", itemheaderfont, brush, margin_narration, y + itemHeaderTextYPadding, stringFormat)
         e.Graphics.DrawString("Voucher Type", itemheaderfont, brush, margin_voucherType + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
         e.Graphics.DrawString("Voucher No", itemheaderfont, brush, margin_voucherNo + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
@@ -515,7 +515,7 @@ FROM FilteredData
         ' same column positions.
         y += linegap
         e.Graphics.DrawString("تاريخ", itemheaderfont, brush, margin_date + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
-        e.Graphics.DrawString("التفاصيل", itemheaderfont, brush, margin_particlars + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
+        e.Graphics.DrawString("التفاصيل", itemheaderfont, brush, margin_particulars + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
         e.Graphics.DrawString("السرد", itemheaderfont, brush, margin_narration + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
         e.Graphics.DrawString("نوع القسيمة", itemheaderfont, brush, margin_voucherType + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
         e.Graphics.DrawString("رقم القسيمة", itemheaderfont, brush, margin_voucherNo + itemHeaderTextYPadding, y + itemHeaderTextYPadding, stringFormat)
@@ -523,11 +523,11 @@ FROM FilteredData
         e.Graphics.DrawString("إجمالي", itemheaderfont, brush, margin_creditAmount + itemHeaderTextYPadding, y + itemHeaderTextYPadding, rightAlign)
 
     End Sub
-    Private Sub PrintRowData(ByVal e As PrintPageEventArgs, ByVal VoucherDate As String, ByVal oppsiteLedgerName As String, ByVal narration_str As String, ByVal vouchertype As String, voucher_No As String, ByVal debit As Decimal, ByVal credit As Decimal, ByVal y As Integer)
+    Private Sub PrintRowData(ByVal e As PrintPageEventArgs, ByVal VoucherDate As String, ByVal oppositeLedgerName As String, ByVal narration_str As String, ByVal vouchertype As String, voucher_No As String, ByVal debit As Decimal, ByVal credit As Decimal, ByVal y As Integer)
         ' Long text is cut so it stays inside its column. A 50 character particulars value prints
         ' as its first 40 characters plus "..". Narration is cut at 15 characters.
         Const maxChars_opposit As Integer = 40
-        Dim opposite As String = oppsiteLedgerName
+        Dim opposite As String = oppositeLedgerName
         If opposite.Length > maxChars_opposit Then
             opposite = opposite.Substring(0, maxChars_opposit) & ".." ' Truncate and add ellipsis if too long
         End If
@@ -548,7 +548,7 @@ FROM FilteredData
 
         End If
 
-        e.Graphics.DrawString(opposite.ToString(), itemfont, brush, margin_particlars, y, stringFormat_row)
+        e.Graphics.DrawString(opposite.ToString(), itemfont, brush, margin_particulars, y, stringFormat_row)
         e.Graphics.DrawString(Narration.ToString(), itemfont, brush, margin_narration, y, stringFormat_row)
         e.Graphics.DrawString(vouchertype.ToString(), itemfont, brush, margin_voucherType, y, stringFormat_row)
         e.Graphics.DrawString(voucher_No.ToString(), itemfont, brush, margin_voucherNo, y, stringFormat_row)
