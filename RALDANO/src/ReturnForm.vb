@@ -514,15 +514,15 @@ Public Class ReturnForm
                                 ' Tax is taken out of a tax-inclusive amount as amt × rate / (100
                                 ' + total rate). For example, 110 with vat 5 and total 10 gives
                                 ' 5.00, and Item_total stays 110.
-                                Dim cgstAmou As Decimal = If(totalGstRate > 0, (amt * vat_per) / (100 + totalGstRate), 0D)
-                                Dim sgstAmo As Decimal = If(totalGstRate > 0, (amt * sgst) / (100 + totalGstRate), 0D)
-                                Dim igstAmo As Decimal = If(totalGstRate > 0, (amt * igst) / (100 + totalGstRate), 0D)
-                                Dim cessAmo As Decimal = If(totalGstRate > 0, (amt * cess) / (100 + totalGstRate), 0D)
+                                Dim cgstAmt As Decimal = If(totalGstRate > 0, (amt * vat_per) / (100 + totalGstRate), 0D)
+                                Dim sgstAmt As Decimal = If(totalGstRate > 0, (amt * sgst) / (100 + totalGstRate), 0D)
+                                Dim igstAmt As Decimal = If(totalGstRate > 0, (amt * igst) / (100 + totalGstRate), 0D)
+                                Dim cessAmt As Decimal = If(totalGstRate > 0, (amt * cess) / (100 + totalGstRate), 0D)
 
-                                row.Cells("vat_cgst_amount").Value = Format(Val(cgstAmou), DecimalPoint)
-                                row.Cells("sgstAmt").Value = Format(Val(sgstAmo), DecimalPoint)
-                                row.Cells("IgstAmt").Value = Format(Val(igstAmo), DecimalPoint)
-                                row.Cells("cessAmt").Value = Format(Val(cessAmo), DecimalPoint)
+                                row.Cells("vat_cgst_amount").Value = Format(Val(cgstAmt), DecimalPoint)
+                                row.Cells("sgstAmt").Value = Format(Val(sgstAmt), DecimalPoint)
+                                row.Cells("IgstAmt").Value = Format(Val(igstAmt), DecimalPoint)
+                                row.Cells("cessAmt").Value = Format(Val(cessAmt), DecimalPoint)
 
                                 row.Cells("Item_total").Value = Format(amt, DecimalPoint)
 
@@ -530,18 +530,18 @@ Public Class ReturnForm
 
                                 ' Here tax is added on top. For example, 100 with vat 5 gives
                                 ' 5.00, and Item_total is the amount plus all four tax parts.
-                                Dim cgstAmou As Decimal = (amt * vat_per) / 100D
-                                Dim sgstAmo As Decimal = (amt * sgst) / 100D
-                                Dim igstAmo As Decimal = (amt * igst) / 100D
-                                Dim cessAmo As Decimal = (amt * cess) / 100D
+                                Dim cgstAmt As Decimal = (amt * vat_per) / 100D
+                                Dim sgstAmt As Decimal = (amt * sgst) / 100D
+                                Dim igstAmt As Decimal = (amt * igst) / 100D
+                                Dim cessAmt As Decimal = (amt * cess) / 100D
 
-                                row.Cells("vat_cgst_amount").Value = Format(Val(cgstAmou), DecimalPoint)
-                                row.Cells("sgstAmt").Value = Format(Val(sgstAmo), DecimalPoint)
-                                row.Cells("IgstAmt").Value = Format(Val(igstAmo), DecimalPoint)
-                                row.Cells("cessAmt").Value = Format(Val(cessAmo), DecimalPoint)
+                                row.Cells("vat_cgst_amount").Value = Format(Val(cgstAmt), DecimalPoint)
+                                row.Cells("sgstAmt").Value = Format(Val(sgstAmt), DecimalPoint)
+                                row.Cells("IgstAmt").Value = Format(Val(igstAmt), DecimalPoint)
+                                row.Cells("cessAmt").Value = Format(Val(cessAmt), DecimalPoint)
 
 
-                                Dim grandTotal As Decimal = amt + cgstAmou + sgstAmo + igstAmo + cessAmo
+                                Dim grandTotal As Decimal = amt + cgstAmt + sgstAmt + igstAmt + cessAmt
                                 row.Cells("Item_total").Value = Format(grandTotal, DecimalPoint)
                             End If
 
@@ -602,10 +602,10 @@ Public Class ReturnForm
                         total_amount = amount_before_vat + total_vat_amount
                     End If
 
-                    ' Here barcode holds the itemId cell and itemCode holds the barcode. Positions
-                    ' in Rows.Add below must follow voucherForm.DataGridView1's column order.
-                    Dim barcode As String = DataGridView2.CurrentRow.Cells("itemId").Value.ToString()
-                    Dim itemCode As String = DataGridView2.CurrentRow.Cells(0).Value.ToString()
+                    ' Positions in Rows.Add below must follow voucherForm.DataGridView1's column
+                    ' order: the barcode goes first and the item id into its itemId column.
+                    Dim itemIdValue As String = DataGridView2.CurrentRow.Cells("itemId").Value.ToString()
+                    Dim itemBarcode As String = DataGridView2.CurrentRow.Cells(0).Value.ToString()
                     Dim Product_name As String = DataGridView2.CurrentRow.Cells(1).Value.ToString()
                     Dim product_name_AR As String = "" ' Assuming not present in this grid
                     Dim Expirydate As String = DataGridView2.CurrentRow.Cells(2).Value.ToString()
@@ -622,7 +622,7 @@ Public Class ReturnForm
                     Dim rowIndex As Integer = voucherForm.DataGridView1.Rows.Count
 
                     voucherForm.DataGridView1.Rows.Add(
-                    itemCode,
+                    itemBarcode,
                     Product_name,
                     product_name_AR,
                     Expirydate,
@@ -643,7 +643,7 @@ Public Class ReturnForm
                     cessRate_val,
                     0,
                     Format(Val(total_amount), DecimalPoint),
-                    barcode,
+                    itemIdValue,
                     warehouse,
                     addition_field, rowIndex, "X")
 
