@@ -861,22 +861,22 @@ Public Class ReturnForm
         ' then closes.
         If formName = "POS_Invoice" Then
 
-            Dim numbers As String
-            numbers = origin_voucherNo
+            Dim originVoucherNo As String
+            originVoucherNo = origin_voucherNo
             sales_invoice_POS.Order_Parent_voucher = "Sales Return"
-            sales_invoice_POS.DATA_FETCH("return", numbers)
-            sales_invoice_POS.origin_invoice_no.Text = numbers
+            sales_invoice_POS.DATA_FETCH("return", originVoucherNo)
+            sales_invoice_POS.origin_invoice_no.Text = originVoucherNo
 
             Me.Close()
 
         Else
 
 
-            Dim numbers As String
-            numbers = origin_voucherNo
+            Dim originVoucherNo As String
+            originVoucherNo = origin_voucherNo
             voucherForm.Order_Parent_voucher = "Sales Return"
-            voucherForm.DATA_FETCH("return", numbers)
-            voucherForm.origin_invoice_no.Text = numbers
+            voucherForm.DATA_FETCH("return", originVoucherNo)
+            voucherForm.origin_invoice_no.Text = originVoucherNo
             Me.Close()
 
         End If
