@@ -4,10 +4,7 @@ Imports System.Runtime.CompilerServices
 
 
 Public Class Sales_report
-    Dim scAutoComplete As New AutoCompleteStringCollection()
     Dim obj As New Class1
-
-    Dim WH As String
     Public Parent_Voucher As String
 
     Dim UserId, username, language As String
@@ -21,11 +18,6 @@ Public Class Sales_report
     Sub reportshow()
         Try
             Dim cryRpt As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim crConnectionInfo As New ConnectionInfo
-            Dim CrTables As Tables
-            Dim CrTable As Table
 
             If language = "AR" Then
                 If (sumryradbtn.Checked = True) Then
