@@ -337,7 +337,7 @@ Public Class Sales_report
             Dim invtype As String
             ' Credit in either language maps to 2 and Partially Paid to 3. Any other non-empty
             ' text, including typed text, maps to 1. The Integer becomes the string "2", "3" or
-            ' "1" and is appended unquoted at 629.
+            ' "1" and is appended unquoted to the formula below.
             If (invtypecombo.Text = "Credit" Or invtypecombo.Text = "اجـــل") Then
                 invtype = 2
             ElseIf invtypecombo.Text = "Partially Paid" Or invtypecombo.Text = "المدفوعة جزئيا" Then
