@@ -120,11 +120,11 @@ Public Class Security_master
         End If
     End Sub
 
-    Private Sub DataGridView1_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellEndEdit
+    Private Sub records_Gridview_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellEndEdit
 
     End Sub
 
-    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellContentClick
+    Private Sub records_Gridview_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellContentClick
         With records_Gridview
             If e.ColumnIndex = 1 Then
                 ' Ticking one level clears the other three, so a row carries one level at most.
@@ -163,7 +163,7 @@ Public Class Security_master
 
     End Sub
 
-    Private Sub DataGridView1_MouseClick(sender As Object, e As MouseEventArgs) Handles records_Gridview.MouseClick
+    Private Sub records_Gridview_MouseClick(sender As Object, e As MouseEventArgs) Handles records_Gridview.MouseClick
         If records_Gridview.CurrentCell IsNot Nothing AndAlso records_Gridview.CurrentCell.ColumnIndex = 1 Then
             ' Clicking the Deny column also clears the other levels once Deny is ticked.
             If Me.records_Gridview.CurrentRow.Cells(1).Value = True Then
