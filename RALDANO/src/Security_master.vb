@@ -205,9 +205,9 @@ Public Class Security_master
                 Continue For
             End If
 
-            Dim g As String = records_Gridview(0, i).Value
+            Dim screenName As String = records_Gridview(0, i).Value
             ' An empty screen-name cell is sent as an empty string rather than Nothing.
-            obj.cmd.Parameters.AddWithValue("@screen_name", If(g, ""))
+            obj.cmd.Parameters.AddWithValue("@screen_name", If(screenName, ""))
             obj.cmd.Parameters.AddWithValue("@group_name", Me.GROUP_NAME.Text)
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 ' Only existing rows are updated. A screen with no row for this group, company and
