@@ -34,23 +34,23 @@ Partial Public Class Settings
 
         obj.cmd.Parameters.AddWithValue("@shoptype", shoptypecomp.Text)
 
-        ' T holds the value stored in Vat_apply_type: Item, Inv, Inv_Incl_tax, Item_Incl_tax or
-        ' None.
+        ' vatApplyType holds the value stored in Vat_apply_type: Item, Inv, Inv_Incl_tax,
+        ' Item_Incl_tax or None.
         If vat_item_comb.Checked = True Then
-            T = "Item"
+            vatApplyType = "Item"
         ElseIf vat_inv_comb.Checked = True Then
-            T = "Inv"
+            vatApplyType = "Inv"
         ElseIf Inv_Inclusive_tax.Checked = True Then
-            T = "Inv_Incl_tax"
+            vatApplyType = "Inv_Incl_tax"
         ElseIf item_Inclusive_tax.Checked = True Then
-            T = "Item_Incl_tax"
+            vatApplyType = "Item_Incl_tax"
 
         ElseIf none_vat_comp.Checked = True Then
 
-            T = "None"
+            vatApplyType = "None"
         End If
 
-        obj.cmd.Parameters.AddWithValue("@vat_apply_type", T)
+        obj.cmd.Parameters.AddWithValue("@vat_apply_type", vatApplyType)
         obj.cmd.Parameters.AddWithValue("@expire_duration", Item_expire_days.Text)
         obj.cmd.Parameters.AddWithValue("@alert_appear", alert_appear.Text)
         obj.cmd.Parameters.AddWithValue("@Language", langcomb.Text)

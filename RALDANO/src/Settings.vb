@@ -46,7 +46,7 @@ Partial Class Settings
     Friend WithEvents return_pass_txt As TextBox
     Friend WithEvents Label61 As Label
 
-    Dim T As String  'T'=Temp
+    Dim vatApplyType As String
     Dim i As Integer
     ''' <summary>
     ''' String fields start as Nothing. In Visual Basic, Nothing = "" is True and &amp; treats
