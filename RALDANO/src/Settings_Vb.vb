@@ -206,7 +206,6 @@ Partial Public Class Settings
         End If
 
     End Sub
-    Dim vat_str As String
     Private Sub get_settings()
         ' The rest of this method reads columns by position, so the column order of [settings]
         ' must not change; positions 3, 4, 14, 15, 17, 19, 22, 25, 36, 38 and 41 are skipped.
