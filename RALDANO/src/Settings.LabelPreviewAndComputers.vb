@@ -298,24 +298,24 @@ Partial Public Class Settings
         End If
 
         ' Use labelWidthPx for max width
-        Dim rectComp, rectPrice, rectForn, rectBarcode, rectExpire As RectangleF
+        Dim rectComp, rectPrice, rectProductName, rectBarcode, rectExpire As RectangleF
         If language = "AR" Then
             rectComp = New RectangleF(0, comp_name_location, labelWidthPx, 0)
             rectPrice = New RectangleF(0, price_location, labelWidthPx, 0)
-            rectForn = New RectangleF(0, product_name_location, labelWidthPx, 0)
+            rectProductName = New RectangleF(0, product_name_location, labelWidthPx, 0)
             rectBarcode = New RectangleF(0, barcode_no_location, labelWidthPx, 0)
             rectExpire = New RectangleF(0, expire_location, labelWidthPx, 0)
         Else
             rectComp = New RectangleF(0, comp_name_location, labelWidthPx, 0)
             rectPrice = New RectangleF(0, price_location, labelWidthPx, 0)
-            rectForn = New RectangleF(0, product_name_location, labelWidthPx, 0)
+            rectProductName = New RectangleF(0, product_name_location, labelWidthPx, 0)
             rectBarcode = New RectangleF(0, barcode_no_location, labelWidthPx, 0)
             rectExpire = New RectangleF(0, expire_location, labelWidthPx, 0)
         End If
         Using font10 As New Font("Arial", 10, FontStyle.Bold), font9 As New Font("Arial", 9, FontStyle.Bold), font8 As New Font("Arial", 8)
             g.DrawString(compText, font10, Brushes.Black, rectComp, format)
             g.DrawString(priceText, font10, Brushes.Black, rectPrice, format)
-            g.DrawString(product_name, font9, Brushes.Black, rectForn, format)
+            g.DrawString(product_name, font9, Brushes.Black, rectProductName, format)
 
             g.DrawString(barcodeValue, font10, Brushes.Black, rectBarcode, format)
             ' Today's date stands in for the expiry date on the sample.
