@@ -8,7 +8,7 @@ Public Class StockDetailsForm
     ''' Must be set before the form loads, because Load runs the query with it. If left unset it
     ''' stays 0.
     ''' </summary>
-    Public ProductId_str As Integer
+    Public ProductId As Integer
     Private UserId As String
     Private UserName As String
     Private CompanyId As String
@@ -113,7 +113,7 @@ FROM [STOCK] where " & GetCompanyBranchFilter() & "
         "
 
         Dim conditions As New List(Of String)
-        conditions.Add("ProductId = " & ProductId_str)
+        conditions.Add("ProductId = " & ProductId)
 
         ' Always true here, since one condition is always added. More filters can be appended to
         ' the list.

@@ -581,7 +581,7 @@ Public Class Stock_status
 
                     ' Cells(0) is the productid column. A non-numeric value makes CInt throw,
                     ' which the Catch below reports.
-                    StockDetailsForm.ProductId_str = CInt(stockGrid.Rows(e.RowIndex).Cells(0).Value)
+                    StockDetailsForm.ProductId = CInt(stockGrid.Rows(e.RowIndex).Cells(0).Value)
 
                     StockDetailsForm.Owner = Me
                     StockDetailsForm.ShowDialog()
