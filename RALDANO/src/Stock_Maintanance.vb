@@ -16,7 +16,6 @@ Public Class Stock_Maintanance
     End Function
     Dim obj As New Class1
     Dim p As Integer = 0
-    Dim product As String
     Dim WH As String
     Dim edit_all_inv_status, expire_check As String
     Public Parent_Voucher As String
@@ -439,7 +438,6 @@ Public Class Stock_Maintanance
                         descr = obj.dt.Rows(p).Item("product_name_EN").ToString
                     End If
 
-                    Dim batchno As String = If(Not IsDBNull(obj.dt.Rows(p).Item("batch_no")), obj.dt.Rows(p).Item("batch_no").ToString, "")
                     Dim um As String = obj.dt.Rows(p).Item("um").ToString
 
 
