@@ -226,7 +226,7 @@ Public Class Stock_report
     Private Sub productcodetxt_TextChanged(sender As Object, e As EventArgs) Handles productcodetxt.TextChanged
 
     End Sub
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles exitBtn.Click
+    Private Sub exitBtn_Click(sender As Object, e As EventArgs) Handles exitBtn.Click
         Me.Close()
 
     End Sub
