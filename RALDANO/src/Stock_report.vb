@@ -87,7 +87,6 @@ Public Class Stock_report
             Me.ActiveControl = productcodetxt
             productcodetxt.AutoCompleteMode = AutoCompleteMode.Suggest
             productcodetxt.AutoCompleteSource = AutoCompleteSource.CustomSource
-            Dim scAutoComplete As New AutoCompleteStringCollection
 
             ''''''''''category load''''''''
             If language = "AR" Then
@@ -145,12 +144,6 @@ Public Class Stock_report
         Try
 
             Dim rptDoc As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim tableLogOnInfos1 As CrystalDecisions.Shared.TableLogOnInfos = New CrystalDecisions.Shared.TableLogOnInfos
-            Dim tableLogOnInfo1 As CrystalDecisions.Shared.TableLogOnInfo = New CrystalDecisions.Shared.TableLogOnInfo
-            Dim connectionInfo As CrystalDecisions.Shared.ConnectionInfo = New CrystalDecisions.Shared.ConnectionInfo
-            Dim reptable As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim reptable1 As CrystalDecisions.CrystalReports.Engine.Table
-
 
             If language = "AR" Then
                 rptDoc.Load(System.Windows.Forms.Application.StartupPath() & "\reports\stock_AR.rpt")
@@ -232,7 +225,6 @@ Public Class Stock_report
     End Sub
     Dim UserId, username, language, CompanyId, BranchId As String
     Dim MainFormShared As Form
-    Dim scAutoComplete As New AutoCompleteStringCollection
     Private Sub all_button_CheckedChanged(sender As Object, e As EventArgs) Handles all_button.CheckedChanged
     End Sub
 
