@@ -6,7 +6,7 @@ Public Class Stock_transfer
     ''' </summary>
     Dim obj As New Class1
     Dim calc As Double
-    Dim A As String
+    Dim transferNo As String
     Dim itmamt As Double ''ITEM AMOUNT
     Dim vat As Double ''VAT AMT
     Dim save_msg As String
@@ -398,7 +398,7 @@ Public Class Stock_transfer
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub
-    Private Sub cancelbtn_Click(sender As Object, e As EventArgs) Handles clearbtn.Click
+    Private Sub clearbtn_Click(sender As Object, e As EventArgs) Handles clearbtn.Click
         clear()
         newnumber()
         barcodetxt.Focus()
@@ -547,7 +547,7 @@ Public Class Stock_transfer
                 End If
             End If
             If Asc(e.KeyChar) = Keys.Enter Then
-                A = Edittxt.Text
+                transferNo = Edittxt.Text
 
                 edit()
 
@@ -564,7 +564,7 @@ Public Class Stock_transfer
     End Sub
 
     Private Sub Okbtnpanel_Click(sender As Object, e As EventArgs) Handles Okbtnpanel.Click
-        A = Edittxt.Text
+        transferNo = Edittxt.Text
 
         edit()
 
@@ -596,7 +596,7 @@ Public Class Stock_transfer
 
             DataGridView1.Rows.Clear()
             obj.cmd.Parameters.Clear()
-            obj.cmd.Parameters.AddWithValue("@transfer_no", A)
+            obj.cmd.Parameters.AddWithValue("@transfer_no", transferNo)
             If inventory_management.ToolStripStatusLabel5.Text = " AR" Then
                 ' The full outer join can return supplier rows with no transfer; the transfer_no
                 ' filter keeps only this transfer's row.
@@ -895,10 +895,10 @@ Public Class Stock_transfer
     ''' </summary>
     Private Sub backbtn_Click(sender As Object, e As EventArgs) Handles backbtn.Click
         Try
-            A = CDbl(transfer_no_txt.Text) - 1
+            transferNo = CDbl(transfer_no_txt.Text) - 1
             DataGridView1.Rows.Clear()
             obj.cmd.Parameters.Clear()
-            obj.cmd.Parameters.AddWithValue("@transfer_no", A)
+            obj.cmd.Parameters.AddWithValue("@transfer_no", transferNo)
             If inventory_management.ToolStripStatusLabel5.Text = " AR" Then
                 obj.gettable("SELECT  A.[transfer_no],A.[invoice_type],A.[refer_no],B.[supplier_name_AR],A.[date],A.[time],A.[discount],A.[Gross_amt],A.[Vat_amt],A.[net_amt],A.[username] FROM [stock_transfer_invoice] A full outer JOIN [Supplier_Master] B ON A.[supplier]=B.ID WHERE A.transfer_no is not null and A.transfer_no=@transfer_no")
             Else
