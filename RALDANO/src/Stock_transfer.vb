@@ -5,7 +5,6 @@ Public Class Stock_transfer
     ''' straight after each gettable as that query's result.
     ''' </summary>
     Dim obj As New Class1
-    Dim calc As Double
     Dim transferNo As String
     Dim itmamt As Double ''ITEM AMOUNT
     Dim vat As Double ''VAT AMT
@@ -202,8 +201,6 @@ Public Class Stock_transfer
 
             Dim k As Integer = New Integer
             k = 0
-            Dim j As Integer = New Integer
-            Dim cr As Integer = New Integer
             For k = 0 To DataGridView1.RowCount - 1
                 ' Rows with an empty barcode cell are skipped.
                 If DataGridView1.Item(0, k).Value <> "" Then
@@ -1712,8 +1709,6 @@ Public Class Stock_transfer
                 obj1.execon("insert into [purchase_invoice] values (@pur_no,@inv_type,@ref_no,@supp,@date2,@time,@dis,@grand,@vatamt,@net,@user)")
 
                 Dim due As Date = New Date
-                Dim m1 As Integer = New Integer
-                Dim f1 As Integer = New Integer
                 For k = 0 To DataGridView1.RowCount - 1
                     If DataGridView1.Item(0, k).Value <> "" Then ''product master
 
