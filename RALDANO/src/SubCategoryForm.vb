@@ -589,7 +589,7 @@ Public Class SubCategoryForm
             MessageBox.Show($"Error loading details: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub SubCategory_nameEn_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SubCategory_nameEn_txt.KeyPress
+    Private Sub SubCategory_nameEn_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SubCategory_nameEn_txt.KeyPress
         ' Enter (13) in the English box moves focus to the Arabic box and does not save.
         If Asc(e.KeyChar) = 13 Then
 
@@ -597,7 +597,7 @@ Public Class SubCategoryForm
 
         End If
     End Sub
-    Private Sub SubCategory_nameAr_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SubCategory_nameAr_txt.KeyPress
+    Private Sub SubCategory_nameAr_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles SubCategory_nameAr_txt.KeyPress
         ' Enter in the Arabic box only moves focus to the save button; a second Enter is needed to
         ' press it.
         If Asc(e.KeyChar) = 13 Then
