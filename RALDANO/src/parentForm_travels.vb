@@ -3,8 +3,6 @@ Public Class parentForm_travels
     Private obj As New Class1
     Private columnVisibility As New Class_column_visibility()
     Private MainButtonVisibility As New ClassMainButtonVisibilit
-    Private ArabicInput As InputLanguage
-    Private EnglishInput As InputLanguage
     Public form_caption_color_string_from_service As String
     Public dynamicpanel As Panel = New Panel()
     Public project As String
@@ -32,10 +30,6 @@ Public Class parentForm_travels
     Public shop_type_str As String
     Private parentgroupString As String
     Private clientModeString As String
-    Private dynamicButton_text As String
-    Private currentBtn As Guna.UI.WinForms.GunaButton
-    Private leftBorderBtn As Panel
-    Dim Hist_Count As Integer = 0
     Public P_vat_status_str, P_stock_keeping_str, no_sales, accounts_keeping_status_str As String
     Public company_id, user_id As String
     Private UserId As String
