@@ -650,15 +650,7 @@ Partial Public Class parentForm1
     Private Sub category_rpt_btn_Click(sender As Object, e As EventArgs) Handles category_rpt_btn.Click
         Try
             Dim rptDoc As CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim tbLogInfos As CrystalDecisions.Shared.TableLogOnInfos
-            Dim tbLogInfo As CrystalDecisions.Shared.TableLogOnInfo
-            Dim conInfo As CrystalDecisions.Shared.ConnectionInfo
-            Dim crTables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim crTable As CrystalDecisions.CrystalReports.Engine.Table
             rptDoc = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
-            tbLogInfos = New CrystalDecisions.Shared.TableLogOnInfos()
-            tbLogInfo = New CrystalDecisions.Shared.TableLogOnInfo()
-            conInfo = New CrystalDecisions.Shared.ConnectionInfo()
 
 
             ClassCrystalReport.CloseShownReport(report.CrystalReportViewer1)

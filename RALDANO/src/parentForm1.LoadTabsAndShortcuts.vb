@@ -5,7 +5,6 @@ Partial Public Class parentForm1
     Private columnVisibility As New Class_column_visibility
     Private MainButtonVisibility As New ClassMainButtonVisibilit()
     Private financialFlowResizeHooked As Boolean = False
-    Dim userPermission As String = ""
 
     Private Sub SetupFinancialFlowPanel()
         With finiancialFlow2panel
@@ -393,9 +392,6 @@ Partial Public Class parentForm1
         permissionsMgr.ApplyParentForm1Permissions(Me)
     End Sub
 
-
-    Dim dynamicpanel As New System.Windows.Forms.Panel
-    Dim Hist_Count As Integer = 0
 
 
     Private Sub saleButton_Click(sender As Object, e As EventArgs) Handles saleButton.Click

@@ -39,13 +39,6 @@ Partial Public Class parentForm1
     ''' </summary>
     Private Const FinancialBtnMaxHeight As Integer = 40
     ''' <summary>
-    ''' Both input languages start as Nothing, so any member access on them before they are assigned
-    ''' throws NullReferenceException.
-    ''' </summary>
-    Dim ArabicInput As InputLanguage
-    ''English Language
-    Dim EnglishInput As InputLanguage
-    ''' <summary>
     ''' These Public String fields start as Nothing rather than empty text, so calling a String
     ''' member on one, such as Trim or Length, before it is assigned throws NullReferenceException.
     ''' Other forms can read and write them directly, so a value here can change without this class
@@ -78,17 +71,6 @@ Partial Public Class parentForm1
 
     Private parentgroupString As String
     Private clientModeString As String
-    Private dynamicButton_text As String
-
-    '""""""""""Change COlor of menubtn"""""""""""""""
-    Private currentBtn As Guna.UI.WinForms.GunaButton
-    ''' <summary>
-    ''' Both this panel and currentBtn start as Nothing and neither is WithEvents, so events of the
-    ''' controls they point to are not handled through these fields.
-    ''' </summary>
-    Private leftBorderBtn As Panel
-
-    Dim vscroll As Guna.UI.Lib.ScrollBar.PanelScrollHelper
     Public P_vat_status_str As String
     Public P_stock_keeping_str As String
     Public no_sales As String
