@@ -9,8 +9,6 @@ Public Class paymentType
     Dim obj_posgress As New Class_postgresqlConnection
 
 
-    Private masg_command_str As String
-    Private unit_name_str As String
     Private UserId As String
     Private username As String
     Private language As String
@@ -52,10 +50,7 @@ Public Class paymentType
         ClassThemeManager.StyleForm(Me, Headerlabel)
     End Sub
 
-    Dim ptatus As Boolean
-    Dim p As Integer
     Dim id_number As String = ""
-    Private shop_type As String
     Private buttonsClass As New Class_buttons
     Private self_id_number As String = ""
     Private ClassDelete As New ClassDeleteRecords
