@@ -368,23 +368,23 @@ Public Class Project_items
             End If
             ' True here means the barcode is already in one of the grids. All three grids are
             ' checked, so a barcode can sit in only one category.
-            Dim okToSave As Boolean = False
+            Dim alreadyListed As Boolean = False
             For Each row As DataGridViewRow In DataGridView1.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
             For Each row As DataGridViewRow In DataGridView2.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
             For Each row As DataGridViewRow In DataGridView3.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
-            If okToSave = True Then
+            If alreadyListed = True Then
                 MessageBox.Show("This Item already exist")
                 descrtxt.Focus()
                 Exit Sub
@@ -408,23 +408,23 @@ Public Class Project_items
             Else
                 obj.gettable("select barcode from product_master_purchase where [product_name_en] =  @product")
             End If
-            Dim okToSave As Boolean = False
+            Dim alreadyListed As Boolean = False
             For Each row As DataGridViewRow In DataGridView2.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
             For Each row As DataGridViewRow In DataGridView1.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
             For Each row As DataGridViewRow In DataGridView3.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
-            If okToSave = True Then
+            If alreadyListed = True Then
                 MessageBox.Show("This Item already exist")
                 descrtxt.Focus()
                 Exit Sub
@@ -558,24 +558,24 @@ Public Class Project_items
                 obj.gettable("select barcode from product_master_purchase where [product_name_en] =  @product")
             End If
 
-            Dim okToSave As Boolean = False
+            Dim alreadyListed As Boolean = False
             For Each row As DataGridViewRow In DataGridView3.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
 
             For Each row As DataGridViewRow In DataGridView2.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
             For Each row As DataGridViewRow In DataGridView1.Rows
                 If row.Cells(0).Value = obj.dt.Rows(0).Item(0).ToString Then
-                    okToSave = True
+                    alreadyListed = True
                 End If
             Next
-            If okToSave = True Then
+            If alreadyListed = True Then
                 MessageBox.Show("This Item already exist")
                 descrtxt.Focus()
                 Exit Sub
@@ -603,12 +603,12 @@ Public Class Project_items
         For c = 0 To DataGridView1.Rows.Count - 1
             Dim found As Boolean = False
             ' A checkbox cell that was never touched holds Nothing, which converts to False.
-            Dim c1 As Boolean = DataGridView1.Rows(c).Cells(4).Value
+            Dim isTicked As Boolean = DataGridView1.Rows(c).Cells(4).Value
             ' Yellow rows are already held by the customer and are never added, even though their
             ' box is ticked.
             Dim matchColorYellow As Boolean = DataGridView1.Rows(c).DefaultCellStyle.BackColor = Color.Yellow
             With DataGridView1.Rows(c)
-                If c1 = True And matchColorYellow = False Then
+                If isTicked = True And matchColorYellow = False Then
 
                     ' Skips barcodes already in the transfer grid, so pressing insert twice adds
                     ' no duplicates.
@@ -633,10 +633,10 @@ Public Class Project_items
 
         For c = 0 To DataGridView2.Rows.Count - 1
             Dim found As Boolean = False
-            Dim c1 As Boolean = DataGridView2.Rows(c).Cells(4).Value
+            Dim isTicked As Boolean = DataGridView2.Rows(c).Cells(4).Value
             Dim matchColorYellow As Boolean = DataGridView2.Rows(c).DefaultCellStyle.BackColor = Color.Yellow
             With DataGridView2.Rows(c)
-                If c1 = True And matchColorYellow = False Then
+                If isTicked = True And matchColorYellow = False Then
 
                     For i = 0 To Warehouse_transfer.DataGridView1.Rows.Count - 1
                         If .Cells(0).Value.ToString = Warehouse_transfer.DataGridView1.Rows(i).Cells(0).Value.ToString Then
@@ -658,10 +658,10 @@ Public Class Project_items
 
         For c = 0 To DataGridView3.Rows.Count - 1
             Dim found As Boolean = False
-            Dim c1 As Boolean = DataGridView3.Rows(c).Cells(4).Value
+            Dim isTicked As Boolean = DataGridView3.Rows(c).Cells(4).Value
             Dim matchColorYellow As Boolean = DataGridView3.Rows(c).DefaultCellStyle.BackColor = Color.Yellow
             With DataGridView3.Rows(c)
-                If c1 = True And matchColorYellow = False Then
+                If isTicked = True And matchColorYellow = False Then
 
                     For i = 0 To Warehouse_transfer.DataGridView1.Rows.Count - 1
                         If .Cells(0).Value.ToString = Warehouse_transfer.DataGridView1.Rows(i).Cells(0).Value.ToString Then
