@@ -13,22 +13,8 @@ Partial Public Class sales_invoice_POS
     Dim isLoadingData As Boolean = False
     Dim obj As New Class1
     Dim obj_posgress As New Class_postgresqlConnection
-    Dim saveImage As Image
-    Dim searchBtn_backColor As Color
-    Dim minWidth As Integer
-    Dim maxWidth As Integer
-    Dim checkState As Boolean
-    Dim searchBtn_MouseLeave_flag As Boolean
-    Dim paid_totals As Decimal
-    Dim vouchertotals As Decimal
-    Dim balancetotals As Decimal
-    Dim totalqty As Decimal
-    Dim Modifier As String
-    Dim permission_str As String
-    Dim Barcode_str As String
     Dim QRcode As String
     Public Shared saleprint As Boolean
-    Dim mybitmap As Bitmap
     Dim isVoucherNumberAllocated As Boolean = False
     Dim msg As String
     Dim isSaving As Boolean = False
@@ -36,13 +22,6 @@ Partial Public Class sales_invoice_POS
     Dim invoiceprint As New ClassInvoicePrintFields
     Public NameOfForm As String = "POS_Invoice"
     Dim FormLoadClass As New ClassFormLoad
-    Dim pageWidth = 297
-    Dim sf As New StringFormat
-    Dim taxaxcode_and_values As String
-    Private printFont As System.Drawing.Font
-    Dim customerpaid As Decimal
-    Dim paymentmethodstr As String
-    Dim defaulst_print As String
     Dim Barcode_pic As New PictureBox
     Dim taxable_total_str As Decimal = 0.00
     Dim nontaxable_total_str As Decimal = 0.00
@@ -57,11 +36,9 @@ Partial Public Class sales_invoice_POS
     Dim count As Decimal = 0
     Dim ar_cultur As New CultureInfo("ar-sa")
     Dim en_cultur As New CultureInfo("en-gb")
-    Dim Hist_Count As Integer = 0
     Dim service_item_no As String = ""
     Dim pbQrCodeImg As New PictureBox
     Dim logo As New PictureBox
-    Dim rightAlign As New StringFormat()
     Dim stringFormat As System.Drawing.StringFormat = New StringFormat()
     Dim textAlign As StringFormat = New StringFormat()
     Dim checkout_refer_no As String = ""
@@ -75,24 +52,11 @@ Partial Public Class sales_invoice_POS
     Dim zatcafunctionXmlCreation As New ZatcaXmlcreation
     Dim invzatcacode As String = ""
     Dim tax_id As String = ""
-    Dim itemheaderfont As New Font("Arial", 9, FontStyle.Bold)
-    Dim brush As New SolidBrush(Color.Black)
-    Dim boldFont As New Font("Arial", 14, FontStyle.Bold)
-    Dim arabicFont As New Font("Arial", 16, FontStyle.Bold)
     Dim Group_font_style As FontStyle = FontStyle.Regular
     Dim item_font_style As FontStyle = FontStyle.Regular
     Dim voucherId As String = 0
-    Dim paid1method As String = ""
-    Dim paid1Value As Decimal = 0.00
-    Dim paid2method As String = ""
-    Dim paid2Value As Decimal = 0.00
-    Dim receivedValue As Decimal = 0.00
-    Dim balanceValue As Decimal = 0.00
-    Dim reference_no As String = ""
     Dim userPermission As String = ""
     Dim notesBtnDefaultBackColor As Color = Color.FromArgb(100, 88, 255)
-    Dim date_from As String
-    Dim date_to As String
 
     Public Sub New()
 

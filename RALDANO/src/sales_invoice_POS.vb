@@ -55,12 +55,9 @@ Partial Public Class sales_invoice_POS
     Dim cleanNumber As String
     Dim invoiceType As String
     Dim userlabel As String
-    Private Sub_button_get As String
-    Private Amount_value As Decimal
     Private hijri_date_str As String
     Private vat_apply_type As String
     Private displayPanel As Panel
-    Private vscroll As PanelScrollHelper
     Private additional_printer_type_str As String
     Private additional_printer_name_str As String
     Private invoice_model_str As String
@@ -72,15 +69,8 @@ Partial Public Class sales_invoice_POS
     Private qty_total As String
     Private total_items_count As String
     Private B As String
-    ''' <summary>
-    ''' An unassigned Date field holds Date.MinValue, so comparing it against a real date always
-    ''' finds it earlier.
-    ''' </summary>
-    Private date1 As Date
     Private product As String
-    Private calc As Decimal
     Private sum As Decimal
-    Private disc1 As Decimal
     Private vat As Decimal
     ''' <summary>
     ''' panel_size_str is an Integer despite its suffix.
@@ -88,16 +78,9 @@ Partial Public Class sales_invoice_POS
     Private panel_size_str As Integer
     Private vat1 As Decimal
     Private expiry As String
-    Private expiry_date_variable As Date
-    Private batch_no1 As String
     Public barcode_number As String
     Private quantity As String
-    Private barcode1 As String
     Private stock As Decimal
-    Private current_qty As Decimal
-    Private conv As Decimal
-    Private WH As String
-    Private late_billing As String
     Private min_qty As String
     Private expire_check As String
     Private min_sell_price_alert As String
@@ -106,26 +89,16 @@ Partial Public Class sales_invoice_POS
     ''' sales_return_duration_str is a Decimal, so fractional durations are kept as they are.
     ''' </summary>
     Private sales_return_duration_str As Decimal
-    Private pro_barcode As String
     Private product_name As String
-    Private item_total2 As String
-    Private tax1 As Decimal
-    Private product_string As String
     Private edit_all_inv_status As String
-    Private item_image_string As String
-    Private inv_editing_access As String
     Private Weighing_Machine As String
     Private Weighing_Read_type As String
     Private lock_date_picker As String
     Private stock_keeping As String
     Public tax_status As String
     Public shop_type As String
-    Private ItemTax As Decimal
     Private disc As Decimal
-    Private vat_percentage As Decimal
-    Private vat_percentage_after_discount As Decimal
     Private tot_disc As Decimal
-    Private exp As Integer
     Private stock_taking As String
     Private permission As String
     Private pc_name As String
@@ -136,60 +109,19 @@ Partial Public Class sales_invoice_POS
     ''' </summary>
     Private default_tax_perce As Integer
     Private country As String
-    Private item_disc As Decimal
-    Private tax_percetage_header As String
-    Private tax_amount_header As String
     Private average_cost_price_by As String
-    Private apikey As String
     Private message As String
-    Private numbers As String
-    Private strGet As String
-    Private sendername As String
-    Private url As String
     Private msg1 As String
-    Private msg2 As String
-    Private inv_no_print As String
-    Private print_status As String
     Private printer_type_str As String
     Private vat_status_str As String
     Private receipt_user_id_str As String
     Public form_caption_color_string_from_service As String
-    ''' <summary>
-    ''' price_str is a Decimal despite its suffix.
-    ''' </summary>
-    Private price_str As Decimal
-    Private taxable_total_position_y As Integer
-    Private btn_group_position_y As Integer
     Public total_tax_amt_str As Decimal
     Private print_copy_str As String
     Private stock_keeping_str As String
     Private INV_ABR As String
     Private inv_number_part As String
     Private vat_cgst_Percentage As Decimal
-    Private sgst_Percentage As Decimal
-    Private igst_Percentage As Decimal
-    Private cess_Percentage As Decimal
-    Private footer_line_1_str As String
-    Private footer_line_2_str As String
-    Private footer_line_3_str As String
-    Private footer_line_4_str As String
-    Private footer_line_5_str As String
-    Private footer_line_6_str As String
-    Private footer_line_7_str As String
-    Private footer_line_8_str As String
-    Private footer_line_9_str As String
-    Private footer_line_10_str As String
-    Private line As String
-    Private line1 As String
-    Private line2 As String
-    Private line3 As String
-    Private line4 As String
-    Private line5 As String
-    Private line6 As String
-    Private line7 As String
-    Private line8 As String
-    Private line9 As String
-    Private line10 As String
     Private company_name_str As String
     Private company_name_str_ar As String
     Private company_name_str_en As String
@@ -212,9 +144,6 @@ Partial Public Class sales_invoice_POS
     Private ad_streenName As String
     Private ad_streenName_ar As String
     Private licenseNo As String
-    Private logo_type As String
-    Private paytype_str As String
-    Private paytype2_str As String
     Public orderNumber As String
     Public Order_Parent_voucher As String
     Private Parent_Voucher As String
@@ -236,21 +165,9 @@ Partial Public Class sales_invoice_POS
     Private TransactionTempTableName As String
     Private InvoiceQRTempTableName As String
     Private vehicleTransTableName As String
-    Private discount_printing As String
-    Private vat_printing As String
-    Private desc_printing_type As String
     Private line_cuttoff_en As String
     Private line_cuttoff_ar As String
-    Private headerLabel As String
     Private productSearchBy As String
-    Private logoInInvoice As String
-    Private margin_product_name_EN As Integer
-    Private margin_product_name_AR As Integer
-    Private margin_qty As Integer
-    Private margin_price As Integer
-    Private margin_item_discount As Integer
-    Private margin_taxAmount As Integer
-    Private margin_itemTotal As Integer
     Private submitStartDate As Date
     Private submitstart_status As Boolean
     ''' <summary>
@@ -272,7 +189,6 @@ Partial Public Class sales_invoice_POS
     ''' Group_fontsize holds until assigned.
     ''' </summary>
     Private Group_fontsize As Single
-    Private Group_fontstyle As String
     Private item_hieght As String
     Private item_width As String
     Private item_radius As String
@@ -284,7 +200,6 @@ Partial Public Class sales_invoice_POS
     ''' </summary>
     Private item_fontsize As Single
     Private itemGrid_hieght As String
-    Private printlanguage As String
     Private ledgerId As String
     ''' <summary>
     ''' lastTextBox is Nothing until a text box is assigned, so member access before that throws
