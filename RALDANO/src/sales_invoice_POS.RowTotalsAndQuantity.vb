@@ -116,7 +116,6 @@ Partial Public Class sales_invoice_POS
                     ' The 0.009 margin keeps prices that differ from the threshold only by
                     ' rounding from raising the warning.
                     If unitPrice < (threshold - 0.009) OrElse effectiveUnitPrice < (threshold - 0.009) Then
-                        Dim showingDesc As String = If(row.Cells("Description").Value IsNot Nothing, row.Cells("Description").Value.ToString(), curBarcode)
                         If language = "AR" Then
                             MessageBox.Show("لا يمكن البيع بأقل من سعر البيع المحدد (" & Format(threshold, "0.00") & ")..!!", "تنبيه", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Else
@@ -183,7 +182,6 @@ Partial Public Class sales_invoice_POS
             row.Cells("IgstAmt").Value = Format(Val(igstamount), DecimalPoint)
             row.Cells("cessAmt").Value = Format(Val(cessamount), DecimalPoint)
             row.Cells("Item_total").Value = Format(itemTotal, DecimalPoint)
-            Dim gridBarcode As String = If(row.Cells("Barcode").Value IsNot Nothing, row.Cells("Barcode").Value.ToString(), "")
             ' Invoice totals must follow every row change.
             netamount()
 

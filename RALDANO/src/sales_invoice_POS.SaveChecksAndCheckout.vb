@@ -14,7 +14,6 @@ Partial Public Class sales_invoice_POS
         savebtn.Enabled = False
 
         Try
-            Dim validationPassed As Boolean = True
 
             ' The minimum price check applies only to a Sales Invoice, and only when the alert
             ' setting is "1".

@@ -407,7 +407,6 @@ Partial Public Class sales_invoice_POS
 
 
     Private Sub SaveInvoiceAsPDF()
-        Dim pdfPath As String = Application.StartupPath ' Folder path of the application
         ' The file name is the voucher type and number, so printing the same voucher again targets
         ' the same file in the invoice folder.
         Dim filePath As String = Application.StartupPath & "\invoice\" & Parent_Voucher & "-" & VoucherNo & ".pdf"

@@ -210,7 +210,6 @@ Partial Public Class sales_invoice_POS
                         Dim color As String = row("color").ToString()
                         Dim itemid As String = row("itemid").ToString()
                         Dim warehouse As String = row("warehouse").ToString()
-                        Dim status_loop As String = row("status").ToString()
                         Dim ProductId As String = row("ProductId").ToString()
                         Dim sl_no_loop As Integer = Val(row("sl_no").ToString())
 
