@@ -68,7 +68,6 @@ Partial Public Class sales_invoice_POS
     Private client_id As String
     Private qty_total As String
     Private total_items_count As String
-    Private B As String
     Private product As String
     Private sum As Decimal
     Private vat As Decimal
