@@ -4,8 +4,6 @@ Imports System.Globalization
 
 Public Class sales_report_travels
     Dim obj As New Class1
-    Dim ar_cultur As New CultureInfo("ar-sa")
-    Dim en_cultur As New CultureInfo("en-gb")
     '// Data Sharing Variables
     Dim UserId As String
     Dim UserName As String
@@ -79,11 +77,6 @@ Public Class sales_report_travels
         Try
 
             Dim cryRpt1 As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim crConnectionInfo As New ConnectionInfo
-            Dim CrTables As Tables
-            Dim CrTable As Table
             If language = "AR" Then
                 cryRpt1.Load(Application.StartupPath & "\reports\sales_EN_Travel_service.rpt")
             Else
