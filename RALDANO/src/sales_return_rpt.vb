@@ -5,9 +5,6 @@ Imports CrystalDecisions.Shared
 Public Class Sales_return_rpt
     '// INITIALIZATION ///
     Dim obj As New Class1
-    Dim WH As String
-    Private ar_cultur As New CultureInfo("ar-sa")
-    Dim en_cultur As New CultureInfo("en-gb")
     Private UserId As String
     Private username As String
     Private language As String
@@ -21,11 +18,6 @@ Public Class Sales_return_rpt
         ' radio button. At most one radio button is checked, so at most one file is loaded.
         Try
             Dim ReportDoc As New ReportDocument
-            Dim crtableLogoninfos As New TableLogOnInfos
-            Dim crtableLogoninfo As New TableLogOnInfo
-            Dim CrConnectionInfo As New ConnectionInfo
-            Dim CrTables As Tables
-            Dim CrTable As Table
 
             If language = "AR" Then
                 If vat_status.Text = "Item_Incl_tax" Then
