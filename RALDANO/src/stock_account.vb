@@ -131,11 +131,6 @@ Public Class stock_account
 
         Try
             Dim cryRpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim crtableLogoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim crtableLogoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim crConnectionInfo As New CrystalDecisions.Shared.ConnectionInfo
-            Dim CrTables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim CrTable As CrystalDecisions.CrystalReports.Engine.Table
             cryRpt.Load(Application.StartupPath & "\reports\Stock_account.rpt")
 
             ClassCrystalReport.ApplyReportLogon(cryRpt)
