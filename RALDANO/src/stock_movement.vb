@@ -1,8 +1,6 @@
 Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 Public Class stock_movement
-    Dim ar_cultur As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("ar-sa")
-    Dim en_cultur As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("en-gb")
     Private Sub stock_movement_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ClassFormControls.ApplyDateFormat(fromdate, "date") 'The user can read the date based on the cultur
         ClassFormControls.ApplyDateFormat(todate, "date") 'The user can read the date based on the cultur
@@ -26,9 +24,6 @@ Public Class stock_movement
     Public Sub reportshow()
         Try
             Dim myReportDocument As New ReportDocument
-            Dim myTableLogonInfos As New TableLogOnInfos
-            Dim myTableLogonInfo As New TableLogOnInfo
-            Dim myConnectionInfo As New ConnectionInfo
 
             ' Only the exact status text "AR" picks the Arabic file; any other value opens the
             ' English one.
