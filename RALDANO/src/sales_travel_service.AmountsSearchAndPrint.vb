@@ -147,7 +147,7 @@ Partial Public Class sales_travel_service
 
         End If
         invoicenotxt.Text = Val(invoicenotxt.Text) - 1
-        A = invoicenotxt.Text
+        billNo = invoicenotxt.Text
         data_fetch()
     End Sub
 
@@ -159,7 +159,7 @@ Partial Public Class sales_travel_service
             Exit Sub
         End If
         invoicenotxt.Text = invoicenotxt.Text + 1
-        A = invoicenotxt.Text
+        billNo = invoicenotxt.Text
         data_fetch()
 
     End Sub
@@ -195,9 +195,9 @@ Partial Public Class sales_travel_service
 
                 MsgBox("Pls enter valid number", MsgBoxStyle.Information, "Error")
             Else
-                A = Edittxt.Text
+                billNo = Edittxt.Text
                 data_fetch()
-                invoicenotxt.Text = A
+                invoicenotxt.Text = billNo
                 searchPanel.Visible = False
                 invalid_number_labl.Visible = False
             End If

@@ -433,7 +433,7 @@ Partial Public Class sales_travel_service
         Timer1.Stop()
         obj.cmd.Parameters.Clear()
         DataGridView1.Rows.Clear()
-        obj.cmd.Parameters.AddWithValue("@bill_no", A)
+        obj.cmd.Parameters.AddWithValue("@bill_no", billNo)
 
         If language = "AR" Then
             obj.gettable("SELECT       b.ledger_name_ar         ,passenger_name_en       ,[travel_from]       ,[travel_to]       ,[ticket_no]       ,[referance_no]         ,[sale_gross_amt]       ,[sale_vat_amt]       ,[sale_net_amt],[ticket_type],a.date,a.time FROM [sales_travel_agency] A  inner join account_ledger B on a.airlines_id=b.id  inner join passenger_master C on a.passenger_id=C.passenger_id         WHERE  Bill_no = @bill_no ")

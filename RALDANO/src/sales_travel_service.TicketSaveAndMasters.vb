@@ -238,7 +238,7 @@ Partial Public Class sales_travel_service
                     clear_sub()
                     ' clear_sub leaves invoicenotxt untouched, so the invoice number is still
                     ' there to reload the grid for the same invoice.
-                    A = invoicenotxt.Text
+                    billNo = invoicenotxt.Text
                     data_fetch()
                 Else
                     ' The lookup parameters are cleared before leaving, so they do not carry into
@@ -256,7 +256,7 @@ Partial Public Class sales_travel_service
                 If result = MsgBoxResult.Ok Then
                     save()
                     clear_sub()
-                    A = invoicenotxt.Text
+                    billNo = invoicenotxt.Text
                     data_fetch()
 
                 Else

@@ -43,7 +43,7 @@ Partial Public Class sales_travel_service
     Public Parent_Voucher As String
 
     Dim print_copy_str As String
-    Dim A As String
+    Dim billNo As String
     Dim pbQrCodeImg As New PictureBox
 
     Dim printer_type_str As String
