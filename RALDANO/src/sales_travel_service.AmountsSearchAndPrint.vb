@@ -107,11 +107,11 @@ Partial Public Class sales_travel_service
         End If
     End Sub
 
-    Private Sub vat_amt_TextChanged(sender As Object, e As EventArgs) Handles vat_amt_txt.TextChanged
+    Private Sub vat_amt_txt_TextChanged(sender As Object, e As EventArgs) Handles vat_amt_txt.TextChanged
 
     End Sub
 
-    Private Sub vat_amt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles vat_amt_txt.KeyPress
+    Private Sub vat_amt_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles vat_amt_txt.KeyPress
         If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> "."c Then
             e.Handled = True
         End If
@@ -122,11 +122,11 @@ Partial Public Class sales_travel_service
         End If
     End Sub
 
-    Private Sub net_amt_TextChanged(sender As Object, e As EventArgs) Handles net_amt_txt.TextChanged
+    Private Sub net_amt_txt_TextChanged(sender As Object, e As EventArgs) Handles net_amt_txt.TextChanged
 
     End Sub
 
-    Private Sub net_amt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles net_amt_txt.KeyPress
+    Private Sub net_amt_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles net_amt_txt.KeyPress
 
     End Sub
 
