@@ -387,9 +387,6 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
     Public Sub reportshow()
         Try
             Dim rdoc As New ReportDocument
-            Dim MyLogonInfos As New TableLogOnInfos
-            Dim MyLogonInfo As New TableLogOnInfo
-            Dim MyConnectionInfo As New ConnectionInfo
 
             If language = "AR" Then
                 ' The Arabic or English A4 layout is chosen by language.
@@ -450,8 +447,6 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
             Dim total_vat As Double = Convert.ToDouble(Format(Val(total_vat_amt.Text), "0.00"))
 
             Dim tlv As New TLVCls(company_name, vat_no, invoice_date, total_income, total_vat)
-
-            Dim cadenaTLV As String = tlv.ToString()
 
             Dim cadena64base As String = tlv.ToBase64()
 

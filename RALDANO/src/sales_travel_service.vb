@@ -33,10 +33,6 @@ Partial Public Class sales_travel_service
     Dim customer_id As String
     Dim supplier_id As String
     Dim passenger_id As String
-    ''' <summary>
-    ''' An Integer field starts at 0, not Nothing.
-    ''' </summary>
-    Dim p As Integer
 
     Public ar_cultur As System.Globalization.CultureInfo = New Globalization.CultureInfo("ar-sa")
     Public en_cultur As System.Globalization.CultureInfo = New Globalization.CultureInfo("en-gb")
@@ -66,8 +62,6 @@ Partial Public Class sales_travel_service
     Dim streenName As String
     Dim licenseNo As String
     Dim logo As New PictureBox: Dim logo_type As String
-    Dim cust_vat_no_str As String
-    Dim customer_id_str As String
     ''' <summary>
     ''' All five names share the trailing As String, so language is a String too and not an Object.
     ''' </summary>
