@@ -4,16 +4,6 @@
 ''' </summary>
 Public Class search
     Dim obj As New Class1
-    Dim count As Decimal = 0
-    Dim stock As Decimal
-    Dim current_qty As Decimal
-    Dim conv As Decimal
-    Dim WH As String
-    Dim late_billing As String
-    Dim min_qty As String
-    Dim expire_check As String
-    Dim min_sell_price_alert As String
-    Dim calc, sum, vat As Decimal
     Dim FormLoadClass As New ClassFormLoad
     ''' <summary>
     ''' Set by the caller. The last-sales-price mode uses client_combobox and clientIdTxt.
