@@ -30,7 +30,7 @@ Public Class shiftDuty
     End Function
 
 
-    Private Sub GunaButton3_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
+    Private Sub exitbtn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
         Me.Close()
     End Sub
 
