@@ -278,7 +278,7 @@ Public Class staff_master
 
     End Sub
 
-    Private Sub overtime_cal_comb_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles overtime_cal_comb.SelectedIndexChanged
+    Private Sub overtime_cal_comb_SelectedIndexChanged(sender As Object, e As EventArgs) Handles overtime_cal_comb.SelectedIndexChanged
 
     End Sub
 
@@ -601,7 +601,7 @@ Public Class staff_master
         End Try
     End Sub
 
-    Private Sub staff_id_txt_TextChanged_1(sender As Object, e As EventArgs) Handles staff_id_txt.TextChanged
+    Private Sub staff_id_txt_TextChanged(sender As Object, e As EventArgs) Handles staff_id_txt.TextChanged
 
     End Sub
 
