@@ -114,8 +114,7 @@ Public Class staff_master
                 Else
                     imgData = DBNull.Value
                 End If
-                Dim quotedImgData = imgData
-                obj.cmd.Parameters.Add("@image", SqlDbType.VarBinary, -1).Value = quotedImgData
+                obj.cmd.Parameters.Add("@image", SqlDbType.VarBinary, -1).Value = imgData
             End If
             obj.cmd.Parameters.AddWithValue("@dateof_entry", DateTime.Now)
             obj.cmd.Parameters.AddWithValue("@overtime_mode", overtime_cal_comb.Text)
