@@ -44,7 +44,6 @@ Partial Public Class staff_salary_slip
     Dim new_Medical_str As Decimal
     Dim new_ID_Renewal_str As Decimal
     Dim new_Miscellaneous_str As Decimal
-    Dim new_commission_str As Decimal
 
     ''' <summary>
     ''' These String fields start as Nothing. In VB, comparing Nothing with "" using = gives True,
