@@ -180,9 +180,9 @@ Partial Public Class staff_salary_slip
         obj.gettable("SELECT  SUM( [advance]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                paid_advance_str = 0
+                paid_advance_amt = 0
             Else
-                paid_advance_str = obj.dt.Rows(0)(0).ToString
+                paid_advance_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         ' These account_type texts ('Advance Salary', 'ID Renewal') differ from the deductions
@@ -190,159 +190,159 @@ Partial Public Class staff_salary_slip
         obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Advance Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                advance_str = 0
+                advance_amt = 0
             Else
-                advance_str = obj.dt.Rows(0)(0).ToString
+                advance_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         ' Mode 1 writes the balance into advance_txt, which grand_salary_calc deducts. Any other
         ' mode fills advance_txt1, which is shown but never deducted. The loan, insurance,
         ' medical, ID renewal and miscellaneous blocks below follow the same rule.
         If advance_mode = 1 Then
-            advance_txt.Text = advance_str - paid_advance_str
-            new_advance_str = advance_txt.Text
+            advance_txt.Text = advance_amt - paid_advance_amt
+            new_advance_amt = advance_txt.Text
         Else
-            advance_txt1.Text = advance_str - paid_advance_str
-            new_advance_str = advance_txt1.Text
+            advance_txt1.Text = advance_amt - paid_advance_amt
+            new_advance_amt = advance_txt1.Text
         End If
 
         'old balance amount
         obj.gettable("SELECT SUM( [old_balance]), SUM( [balance]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                received_old_balance_str = 0
+                received_old_balance_amt = 0
             Else
-                received_old_balance_str = obj.dt.Rows(0)(0).ToString
+                received_old_balance_amt = obj.dt.Rows(0)(0).ToString
             End If
             If obj.dt.Rows(0)(1).ToString = DBNull.Value.ToString Then
-                old_balance_str = 0
+                old_balance_amt = 0
             Else
-                old_balance_str = obj.dt.Rows(0)(1).ToString
+                old_balance_amt = obj.dt.Rows(0)(1).ToString
             End If
         End If
         ' The carried balance is the sum of balances left on Salary slips minus the sum later
         ' settled as old_balance, e.g. 500 minus 200 gives 300.
-        old_balace_txt.Text = old_balance_str - received_old_balance_str
+        old_balace_txt.Text = old_balance_amt - received_old_balance_amt
         'Loan
         obj.gettable("SELECT  SUM( [Loan]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                paid_loan_str = 0
+                paid_loan_amt = 0
             Else
-                paid_loan_str = obj.dt.Rows(0)(0).ToString
+                paid_loan_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Loan' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                loan_str = 0
+                loan_amt = 0
             Else
-                loan_str = obj.dt.Rows(0)(0).ToString
+                loan_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         If Loan_mode = 1 Then
-            loan_txt.Text = loan_str - paid_loan_str
-            new_loan_str = loan_txt.Text
+            loan_txt.Text = loan_amt - paid_loan_amt
+            new_loan_amt = loan_txt.Text
         Else
-            loan_txt1.Text = loan_str - paid_loan_str
-            new_loan_str = loan_txt1.Text
+            loan_txt1.Text = loan_amt - paid_loan_amt
+            new_loan_amt = loan_txt1.Text
         End If
         'insurance
         obj.gettable("SELECT  SUM( [insurance]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                paid_insurance_str = 0
+                paid_insurance_amt = 0
             Else
-                paid_insurance_str = obj.dt.Rows(0)(0).ToString
+                paid_insurance_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Insurance' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                insurance_str = 0
+                insurance_amt = 0
             Else
-                insurance_str = obj.dt.Rows(0)(0).ToString
+                insurance_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         If Insurance_mode = 1 Then
-            insurance_txt.Text = insurance_str - paid_insurance_str
-            new_insurance_str = insurance_txt.Text
+            insurance_txt.Text = insurance_amt - paid_insurance_amt
+            new_insurance_amt = insurance_txt.Text
         Else
-            insurance_txt1.Text = insurance_str - paid_insurance_str
-            new_insurance_str = insurance_txt1.Text
+            insurance_txt1.Text = insurance_amt - paid_insurance_amt
+            new_insurance_amt = insurance_txt1.Text
         End If
         'Medical
         obj.gettable("SELECT  SUM( [Medical]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                paid_Medical_str = 0
+                paid_Medical_amt = 0
             Else
-                paid_Medical_str = obj.dt.Rows(0)(0).ToString
+                paid_Medical_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Medical' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                Medical_str = 0
+                Medical_amt = 0
             Else
-                Medical_str = obj.dt.Rows(0)(0).ToString
+                Medical_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         If Medical_mode = 1 Then
-            medical_txt.Text = Medical_str - paid_Medical_str
-            new_Medical_str = medical_txt.Text
+            medical_txt.Text = Medical_amt - paid_Medical_amt
+            new_Medical_amt = medical_txt.Text
         Else
-            medical_txt1.Text = Medical_str - paid_Medical_str
-            new_Medical_str = medical_txt1.Text
+            medical_txt1.Text = Medical_amt - paid_Medical_amt
+            new_Medical_amt = medical_txt1.Text
         End If
         'ID_Renewal
         obj.gettable("SELECT  SUM( [ID_Renewal]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                paid_ID_Renewal_str = 0
+                paid_ID_Renewal_amt = 0
             Else
-                paid_ID_Renewal_str = obj.dt.Rows(0)(0).ToString
+                paid_ID_Renewal_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='ID Renewal' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                ID_Renewal_str = 0
+                ID_Renewal_amt = 0
             Else
-                ID_Renewal_str = obj.dt.Rows(0)(0).ToString
+                ID_Renewal_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         If ID_Renewal_mode = 1 Then
-            id_renewal_txt.Text = ID_Renewal_str - paid_ID_Renewal_str
-            new_ID_Renewal_str = id_renewal_txt.Text
+            id_renewal_txt.Text = ID_Renewal_amt - paid_ID_Renewal_amt
+            new_ID_Renewal_amt = id_renewal_txt.Text
         Else
-            id_renewal_txt1.Text = ID_Renewal_str - paid_ID_Renewal_str
-            new_ID_Renewal_str = id_renewal_txt1.Text
+            id_renewal_txt1.Text = ID_Renewal_amt - paid_ID_Renewal_amt
+            new_ID_Renewal_amt = id_renewal_txt1.Text
         End If
         'Miscellaneous
         obj.gettable("SELECT  SUM( [Miscellaneous]) FROM [staff_pay_slip] WHERE account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                paid_Miscellaneous_str = 0
+                paid_Miscellaneous_amt = 0
             Else
-                paid_Miscellaneous_str = obj.dt.Rows(0)(0).ToString
+                paid_Miscellaneous_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE account_type='Miscellaneous' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                Miscellaneous_str = 0
+                Miscellaneous_amt = 0
             Else
-                Miscellaneous_str = obj.dt.Rows(0)(0).ToString
+                Miscellaneous_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         If Miscellaneous_mode = 1 Then
-            misc_txt.Text = Miscellaneous_str - paid_Miscellaneous_str
-            new_Miscellaneous_str = misc_txt.Text
+            misc_txt.Text = Miscellaneous_amt - paid_Miscellaneous_amt
+            new_Miscellaneous_amt = misc_txt.Text
 
         Else
-            misc_txt1.Text = Miscellaneous_str - paid_Miscellaneous_str
-            new_Miscellaneous_str = misc_txt1.Text
+            misc_txt1.Text = Miscellaneous_amt - paid_Miscellaneous_amt
+            new_Miscellaneous_amt = misc_txt1.Text
         End If
     End Sub
     Private Sub commission_calc()
@@ -370,23 +370,23 @@ Partial Public Class staff_salary_slip
         obj.gettable("SELECT  SUM( [commision]) FROM [staff_pay_slip] WHERE  month_and_year=@month_and_year and account_type='Salary' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                paid_commision_str = 0
+                paid_commision_amt = 0
             Else
-                paid_commision_str = obj.dt.Rows(0)(0).ToString
+                paid_commision_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         obj.gettable("SELECT  SUM( [paid_amount]) FROM [staff_pay_slip] WHERE  month_and_year=@month_and_year and account_type='Commission' and  staff_id=@staff_id")
         If obj.dt.Rows.Count > 0 Then
             If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
-                commision_str = 0
+                commision_amt = 0
             Else
-                commision_str = obj.dt.Rows(0)(0).ToString
+                commision_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
         Dim details As String = 0
         ' Commission already settled this month is the amount in Salary slips plus amounts paid
         ' through Commission slips.
-        commision_amt_txt1.Text = commision_str + paid_commision_str
+        commision_amt_txt1.Text = commision_amt + paid_commision_amt
         ' Commission owed is profit times the highest rate in the range over 100, minus what is
         ' already settled. For example, profit 10000 at 5 gives 500, and with 200 settled 300
         ' remains.

@@ -13,37 +13,36 @@ Partial Public Class staff_salary_slip
     Dim obj As New Class1
 
     ''' <summary>
-    ''' Despite the _str suffix, these are Decimal fields, so each starts at 0 for every new form
-    ''' instance, not at an empty string; arithmetic on them before any assignment gives 0-based
-    ''' results.
+    ''' These Decimal fields start at 0 for every new form instance, so arithmetic on them before
+    ''' any assignment gives 0-based results.
     ''' </summary>
-    Dim paid_advance_str As Decimal
-    Dim advance_str As Decimal
-    Dim old_balance_str As Decimal
-    Dim received_old_balance_str As Decimal
-    Dim paid_loan_str As Decimal
-    Dim loan_str As Decimal
-    Dim paid_insurance_str As Decimal
-    Dim insurance_str As Decimal
-    Dim paid_Medical_str As Decimal
-    Dim Medical_str As Decimal
-    Dim paid_ID_Renewal_str As Decimal
-    Dim ID_Renewal_str As Decimal
-    Dim paid_Miscellaneous_str As Decimal
-    Dim Miscellaneous_str As Decimal
-    Dim paid_commision_str As Decimal
-    Dim commision_str As Decimal
+    Dim paid_advance_amt As Decimal
+    Dim advance_amt As Decimal
+    Dim old_balance_amt As Decimal
+    Dim received_old_balance_amt As Decimal
+    Dim paid_loan_amt As Decimal
+    Dim loan_amt As Decimal
+    Dim paid_insurance_amt As Decimal
+    Dim insurance_amt As Decimal
+    Dim paid_Medical_amt As Decimal
+    Dim Medical_amt As Decimal
+    Dim paid_ID_Renewal_amt As Decimal
+    Dim ID_Renewal_amt As Decimal
+    Dim paid_Miscellaneous_amt As Decimal
+    Dim Miscellaneous_amt As Decimal
+    Dim paid_commision_amt As Decimal
+    Dim commision_amt As Decimal
 
     ''' <summary>
     ''' This set starts at 0 for each form instance and is kept apart from the paid_ and plain
     ''' fields above, so a value in one set never changes another.
     ''' </summary>
-    Dim new_advance_str As Decimal
-    Dim new_loan_str As Decimal
-    Dim new_insurance_str As Decimal
-    Dim new_Medical_str As Decimal
-    Dim new_ID_Renewal_str As Decimal
-    Dim new_Miscellaneous_str As Decimal
+    Dim new_advance_amt As Decimal
+    Dim new_loan_amt As Decimal
+    Dim new_insurance_amt As Decimal
+    Dim new_Medical_amt As Decimal
+    Dim new_ID_Renewal_amt As Decimal
+    Dim new_Miscellaneous_amt As Decimal
 
     ''' <summary>
     ''' These String fields start as Nothing. In VB, comparing Nothing with "" using = gives True,
