@@ -383,7 +383,6 @@ Partial Public Class staff_salary_slip
                 commision_amt = obj.dt.Rows(0)(0).ToString
             End If
         End If
-        Dim details As String = 0
         ' Commission already settled this month is the amount in Salary slips plus amounts paid
         ' through Commission slips.
         commision_amt_txt1.Text = commision_amt + paid_commision_amt
