@@ -31,25 +31,25 @@ Public Class sales_report_travels
             'these code for filter from daily report
 
 
-            Dim frmonittime As String = ClassFormControls.FormatDisplayDate(fromdate.Value)
-            Dim tomonittime As String = ClassFormControls.FormatDisplayDate(todate.Value)
+            Dim fromDateText As String = ClassFormControls.FormatDisplayDate(fromdate.Value)
+            Dim toDateText As String = ClassFormControls.FormatDisplayDate(todate.Value)
 
             ' When both a supplier and a customer are chosen, both names filter the records.
             If suppliercombo.Text = "" And customercombo.Text = "" Then
 
                 ' Both date bounds are inclusive, so a single-day range still returns that day's
                 ' sales.
-                report.CrystalReportViewer1.SelectionFormula = " {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
+                report.CrystalReportViewer1.SelectionFormula = " {sales_travel_agency.date} >= DateValue('" & fromDateText & "') and {sales_travel_agency.date} <= DateValue('" & toDateText & "')"
             ElseIf suppliercombo.Text <> "" And customercombo.Text = "" Then
                 ' Doubling single quotes keeps a name inside the Crystal string literal; for
                 ' example, O'Neil becomes 'O''Neil'. Suppliers are matched on account_ledger_view
                 ' while customers are matched on account_ledger.
-                report.CrystalReportViewer1.SelectionFormula = "{account_ledger_view.ledger_name}='" & Replace(LedgerFilterName(suppliercombo), "'", "''") & "'" & " " & " and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
+                report.CrystalReportViewer1.SelectionFormula = "{account_ledger_view.ledger_name}='" & Replace(LedgerFilterName(suppliercombo), "'", "''") & "'" & " " & " and {sales_travel_agency.date} >= DateValue('" & fromDateText & "') and {sales_travel_agency.date} <= DateValue('" & toDateText & "')"
 
             ElseIf suppliercombo.Text = "" And customercombo.Text <> "" Then
-                report.CrystalReportViewer1.SelectionFormula = "{account_ledger.ledger_name}='" & Replace(LedgerFilterName(customercombo), "'", "''") & "'" & " and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
+                report.CrystalReportViewer1.SelectionFormula = "{account_ledger.ledger_name}='" & Replace(LedgerFilterName(customercombo), "'", "''") & "'" & " and {sales_travel_agency.date} >= DateValue('" & fromDateText & "') and {sales_travel_agency.date} <= DateValue('" & toDateText & "')"
             Else
-                report.CrystalReportViewer1.SelectionFormula = "{account_ledger_view.ledger_name}='" & Replace(LedgerFilterName(suppliercombo), "'", "''") & "' and {account_ledger.ledger_name}='" & Replace(LedgerFilterName(customercombo), "'", "''") & "' and {sales_travel_agency.date} >= DateValue('" & frmonittime & "') and {sales_travel_agency.date} <= DateValue('" & tomonittime & "')"
+                report.CrystalReportViewer1.SelectionFormula = "{account_ledger_view.ledger_name}='" & Replace(LedgerFilterName(suppliercombo), "'", "''") & "' and {account_ledger.ledger_name}='" & Replace(LedgerFilterName(customercombo), "'", "''") & "' and {sales_travel_agency.date} >= DateValue('" & fromDateText & "') and {sales_travel_agency.date} <= DateValue('" & toDateText & "')"
             End If
             reportshow()
 
