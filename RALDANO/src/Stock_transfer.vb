@@ -1219,50 +1219,50 @@ Public Class Stock_transfer
                                     item_count.Text = (DataGridView1.RowCount)
 
                                 End If
-                                Dim jkj As Double
-                                Dim jkj1 As Double
-                                Dim jkj2 As Double
-                                Dim jkj11 As Double
+                                Dim amountTotal As Double
+                                Dim itemTotalSum As Double
+                                Dim fivePercentAmount As Double
+                                Dim vatTotal As Double
                                 Dim jkj12 As Double
-                                jkj = 0
-                                jkj1 = 0
-                                jkj2 = 0
-                                jkj11 = 0
+                                amountTotal = 0
+                                itemTotalSum = 0
+                                fivePercentAmount = 0
+                                vatTotal = 0
                                 jkj12 = 0
                                 For i As Integer = 0 To DataGridView1.Rows.Count - 1
-                                    jkj = jkj + DataGridView1.Rows(i).Cells(9).Value
-                                    jkj1 = jkj1 + DataGridView1.Rows(i).Cells(11).Value
+                                    amountTotal = amountTotal + DataGridView1.Rows(i).Cells(9).Value
+                                    itemTotalSum = itemTotalSum + DataGridView1.Rows(i).Cells(11).Value
 
                                     If vat_status.Text = "Item_Incl_tax" Then
                                         If DataGridView1.Rows(i).Cells(10).Value = 5 Then
-                                            jkj2 = jkj2 + DataGridView1.Rows(i).Cells(9).Value
+                                            fivePercentAmount = fivePercentAmount + DataGridView1.Rows(i).Cells(9).Value
 
                                         Else
 
                                         End If
                                     Else
-                                        ' This runs on every pass, so after the loop jkj11 is the
+                                        ' This runs on every pass, so after the loop vatTotal is the
                                         ' total of item totals minus the total of amounts. It
                                         ' stays 0 in Item_Incl_tax mode, which does not use it.
-                                        jkj11 = jkj1 - jkj
+                                        vatTotal = itemTotalSum - amountTotal
                                     End If
 
 
                                 Next
-                                gross_amttxt.Text = Format(jkj, "0.00")
+                                gross_amttxt.Text = Format(amountTotal, "0.00")
                                 ' Take two rows with amounts 100.00 and 110.00, VAT 5 and 0, and
                                 ' item totals 105.00 and 110.00. Item_Incl_tax gives gross 210.00,
                                 ' net 210.00 and VAT 4.76 (100 / 21). The default mode gives net
                                 ' 215.00 and VAT 5.00.
                                 If vat_status.Text = "Inv_Incl_tax" Then
-                                    Netamttxt.Text = Format(jkj, "0.00")
-                                    vattottxt.Text = Format(jkj / 21, "0.00")
+                                    Netamttxt.Text = Format(amountTotal, "0.00")
+                                    vattottxt.Text = Format(amountTotal / 21, "0.00")
                                 ElseIf vat_status.Text = "Item_Incl_tax" Then
-                                    Netamttxt.Text = Format(jkj, "0.00")
-                                    vattottxt.Text = Format(jkj2 / 21, "0.00")
+                                    Netamttxt.Text = Format(amountTotal, "0.00")
+                                    vattottxt.Text = Format(fivePercentAmount / 21, "0.00")
                                 Else
-                                    Netamttxt.Text = Format(jkj1, "0.00")
-                                    vattottxt.Text = Format(jkj11, "0.00")
+                                    Netamttxt.Text = Format(itemTotalSum, "0.00")
+                                    vattottxt.Text = Format(vatTotal, "0.00")
                                 End If
 
                                 'clear 
