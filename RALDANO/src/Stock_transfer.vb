@@ -1223,12 +1223,10 @@ Public Class Stock_transfer
                                 Dim itemTotalSum As Double
                                 Dim fivePercentAmount As Double
                                 Dim vatTotal As Double
-                                Dim jkj12 As Double
                                 amountTotal = 0
                                 itemTotalSum = 0
                                 fivePercentAmount = 0
                                 vatTotal = 0
-                                jkj12 = 0
                                 For i As Integer = 0 To DataGridView1.Rows.Count - 1
                                     amountTotal = amountTotal + DataGridView1.Rows(i).Cells(9).Value
                                     itemTotalSum = itemTotalSum + DataGridView1.Rows(i).Cells(11).Value
