@@ -81,10 +81,10 @@ Partial Public Class sales_invoice_POS
                     ' by each tax's share. Example: taxes 18 with VAT 9 gives VAT half the gap.
                     ' With no tax the splits stay zero, which avoids dividing by zero.
                     If disc_from_net_txt.Focused Then
-                        Dim y As Decimal = Val(disc_from_net_txt.Text)
-                        Dim z As Decimal = Val(disc_from_gross_txt.Text)
-                        gross_amt_2.Text = Format(totalNetOfVAT - z, DecimalPoint)
-                        Netamttxt.Text = Format(totalTaxableAmount - y, DecimalPoint)
+                        Dim netDiscount As Decimal = Val(disc_from_net_txt.Text)
+                        Dim grossDiscount As Decimal = Val(disc_from_gross_txt.Text)
+                        gross_amt_2.Text = Format(totalNetOfVAT - grossDiscount, DecimalPoint)
+                        Netamttxt.Text = Format(totalTaxableAmount - netDiscount, DecimalPoint)
                         ' The totals are read back from the formatted text, so the split uses the
                         ' values rounded by DecimalPoint.
                         Dim discountToAllocate As Decimal = Val(Netamttxt.Text) - Val(gross_amt_2.Text)
