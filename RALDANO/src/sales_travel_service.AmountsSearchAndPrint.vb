@@ -321,9 +321,9 @@ WHERE  Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  ticket_no ='
         End If
     End Sub
     Private Sub item_delete()
-        Dim rs As String = "Do you want Remove this Ticket"
+        Dim question As String = "Do you want Remove this Ticket"
 
-        If MsgBox(rs, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+        If MsgBox(question, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             ' Uses the filter of data_search, limited to the current bill number. The grid row is
             ' dropped only after the database delete runs.
             obj.execon("delete [sales_travel_agency] where Bill_no ='" & invoicenotxt.Text.Replace("'", "''") & "' and  (ticket_no ='" & Convert.ToString(DataGridView1.CurrentRow.Cells(4).Value).Replace("'", "''") & "' or referance_no ='" & Convert.ToString(DataGridView1.CurrentRow.Cells(5).Value).Replace("'", "''") & "' and   ticket_no <>'' and referance_no <>'') ")
