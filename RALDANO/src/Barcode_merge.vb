@@ -35,7 +35,7 @@ Public Class Barcode_merge
     Private CompanyId As String
     Private BranchId As String
     ''''''end connectionnnn'''''''''''''''
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
+    Private Sub exitbtn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
         Me.Close()
     End Sub
     Private Sub Barcode_merge_Load(sender As Object, e As EventArgs) Handles MyBase.Load
