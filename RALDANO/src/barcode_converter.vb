@@ -163,7 +163,7 @@ Public Class barcode_converter
         ClassThemeManager.StyleButton(Me.merge_btn, "primary")
         ClassThemeManager.StyleButton(Me.exitbtn, "exit")
     End Sub
-    Private Sub old_barcode_txt_LostFocus(sender As Object, e As EventArgs) Handles oldBaseUnitBarcode_txt.LostFocus
+    Private Sub oldBaseUnitBarcode_txt_LostFocus(sender As Object, e As EventArgs) Handles oldBaseUnitBarcode_txt.LostFocus
         ' Look for the barcode in the sub-table
         obj.cmd.Parameters.Clear()
         ' Single quotes are doubled before the barcode is placed inside the quoted literal.
@@ -180,7 +180,7 @@ Public Class barcode_converter
         End If
     End Sub
 
-    Private Sub old_barcode_txt_TextChanged(sender As Object, e As EventArgs) Handles oldBaseUnitBarcode_txt.TextChanged
+    Private Sub oldBaseUnitBarcode_txt_TextChanged(sender As Object, e As EventArgs) Handles oldBaseUnitBarcode_txt.TextChanged
     End Sub
 
     Private Sub exitbtn_Click(sender As Object, e As EventArgs) Handles exitbtn.Click
