@@ -96,9 +96,6 @@ Public Class ClassPrintA4Invoice
     Try
         If String.IsNullOrEmpty(CompanyId) Then InitializeSharedData()
         report = New ReportDocument
-        Dim tablelogioninfos As New TableLogOnInfos
-        Dim tablelogoninfo As New TableLogOnInfo
-        Dim connectioninfo As New ConnectionInfo
         
         printer_settings()
 
@@ -166,9 +163,9 @@ Public Class ClassPrintA4Invoice
         ' The balances are computed only when the flag is "Yes". Otherwise both stay 0 and reach
         ' the report as "0.00".
         If invoiceprint.PreviousBalance_status = "Yes" Then
-            Dim a As New ClassLedgerBalance
-            a.getLedgerBalance(clientIdTxt)
-            previousBalance = a.ledgerBalance
+            Dim clientBalance As New ClassLedgerBalance
+            clientBalance.getLedgerBalance(clientIdTxt)
+            previousBalance = clientBalance.ledgerBalance
 
             Dim clstable As New ClassTableNameData
             ' The payment table depends on the voucher type. An empty name skips the credit lookup
