@@ -66,13 +66,13 @@ Public Class accountGroupForm
         LoadPermission()
         themes()
 
-        country_state_list()
+        natureAndParentGroup_list()
         datafetch()
         ActiveControl = accountGroupName_txt
 
 
     End Sub
-    Private Sub country_state_list()
+    Private Sub natureAndParentGroup_list()
         obj.gettable("SELECT  [natureOfGroup_name],[natureOfGroup_name_Ar] FROM [nature_of_group] where company  ='" & CompanyId & "' ")
         If Class_sharedData.Language = "AR" Then
             natureofGroup_combo.DataSource = obj.dt
@@ -387,8 +387,8 @@ Public Class accountGroupForm
                     'get data of the row clicked
                     id_number = CInt(records_Gridview.Rows(e.RowIndex).Cells("Id").Value)
 
-                    Dim tableName1 = "account_group"
-                    ClassDelete.DelData(tableName1, id_number)
+                    Dim tableName = "account_group"
+                    ClassDelete.DelData(tableName, id_number)
                     ' Reloading refreshes the list and clears id_number, so the deleted id is not
                     ' reused by a later save.
                     datafetch()
