@@ -152,7 +152,7 @@ Public Class Checkout
     Private Sub themes()
         ClassThemeManager.StyleGunaButton(checkout_save_btn, "primary")
         ClassThemeManager.StyleGunaButton(checkout_exit_btn, "exit")
-        ClassThemeManager.checkoutformsyle(paymenttypeGrid)
+        ClassThemeManager.StyleCheckoutGrid(paymenttypeGrid)
     End Sub
 
     Private Sub LoadPaymentTypes()
@@ -339,7 +339,7 @@ Public Class Checkout
         StyleTextBox(changeReturn_txt, Color.FromArgb(239, 246, 255), Color.FromArgb(29, 78, 216), HorizontalAlignment.Right) ' Blueish return
         StyleTextBox(panel_ref_no_txt, Color.White, Color.FromArgb(51, 65, 85), HorizontalAlignment.Left)
 
-        ClassThemeManager.checkoutformsyle(paymenttypeGrid)
+        ClassThemeManager.StyleCheckoutGrid(paymenttypeGrid)
     End Sub
 
     Private Sub StyleTextBox(tb As TextBox, bg As Color, fg As Color, align As HorizontalAlignment)

@@ -193,7 +193,7 @@ Public Class ClassThemeManager
     ''' Fill mode makes column widths follow the grid width. RowTemplate.Height only affects rows
     ''' created after this call.
     ''' </summary>
-    Public Shared Sub checkoutformsyle(grid As DataGridView)
+    Public Shared Sub StyleCheckoutGrid(grid As DataGridView)
         With grid
             .BackgroundColor = Color.White
             .BorderStyle = BorderStyle.None
