@@ -483,14 +483,14 @@ Public Class BrandForm
         End Try
     End Sub
 
-    Private Sub Brand_nameEn_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Brand_nameEn_txt.KeyPress
+    Private Sub Brand_nameEn_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Brand_nameEn_txt.KeyPress
         ' Enter moves from the English name to the Arabic name, and then to Save.
         If Asc(e.KeyChar) = Keys.Enter Then
             Brand_nameAr_txt.Focus()
         End If
     End Sub
 
-    Private Sub Brand_nameAr_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Brand_nameAr_txt.KeyPress
+    Private Sub Brand_nameAr_txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Brand_nameAr_txt.KeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
             savebtn.Focus()
         End If
