@@ -286,11 +286,6 @@ Public Class bill_entry
 
         Try
             Dim rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
-            Dim crtableLogoninfos As New CrystalDecisions.Shared.TableLogOnInfos
-            Dim crtableLogoninfo As New CrystalDecisions.Shared.TableLogOnInfo
-            Dim crconnectioninfo As New CrystalDecisions.Shared.ConnectionInfo
-            Dim CrTables As CrystalDecisions.CrystalReports.Engine.Tables
-            Dim CrTable As CrystalDecisions.CrystalReports.Engine.Table
             ' RadioButton1 picks the normal layout and RadioButton2 the A4 layout. Both language
             ' branches load the same file. Load checks RadioButton1, so one of the two is always
             ' set.
@@ -352,10 +347,10 @@ Public Class bill_entry
     ''' gross 200 and discount 20 give base 180, VAT 27.00 and net 207.00.
     ''' </summary>
     Private Sub gross_amt_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles gross_amt_txt.KeyUp
-        Dim net_amt As Decimal
-        net_amt = Val(gross_amt_txt.Text) - Val(disc_amt_txt.Text)
-        vat_amt_txt.Text = Format((Val(net_amt * Val(15))) / 100, "0.00")
-        net_amt_txt.Text = Format((Val(net_amt) + Val(vat_amt_txt.Text)), "0.00")
+        Dim base_amt As Decimal
+        base_amt = Val(gross_amt_txt.Text) - Val(disc_amt_txt.Text)
+        vat_amt_txt.Text = Format((Val(base_amt * Val(15))) / 100, "0.00")
+        net_amt_txt.Text = Format((Val(base_amt) + Val(vat_amt_txt.Text)), "0.00")
 
         ' Val of empty text is 0, so filling in 0 afterwards does not change the figures above.
         If disc_amt_txt.Text = "" Then
@@ -365,10 +360,10 @@ Public Class bill_entry
     End Sub
 
     Private Sub disc_amt_txt_KeyUp(sender As Object, e As KeyEventArgs) Handles disc_amt_txt.KeyUp
-        Dim net_amt As Decimal
-        net_amt = Val(gross_amt_txt.Text) - Val(disc_amt_txt.Text)
-        vat_amt_txt.Text = Format((Val(net_amt * Val(15))) / 100, "0.00")
-        net_amt_txt.Text = Format((Val(net_amt) + Val(vat_amt_txt.Text)), "0.00")
+        Dim base_amt As Decimal
+        base_amt = Val(gross_amt_txt.Text) - Val(disc_amt_txt.Text)
+        vat_amt_txt.Text = Format((Val(base_amt * Val(15))) / 100, "0.00")
+        net_amt_txt.Text = Format((Val(base_amt) + Val(vat_amt_txt.Text)), "0.00")
 
     End Sub
 
