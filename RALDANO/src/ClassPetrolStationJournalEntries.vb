@@ -9,14 +9,14 @@ Public Class ClassPetrolStationJournalEntries
     Dim paymentTableName As String = ""
     Dim narration_str As String = ""
     Dim clientLedger As String = ""
-    Dim jounalDebitLedgerName2 As String = ""
-    Dim jounalCreditLedgerName2 As String = ""
+    Dim journalDebitLedgerName2 As String = ""
+    Dim journalCreditLedgerName2 As String = ""
     Dim accountsModeDr As String = ""
     Dim accountsModeCr As String = ""
     Dim accountsMode As String = ""
     Dim opositLedger As String = ""
-    Dim debitAmountstr As Decimal = 0
-    Dim creditAmountstr As Decimal = 0
+    Dim debitAmount As Decimal = 0
+    Dim creditAmount As Decimal = 0
     Dim accountBatchNostr As String = ""
     Dim notes As String = ""
     Dim ledgerTypestr As String = ""
@@ -24,12 +24,12 @@ Public Class ClassPetrolStationJournalEntries
     Dim entrytype As String = ""
     Dim vouchertype As String = ""
     Dim voucher_No As String = ""
-    Dim date_str As Date
-    Dim time_str As Date
+    Dim entry_date As Date
+    Dim entry_time As Date
     Dim paymentTypeLedger_1 As String = ""
     Dim payment_type_1_str As String = ""
     Dim ledgerName As String = ""
-    Dim net_amt_str As Decimal = 0
+    Dim net_amt As Decimal = 0
     Dim netPayableAmount As Decimal = 0
     Dim AccountVoucherName As String = ""
     Dim account_vouchertype As Integer = 0
@@ -37,7 +37,7 @@ Public Class ClassPetrolStationJournalEntries
     Dim new_accountNumber As String = ""
     Dim new_accountStart As String = ""
     Dim lastInsertFailed As Boolean = False
-    Dim new_time_str As Date
+    Dim next_entry_time As Date
     Dim client_id As String = ""
     Dim client_name As String = ""
     ' Session information variables
@@ -188,11 +188,11 @@ Public Class ClassPetrolStationJournalEntries
             Dim entryCounter As Boolean = False
             For rowIndex As Integer = 0 To rows.Rows.Count - 1
                 Dim row = rows.Rows(rowIndex)
-                date_str = CDate(row("invoice_date"))
-                time_str = CDate(row("invoice_time"))
+                entry_date = CDate(row("invoice_date"))
+                entry_time = CDate(row("invoice_time"))
                 client_id = If(IsDBNull(row("client_id")), "", row("client_id").ToString())
                 client_name = If(IsDBNull(row("client_name")), "", row("client_name").ToString())
-                net_amt_str = CDec(row("net_amt"))
+                net_amt = CDec(row("net_amt"))
                 netPayableAmount = CDec(row("amount"))
                 ' A NULL payment name takes the caller's paymentTypeName, which is "Credit" by
                 ' default, so an invoice without payment rows posts nothing unless another name is
@@ -229,22 +229,22 @@ Public Class ClassPetrolStationJournalEntries
 
                 ' Each row's time is shifted by rowIndex + 1 seconds, so pairs keep their order.
                 ' Rows 0 and 1 get +1s and +2s; skipped rows still use up an index.
-                new_time_str = time_str.AddSeconds(rowIndex + 1)
+                next_entry_time = entry_time.AddSeconds(rowIndex + 1)
                 clientLedger = client_id
 
                 ' On a sale the payment ledger is debited and the client credited; on a purchase
                 ' the sides are reversed.
                 If VoucherType = "Sales Invoice" Then
-                    jounalDebitLedgerName2 = paymentTypeLedger_1
-                    jounalCreditLedgerName2 = clientLedger
+                    journalDebitLedgerName2 = paymentTypeLedger_1
+                    journalCreditLedgerName2 = clientLedger
                 Else
-                    jounalDebitLedgerName2 = clientLedger
-                    jounalCreditLedgerName2 = paymentTypeLedger_1
+                    journalDebitLedgerName2 = clientLedger
+                    journalCreditLedgerName2 = paymentTypeLedger_1
                 End If
 
                 ' A net amount of zero or less swaps the Dr and Cr modes of the pair.
-                accountsModeDr = If(net_amt_str > 0, "Dr", "Cr")
-                accountsModeCr = If(net_amt_str > 0, "Cr", "Dr")
+                accountsModeDr = If(net_amt > 0, "Dr", "Cr")
+                accountsModeCr = If(net_amt > 0, "Cr", "Dr")
 
                 ' A voucher number is taken only once per invoice, so every payment row shares it.
                 ' account_vouchertype is then switched to the Receipt or Payment type id, while
@@ -265,15 +265,15 @@ Public Class ClassPetrolStationJournalEntries
 
                 If Not String.IsNullOrEmpty(new_accountNumber) Then
                     entrytype = "Multi Entry"
-                    time_str = new_time_str
+                    entry_time = next_entry_time
                     ' Each payment row gives two inserts. The "main" row carries the debit, and
                     ' the "sub" row carries the credit with the ledger and opposite ledger
                     ' swapped.
-                    SetVoucherState(accountsModeDr, jounalDebitLedgerName2, jounalCreditLedgerName2, netPayableAmount, 0, "main", new_accountNumber)
-                    AccountvoucherEntryFuntion()
+                    SetVoucherState(accountsModeDr, journalDebitLedgerName2, journalCreditLedgerName2, netPayableAmount, 0, "main", new_accountNumber)
+                    AccountvoucherEntryFunction()
                     If lastInsertFailed Then Exit For
-                    SetVoucherState(accountsModeCr, jounalCreditLedgerName2, jounalDebitLedgerName2, 0, netPayableAmount, "sub", new_accountNumber)
-                    AccountvoucherEntryFuntion()
+                    SetVoucherState(accountsModeCr, journalCreditLedgerName2, journalDebitLedgerName2, 0, netPayableAmount, "sub", new_accountNumber)
+                    AccountvoucherEntryFunction()
                 End If
             Next
         Catch ex As Exception
@@ -316,8 +316,8 @@ Public Class ClassPetrolStationJournalEntries
         accountsMode = mode
         ledgerName = ledger
         opositLedger = opponent
-        debitAmountstr = dr
-        creditAmountstr = cr
+        debitAmount = dr
+        creditAmount = cr
         accountBatchNostr = "1"
         notes = ""
         ledgerTypestr = type
@@ -350,8 +350,8 @@ Public Class ClassPetrolStationJournalEntries
         obj.cmd.Parameters.AddWithValue("@company", Val(Class_sharedData.company_id))
         obj.cmd.Parameters.AddWithValue("@branch", Val(Class_sharedData.branch_id))
         obj.cmd.Parameters.AddWithValue("@voucher_no", accountsVoucherNo)
-        obj.cmd.Parameters.AddWithValue("@date", ClassFormControls.FormatDbDate(date_str))
-        obj.cmd.Parameters.AddWithValue("@time", ClassFormControls.FormatDbTime(time_str))
+        obj.cmd.Parameters.AddWithValue("@date", ClassFormControls.FormatDbDate(entry_date))
+        obj.cmd.Parameters.AddWithValue("@time", ClassFormControls.FormatDbTime(entry_time))
         obj.cmd.Parameters.AddWithValue("@narration", narration_str)
         obj.cmd.Parameters.AddWithValue("@notes", notes)
         obj.cmd.Parameters.AddWithValue("@accountsMode", accountsMode)
@@ -359,8 +359,8 @@ Public Class ClassPetrolStationJournalEntries
         obj.cmd.Parameters.AddWithValue("@opposit_ledger_name", Val(opositLedger))
         obj.cmd.Parameters.AddWithValue("@opening_balance", 0)
         obj.cmd.Parameters.AddWithValue("@financial_year", Val(financialYear))
-        obj.cmd.Parameters.AddWithValue("@debit_amount", debitAmountstr)
-        obj.cmd.Parameters.AddWithValue("@credit_amount", creditAmountstr)
+        obj.cmd.Parameters.AddWithValue("@debit_amount", debitAmount)
+        obj.cmd.Parameters.AddWithValue("@credit_amount", creditAmount)
         obj.cmd.Parameters.AddWithValue("@accountBatchNo", accountBatchNostr)
         obj.cmd.Parameters.AddWithValue("@username", Val(Class_sharedData.UserId))
         obj.cmd.Parameters.AddWithValue("@voucher_type", account_vouchertype)
@@ -398,7 +398,7 @@ Public Class ClassPetrolStationJournalEntries
     ''' Errors are shown and swallowed; a failure is recorded in lastInsertFailed, and JournalEntry
     ''' stops before the "sub" insert when the "main" insert failed.
     ''' </summary>
-    Sub AccountvoucherEntryFuntion()
+    Sub AccountvoucherEntryFunction()
         lastInsertFailed = False
         Try
             journalInsertParameters()
