@@ -48,43 +48,43 @@ Public Class ClassJournalEntries
     Dim OutputTax As String = ""
     Dim discountreceived As String = ""
     Dim discountallowed As String = ""
-    Dim frieght As String = ""
+    Dim freight As String = ""
     Dim roundoff As String = ""
 
     'Tax variables
-    Dim jounalDebitLedgerName1 As String = ""
+    Dim journalDebitLedgerName1 As String = ""
 
-    Dim jounalCreditLedgerName1 As String = ""
+    Dim journalCreditLedgerName1 As String = ""
 
-    Dim jounalDebitLedgerName2 As String = ""
+    Dim journalDebitLedgerName2 As String = ""
 
-    Dim jounalCreditLedgerName2 As String = ""
+    Dim journalCreditLedgerName2 As String = ""
     'Tax variables Ends
     'payment 2 values
-    Dim payment_2_jounalDebitLedgerName1 As String = ""
+    Dim payment_2_journalDebitLedgerName1 As String = ""
 
-    Dim payment_2_jounalCreditLedgerName1 As String = ""
+    Dim payment_2_journalCreditLedgerName1 As String = ""
 
-    Dim payment_2_jounalDebitLedgerName2 As String = ""
+    Dim payment_2_journalDebitLedgerName2 As String = ""
 
-    Dim payment_2_jounalCreditLedgerName2 As String = ""
+    Dim payment_2_journalCreditLedgerName2 As String = ""
 
     'Discount variables
-    Dim jounalDiscountDebit1 As String = ""
-    Dim jounalDiscountCredit1 As String = ""
+    Dim journalDiscountDebit1 As String = ""
+    Dim journalDiscountCredit1 As String = ""
     'Discount variables Ends
 
-    'Frieght variables
-    Dim jounalfrieghtDebit1 As String = ""
-    Dim jounalfrieghtCredit1 As String = ""
-    'Frieght variables Ends
+    'Freight variables
+    Dim journalFreightDebit1 As String = ""
+    Dim journalFreightCredit1 As String = ""
+    'Freight variables Ends
 
     'Tax variables
-    Dim jounalTaxDebit1 As String = ""
-    Dim jounalTaxCredit1 As String = ""
+    Dim journalTaxDebit1 As String = ""
+    Dim journalTaxCredit1 As String = ""
 
-    Dim payment_2_jounalTaxDebit1 As String = ""
-    Dim payment_2_jounalTaxCredit1 As String = ""
+    Dim payment_2_journalTaxDebit1 As String = ""
+    Dim payment_2_journalTaxCredit1 As String = ""
     'Tax variables Ends
 
     Dim accountsModeDr As String = ""
@@ -102,8 +102,8 @@ Public Class ClassJournalEntries
     Dim voucher_No As String = ""
 
 
-    Dim date_str As Date
-    Dim time_str As Date
+    Dim entry_date As Date
+    Dim entry_time As Date
 
     Dim invoice_type_id As String = ""
     Dim invoice_type_name As String = ""
@@ -114,7 +114,7 @@ Public Class ClassJournalEntries
     Dim payment_type_1_str As String = ""
     Dim ledgerName As String = ""
     'Discount variables
-    Dim sub_total_str, discount_str, discountFromNet, tax_amt_str, freight_amt_str, rounding_off_str, net_amt_str, net_payable, subTotalAmount, netPayableAmount As Decimal
+    Dim sub_total, discount, discountFromNet, tax_amt, freight_amt, rounding_off, net_amt, net_payable, subTotalAmount, netPayableAmount As Decimal
     'Payment_2 values
     Dim payment_2_netPayableAmount As Decimal
     Dim paid1, paidAmount1, tax_for_payment_1 As Decimal
@@ -128,12 +128,13 @@ Public Class ClassJournalEntries
     Dim lastInsertFailed As Boolean = False
     Dim sl_no_str As String = ""
 
-    ' Add these new fields
-    Dim vat_cgst_rate_str As Decimal = 0
-    Dim vat_cgst_amount_str As Decimal = 0
-    Dim total_amount_str As Decimal = 0
+    ' VAT rate, VAT amount and total written with each row; JournalEntryFromAccountVoucher fills them
+    ' only for Expenses.
+    Dim vat_cgst_rate As Decimal = 0
+    Dim vat_cgst_amount As Decimal = 0
+    Dim total_amount As Decimal = 0
 
-    Dim time_obj, time_obj_plus_1_sec, new_time_str As Date
+    Dim time_obj, time_obj_plus_1_sec, next_entry_time As Date
 
 
     Dim client_id, client_name As String
@@ -214,7 +215,7 @@ Public Class ClassJournalEntries
                     Case "Discount Allowed"
                         discountallowed = row("id").ToString()
                     Case "Freight"
-                        frieght = row("id").ToString()
+                        freight = row("id").ToString()
                     Case "Round Off"
                         roundoff = row("id").ToString()
                 End Select
@@ -316,22 +317,22 @@ GROUP BY
             For bt As Integer = 0 To dt.Rows.Count - 1
                 Dim row As DataRow = dt.Rows(bt)
 
-                date_str = CDate(row("invoice_date").ToString())
-                time_str = CDate(row("invoice_time").ToString())
+                entry_date = CDate(row("invoice_date").ToString())
+                entry_time = CDate(row("invoice_time").ToString())
                 invoice_type_id = row("invoice_type_id").ToString()
                 invoice_type_name = row("invoice_type_name").ToString()
 
                 client_id = row("client_id").ToString()
                 clientLedger_name = row("client_name").ToString()
 
-                sub_total_str = row("sub_total").ToString()
-                discount_str = row("discount").ToString()
-                tax_amt_str = row("vat_cgst_amount").ToString()
+                sub_total = row("sub_total").ToString()
+                discount = row("discount").ToString()
+                tax_amt = row("vat_cgst_amount").ToString()
 
-                net_amt_str = row("net_amt").ToString()
-                freight_amt_str = row("freight_amt").ToString()
+                net_amt = row("net_amt").ToString()
+                freight_amt = row("freight_amt").ToString()
                 discountFromNet = row("discount_from_net").ToString()
-                rounding_off_str = Val(row("rounding_off").ToString())
+                rounding_off = Val(row("rounding_off").ToString())
                 net_payable = row("net_payable").ToString()
 
                 payment_type_1_ledger = row("paymentLedger_id").ToString()
@@ -343,12 +344,12 @@ GROUP BY
 
 
                 ' Time increment per row
-                new_time_str = time_str.AddSeconds(bt + 1)
+                next_entry_time = entry_time.AddSeconds(bt + 1)
                 ' The tax share follows the fraction of the net payable this payment covers.
                 ' Paying 500 of 1000 with 100 tax gives 50 tax and 450 net. The zero check avoids
                 ' dividing by zero.
                 tax_for_payment_1 = If(Val(net_payable) <> 0,
-                                            Val(paid1) / Val(net_payable) * Val(tax_amt_str),
+                                            Val(paid1) / Val(net_payable) * Val(tax_amt),
                                             0)
                 paidAmount1 = Val(paid1) - tax_for_payment_1
                 ' The posted amount is the full amount paid, including tax.
@@ -367,49 +368,49 @@ GROUP BY
                 If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Debit Note" Then
                     AccountVoucherName = "Receipt"
                     AccountVoucherTableName = "receipt_voucher"
-                    jounalDebitLedgerName1 = clientLedger
-                    jounalCreditLedgerName1 = voucherLedger
-                    jounalDebitLedgerName2 = paymentTypeLedger_1
-                    jounalCreditLedgerName2 = clientLedger
+                    journalDebitLedgerName1 = clientLedger
+                    journalCreditLedgerName1 = voucherLedger
+                    journalDebitLedgerName2 = paymentTypeLedger_1
+                    journalCreditLedgerName2 = clientLedger
 
                     ' Set discount, freight, tax for Sales/Debit Note Invoice
-                    jounalDiscountDebit1 = discountallowed
-                    jounalDiscountCredit1 = clientLedger
+                    journalDiscountDebit1 = discountallowed
+                    journalDiscountCredit1 = clientLedger
 
-                    jounalfrieghtDebit1 = clientLedger
-                    jounalfrieghtCredit1 = frieght
+                    journalFreightDebit1 = clientLedger
+                    journalFreightCredit1 = freight
 
-                    jounalTaxDebit1 = clientLedger
-                    jounalTaxCredit1 = OutputTax
+                    journalTaxDebit1 = clientLedger
+                    journalTaxCredit1 = OutputTax
                 ElseIf Parent_Voucher = "Purchase Invoice" Or Parent_Voucher = "Credit Note" Then
                     AccountVoucherName = "Payment"
                     AccountVoucherTableName = "payments_voucher"
-                    jounalDebitLedgerName1 = voucherLedger
-                    jounalCreditLedgerName1 = clientLedger
-                    jounalDebitLedgerName2 = clientLedger
-                    jounalCreditLedgerName2 = paymentTypeLedger_1
+                    journalDebitLedgerName1 = voucherLedger
+                    journalCreditLedgerName1 = clientLedger
+                    journalDebitLedgerName2 = clientLedger
+                    journalCreditLedgerName2 = paymentTypeLedger_1
 
-                    jounalDiscountDebit1 = clientLedger
-                    jounalDiscountCredit1 = discountreceived
+                    journalDiscountDebit1 = clientLedger
+                    journalDiscountCredit1 = discountreceived
 
-                    jounalfrieghtDebit1 = frieght
-                    jounalfrieghtCredit1 = clientLedger
+                    journalFreightDebit1 = freight
+                    journalFreightCredit1 = clientLedger
 
                     If Parent_Voucher = "Purchase Invoice" Then
-                        jounalTaxDebit1 = inputTax
-                        jounalTaxCredit1 = clientLedger
+                        journalTaxDebit1 = inputTax
+                        journalTaxCredit1 = clientLedger
 
 
                     Else
-                        jounalTaxDebit1 = OutputTax
-                        jounalTaxCredit1 = clientLedger
+                        journalTaxDebit1 = OutputTax
+                        journalTaxCredit1 = clientLedger
 
                     End If
                 End If
 
                 ' Determine accountsModes
-                accountsModeDr = If(Val(net_amt_str) > 0, "Dr", "Cr")
-                accountsModeCr = If(Val(net_amt_str) > 0, "Cr", "Dr")
+                accountsModeDr = If(Val(net_amt) > 0, "Dr", "Cr")
+                accountsModeCr = If(Val(net_amt) > 0, "Cr", "Dr")
 
                 ' Account voucher entry
                 If payment_type_Name <> "Credit" AndAlso clientLedger_name <> "" AndAlso clientLedger_name <> "Cash A/c" Then
@@ -429,16 +430,16 @@ GROUP BY
                     End If
 
                     entrytype = "Multi Entry"
-                    time_str = new_time_str
+                    entry_time = next_entry_time
                     sl_no_str = 1
 
                     ' Each payment becomes a balanced pair: a "main" debit row and a "sub" credit
                     ' row with the ledgers swapped and equal amounts.
-                    SetVoucherState(accountsModeDr, jounalDebitLedgerName2, jounalCreditLedgerName2, netPayableAmount, 0, "main", new_accountNumber)
-                    AccountvoucherEntryFuntion()
+                    SetVoucherState(accountsModeDr, journalDebitLedgerName2, journalCreditLedgerName2, netPayableAmount, 0, "main", new_accountNumber)
+                    AccountvoucherEntryFunction()
                     If lastInsertFailed Then Exit For
-                    SetVoucherState(accountsModeCr, jounalCreditLedgerName2, jounalDebitLedgerName2, 0, netPayableAmount, "sub", new_accountNumber)
-                    AccountvoucherEntryFuntion()
+                    SetVoucherState(accountsModeCr, journalCreditLedgerName2, journalDebitLedgerName2, 0, netPayableAmount, "sub", new_accountNumber)
+                    AccountvoucherEntryFunction()
 
 
                 End If
@@ -500,8 +501,8 @@ GROUP BY
                                                Optional total_val As Decimal = 0,
                                                Optional onlyJournalEntry As Boolean = False)
         ' Populate shared data from parameters
-        date_str = voucherDate
-        time_str = vouchertime
+        entry_date = voucherDate
+        entry_time = vouchertime
 
         narration_str = narrationstr
         accountsMode = accountsMode_str
@@ -522,13 +523,13 @@ GROUP BY
 
         ' Only set VAT/tax-related parameters for Expenses entry
         If Parent_Voucher = "Expenses" Then
-            vat_cgst_rate_str = vat_cgst_rate_val
-            vat_cgst_amount_str = vat_cgst_amount_val
-            total_amount_str = total_val
+            vat_cgst_rate = vat_cgst_rate_val
+            vat_cgst_amount = vat_cgst_amount_val
+            total_amount = total_val
         Else
-            vat_cgst_rate_str = 0
-            vat_cgst_amount_str = 0
-            total_amount_str = 0
+            vat_cgst_rate = 0
+            vat_cgst_amount = 0
+            total_amount = 0
         End If
 
         ' Set the appropriate table
@@ -543,8 +544,8 @@ GROUP BY
         End If
 
         If onlyJournalEntry = False Then
-            ' Call AccountvoucherEntryFuntion directly
-            AccountvoucherEntryFuntion()
+            ' Call AccountvoucherEntryFunction directly
+            AccountvoucherEntryFunction()
         End If
     End Sub
 
@@ -574,8 +575,8 @@ GROUP BY
         obj.cmd.Parameters.AddWithValue("@company", Val(Class_sharedData.company_id))
         obj.cmd.Parameters.AddWithValue("@branch", Val(Class_sharedData.branch_id))
         obj.cmd.Parameters.AddWithValue("@voucher_no", accountsVoucherNo)
-        obj.cmd.Parameters.AddWithValue("@date", ClassFormControls.FormatDbDate(date_str))
-        obj.cmd.Parameters.AddWithValue("@time", ClassFormControls.FormatDbTime(time_str))
+        obj.cmd.Parameters.AddWithValue("@date", ClassFormControls.FormatDbDate(entry_date))
+        obj.cmd.Parameters.AddWithValue("@time", ClassFormControls.FormatDbTime(entry_time))
         obj.cmd.Parameters.AddWithValue("@narration", narration_str)
         obj.cmd.Parameters.AddWithValue("@notes", notes)
         obj.cmd.Parameters.AddWithValue("@accountsMode", accountsMode)
@@ -600,9 +601,9 @@ GROUP BY
         obj.cmd.Parameters.AddWithValue("@entryDate", ClassFormControls.FormatDbDateTime((Date.Now)))
         obj.cmd.Parameters.AddWithValue("@edit_date", ClassFormControls.FormatDbDateTime(Date.Now))
         obj.cmd.Parameters.AddWithValue("@invoice_type", Val(invoice_type_id))
-        obj.cmd.Parameters.AddWithValue("@vat_cgst_rate", vat_cgst_rate_str)
-        obj.cmd.Parameters.AddWithValue("@vat_cgst_amount", vat_cgst_amount_str)
-        obj.cmd.Parameters.AddWithValue("@total", total_amount_str)
+        obj.cmd.Parameters.AddWithValue("@vat_cgst_rate", vat_cgst_rate)
+        obj.cmd.Parameters.AddWithValue("@vat_cgst_amount", vat_cgst_amount)
+        obj.cmd.Parameters.AddWithValue("@total", total_amount)
 
     End Sub
 
@@ -636,7 +637,7 @@ GROUP BY
     ''' Inserts one row from the current field state. Errors are shown and recorded in
     ''' lastInsertFailed, and JournalEntry stops before the "sub" insert when the "main" insert failed.
     ''' </summary>
-    Public Sub AccountvoucherEntryFuntion()
+    Public Sub AccountvoucherEntryFunction()
         lastInsertFailed = False
         Try
             journalInsertParameters()
