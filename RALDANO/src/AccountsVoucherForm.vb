@@ -17,7 +17,7 @@ Public Class AccountsVoucherForm
     ''' shows as "R-42", and updateInv_no then stores 42.
     ''' </summary>
     Private new_number As Integer
-    Public A As String
+    Public voucherNoToLoad As String
     Private Parent_Voucher As String
     Private parentvoucherId As String
     Private UserId As String
@@ -31,8 +31,6 @@ Public Class AccountsVoucherForm
     Private stringToCleanUp As String
     Private characterToRemove As String
     Private cleanNumber As String
-    Private location1 As Integer
-    Private location2 As Integer
 
     Private ParentGroup As String = ""
 
@@ -800,12 +798,12 @@ Public Class AccountsVoucherForm
         Dim ledgerName As String
         Dim accountsModeDr As String
         Dim opositLedgerName As String
-        Dim opositnotes As String = ""
+        Dim opositMode As String = ""
         Dim notes As String
         Dim opositnotesstr As String
         Dim accountsMode As String
-        Dim amountstr As Decimal
-        Dim opositAmountstr As Decimal
+        Dim amount As Decimal
+        Dim opositAmount As Decimal
         Dim entryLedgerName As String
         Dim entryOpositLedgerName As String
         Dim entryAmount As Decimal
@@ -844,8 +842,8 @@ Public Class AccountsVoucherForm
                 ' add_to_grid and getData must keep that position.
                 ledgerName = records_Gridview.Item(0, i).Value
                 opositLedgerName = records_Gridview.Item(1, i).Value
-                amountstr = Val(records_Gridview.Rows(i).Cells("debitamount").Value)
-                opositAmountstr = Val(records_Gridview.Rows(i).Cells("creditamount").Value)
+                amount = Val(records_Gridview.Rows(i).Cells("debitamount").Value)
+                opositAmount = Val(records_Gridview.Rows(i).Cells("creditamount").Value)
                 Dim vat_cgst_rate As Decimal = If(Parent_Voucher = "Expenses", Val(records_Gridview.Rows(i).Cells("vat_cgst_percentage").Value), 0)
                 Dim vat_cgst_amount As Decimal = If(Parent_Voucher = "Expenses", Val(records_Gridview.Rows(i).Cells("vat_cgst_amt").Value), 0)
                 Dim row_total As Decimal = If(Parent_Voucher = "Expenses", Val(records_Gridview.Rows(i).Cells("total").Value), 0)
@@ -858,18 +856,18 @@ Public Class AccountsVoucherForm
                 If Val(records_Gridview.Rows(i).Cells("debitamount").Value) > 0 Then
                     'row ledger is debited, opposite ledger credited
                     accountsModeDr = "Dr"
-                    opositnotes = "Cr"
+                    opositMode = "Cr"
                 Else
                     accountsModeDr = "Cr"
-                    opositnotes = "Dr"
+                    opositMode = "Dr"
                 End If
 
                 ' Entry for the ledger of this row
                 accountsMode = accountsModeDr
                 entryLedgerName = ledgerName
                 entryOpositLedgerName = opositLedgerName
-                entryAmount = amountstr
-                entryOpositAmount = opositAmountstr
+                entryAmount = amount
+                entryOpositAmount = opositAmount
                 BatchNo = 1
                 notes = opositnotesstr
                 ledgerType = "sub"
@@ -877,11 +875,11 @@ Public Class AccountsVoucherForm
                 JEtb.JournalEntryFromAccountVoucher(voucher_str, voucherDate, vouchertime, narrationstr, notes, accountsMode, entryLedgerName, entryOpositLedgerName, entryAmount, entryOpositAmount, CStr(BatchNo), voucher_type, "Multi Entry", CStr(voucher_type_Id), ledgerType, parentvoucherId, Parent_Voucher, BatchNo_str, vat_cgst_rate, vat_cgst_amount, row_total, False)
 
                 ' Counter entry for the opposite ledger
-                accountsMode = opositnotes
+                accountsMode = opositMode
                 entryLedgerName = opositLedgerName
                 entryOpositLedgerName = ledgerName
-                entryAmount = opositAmountstr
-                entryOpositAmount = amountstr
+                entryAmount = opositAmount
+                entryOpositAmount = amount
                 BatchNo = 1
                 notes = opositnotesstr
                 ledgerType = "main"
@@ -906,7 +904,7 @@ Public Class AccountsVoucherForm
     End Sub
 
     ' Looks up a ledger id by its name
-    Private Function get_ledger_Name(targetLedgerName As String) As String
+    Private Function get_ledger_Id(targetLedgerName As String) As String
         ' Find the ledger id by English or Arabic name
         Dim read1 As New Class1
         ' Returns the ledger id as text, not a name. It returns an empty string when no ledger
@@ -936,29 +934,29 @@ Public Class AccountsVoucherForm
             ' argument slots that insertdata uses for its own entries, so reordering either side
             ' shifts the values.
             Dim taxJEtb As New ClassJournalEntries
-            Dim taxLedgerName As String
+            Dim taxLedgerId As String
 
             ' The Dr branch debits Input Tax and credits the payment mode. The Cr branch credits
             ' Output Tax.
             If accountsModeDr = "Dr" Then
                 ' Debit the tax ledger, credit the opposite ledger
-                taxLedgerName = get_ledger_Name("Input Tax")
+                taxLedgerId = get_ledger_Id("Input Tax")
 
-                If Not String.IsNullOrEmpty(taxLedgerName) Then
+                If Not String.IsNullOrEmpty(taxLedgerId) Then
                     ' Debit entry for tax
-                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, notes_str, "Dr", taxLedgerName, opositLedgerName, vat_cgst_amt, 0, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "main", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
+                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, notes_str, "Dr", taxLedgerId, opositLedgerName, vat_cgst_amt, 0, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "main", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
                     ' Credit entry for opposite ledger
-                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, opositnotes_str, "Cr", opositLedgerName, taxLedgerName, 0, vat_cgst_amt, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "sub", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
+                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, opositnotes_str, "Cr", opositLedgerName, taxLedgerId, 0, vat_cgst_amt, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "sub", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
                 End If
             Else
                 ' Credit the tax ledger, debit the opposite ledger
-                taxLedgerName = get_ledger_Name("Output Tax")
+                taxLedgerId = get_ledger_Id("Output Tax")
 
-                If Not String.IsNullOrEmpty(taxLedgerName) Then
+                If Not String.IsNullOrEmpty(taxLedgerId) Then
                     ' Debit entry for opposite ledger
-                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, opositnotes_str, "Dr", opositLedgerName, taxLedgerName, vat_cgst_amt, 0, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "main", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
+                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, opositnotes_str, "Dr", opositLedgerName, taxLedgerId, vat_cgst_amt, 0, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "main", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
                     ' Credit entry for tax
-                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, notes_str, "Cr", taxLedgerName, opositLedgerName, 0, vat_cgst_amt, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "sub", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
+                    taxJEtb.JournalEntryFromAccountVoucher(voucher_no, voucherDate, vouchertime, narrationstr, notes_str, "Cr", taxLedgerId, opositLedgerName, 0, vat_cgst_amt, BatchNo.ToString(), voucher_str, "Multi Entry", "1", "sub", voucher_type, Parent_Voucher, paymenttype, 0, 0, 0, True)
                 End If
             End If
         End If
@@ -1134,13 +1132,13 @@ Public Class AccountsVoucherForm
             Else
                 inv_number_part = inv_number_part - 1
                 vouchernotxt.Text = INV_ABR & inv_number_part
-                A = vouchernotxt.Text
+                voucherNoToLoad = vouchernotxt.Text
                 getData()
             End If
         Else
             ' Without a prefix, the whole text is treated as a bare number.
             vouchernotxt.Text = Val(vouchernotxt.Text) - 1
-            A = vouchernotxt.Text
+            voucherNoToLoad = vouchernotxt.Text
             getData()
         End If
     End Sub
@@ -1148,7 +1146,7 @@ Public Class AccountsVoucherForm
     ''' Loads whatever voucher number vouchernotxt currently shows.
     ''' </summary>
     Public Sub edit()
-        A = vouchernotxt.Text
+        voucherNoToLoad = vouchernotxt.Text
         getData()
 
     End Sub
@@ -1159,11 +1157,11 @@ Public Class AccountsVoucherForm
     ''' </summary>
     Public Sub getData()
         Try
-            ' When A is empty, the number currently shown in vouchernotxt is loaded instead.
-            If String.IsNullOrEmpty(A) Then
-                A = vouchernotxt.Text.Trim()
+            ' When voucherNoToLoad is empty, the number currently shown in vouchernotxt is loaded instead.
+            If String.IsNullOrEmpty(voucherNoToLoad) Then
+                voucherNoToLoad = vouchernotxt.Text.Trim()
             End If
-            If String.IsNullOrEmpty(A) Then
+            If String.IsNullOrEmpty(voucherNoToLoad) Then
                 Exit Sub
             End If
             ' Stopping the clock keeps the loaded voucher's time in entryTime. clear restarts it.
@@ -1178,7 +1176,7 @@ Public Class AccountsVoucherForm
                      FROM [{InvoiceTableName}] A 
                      LEFT OUTER JOIN [account_ledger] c ON a.opposit_ledger_name = c.id
                      WHERE {GetCompanyBranchFilter("a")} 
-                       AND a.voucher_no = '{A.Replace("'", "''")}' 
+                       AND a.voucher_no = '{voucherNoToLoad.Replace("'", "''")}' 
                        AND a.voucher_type = '{parentvoucherId}' ")
 
 
@@ -1209,7 +1207,7 @@ Public Class AccountsVoucherForm
                      LEFT OUTER JOIN [account_ledger] c ON a.opposit_ledger_name = c.id
                      WHERE {GetCompanyBranchFilter("a")} 
                        AND a.ledgerType = 'sub' 
-                       AND a.voucher_no = '{A.Replace("'", "''")}' 
+                       AND a.voucher_no = '{voucherNoToLoad.Replace("'", "''")}' 
                        AND a.voucher_type = '{parentvoucherId}'
                      ORDER BY A.id ASC")
 
@@ -1298,7 +1296,7 @@ Public Class AccountsVoucherForm
                 Else
                     inv_number_part = cleanNumber + 1
                     vouchernotxt.Text = INV_ABR & inv_number_part
-                    A = vouchernotxt.Text
+                    voucherNoToLoad = vouchernotxt.Text
                     getData()
                 End If
             Else
@@ -1307,7 +1305,7 @@ Public Class AccountsVoucherForm
                 If vouchernotxt.Text > obj.dt.Rows(0)(0) Then
                 Else
                     vouchernotxt.Text = Val(vouchernotxt.Text) + 1
-                    A = vouchernotxt.Text
+                    voucherNoToLoad = vouchernotxt.Text
                     getData()
                 End If
             End If
