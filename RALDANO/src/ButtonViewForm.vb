@@ -22,7 +22,7 @@ Public Class ButtonViewForm
     Dim search_item As String = ""        'name of search catgory all or any category
 
     ' btn size and colors from database if value not showing than below default values are used for button UI
-    Dim Group_hieght As Integer = 50
+    Dim Group_height As Integer = 50
     Dim Group_width As Integer = 100
     Dim Group_radius As Integer = 5
     Dim Group_backcolor As Color = Color.FromArgb(33, 41, 52)
@@ -31,7 +31,7 @@ Public Class ButtonViewForm
     Dim Group_fontsize As Single = 10
     Dim Group_font_style As FontStyle = FontStyle.Regular
 
-    Dim item_hieght As Integer = 100
+    Dim item_height As Integer = 100
     Dim item_width As Integer = 100
     Dim item_radius As Integer = 5
     Dim item_backcolor As Color = Color.FromArgb(240, 240, 240)
@@ -40,7 +40,7 @@ Public Class ButtonViewForm
     Dim item_fontsize As Single = 9
     Dim item_font_style As FontStyle = FontStyle.Regular
 
-    Dim itemGrid_hieght As Integer = 600
+    Dim itemGrid_height As Integer = 600
 
 
     Private Sub InitializeSharedData()
@@ -106,11 +106,11 @@ Public Class ButtonViewForm
             If (obj.dt.Rows.Count > 0) Then
                 ' Val gives 0 for a blank or non-numeric cell, so such a value replaces the
                 ' default with 0.
-                Group_hieght = Val(obj.dt.Rows(0)(1).ToString())
+                Group_height = Val(obj.dt.Rows(0)(1).ToString())
                 Group_width = Val(obj.dt.Rows(0)(2).ToString())
                 Group_radius = Val(obj.dt.Rows(0)(3).ToString())
 
-                Dim gravity As String = obj.dt.Rows(0)(4).ToString()  ' String 
+                Dim group_colorBack As String = obj.dt.Rows(0)(4).ToString()  ' String 
                 Dim group_colorFont As String = obj.dt.Rows(0)(5).ToString()  ' String 
 
                 Group_fontName = obj.dt.Rows(0)(6).ToString()          ' String
@@ -128,12 +128,12 @@ Public Class ButtonViewForm
                     ' An unknown name gives a colour whose ToArgb equals Color.Empty's, which
                     ' triggers the "r,g,b" parse below. A non-numeric part makes CInt throw,
                     ' giving LightGray. A part count other than three keeps the unresolved colour.
-                    Group_backcolor = Color.FromName(gravity)
+                    Group_backcolor = Color.FromName(group_colorBack)
 
                     ' Check if it's a named color that couldn't be resolved
                     If Group_backcolor.ToArgb() = Color.Empty.ToArgb() Then
                         ' Try parsing as RGB values
-                        Dim rgbValues() As String = gravity.Split(",")
+                        Dim rgbValues() As String = group_colorBack.Split(",")
                         If rgbValues.Length = 3 Then
                             Group_backcolor = Color.FromArgb(
                                 CInt(rgbValues(0)),
@@ -172,10 +172,10 @@ Public Class ButtonViewForm
             ' ===== PRODUCT ITEMS SIZE =====
             obj.gettable("select * FROM [buttonSize] where buttonType='item' and " + GetCompanyBranchFilter())
             If (obj.dt.Rows.Count > 0) Then
-                item_hieght = Val(obj.dt.Rows(0)(1).ToString())
+                item_height = Val(obj.dt.Rows(0)(1).ToString())
                 item_width = Val(obj.dt.Rows(0)(2).ToString())
                 item_radius = Val(obj.dt.Rows(0)(3).ToString())
-                Dim Item_gravity As String = obj.dt.Rows(0)(4).ToString()
+                Dim Item_group_colorBack As String = obj.dt.Rows(0)(4).ToString()
                 Dim Item_group_colorFont As String = obj.dt.Rows(0)(5).ToString()
                 item_fontName = obj.dt.Rows(0)(6).ToString()
                 item_fontsize = Val(obj.dt.Rows(0)(7).ToString())
@@ -188,12 +188,12 @@ Public Class ButtonViewForm
 
                 ' Apply background color
                 Try
-                    item_backcolor = Color.FromName(Item_gravity)
+                    item_backcolor = Color.FromName(Item_group_colorBack)
 
                     ' Check if it's a named color that couldn't be resolved
                     If item_backcolor.ToArgb() = Color.Empty.ToArgb() Then
                         ' Try parsing as RGB values
-                        Dim rgbValues() As String = Item_gravity.Split(",")
+                        Dim rgbValues() As String = Item_group_colorBack.Split(",")
                         If rgbValues.Length = 3 Then
                             item_backcolor = Color.FromArgb(
                                 CInt(rgbValues(0)),
@@ -233,9 +233,9 @@ Public Class ButtonViewForm
             obj.gettable("select width FROM [buttonSize] where buttonType='itemGrid' and " + GetCompanyBranchFilter())
             If (obj.dt.Rows.Count > 0) Then
                 ' Only the width column is read here, and it is stored as the grid height.
-                itemGrid_hieght = Val(obj.dt.Rows(0)(0).ToString())
+                itemGrid_height = Val(obj.dt.Rows(0)(0).ToString())
             Else
-                itemGrid_hieght = 600  ' Default value
+                itemGrid_height = 600  ' Default value
             End If
         Catch ex As Exception
         End Try
@@ -275,7 +275,7 @@ Public Class ButtonViewForm
                 btn.Image = Nothing
 
                 ' Apply size from database settings
-                btn.Height = Group_hieght
+                btn.Height = Group_height
                 btn.Width = Group_width
                 btn.Radius = Group_radius
 
@@ -392,7 +392,7 @@ Public Class ButtonViewForm
             btn.Tag = btnColor
 
             ' Apply styling and consistent size
-            StyleSingleButtonUniformNoIcon(btn, btn.Text, btnColor, targetWidth, buttonFont, If(Group_hieght > 0, Group_hieght, 60))
+            StyleSingleButtonUniformNoIcon(btn, btn.Text, btnColor, targetWidth, buttonFont, If(Group_height > 0, Group_height, 60))
         Next
     End Sub
     Private Sub StyleSingleButtonUniformNoIcon(btn As Guna.UI.WinForms.GunaButton, text As String, btnColor As Color, targetWidth As Integer, buttonFont As Font, Optional targetHeight As Integer = 60)
@@ -432,20 +432,20 @@ Public Class ButtonViewForm
     End Function
 
     '===== item show according to the group button selection =============
-    Dim panel_size_str As Integer
+    Dim panel_width As Integer
     Private Sub sub_button()
 
-        Dim margin_left As Integer = 10
-        Dim margin_right As Integer = 5
+        Dim tile_y As Integer = 10
+        Dim tile_x As Integer = 5
 
-        panel_size_str = itemPanel.Width
+        panel_width = itemPanel.Width
         If language = "AR" Then
-            margin_left = 10
-            margin_right = panel_size_str - item_width - 5
+            tile_y = 10
+            tile_x = panel_width - item_width - 5
         Else
 
-            margin_left = 10
-            margin_right = 5
+            tile_y = 10
+            tile_x = 5
 
         End If
 
@@ -501,9 +501,8 @@ Public Class ButtonViewForm
 
                 ' Create the panel as a button
                 Dim btn As New Guna.UI.WinForms.GunaElipsePanel()
-                ' margin_right is used as the x coordinate and margin_left as the y coordinate.
-                ' Both hold what the previous iteration left.
-                btn.Location = New Point(margin_right, margin_left)
+                ' tile_x and tile_y hold what the previous iteration left.
+                btn.Location = New Point(tile_x, tile_y)
 
                 ' Fetch sale price and VAT rate
                 Dim vatRate As Decimal = CDec(Val(obj.dt.Rows(i)(6).ToString()))
@@ -526,7 +525,7 @@ Public Class ButtonViewForm
                 Saleprice = CDec(Format(rate + (rate * vatRate / 100), "0.00"))
 
                 ' Set properties
-                btn.Height = item_hieght
+                btn.Height = item_height
                 btn.Width = item_width
                 btn.Radius = item_radius
                 btn.BaseColor = item_backcolor
@@ -539,23 +538,23 @@ Public Class ButtonViewForm
                 If language = "AR" Then
                     ' Arabic layout steps x leftwards by tile width plus margin. It starts a new
                     ' row back at the right edge when too little room is left.
-                    If ((margin_right - item_width - (margin + item_width)) <= 5) Then
+                    If ((tile_x - item_width - (margin + item_width)) <= 5) Then
                         ' A new row moves down by one tile height plus the 10 pixel gap.
-                        margin_left = margin_left + (item_hieght + gap)
-                        margin_right = panel_size_str - item_width - 5
+                        tile_y = tile_y + (item_height + gap)
+                        tile_x = panel_width - item_width - 5
                     Else
-                        margin_right = margin_right - (item_width + margin)
+                        tile_x = tile_x - (item_width + margin)
                     End If
                 Else
                     ' The tile was already placed at the current x, so this decides where the next
                     ' one goes. It wraps when one more step plus a tile would reach the panel
                     ' width. With panel 600, width 100 and margin 10, x runs 5, 115, 225, 335,
                     ' 445, and then 445 + 100 + 110 = 655 starts a new row.
-                    If ((margin_right + item_width + (margin + item_width)) >= panel_size_str) Then
-                        margin_left = margin_left + (item_hieght + gap)
-                        margin_right = 5
+                    If ((tile_x + item_width + (margin + item_width)) >= panel_width) Then
+                        tile_y = tile_y + (item_height + gap)
+                        tile_x = 5
                     Else
-                        margin_right = margin_right + (item_width + margin)
+                        tile_x = tile_x + (item_width + margin)
                     End If
                 End If
 
@@ -573,7 +572,7 @@ Public Class ButtonViewForm
                 If (IsDBNull(obj.dt.Rows(i)(5)) = False) AndAlso (obj.dt.Rows(i)(5).ToString() <> "") Then
                     pc.Image = Nothing
                     pc.Location = New Point(7, 10)
-                    imageHeight = CInt(item_hieght / 3)
+                    imageHeight = CInt(item_height / 3)
                     imageWidth = (item_width - 10)
                     pc.Height = imageHeight
                     pc.Width = imageWidth
@@ -603,15 +602,15 @@ Public Class ButtonViewForm
                 Dim labelLocate As Integer = imageHeight + 10
                 If (IsDBNull(obj.dt.Rows(i)(5)) OrElse obj.dt.Rows(i)(5).ToString() = "") Then
                     btn_text.Location = New Point(0, 0)
-                    Dim labelHight As Integer = (item_hieght - picHeight)
-                    btn_text.Size = New Size((item_width - 5), labelHight)
+                    Dim labelHeight As Integer = (item_height - picHeight)
+                    btn_text.Size = New Size((item_width - 5), labelHeight)
                 Else
                     btn_text.Location = New Point(0, labelLocate)
-                    ' With item_hieght 100, the image is CInt(100/3) = 33 high, so the label
+                    ' With item_height 100, the image is CInt(100/3) = 33 high, so the label
                     ' starts at 43 and is 100 - 43 - 25 = 32 high. Without an image the label is
                     ' 75 high.
-                    Dim labelHight As Integer = (item_hieght - labelLocate - picHeight)
-                    btn_text.Size = New Size((item_width - 5), labelHight)
+                    Dim labelHeight As Integer = (item_height - labelLocate - picHeight)
+                    btn_text.Size = New Size((item_width - 5), labelHeight)
                 End If
 
                 btn_text.ForeColor = item_fontcolor
@@ -628,7 +627,7 @@ Public Class ButtonViewForm
                 btn_Sale_Price.AutoSize = False
                 ' The price strip sits 30 pixels above the tile bottom and is picHeight (25) high,
                 ' so it lies below the name label.
-                btn_Sale_Price.Location = New Point(0, (item_hieght - 30))
+                btn_Sale_Price.Location = New Point(0, (item_height - 30))
                 btn_Sale_Price.Size = New Size((item_width - 5), picHeight)
                 btn_Sale_Price.ForeColor = item_fontcolor
                 btn_Sale_Price.Text = "SR : " & Saleprice
