@@ -100,12 +100,12 @@ Public Class ClassPrintFoodcourtReciept
     ''' The queries in PrintInvoice build their SQL from these.
     ''' </summary>
     Public Sub tableName_fetch()
-        Dim form1 As New ClassTableNameData
-        form1.TableName(Parent_Voucher)
-        InvoiceTableName = form1.InvoiceTable
-        TransactionTableName = form1.TransactionTable
-        paymentTableName = form1.paymentTable
-        InvoiceQRTableName = form1.InvoiceQRTable
+        Dim tableNames As New ClassTableNameData
+        tableNames.TableName(Parent_Voucher)
+        InvoiceTableName = tableNames.InvoiceTable
+        TransactionTableName = tableNames.TransactionTable
+        paymentTableName = tableNames.paymentTable
+        InvoiceQRTableName = tableNames.InvoiceQRTable
     End Sub
 
     Public line_cuttoff_en As String = "Wrap"
@@ -282,10 +282,10 @@ Public Class ClassPrintFoodcourtReciept
                 timestamp = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ssZ")
             End If
             ' Format amounts
-            Dim invNetamount_str As Double = Convert.ToDouble(Format(invNetamount, "0.000"))
-            Dim invVatAmount_str As Double = Convert.ToDouble(Format(invVatAmount, "0.000"))
+            Dim qrNetAmount As Double = Convert.ToDouble(Format(invNetamount, "0.000"))
+            Dim qrVatAmount As Double = Convert.ToDouble(Format(invVatAmount, "0.000"))
 
-            Dim tlvData = New TLVCls(companyname, VAT_no, timestamp, invNetamount_str, invVatAmount_str)
+            Dim tlvData = New TLVCls(companyname, VAT_no, timestamp, qrNetAmount, qrVatAmount)
             Dim base64 As String = tlvData.ToBase64()
             Dim qCode = New MessagingToolkit.QRCode.Codec.QRCodeEncoder()
             qCode.QRCodeEncodeMode = QRCodeEncoder.ENCODE_MODE.BYTE
@@ -506,7 +506,7 @@ Public Class ClassPrintFoodcourtReciept
             Else
                 textAlign = stringFormat
             End If
-            Dim address As Integer = 0
+            Dim wrap_extra_height As Integer = 0
 
             Dim startY As Integer = 0
             Dim preheaderP As New RectangleF()
@@ -769,14 +769,14 @@ Public Class ClassPrintFoodcourtReciept
                     cust_space = 28
                 End If
                 ' A name longer than cust_space is split at that character onto a second line. For
-                ' example, a 30-character English name becomes 25 + 5. address then adds 20 so the
+                ' example, a 30-character English name becomes 25 + 5. wrap_extra_height then adds 20 so the
                 ' tax number row clears the second line.
                 If Len(cust) < cust_space + 1 Then
                     cust_detail = cust
-                    address = 0
+                    wrap_extra_height = 0
                 Else
                     cust_detail = cust.Substring(0, cust_space) & vbCrLf & cust.Substring(cust_space, cust.Length - cust_space)
-                    address = 20
+                    wrap_extra_height = 20
                 End If
 
                 custP = New RectangleF(0, startY, 297, 0)
@@ -797,7 +797,7 @@ Public Class ClassPrintFoodcourtReciept
 
                 'tr_no
                 If Len(tr_no) > 0 Then
-                    startY = startY + address + 20
+                    startY = startY + wrap_extra_height + 20
 
                     trNo_custP = New RectangleF(0, startY, 297, 0)
                     e.Graphics.DrawString(tr_no, New Font("arial", 9, FontStyle.Regular), Brushes.Black, trNo_custP, sf)
@@ -873,13 +873,13 @@ Public Class ClassPrintFoodcourtReciept
                     ' Wrap line cut-off
                     If Len(itemHeaderFqty_Unit_En) > 80 Then
                         itemHeaderFqty_Unit_both = itemHeaderFqty_Unit_En.Substring(0, 40) & vbCrLf & itemHeaderFqty_Unit_En.Substring(40, 40) & vbCrLf & itemHeaderFqty_Unit_En.Substring(80, itemHeaderFqty_Unit_En.Length - 80)
-                        address = 20
+                        wrap_extra_height = 20
                     ElseIf Len(itemHeaderFqty_Unit_En) > 40 Then
                         itemHeaderFqty_Unit_both = itemHeaderFqty_Unit_En.Substring(0, 40) & vbCrLf & itemHeaderFqty_Unit_En.Substring(40, itemHeaderFqty_Unit_En.Length - 40)
-                        address = 10
+                        wrap_extra_height = 10
                     Else
                         itemHeaderFqty_Unit_both = itemHeaderFqty_Unit_En
-                        address = 0
+                        wrap_extra_height = 0
                     End If
 
                     ' With "Single Line", the full name is drawn unwrapped and only one line
@@ -889,7 +889,7 @@ Public Class ClassPrintFoodcourtReciept
                         y = y + itemDetailLineHeight
                     Else
                         e.Graphics.DrawString(itemHeaderFqty_Unit_both, itemheaderfontstyle, itemBrush, margin_product_name_EN, y, textAlign)
-                        y = y + address + itemDetailLineHeight
+                        y = y + wrap_extra_height + itemDetailLineHeight
                     End If
                     If invoiceprint.ItemPrintBothName_status = "Yes" Then
                         ' The second name is printed only when the names differ and the Arabic
@@ -902,20 +902,20 @@ Public Class ClassPrintFoodcourtReciept
                                 ' reserves 30 extra pixels. Over 40 characters reserves 20.
                                 If Len(itemHeaderFqty_Unit_Ar) > 80 Then
                                     itemHeaderFqty_Unit_both = itemHeaderFqty_Unit_Ar.Substring(0, 40) & vbCrLf & itemHeaderFqty_Unit_Ar.Substring(40, itemHeaderFqty_Unit_Ar.Length - 40)
-                                    address = 30
+                                    wrap_extra_height = 30
                                 ElseIf Len(itemHeaderFqty_Unit_Ar) > 40 Then
                                     itemHeaderFqty_Unit_both = itemHeaderFqty_Unit_Ar.Substring(0, 40) & vbCrLf & itemHeaderFqty_Unit_Ar.Substring(40, itemHeaderFqty_Unit_Ar.Length - 40)
-                                    address = 20
+                                    wrap_extra_height = 20
                                 Else
                                     itemHeaderFqty_Unit_both = itemHeaderFqty_Unit_Ar
-                                    address = 0
+                                    wrap_extra_height = 0
                                 End If
                                 If line_cuttoff_ar = "Single Line" Then
                                     e.Graphics.DrawString(itemHeaderFqty_Unit_Ar, itemheaderfontstyle, itemBrush, margin_product_name_EN, y, textAlign)
                                     y = y + itemDetailLineHeight
                                 Else
                                     e.Graphics.DrawString(itemHeaderFqty_Unit_both, itemheaderfontstyle, itemBrush, margin_product_name_EN, y, textAlign)
-                                    y = y + address + itemDetailLineHeight
+                                    y = y + wrap_extra_height + itemDetailLineHeight
                                 End If
                             End If
                         End If
