@@ -234,7 +234,6 @@ Public Class ClassPrintReceipt
         obj.gettable("SELECT [Vat_apply_type], [default_decimal_point] FROM [settings] where " & GetCompanyBranchFilter())
         If obj.dt.Rows.Count > 0 Then
             Me.vat_apply_type = obj.dt.Rows(0)("Vat_apply_type").ToString
-            Dim default_decimal_point As String = obj.dt.Rows(0)("default_decimal_point").ToString
         End If
     End Sub
 
@@ -394,11 +393,11 @@ Public Class ClassPrintReceipt
             End If
 
             ' Format numeric values to 3 decimal places
-            Dim invoiceTotalStr As Double = Convert.ToDouble(Format(invoiceTotal, "0.000"))
-            Dim vatTotalStr As Double = Convert.ToDouble(Format(vatTotal, "0.000"))
+            Dim qrInvoiceTotal As Double = Convert.ToDouble(Format(invoiceTotal, "0.000"))
+            Dim qrVatTotal As Double = Convert.ToDouble(Format(vatTotal, "0.000"))
 
             ' Create TLV object and generate base64 string
-            Dim tlvQR As New TLVCls(sellerName, vatNumber, timestamp, invoiceTotalStr, vatTotalStr)
+            Dim tlvQR As New TLVCls(sellerName, vatNumber, timestamp, qrInvoiceTotal, qrVatTotal)
             Dim tlvBase64 As String = tlvQR.ToBase64()
 
             ' Generate QR code image from Base64 TLV string
@@ -664,13 +663,9 @@ Public Class ClassPrintReceipt
             Dim y_offset = 0
             Dim y_offset_width = 0
 
-            Dim x_offset = 0
-            Dim x_type_offset = 0
             Dim y_type_offset = 5
-            Dim logoRect As New RectangleF
 
 
-            Dim trn_header_Rect As New RectangleF
 
             Dim shop_type_rect_ar As New RectangleF
             Dim shop_type_rect_en As New RectangleF
@@ -679,7 +674,6 @@ Public Class ClassPrintReceipt
             Dim district_rect_ar As New RectangleF
 
 
-            Dim district_rect As New RectangleF
             Dim cr_no_rect As New RectangleF
 
             Dim vat_no_rect As New RectangleF
@@ -689,9 +683,7 @@ Public Class ClassPrintReceipt
 
 
             Dim client_rect As New RectangleF
-            Dim client_no_rect As New RectangleF
 
-            Dim remark_rect As New RectangleF
 
             ' A layout rectangle with zero height leaves the height unbounded. Text is centred
             ' with sf across the 297 width without being clipped. The other 297,0 and 285,0
@@ -713,13 +705,9 @@ Public Class ClassPrintReceipt
             Dim clientCrNo As String = ""
             Dim VatNumber As String = ""
 
-            Dim remark As String = ""
             Dim SalesMan_name As String = ""
             Dim SalesManMobileNo As String = ""
             Dim invoice_type_En As String = ""
-            Dim invoice_type_AR As String = ""
-            Dim summaryNetamty As Decimal = 0
-            Dim clientPaidtothiSummaryNetamty As Decimal = 0
 
             Dim subtotal_amt As Decimal = 0
             Dim discount_amt As Decimal = 0
@@ -1161,8 +1149,6 @@ Public Class ClassPrintReceipt
 
             '=====item transaction printing
 
-            Dim x_initial As Integer = 5
-            Dim x_Item_name As Integer = 100
 
             Dim brushb As Brush = Brushes.Black
             ' Item lines use the configured "Item Details" font. Each row is at least 15 px
@@ -1180,7 +1166,6 @@ Public Class ClassPrintReceipt
             Dim unit As String = ""
             Dim qty As String = ""
             Dim price As String = ""
-            Dim item_discount As String = ""
             Dim vat_cgst_amount As String = ""
             Dim total As String = ""
             Dim exp As String = ""
