@@ -166,7 +166,6 @@ Public Class ClassPrintKOT
         obj.gettable($"SELECT [Vat_apply_type], [default_decimal_point] FROM [settings] where {GetCompanyBranchFilter()}")
         If obj.dt.Rows.Count > 0 Then
             vat_apply_type = obj.dt.Rows(0)("Vat_apply_type").ToString
-            Dim decimal_point = obj.dt.Rows(0)("default_decimal_point").ToString
 
         End If
     End Sub
@@ -411,26 +410,19 @@ Public Class ClassPrintKOT
             Dim yPosition As Integer = 0
             Dim yMargin As Integer = 0
             Dim headerY As Integer = 0
-            Dim customer11 As String = ""
-            Dim marginX As Integer = 0
-            Dim lineHeight As Integer = 5
+            Dim customer_name_wrapped As String = ""
             Dim transMarginny As Integer = 0
             Dim logo_margin As Integer = 0
-            Dim rectff_company_name_ar As New RectangleF
-            Dim rectff_company_name As New RectangleF
             Dim rectff_shop_category_ar As New RectangleF
             Dim rectff_shop_category As New RectangleF
             Dim rectff_district_ar As New RectangleF
             Dim rect_vat_no As New RectangleF
             Dim rectf_cr_no As New RectangleF
-            Dim customer_name As New RectangleF
             Dim rect_invoice_no As New RectangleF
             Dim rectf_invoice_date As New RectangleF
-            Dim customer_name_ar As New RectangleF
-            Dim customer_vat_no As New RectangleF
+            Dim customer_name_rect As New RectangleF
+            Dim customer_vat_no_rect As New RectangleF
             Dim rectf_district As New RectangleF
-            Dim sub_total_rect As New RectangleF
-            Dim ln_no As New RectangleF(0, 0, 297, 0)
 
 
             ''---------   company details  --------'
@@ -440,10 +432,7 @@ Public Class ClassPrintKOT
             Dim customerName1 As String = ""
             Dim customerVat As String = ""
             Dim user As String = ""
-            Dim customerBalance As Decimal = 0
-            Dim accnt_type As String = ""
             Dim currentBill_balance As Decimal = 0
-            Dim discnt_type As String = ""
             Dim discnt_amt As Decimal = 0
             Dim sub_total As Decimal = 0
             Dim vat_amt As Decimal = 0
@@ -636,21 +625,21 @@ Public Class ClassPrintKOT
                 End If
                 Dim marginY1 As Integer
                 If Len(customerName1) >= custnameLen + 1 Then
-                    customer11 = customerName1.Substring(0, custnameLen) & vbCrLf & customerName1.Substring(custnameLen, customerName1.Length - custnameLen)
+                    customer_name_wrapped = customerName1.Substring(0, custnameLen) & vbCrLf & customerName1.Substring(custnameLen, customerName1.Length - custnameLen)
                     marginY1 = 20
                 Else
-                    customer11 = customerName1
+                    customer_name_wrapped = customerName1
                     marginY1 = 0
                 End If
 
-                customer_name_ar = New RectangleF(0, headerY, 297, 0)
+                customer_name_rect = New RectangleF(0, headerY, 297, 0)
                 ' En
                 If invoiceprint.Both_headerLabel_status = "Yes" Then
                     e.Graphics.DrawString("Customer", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 1, headerY)
                     e.Graphics.DrawString(":", PageFont("arial", 9, FontStyle.Bold), Brushes.Black, 60, headerY)
-                    e.Graphics.DrawString(customer11, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, customer_name_ar, sf)
+                    e.Graphics.DrawString(customer_name_wrapped, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, customer_name_rect, sf)
                 Else
-                    e.Graphics.DrawString(customer11, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 230, headerY, rtlAlign)
+                    e.Graphics.DrawString(customer_name_wrapped, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 230, headerY, rtlAlign)
                 End If
 
                 e.Graphics.DrawString("زبون", PageFont("arial", 9, FontStyle.Regular), Brushes.Black, 285, headerY, rtlAlign)
@@ -659,8 +648,8 @@ Public Class ClassPrintKOT
                 If Len(customerVat) > 0 Then
                     'en
                     headerY = headerY + (marginY1 + 20)
-                    customer_vat_no = New RectangleF(0, headerY, 297, 0)
-                    e.Graphics.DrawString(customerVat, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, customer_vat_no, sf)
+                    customer_vat_no_rect = New RectangleF(0, headerY, 297, 0)
+                    e.Graphics.DrawString(customerVat, PageFont("arial", 9, FontStyle.Regular), Brushes.Black, customer_vat_no_rect, sf)
 
                     ''''''on account vat no'''''
                     If invoiceprint.Both_headerLabel_status = "Yes" Then
@@ -676,25 +665,20 @@ Public Class ClassPrintKOT
             ' The separator sits 20 below the last header row, and the item header starts on it.
             yMargin = headerY + 20
             e.Graphics.DrawLine(Pens.Black, 5, yMargin, 297, yMargin)
-            Dim itemName_margin As Integer = 5
-            Dim unit_margin As Integer = 100
             Dim itemBrush As Brush = Brushes.Black
             Dim itemFont As Font = ClassInvoiceFontHelper.GetFont("Item Details", CompanyId, BranchId, "Arial", 9, FontStyle.Regular, itemBrush, cmpnyvoucher)
             ' Item rows are at least 15 units tall, otherwise the font height.
             Dim itemRowHeight As Integer = Math.Max(15, CInt(Math.Ceiling(itemFont.GetHeight(e.Graphics))))
-            Dim customer As String = ""
-            Dim customer_sl_no As String = ""
-            Dim customer1 As String = ""
-            Dim customer1_sl_no As String = ""
+            Dim item_name_primary As String = ""
+            Dim item_name_primary_wrapped As String = ""
+            Dim item_name_secondary As String = ""
+            Dim item_name_secondary_wrapped As String = ""
             Dim itemName1 As String = ""
             Dim itemNameAr1 As String = ""
             Dim price As String = ""
-            Dim qty As String = ""
             Dim vatAmount As String = ""
             Dim itemTotal As String = ""
             Dim itemdisc As String = ""
-            Dim batch As String = ""
-            Dim exp_date As String = ""
             ''transaction header
             yPosition = yMargin
             yPosition = PrintItemHeader(e, yPosition)
@@ -729,27 +713,27 @@ Public Class ClassPrintKOT
                     If language = "AR" Then
                         ' PadRight(1) turns an empty name into one space. Non-empty names are
                         ' unchanged.
-                        customer = itemNameAr1.PadRight(1)
-                        customer1 = itemName1.PadRight(1)
+                        item_name_primary = itemNameAr1.PadRight(1)
+                        item_name_secondary = itemName1.PadRight(1)
                     Else
-                        customer = itemName1.PadRight(1)
-                        customer1 = itemNameAr1.PadRight(1)
+                        item_name_primary = itemName1.PadRight(1)
+                        item_name_secondary = itemNameAr1.PadRight(1)
                     End If
 
                     yPosition = yPosition + 3
 
-                    Dim customerMargin As Integer
+                    Dim wrap_extra_height As Integer
 
                     ''wrap mode
-                    If Len(customer) >= 40 * 2 + 1 Then
-                        customer_sl_no = customer.Substring(0, 40) & vbCrLf & customer.Substring(40, 40) & vbCrLf & customer.Substring(80, customer.Length - 80)
-                        customerMargin = 20
-                    ElseIf Len(customer) >= 40 + 1 Then
-                        customer_sl_no = customer.Substring(0, 40) & vbCrLf & customer.Substring(40, customer.Length - 40)
-                        customerMargin = 10
+                    If Len(item_name_primary) >= 40 * 2 + 1 Then
+                        item_name_primary_wrapped = item_name_primary.Substring(0, 40) & vbCrLf & item_name_primary.Substring(40, 40) & vbCrLf & item_name_primary.Substring(80, item_name_primary.Length - 80)
+                        wrap_extra_height = 20
+                    ElseIf Len(item_name_primary) >= 40 + 1 Then
+                        item_name_primary_wrapped = item_name_primary.Substring(0, 40) & vbCrLf & item_name_primary.Substring(40, item_name_primary.Length - 40)
+                        wrap_extra_height = 10
                     Else
-                        customer_sl_no = customer
-                        customerMargin = 0
+                        item_name_primary_wrapped = item_name_primary
+                        wrap_extra_height = 0
                     End If
 
                     ' A null qty prints as 0. The "0.##" format gives 3 for 3.00 and 2.5 for 2.50.
@@ -758,19 +742,19 @@ Public Class ClassPrintKOT
                     ' Format 2 prints the name and qty on the same row. "Single Line" keeps the
                     ' unbroken name.
                     If invoiceFormat = "Format 2" Then
-                        Dim customer_sl_no1 As String = If(line_cuttoff_en = "Single Line", customer, customer_sl_no)
+                        Dim item_name_primary_shown As String = If(line_cuttoff_en = "Single Line", item_name_primary, item_name_primary_wrapped)
 
-                        e.Graphics.DrawString(customer_sl_no1, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
+                        e.Graphics.DrawString(item_name_primary_shown, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
                         e.Graphics.DrawString(i_qty, itemFont, itemBrush, margin_qty, yPosition, rightAlign)
-                        yPosition = yPosition + customerMargin + itemRowHeight
+                        yPosition = yPosition + wrap_extra_height + itemRowHeight
 
                     Else
                         If line_cuttoff_en = "Single Line" Then
-                            e.Graphics.DrawString(customer, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
+                            e.Graphics.DrawString(item_name_primary, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
                             yPosition = yPosition + itemRowHeight
                         Else
-                            e.Graphics.DrawString(customer_sl_no, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
-                            yPosition = yPosition + customerMargin + itemRowHeight
+                            e.Graphics.DrawString(item_name_primary_wrapped, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
+                            yPosition = yPosition + wrap_extra_height + itemRowHeight
                         End If
 
                         ' The second-language name is printed only when it differs from the first
@@ -779,25 +763,25 @@ Public Class ClassPrintKOT
                             If itemName1 <> itemNameAr1 Then
                                 If itemNameAr1 <> "" Then
 
-                                    If Len(customer1) >= 40 * 2 + 1 Then
-                                        customer1_sl_no = customer1.Substring(0, 40) & vbCrLf & customer1.Substring(40, customer1.Length - 40)
-                                        customerMargin = 30
-                                    ElseIf Len(customer1) >= 40 + 1 Then
-                                        customer1_sl_no = customer1.Substring(0, 40) & vbCrLf & customer1.Substring(40, customer1.Length - 40)
-                                        customerMargin = 20
+                                    If Len(item_name_secondary) >= 40 * 2 + 1 Then
+                                        item_name_secondary_wrapped = item_name_secondary.Substring(0, 40) & vbCrLf & item_name_secondary.Substring(40, item_name_secondary.Length - 40)
+                                        wrap_extra_height = 30
+                                    ElseIf Len(item_name_secondary) >= 40 + 1 Then
+                                        item_name_secondary_wrapped = item_name_secondary.Substring(0, 40) & vbCrLf & item_name_secondary.Substring(40, item_name_secondary.Length - 40)
+                                        wrap_extra_height = 20
                                     Else
-                                        customer1_sl_no = customer1
-                                        customerMargin = 0
+                                        item_name_secondary_wrapped = item_name_secondary
+                                        wrap_extra_height = 0
                                     End If
 
 
                                     ''line cutoff
                                     If line_cuttoff_ar = "Single Line" Then
-                                        e.Graphics.DrawString(customer1, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
+                                        e.Graphics.DrawString(item_name_secondary, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
                                         yPosition = yPosition + itemRowHeight
                                     Else
-                                        e.Graphics.DrawString(customer1_sl_no, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
-                                        yPosition = yPosition + customerMargin + itemRowHeight
+                                        e.Graphics.DrawString(item_name_secondary_wrapped, itemFont, itemBrush, margin_product_name_EN, yPosition, textAlign)
+                                        yPosition = yPosition + wrap_extra_height + itemRowHeight
                                     End If
 
                                 End If
