@@ -165,7 +165,6 @@ Public Class ClassJournalEntries
             ' This local hides the field of the same name. The field is set only by
             ' SetVoucherState and JournalEntryFromAccountVoucher.
             Dim ledgerName As String = ledgerobj.ledger_name
-            Dim accountsVoucherName As String = ledgerobj.accountsVoucher_name
             Dim clientLedger_name As String = ""
 
             obj.gettable($"SELECT [id] FROM [account_ledger] WHERE [ledger_name] = N'{Replace(ledgerName, "'", "''")}' and " & GetCompanyBranchFilter() & " ")
@@ -177,7 +176,6 @@ Public Class ClassJournalEntries
                 vouchertype = obj.dt.Rows(0)(0).ToString()
                 account_vouchertype = Val(vouchertype)
             End If
-            Dim AccountVoucherId As String
             ' For any other parent voucher, the table name keeps whatever this instance last held.
             ' On a new instance it is empty, and the delete below is skipped.
             If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Debit Note" Then
