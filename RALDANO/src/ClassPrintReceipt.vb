@@ -1459,7 +1459,6 @@ Public Class ClassPrintReceipt
 
             e.Graphics.DrawLine(Pens.Black, 5, y_offset_width, 297, y_offset_width)
 
-            Dim remark_line_rect As New RectangleF
 
             Dim remark_line1_rect As New RectangleF
 
