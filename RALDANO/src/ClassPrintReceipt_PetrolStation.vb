@@ -408,10 +408,6 @@ Public Class ClassPrintReceipt_PetrolStation
             Dim centerFmt As New StringFormat() With {.Alignment = StringAlignment.Center}
             Dim leftFmt As New StringFormat() With {.Alignment = StringAlignment.Near}
             Dim rightFmt As New StringFormat() With {.Alignment = StringAlignment.Far}
-            Dim fHeading As New Font("Segoe UI", 13.0F, FontStyle.Bold)
-            Dim fBody As New Font("Segoe UI", 9.5F, FontStyle.Regular)
-            Dim fSmall As New Font("Segoe UI", 8.0F, FontStyle.Regular)
-            Dim fSection As New Font("Segoe UI", 10.5F, FontStyle.Bold)
             Dim fLabel As New Font("Segoe UI", 8.5F, FontStyle.Regular)
             Dim fValue As New Font("Segoe UI", 8.5F, FontStyle.Regular)
             Dim fLabelBold As New Font("Segoe UI", 8.5F, FontStyle.Bold)
@@ -419,8 +415,6 @@ Public Class ClassPrintReceipt_PetrolStation
             Dim fFuelHeader As New Font("Segoe UI", 9.5F, FontStyle.Bold)
             Dim fTotalLabel As New Font("Segoe UI", 10.5F, FontStyle.Bold)
             Dim fTotalValue As New Font("Segoe UI", 11.5F, FontStyle.Bold)
-            Dim fGrandLabel As New Font("Segoe UI", 10.5F, FontStyle.Bold)
-            Dim fSubHeading As New Font("Segoe UI", 9.5F, FontStyle.Bold)
             Dim fTerms As New Font("Segoe UI", 7.5F, FontStyle.Regular)
             Dim bBlack As Brush = Brushes.Black
             Dim bGray As Brush = New SolidBrush(Color.FromArgb(90, 90, 90))
@@ -430,7 +424,7 @@ Public Class ClassPrintReceipt_PetrolStation
             Dim stFmtRTL As New StringFormat() With {.FormatFlags = StringFormatFlags.DirectionRightToLeft}
             ' A height of 0 means no clipping, so the text is centred across the full 297 width.
             Dim rec As New RectangleF(0, 0, 297, 0)
-            Dim score As Integer = 0
+            Dim cursorY As Integer = 0
 
             If Len(vat_no_str) > 0 Then
                 ' A customer VAT number of exactly 15 characters prints the full tax invoice
@@ -448,79 +442,79 @@ Public Class ClassPrintReceipt_PetrolStation
                     e.Graphics.DrawImage(logo.Image, recDim)
                     ' 125 starts the text below the logo, which runs from y 20 to y 120. Without a
                     ' logo the text starts at 30.
-                    score = 125
+                    cursorY = 125
                 Else
-                    score = 30
+                    cursorY = 30
                 End If
             Else
-                score = 30
+                cursorY = 30
             End If
 
-            Dim y As Integer = score
+            Dim y As Integer = cursorY
             Dim textBrush As Brush = Brushes.Black
             Dim companyNameFont As Font = ClassInvoiceFontHelper.GetFont("Company Name", CompanyId, BranchId, "Arial", 14, FontStyle.Bold, textBrush, Parent_Voucher)
 
             ' With pageWidth 297 this is 277. The floor of 100 keeps fitting from working against
             ' a tiny or negative width.
             Dim usableWidth As Integer = Math.Max(pageWidth - 20, 100)
-            Dim noenfnt As Font = GetAutoFontSize(e, company_name_str_en, usableWidth, companyNameFont)
-            Dim noarfnt As Font = GetAutoFontSize(e, company_name_str_ar, usableWidth, companyNameFont)
+            Dim companyNameFontEn As Font = GetAutoFontSize(e, company_name_str_en, usableWidth, companyNameFont)
+            Dim companyNameFontAr As Font = GetAutoFontSize(e, company_name_str_ar, usableWidth, companyNameFont)
 
             If Len(company_name_str_ar) > 0 Then
-                Dim rtlSize As SizeF = e.Graphics.MeasureString(company_name_str_ar, noarfnt)
+                Dim rtlSize As SizeF = e.Graphics.MeasureString(company_name_str_ar, companyNameFontAr)
                 Dim rtlX As Integer = CInt((pageWidth - rtlSize.Width) / 2)
-                Dim rtlLineHeight As Integer = Math.Max(20, CInt(Math.Ceiling(noarfnt.GetHeight(e.Graphics))))
-                e.Graphics.DrawString(company_name_str_ar, noarfnt, textBrush, rtlX, y)
+                Dim rtlLineHeight As Integer = Math.Max(20, CInt(Math.Ceiling(companyNameFontAr.GetHeight(e.Graphics))))
+                e.Graphics.DrawString(company_name_str_ar, companyNameFontAr, textBrush, rtlX, y)
                 y += rtlLineHeight
             End If
-            ' The Arabic name moved y, and score takes over from here. The English name is drawn
-            ' at y but advances only score.
-            score = y
+            ' The Arabic name moved y, and cursorY takes over from here. The English name is drawn
+            ' at y but advances only cursorY.
+            cursorY = y
 
             If Len(company_name_str_en) > 0 Then
-                Dim enSize As SizeF = e.Graphics.MeasureString(company_name_str_en, noenfnt)
+                Dim enSize As SizeF = e.Graphics.MeasureString(company_name_str_en, companyNameFontEn)
                 Dim enX As Integer = CInt((pageWidth - enSize.Width) / 2)
-                Dim enLineHeight As Integer = Math.Max(20, CInt(Math.Ceiling(noenfnt.GetHeight(e.Graphics))))
-                e.Graphics.DrawString(company_name_str_en, noenfnt, textBrush, enX, y)
-                score += enLineHeight
+                Dim enLineHeight As Integer = Math.Max(20, CInt(Math.Ceiling(companyNameFontEn.GetHeight(e.Graphics))))
+                e.Graphics.DrawString(company_name_str_en, companyNameFontEn, textBrush, enX, y)
+                cursorY += enLineHeight
             End If
 
             If Len(shop_type_AR) > 0 Then
-                e.Graphics.DrawString(shop_type_AR, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-                score = score + 20
+                e.Graphics.DrawString(shop_type_AR, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+                cursorY = cursorY + 20
             End If
             ' The English shop type is skipped when it matches the Arabic one, so the same line is
             ' not printed twice.
             If shop_type_AR <> shop_type_EN AndAlso Len(shop_type_EN) > 0 Then
-                e.Graphics.DrawString(shop_type_EN, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-                score = score + 20
+                e.Graphics.DrawString(shop_type_EN, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+                cursorY = cursorY + 20
             End If
             If Len(district_ar) > 0 Then
                 ' The city is printed only together with a district, never on its own.
-                e.Graphics.DrawString(cityName_ar & " -- " & district_ar, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-                score = score + 20
+                e.Graphics.DrawString(cityName_ar & " -- " & district_ar, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+                cursorY = cursorY + 20
             End If
             If Len(district) > 0 Then
-                e.Graphics.DrawString(cityName & " -- " & district, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-                score = score + 20
+                e.Graphics.DrawString(cityName & " -- " & district, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+                cursorY = cursorY + 20
             End If
 
             ' The CR row is always drawn, even when CR_No is empty.
-            e.Graphics.DrawString(CR_No, New Font("arial", 9, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-            e.Graphics.DrawString("CR No", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, score)
+            e.Graphics.DrawString(CR_No, New Font("arial", 9, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+            e.Graphics.DrawString("CR No", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, cursorY)
             ' With the right-to-left flag, text drawn at x 285 extends leftwards from that point.
-            e.Graphics.DrawString("السجل التجاري", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, score, stFmtRTL)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, score)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, score)
+            e.Graphics.DrawString("السجل التجاري", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, cursorY, stFmtRTL)
+            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, cursorY)
+            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, cursorY)
 
 
             If Len(vat_no_str) > 0 Then
-                score = score + 20
-                e.Graphics.DrawString(vat_no_str, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-                e.Graphics.DrawString("VAT No", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, score)
-                e.Graphics.DrawString("الرقم الضريبي", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, score, stFmtRTL)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, score)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, score)
+                cursorY = cursorY + 20
+                e.Graphics.DrawString(vat_no_str, New Font("arial", 10, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+                e.Graphics.DrawString("VAT No", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, cursorY)
+                e.Graphics.DrawString("الرقم الضريبي", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, cursorY, stFmtRTL)
+                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, cursorY)
+                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, cursorY)
             End If
 
             Dim formattedTime As String = $"{dateStr}   {timeStr}"
@@ -533,28 +527,28 @@ Public Class ClassPrintReceipt_PetrolStation
             Dim clientNameAr As String = ""
             Dim clientDisplayName As String = ""
 
-            score = score + 20
-            e.Graphics.DrawString(VoucherNo, New Font("arial", 13, FontStyle.Bold), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-            e.Graphics.DrawString("Bill No", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 1, score)
-            e.Graphics.DrawString("رقم الفاتوره", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 285, score, stFmtRTL)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, score)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, score)
+            cursorY = cursorY + 20
+            e.Graphics.DrawString(VoucherNo, New Font("arial", 13, FontStyle.Bold), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+            e.Graphics.DrawString("Bill No", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 1, cursorY)
+            e.Graphics.DrawString("رقم الفاتوره", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 285, cursorY, stFmtRTL)
+            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, cursorY)
+            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, cursorY)
 
-            score = score + 20
-            e.Graphics.DrawString(formattedTime, New Font("arial", 9, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-            e.Graphics.DrawString("Date", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, score)
-            e.Graphics.DrawString("تاريخ", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, score, stFmtRTL)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, score)
-            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, score)
+            cursorY = cursorY + 20
+            e.Graphics.DrawString(formattedTime, New Font("arial", 9, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+            e.Graphics.DrawString("Date", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 1, cursorY)
+            e.Graphics.DrawString("تاريخ", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, cursorY, stFmtRTL)
+            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, cursorY)
+            e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, cursorY)
 
             ' mobile.
             If invoiceprint.MobileNoCompany_status = "Yes" Then
-                score = score + 20
-                e.Graphics.DrawString(mobile_No, New Font("arial", 9, FontStyle.Regular), Brushes.Black, New RectangleF(0, score, 297, 0), centerFmt)
-                e.Graphics.DrawString("Mobile", New Font("arial", 10, FontStyle.Regular), Brushes.Black, 1, score)
-                e.Graphics.DrawString("هاتف", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, score, stFmtRTL)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, score)
-                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, score)
+                cursorY = cursorY + 20
+                e.Graphics.DrawString(mobile_No, New Font("arial", 9, FontStyle.Regular), Brushes.Black, New RectangleF(0, cursorY, 297, 0), centerFmt)
+                e.Graphics.DrawString("Mobile", New Font("arial", 10, FontStyle.Regular), Brushes.Black, 1, cursorY)
+                e.Graphics.DrawString("هاتف", New Font("arial", 9, FontStyle.Regular), Brushes.Black, 285, cursorY, stFmtRTL)
+                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 60, cursorY)
+                e.Graphics.DrawString(":", New Font("arial", 9, FontStyle.Bold), Brushes.Black, 215, cursorY)
             End If
 
             If isCash Then
@@ -582,9 +576,9 @@ Public Class ClassPrintReceipt_PetrolStation
             End If
 
             ' ── Customer block ──────────────────────────────────────────────────────
-            score = score + 20
-            e.Graphics.DrawLine(Pens.Black, 5, score, 285, score)
-            score = score + 6
+            cursorY = cursorY + 20
+            e.Graphics.DrawLine(Pens.Black, 5, cursorY, 285, cursorY)
+            cursorY = cursorY + 6
 
             Dim custContentRight As Integer = 285
             ' Customer: label left, value right
@@ -596,9 +590,9 @@ Public Class ClassPrintReceipt_PetrolStation
             Dim fCustLbl As New Font("Arial", 7.5F, FontStyle.Bold)
             Dim fCustVal As New Font("Arial", 7.5F, FontStyle.Regular)
 
-            e.Graphics.DrawString("Customer:", fCustLbl, Brushes.Black, 5, score)
-            e.Graphics.DrawString("العميل:", fCustLbl, Brushes.Black, New RectangleF(5, score, custContentRight - 10, 14), custRightFmt)
-            score = score + 15
+            e.Graphics.DrawString("Customer:", fCustLbl, Brushes.Black, 5, cursorY)
+            e.Graphics.DrawString("العميل:", fCustLbl, Brushes.Black, New RectangleF(5, cursorY, custContentRight - 10, 14), custRightFmt)
+            cursorY = cursorY + 15
 
             Dim selectedCustomerName As String = ""
             Dim selectedCustomerNameAr As String = ""
@@ -619,48 +613,48 @@ Public Class ClassPrintReceipt_PetrolStation
                 selectedCustomerName = If(language = "AR", "حساب نقدي", "Cash A/c")
             End If
             If Not String.IsNullOrEmpty(selectedCustomerName) Then
-                e.Graphics.DrawString(selectedCustomerName, fCustName, Brushes.Black, New RectangleF(0, score, custContentRight, 17), custCtrFmt)
-                score = score + 17
+                e.Graphics.DrawString(selectedCustomerName, fCustName, Brushes.Black, New RectangleF(0, cursorY, custContentRight, 17), custCtrFmt)
+                cursorY = cursorY + 17
             End If
 
             If Not String.IsNullOrEmpty(selectedCustomerNameAr) Then
-                e.Graphics.DrawString(selectedCustomerNameAr, fCustNameAr, Brushes.Black, New RectangleF(0, score, custContentRight, 15), custCtrFmt)
-                score = score + 15
+                e.Graphics.DrawString(selectedCustomerNameAr, fCustNameAr, Brushes.Black, New RectangleF(0, cursorY, custContentRight, 15), custCtrFmt)
+                cursorY = cursorY + 15
             End If
 
             If isCashCustomer Then
                 ' The account number is shown only for non-cash ledgers.
                 If Not String.IsNullOrEmpty(clientId) AndAlso Not isCash Then
-                    e.Graphics.DrawString(clientId, fCustName, Brushes.Black, New RectangleF(0, score, custContentRight, 15), custCtrFmt)
-                    e.Graphics.DrawString("A/C No:", fCustLbl, Brushes.Black, 5, score)
-                    e.Graphics.DrawString("رقم الحساب:", fCustLbl, Brushes.Black, New RectangleF(5, score, custContentRight - 10, 15), custRightFmt)
-                    score = score + 15
+                    e.Graphics.DrawString(clientId, fCustName, Brushes.Black, New RectangleF(0, cursorY, custContentRight, 15), custCtrFmt)
+                    e.Graphics.DrawString("A/C No:", fCustLbl, Brushes.Black, 5, cursorY)
+                    e.Graphics.DrawString("رقم الحساب:", fCustLbl, Brushes.Black, New RectangleF(5, cursorY, custContentRight - 10, 15), custRightFmt)
+                    cursorY = cursorY + 15
                 End If
 
                 If Not String.IsNullOrEmpty(clientMobile) Then
-                    e.Graphics.DrawString(clientMobile, fCustInfo, Brushes.Black, New RectangleF(0, score, custContentRight, 15), custCtrFmt)
-                    e.Graphics.DrawString("Mobile:", fCustVal, Brushes.Black, 5, score)
-                    e.Graphics.DrawString("الجوال:", fCustVal, Brushes.Black, New RectangleF(5, score, custContentRight - 10, 15), custRightFmt)
-                    score = score + 15
+                    e.Graphics.DrawString(clientMobile, fCustInfo, Brushes.Black, New RectangleF(0, cursorY, custContentRight, 15), custCtrFmt)
+                    e.Graphics.DrawString("Mobile:", fCustVal, Brushes.Black, 5, cursorY)
+                    e.Graphics.DrawString("الجوال:", fCustVal, Brushes.Black, New RectangleF(5, cursorY, custContentRight - 10, 15), custRightFmt)
+                    cursorY = cursorY + 15
                 End If
 
                 If Not String.IsNullOrEmpty(vat_no_rec) Then
-                    e.Graphics.DrawString(vat_no_rec, fCustName, Brushes.Black, New RectangleF(0, score, custContentRight, 15), custCtrFmt)
-                    e.Graphics.DrawString("VAT No:", fCustLbl, Brushes.Black, 5, score)
-                    e.Graphics.DrawString("الرقم الضريبي:", fCustLbl, Brushes.Black, New RectangleF(5, score, custContentRight - 10, 15), custRightFmt)
-                    score = score + 15
+                    e.Graphics.DrawString(vat_no_rec, fCustName, Brushes.Black, New RectangleF(0, cursorY, custContentRight, 15), custCtrFmt)
+                    e.Graphics.DrawString("VAT No:", fCustLbl, Brushes.Black, 5, cursorY)
+                    e.Graphics.DrawString("الرقم الضريبي:", fCustLbl, Brushes.Black, New RectangleF(5, cursorY, custContentRight - 10, 15), custRightFmt)
+                    cursorY = cursorY + 15
                 End If
 
                 If Not String.IsNullOrEmpty(clientCr) Then
-                    e.Graphics.DrawString(clientCr, fCustInfo, Brushes.Black, New RectangleF(0, score, custContentRight, 15), custCtrFmt)
-                    e.Graphics.DrawString("CR No:", fCustVal, Brushes.Black, 5, score)
-                    e.Graphics.DrawString("السجل التجاري:", fCustVal, Brushes.Black, New RectangleF(5, score, custContentRight - 10, 15), custRightFmt)
-                    score = score + 15
+                    e.Graphics.DrawString(clientCr, fCustInfo, Brushes.Black, New RectangleF(0, cursorY, custContentRight, 15), custCtrFmt)
+                    e.Graphics.DrawString("CR No:", fCustVal, Brushes.Black, 5, cursorY)
+                    e.Graphics.DrawString("السجل التجاري:", fCustVal, Brushes.Black, New RectangleF(5, cursorY, custContentRight - 10, 15), custRightFmt)
+                    cursorY = cursorY + 15
                 End If
             End If
 
             ' ── Item-detail table ─────────────────────────────────────────────────────
-            y = score + 4
+            y = cursorY + 4
             ' Used only to centre the QR code and the footer.
             Dim tableRight As Integer = 286
 
@@ -705,7 +699,6 @@ Public Class ClassPrintReceipt_PetrolStation
             y += 24
 
             ' ── Payment details ───────────────────────────────────────────────────────
-            Dim fPayment As New Font("arial", 10, FontStyle.Bold)
             Dim paidAmount As Decimal = 0
             ' The company and branch filter applies to payment_type (alias B). Rows are printed in
             ' the order they were entered.
