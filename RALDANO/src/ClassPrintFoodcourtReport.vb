@@ -685,7 +685,6 @@ Public Class ClassPrintFoodcourtReport
 
         Dim w As Integer = activePrintWidth
         Dim l As Integer = leftMargin
-        Dim right As Integer = l + w
         Dim top As Integer = 8
         Const bottomMargin As Integer = 24
         ' Page bounds are in hundredths of an inch. For the 1169-long receipt page the content may
