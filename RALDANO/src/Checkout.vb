@@ -367,7 +367,6 @@ Public Class Checkout
         For Each rowItem As DataGridViewRow In paymenttypeGrid.Rows
             If rowItem.IsNewRow Then Continue For
 
-            Dim methodName As String = If(rowItem.Cells(1).Value IsNot Nothing, rowItem.Cells(1).Value.ToString().ToLower(), "")
             Dim amountTyped As Decimal = 0D
 
             ' A blank amount cell is written back as 0, so later loops can always read a number
@@ -686,7 +685,6 @@ Public Class Checkout
             If Not rowItem.IsNewRow Then
 
                 Dim methodId As String = rowItem.Cells(0).Value.ToString()
-                Dim methodName As String = If(rowItem.Cells(1).Value Is Nothing, "", rowItem.Cells(1).Value.ToString().ToLower())
                 Dim amountTyped As Decimal = 0
 
                 If rowItem.Cells(2).Value IsNot Nothing AndAlso rowItem.Cells(2).Value.ToString().Trim() <> "" Then
