@@ -110,18 +110,18 @@ Public Class ClassInvoicePrintFields
                     InitializeSharedData()
                 End If
 
-                Dim Qr As String = ""
+                Dim query As String = ""
                 Dim i As Integer
                 If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                     ' Single quotes are doubled so a voucher name containing an apostrophe does
                     ' not end the literal. N'' keeps the comparison in Unicode on this server.
-                    Qr = "SELECT    [fields_en] ,require   FROM [invoicePrintFields] A inner join [voucher_type_master]B on a.[voucher_name]=b.id where b.[voucher_name] = N'" & Replace(Parent_Voucher, "'", "''") & "' and " & GetCompanyBranchFilter("a")
+                    query = "SELECT    [fields_en] ,require   FROM [invoicePrintFields] A inner join [voucher_type_master]B on a.[voucher_name]=b.id where b.[voucher_name] = N'" & Replace(Parent_Voucher, "'", "''") & "' and " & GetCompanyBranchFilter("a")
                 Else
                     ' Same query in PostgreSQL form: unbracketed lowercase names in the public
                     ' schema, and the filter uses alias "A" to match this FROM clause.
-                    Qr = "SELECT fields_en, require FROM public.invoiceprintfields A INNER JOIN public.voucher_type_master B ON A.voucher_name = B.id WHERE B.voucher_name = '" & Parent_Voucher.Replace("'", "''") & "' AND " & GetCompanyBranchFilter("A")
+                    query = "SELECT fields_en, require FROM public.invoiceprintfields A INNER JOIN public.voucher_type_master B ON A.voucher_name = B.id WHERE B.voucher_name = '" & Parent_Voucher.Replace("'", "''") & "' AND " & GetCompanyBranchFilter("A")
                 End If
-                obj.gettable(Qr)
+                obj.gettable(query)
                 If obj.dt IsNot Nothing Then
                     ' With no rows, nothing is assigned and every property keeps its prior value.
                     If obj.dt.Rows.Count > 0 Then
