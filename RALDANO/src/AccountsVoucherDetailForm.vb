@@ -310,7 +310,7 @@ Public Class AccountsVoucherDetailForm
                 Dim ledgerName As String = row("ledger_name").ToString()
                 Dim debitAmount As Decimal = Val(row("debit_amount"))
                 Dim creditAmount As Decimal = Val(row("credit_amount"))
-                Dim totam As Decimal = Val(row("total"))
+                Dim totalAmount As Decimal = Val(row("total"))
                 Dim notes As String = row("notes").ToString()
                 Dim entry_type As String = row("entry_type").ToString()
                 Dim ledgerAccountGroup As String = If(row("account_group_name") IsNot DBNull.Value, row("account_group_name").ToString(), "")
@@ -326,7 +326,7 @@ Public Class AccountsVoucherDetailForm
                 ' For Expenses, a positive debit is replaced by the row total when that total is
                 ' positive. For example, debit 100.00 with total 115.00 displays 115.00.
                 If Parent_Voucher = "Expenses" AndAlso debitAmount > 0 Then
-                    Dim expensesAmount As Decimal = If(totam > 0, totam, debitAmount)
+                    Dim expensesAmount As Decimal = If(totalAmount > 0, totalAmount, debitAmount)
                     formattedDebitAmount = Format(expensesAmount, "0.00")
                 Else
                     formattedDebitAmount = Format(debitAmount, "0.00")
@@ -334,7 +334,7 @@ Public Class AccountsVoucherDetailForm
 
                 Dim formattedcreditAmount As String
                 If Parent_Voucher = "Expenses" AndAlso creditAmount > 0 Then
-                    Dim expensesAmount As Decimal = If(totam > 0, totam, creditAmount)
+                    Dim expensesAmount As Decimal = If(totalAmount > 0, totalAmount, creditAmount)
                     formattedcreditAmount = Format(expensesAmount, "0.00")
                 Else
                     formattedcreditAmount = Format(creditAmount, "0.00")
@@ -451,9 +451,9 @@ Public Class AccountsVoucherDetailForm
 
     Private Sub records_Gridview_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles records_Gridview.CellContentClick
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-            Dim entryType As String = If(records_Gridview.Columns.Contains("voucher_type") AndAlso records_Gridview.Rows(e.RowIndex).Cells("voucher_type").Value IsNot Nothing, records_Gridview.Rows(e.RowIndex).Cells("voucher_type").Value.ToString().Trim(), "")
+            Dim voucherType As String = If(records_Gridview.Columns.Contains("voucher_type") AndAlso records_Gridview.Rows(e.RowIndex).Cells("voucher_type").Value IsNot Nothing, records_Gridview.Rows(e.RowIndex).Cells("voucher_type").Value.ToString().Trim(), "")
             Dim entryFrom As String = If(records_Gridview.Columns.Contains("entry_from") AndAlso records_Gridview.Rows(e.RowIndex).Cells("entry_from").Value IsNot Nothing, records_Gridview.Rows(e.RowIndex).Cells("entry_from").Value.ToString().Trim(), "")
-            If String.IsNullOrEmpty(entryType) OrElse String.IsNullOrEmpty(entryFrom) Then
+            If String.IsNullOrEmpty(voucherType) OrElse String.IsNullOrEmpty(entryFrom) Then
                 Try
                     Dim voucherNumb As String = records_Gridview.Rows(e.RowIndex).Cells("voucher no").Value.ToString().Trim()
                     ' A separate Class1 instance is used so the lookup does not replace obj.dt or
@@ -461,7 +461,7 @@ Public Class AccountsVoucherDetailForm
                     Dim objCheck As New Class1()
                     objCheck.gettable($"SELECT TOP 1 ISNULL([voucher_type], 0) AS [voucher_type], ISNULL([entry_from], 0) AS [entry_from] FROM [{InvoiceTableName}] WHERE [voucher_no] = N'{voucherNumb.Replace("'", "''")}' AND {GetCompanyBranchFilter()}")
                     If objCheck.dt IsNot Nothing AndAlso objCheck.dt.Rows.Count > 0 Then
-                        entryType = objCheck.dt.Rows(0)("voucher_type").ToString()
+                        voucherType = objCheck.dt.Rows(0)("voucher_type").ToString()
                         entryFrom = objCheck.dt.Rows(0)("entry_from").ToString()
                     End If
                 Catch
@@ -470,7 +470,7 @@ Public Class AccountsVoucherDetailForm
             ' The rule from datafetch is checked again at click time. If the hidden cells were
             ' empty, the values are re-read from the table by voucher number. Any failure in that
             ' lookup leaves them empty, and the click is ignored.
-            If Val(entryType) <> Val(entryFrom) OrElse Val(entryType) <= 0 Then Return
+            If Val(voucherType) <> Val(entryFrom) OrElse Val(voucherType) <= 0 Then Return
 
             If records_Gridview.Columns(e.ColumnIndex).Name = "btn" Then
                 ' Editing needs modify or full permission. Deleting, below, needs full permission.
