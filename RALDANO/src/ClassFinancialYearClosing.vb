@@ -353,14 +353,14 @@ ELSE
                notes.Trim())
 
         Dim toolsTx As New Class1()
-        Using chec As New SqlConnection(toolsTx.con.ConnectionString)
-            chec.Open()
-            Using tx As SqlTransaction = chec.BeginTransaction()
+        Using con As New SqlConnection(toolsTx.con.ConnectionString)
+            con.Open()
+            Using tx As SqlTransaction = con.BeginTransaction()
                 Try
                     ' UPDLOCK holds the year row until commit or rollback. A second closing of the
                     ' same year waits here, then sees is_closed = 1 and fails. A missing row also
                     ' fails.
-                    Using checkCmd As New SqlCommand("SELECT ISNULL([is_closed], 0) FROM [FinancialYear] WITH (UPDLOCK, ROWLOCK) WHERE [id] = @id", chec, tx)
+                    Using checkCmd As New SqlCommand("SELECT ISNULL([is_closed], 0) FROM [FinancialYear] WITH (UPDLOCK, ROWLOCK) WHERE [id] = @id", con, tx)
                         checkCmd.Parameters.AddWithValue("@id", oldYearId)
                         Dim closedState = checkCmd.ExecuteScalar()
                         If closedState Is Nothing OrElse Convert.ToBoolean(closedState) Then
@@ -370,7 +370,7 @@ ELSE
 
                     ' If no closing voucher type exists, 0 is stored.
                     Dim voucherTypeId As Integer = 0
-                    Using vcmd As New SqlCommand("SELECT TOP 1 [Id] FROM [voucher_type_master] WHERE [voucher_name] = N'Financial Year Closing' ORDER BY [Id] ASC", chec, tx)
+                    Using vcmd As New SqlCommand("SELECT TOP 1 [Id] FROM [voucher_type_master] WHERE [voucher_name] = N'Financial Year Closing' ORDER BY [Id] ASC", con, tx)
                         Dim vres = vcmd.ExecuteScalar()
                         If vres IsNot Nothing AndAlso Not IsDBNull(vres) Then
                             voucherTypeId = Convert.ToInt32(vres)
@@ -379,7 +379,7 @@ ELSE
 
                     ' Stock is read inside the transaction, before any posting, so the carried
                     ' stock matches this moment.
-                    Dim dtClosingStock As DataTable = GetClosingStockItems(chec, tx)
+                    Dim dtClosingStock As DataTable = GetClosingStockItems(con, tx)
                     Dim totalClosingStockDebit As Decimal = 0D
                     Dim totalClosingStockCredit As Decimal = 0D
 
@@ -426,7 +426,7 @@ VALUES
                             totalClosingStockDebit += transferDebit
                             totalClosingStockCredit += transferCredit
 
-                            Using icmd As New SqlCommand(insertCls, chec, tx)
+                            Using icmd As New SqlCommand(insertCls, con, tx)
                                 icmd.Parameters.AddWithValue("@company", companyId)
                                 icmd.Parameters.AddWithValue("@branch", branchId)
                                 icmd.Parameters.AddWithValue("@voucher_no", voucherNo)
@@ -462,7 +462,7 @@ VALUES
                             Dim csCr As Decimal = If(closingStockNet > 0, Math.Abs(closingStockNet), 0D)
                             Dim csAccMode As String = If(csDr > 0, "Dr", "Cr")
 
-                            Using icmd As New SqlCommand(insertCls, chec, tx)
+                            Using icmd As New SqlCommand(insertCls, con, tx)
                                 icmd.Parameters.AddWithValue("@company", companyId)
                                 icmd.Parameters.AddWithValue("@branch", branchId)
                                 icmd.Parameters.AddWithValue("@voucher_no", voucherNo)
@@ -500,7 +500,7 @@ VALUES
 
                         For Each row As DataRow In preview.PermanentAccounts.Rows
                             Dim netB As Decimal = Convert.ToDecimal(row("net_balance"))
-                            Using lcmd As New SqlCommand(logQuery, chec, tx)
+                            Using lcmd As New SqlCommand(logQuery, con, tx)
                                 lcmd.Parameters.AddWithValue("@fyId", oldYearId)
                                 lcmd.Parameters.AddWithValue("@company", companyId)
                                 lcmd.Parameters.AddWithValue("@branch", branchId)
@@ -519,7 +519,7 @@ VALUES
 
                     ' Stamping comes before the year is marked closed, and it runs in the same
                     ' transaction. A failure rolls back everything, including the postings.
-                    StampFinancialYearAcrossAllTables(chec, tx, oldYearId, preview.OldStartDate, oldEndDate, companyId, branchId)
+                    StampFinancialYearAcrossAllTables(con, tx, oldYearId, preview.OldStartDate, oldEndDate, companyId, branchId)
 
                     Dim updateYear As String = "
 UPDATE [FinancialYear]
@@ -534,7 +534,7 @@ SET [current_year] = 0,
     [edit_date] = CAST(GETDATE() AS DATE)
 WHERE [id] = @oldId"
 
-                    Using ucmd As New SqlCommand(updateYear, chec, tx)
+                    Using ucmd As New SqlCommand(updateYear, con, tx)
                         ucmd.Parameters.AddWithValue("@user", userId)
                         ucmd.Parameters.AddWithValue("@reLedger", retainedEarningsLedgerId)
                         ucmd.Parameters.AddWithValue("@netPL", preview.NetProfitLoss)
@@ -554,7 +554,7 @@ VALUES
 (@company, @branch, @startDate, @endDate, CAST(GETDATE() AS DATE), CAST(GETDATE() AS DATE), @user, 1, 0);
 SELECT CAST(SCOPE_IDENTITY() AS INT);"
 
-                    Using icmd As New SqlCommand(insertYear, chec, tx)
+                    Using icmd As New SqlCommand(insertYear, con, tx)
                         icmd.Parameters.AddWithValue("@company", companyId)
                         icmd.Parameters.AddWithValue("@branch", branchId)
                         icmd.Parameters.AddWithValue("@startDate", newStartDate.Date)
@@ -565,7 +565,7 @@ SELECT CAST(SCOPE_IDENTITY() AS INT);"
 
                     ' If no opening voucher type exists, DBNull is stored instead of an id.
                     Dim openingVoucherTypeId As Object = CType(DBNull.Value, Object)
-                    Using vcmd As New SqlCommand("SELECT TOP 1 [Id] FROM [voucher_type_master] WHERE [voucher_name] IN (N'Opening Balance', N'Opening') ORDER BY [Id] ASC", chec, tx)
+                    Using vcmd As New SqlCommand("SELECT TOP 1 [Id] FROM [voucher_type_master] WHERE [voucher_name] IN (N'Opening Balance', N'Opening') ORDER BY [Id] ASC", con, tx)
                         Dim vres = vcmd.ExecuteScalar()
                         If vres IsNot Nothing AndAlso Not IsDBNull(vres) Then
                             openingVoucherTypeId = Convert.ToInt32(vres)
@@ -614,7 +614,7 @@ VALUES
                             ' the opening balance sign convention.
                             Dim obAccMode As String = If(netBalance > 0, "Dr", "Cr")
 
-                            Using ocmd As New SqlCommand(obInsert, chec, tx)
+                            Using ocmd As New SqlCommand(obInsert, con, tx)
                                 ocmd.Parameters.AddWithValue("@company", companyId)
                                 ocmd.Parameters.AddWithValue("@branch", branchId)
                                 ocmd.Parameters.AddWithValue("@date", newStartDate.Date)
@@ -640,7 +640,7 @@ VALUES
                     ' last case retainedEarningsCarryAdded is already True, so nothing is written.
                     If Not retainedEarningsCarryAdded AndAlso carryForwardedRetainedNet <> 0D Then
                         Dim obAccMode As String = If(carryForwardedRetainedNet > 0, "Dr", "Cr")
-                        Using ocmd As New SqlCommand(obInsert, chec, tx)
+                        Using ocmd As New SqlCommand(obInsert, con, tx)
                             ocmd.Parameters.AddWithValue("@company", companyId)
                             ocmd.Parameters.AddWithValue("@branch", branchId)
                             ocmd.Parameters.AddWithValue("@date", newStartDate.Date)
@@ -659,14 +659,14 @@ VALUES
                     End If
                     ' This must run after the new year is inserted, because the rows need
                     ' newYearId.
-                    CarryForwardClosingStockAsOpeningStock(chec, tx, dtClosingStock, oldYearId, newYearId, newStartDate, companyId, branchId, userId)
+                    CarryForwardClosingStockAsOpeningStock(con, tx, dtClosingStock, oldYearId, newYearId, newStartDate, companyId, branchId, userId)
 
                     ' The lock date only moves forward. Every settings row is updated.
                     If lockClosedPeriod Then
                         Using lcmd As New SqlCommand("
 UPDATE [settings]
 SET [accounts_lock_date] = @lockDate
-WHERE [accounts_lock_date] IS NULL OR [accounts_lock_date] < @lockDate", chec, tx)
+WHERE [accounts_lock_date] IS NULL OR [accounts_lock_date] < @lockDate", con, tx)
                             lcmd.Parameters.AddWithValue("@lockDate", oldEndDate.Date)
                             lcmd.ExecuteNonQuery()
                         End Using
