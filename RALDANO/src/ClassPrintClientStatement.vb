@@ -874,8 +874,8 @@ Public Class ClassPrintClientStatement
                 End Using
 
                 If isArabic Then
-                    Dim paibW = colDateX + colDateW - colPartX
-                    e.Graphics.DrawString(rowFullText, fontTblRowBold, Brushes.Black, New RectangleF(colPartX, y + 1, paibW, rowH - 2), rightFmt)
+                    Dim spanW = colDateX + colDateW - colPartX
+                    e.Graphics.DrawString(rowFullText, fontTblRowBold, Brushes.Black, New RectangleF(colPartX, y + 1, spanW, rowH - 2), rightFmt)
                 Else
                     e.Graphics.DrawString(rowFullText, fontTblRowBold, Brushes.Black, New RectangleF(colDateX, y + 1, colDateW + colPartW, rowH - 2), leftFmt)
                 End If
