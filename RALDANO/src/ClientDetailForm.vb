@@ -33,11 +33,11 @@ Public Class ClientDetailForm
         BranchId = Class_sharedData.branch_id
     End Sub
     Sub datafetch()
-        Dim qr As String
+        Dim query As String
         ' Both query branches must return the same 15 columns in the same order. Only the name,
         ' state and city columns and the aliases change with the language.
         If language = "AR" Then
-            qr = "
+            query = "
             SELECT a.[Id] as [رقم], a.[company], a.[branch], 
                a.[ledger_name_ar] AS [اسم العميل], 
                a.[tax_no] AS [الرقم الضريبي], 
@@ -58,7 +58,7 @@ Public Class ClientDetailForm
 		 left outer join [vehicle_master]E on a.id=e.client_id
             WHERE [ledger_name_ar] <> '' and  b.[account_group_name] LIKE N'%" & Replace(ParentGroup_String, "'", "''") & "%' and " & GetCompanyBranchFilter("a")
         Else
-            qr = "
+            query = "
                 SELECT a.[Id], a.[company], a.[branch], 
        a.[ledger_name] AS [Client Name], 
        a.[tax_no] AS [Tax Number], 
@@ -131,18 +131,18 @@ INNER JOIN [account_group] B
         If conditions.Count > 0 Then
             ' The base WHERE already ends with the company and branch filter, so each added
             ' condition can only narrow the result.
-            qr += " AND " & String.Join(" AND ", conditions)
+            query += " AND " & String.Join(" AND ", conditions)
         End If
 
         ' Add ORDER BY clause
         If language = "AR" Then
-            qr += " ORDER BY a.[ledger_name_ar] ASC"
+            query += " ORDER BY a.[ledger_name_ar] ASC"
         Else
-            qr += " ORDER BY a.[ledger_name] ASC"
+            query += " ORDER BY a.[ledger_name] ASC"
         End If
 
         ' Execute query and update DataGridView
-        obj.gettable(qr)
+        obj.gettable(query)
         clientDataGrid.Rows.Clear()
         clientDataGrid.Visible = True
 
@@ -274,7 +274,7 @@ INNER JOIN [account_group] B
     End Sub
 
     Public to_form As String
-    Private Sub fetchcleintdatatovoucherForm()
+    Private Sub fetchclientdatatovoucherForm()
 
 
         ' Any other to_form value, including Nothing, sends the client to voucherForm.
@@ -504,7 +504,7 @@ INNER JOIN [account_group] B
             If clientDataGrid.CurrentRow Is Nothing Then Return
 
             ' CurrentRow is used here, not e.RowIndex, so the picked row is the current one.
-            fetchcleintdatatovoucherForm()
+            fetchclientdatatovoucherForm()
 
 
         Catch ex As Exception
@@ -521,7 +521,7 @@ INNER JOIN [account_group] B
             Select Case e.KeyCode
                 ' Enter picks the current row, the same as a double click.
                 Case Keys.Enter
-                    fetchcleintdatatovoucherForm()
+                    fetchclientdatatovoucherForm()
 
                     e.SuppressKeyPress = True ' Prevent key sound
                 Case Keys.Escape
