@@ -38,10 +38,10 @@ Public Class Class_postgresqlConnection
 
         ' Timeouts are 5 s to connect and 30 s per command. The pool keeps 3 to 100 connections,
         ' and keepalive is sent every 30 s.
-        Dim csb As String = String.Format("Host={0};Port={1};Username={2};Password={3};Database={4};SSL Mode=Prefer;Timeout=5;Command Timeout=30;Pooling=true;MinPoolSize=3;MaxPoolSize=100;Keepalive=30;",
+        Dim connectionString As String = String.Format("Host={0};Port={1};Username={2};Password={3};Database={4};SSL Mode=Prefer;Timeout=5;Command Timeout=30;Pooling=true;MinPoolSize=3;MaxPoolSize=100;Keepalive=30;",
                    hostChosen, DefaultPort, DefaultUser, DefaultPassword, DefaultDatabase)
 
-        con = New NpgsqlConnection(csb)
+        con = New NpgsqlConnection(connectionString)
     End Sub
 
     Public Function getconn() As NpgsqlConnection
@@ -79,8 +79,8 @@ Public Class Class_postgresqlConnection
             cmd.CommandText = cmdtxt
             ' Returns the row count as text, or on failure the exception message. Callers can tell
             ' success only by whether the result parses as a number.
-            Dim i As String = cmd.ExecuteNonQuery()
-            Return i
+            Dim res As String = cmd.ExecuteNonQuery()
+            Return res
         Catch ex As Exception
             Return ex.Message
         Finally
@@ -129,8 +129,8 @@ Public Class Class_postgresqlConnection
             cmd.Connection = getconn()
             cmd.CommandType = CommandType.StoredProcedure
             cmd.CommandText = cmdtxt
-            Dim i As String = cmd.ExecuteNonQuery()
-            Return i
+            Dim res As String = cmd.ExecuteNonQuery()
+            Return res
         Catch ex As Exception
             Return ex.Message
         Finally
