@@ -10,9 +10,9 @@ Public Class Class1
     Public dt As New DataTable
     Public Sub New()
         Try
-            Dim st As String
+            Dim connectionString As String
             If ClassDatabaseCredentials.IsIntegratedSecurity Then
-                st = "server=" + ClassDatabaseCredentials.serverName + ";integrated security=true;" +
+                connectionString = "server=" + ClassDatabaseCredentials.serverName + ";integrated security=true;" +
                         "database=" + ClassDatabaseCredentials.DatabaseName + ";Max Pool Size=500;"
             Else
                 Dim csb As New SqlConnectionStringBuilder()
@@ -21,19 +21,19 @@ Public Class Class1
                 csb.Password = ClassDatabaseCredentials.DbPassword
                 csb.InitialCatalog = ClassDatabaseCredentials.DatabaseName
                 csb.MaxPoolSize = 500
-                st = csb.ConnectionString
+                connectionString = csb.ConnectionString
             End If
 
-            con = New SqlConnection(st)
+            con = New SqlConnection(connectionString)
         Catch ex As Exception
 
             ' Only failures while building the connection object land here, not failed sign-ins,
             ' which appear on Open. It then uses Windows sign-in.
-            Dim st As String
-            st = "server=" + ClassDatabaseCredentials.serverName + ";integrated security=true;" +
+            Dim connectionString As String
+            connectionString = "server=" + ClassDatabaseCredentials.serverName + ";integrated security=true;" +
                         "database=" + ClassDatabaseCredentials.DatabaseName + ";Max Pool Size=500;"
 
-            con = New SqlConnection(st)
+            con = New SqlConnection(connectionString)
             ' Every later instance also uses Windows sign-in, since the shared flag stays set.
             ClassDatabaseCredentials.IsIntegratedSecurity = True
 
