@@ -1,7 +1,5 @@
 Public Class Cash_in_hand
     Dim obj As New Class1
-    Private trx_no_str As String
-    Private from_acc_balance_str As Decimal
     Private trx_owner_name As String
     Private Sub cash_in_hand()
         With DataGridView4
@@ -21,9 +19,9 @@ Public Class Cash_in_hand
                     Else
                     End If
                     Dim str_date = obj.dt.Rows(i)(5).ToString
-                    Dim str_dt = CDate(str_date)
-                    str_dt.ToShortDateString()
-                    .Rows.Add(obj.dt.Rows(i)(0).ToString, obj.dt.Rows(i)(1).ToString, trx_owner_name, str_dt.ToShortDateString(), obj.dt.Rows(i)(4).ToString)
+                    Dim trx_date = CDate(str_date)
+                    trx_date.ToShortDateString()
+                    .Rows.Add(obj.dt.Rows(i)(0).ToString, obj.dt.Rows(i)(1).ToString, trx_owner_name, trx_date.ToShortDateString(), obj.dt.Rows(i)(4).ToString)
                     .Rows(i).Height = 40
                     .CurrentRow.Selected = False
                     Dim total As Integer = .RowCount - 1
