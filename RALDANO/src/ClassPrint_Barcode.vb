@@ -275,9 +275,9 @@ Public Class ClassPrint_Barcode
             company_details()
             BarcodeSettings()
             Dim compname As String = ""
-            Dim chareleminate_count As Integer = 0
+            Dim compname_char_limit As Integer = 0
             Dim productname As String = ""
-            Dim productname_charelimi As Integer = 0
+            Dim productname_char_limit As Integer = 0
             Dim barcodeNumber As String = selectedBarcode
             ' The itemId lookup comes first because several items can share one barcode.
             If Not String.IsNullOrEmpty(selectedItemId) Then   ' Use ItemId if provided (works for multiple items with same barcode)
@@ -318,21 +318,21 @@ Public Class ClassPrint_Barcode
 
                 ' company name char limit
                 If dbSize = "100 x 50 mm" OrElse dbSize = "100x50 mm" OrElse dbSize = "100 x 50" Then
-                    chareleminate_count = 60 : productname_charelimi = 60
+                    compname_char_limit = 60 : productname_char_limit = 60
                 ElseIf dbSize = "60 x 40 mm" OrElse dbSize = "60x40 mm" OrElse dbSize = "60 x 40" Then
-                    chareleminate_count = 50 : productname_charelimi = 50
+                    compname_char_limit = 50 : productname_char_limit = 50
                 ElseIf dbSize = "50 x 30 mm" OrElse dbSize = "50x30 mm" OrElse dbSize = "50 x 30" OrElse dbSize = "35 hight x 50 width" Then
-                    chareleminate_count = 40 : productname_charelimi = 40
+                    compname_char_limit = 40 : productname_char_limit = 40
                 ElseIf dbSize = "50 x 25 mm" OrElse dbSize = "50x25 mm" OrElse dbSize = "50 x 25" OrElse dbSize = "25 hight x 50 width" Then
-                    chareleminate_count = 40 : productname_charelimi = 40
+                    compname_char_limit = 40 : productname_char_limit = 40
                 ElseIf dbSize = "40 x 20 mm" OrElse dbSize = "40x20 mm" OrElse dbSize = "40 x 20" OrElse dbSize = "20 hight x 40 width" Then
-                    chareleminate_count = 30 : productname_charelimi = 30
+                    compname_char_limit = 30 : productname_char_limit = 30
                 ElseIf dbSize = "30 x 20 mm" OrElse dbSize = "30x20 mm" OrElse dbSize = "30 x 20" OrElse dbSize = "20 hight x 30 width" Then
-                    chareleminate_count = 20 : productname_charelimi = 20
+                    compname_char_limit = 20 : productname_char_limit = 20
                 Else
                     ' Character limits for an unrecognised size. Note that these are not the
                     ' limits of the 40 × 20 page default used in SetupPrintDocument.
-                    chareleminate_count = 40 : productname_charelimi = 40
+                    compname_char_limit = 40 : productname_char_limit = 40
                 End If
 
                 Dim companyNameRect As RectangleF
@@ -349,11 +349,11 @@ Public Class ClassPrint_Barcode
                 barcodeNumberRect = New RectangleF(0, barcode_no_location, availableWidth, 30)
                 expire_RECT = New RectangleF(0, expire_location, availableWidth, 30)
 
-                If compname.Length > chareleminate_count Then
-                    compname = compname.Substring(0, chareleminate_count)
+                If compname.Length > compname_char_limit Then
+                    compname = compname.Substring(0, compname_char_limit)
                 End If
-                If productname.Length > productname_charelimi Then
-                    productname = productname.Substring(0, productname_charelimi)
+                If productname.Length > productname_char_limit Then
+                    productname = productname.Substring(0, productname_char_limit)
                 End If
 
 
