@@ -23,7 +23,7 @@ Public Class BrandForm
     ''' </summary>
     Private obj
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim UserId, UserName, language As String
     Dim MainFormShared As Form
     Dim CompanyId As String
@@ -58,7 +58,7 @@ Public Class BrandForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             ' --- PERMISSION LOADING ---

@@ -1,7 +1,7 @@
 Public Class PaymentTermsForm
     Dim obj
     Dim obj_sqlExpress As New Class1()
-    Dim obj_posgress As New Class_postgresqlConnection()
+    Dim obj_postgres As New Class_postgresqlConnection()
     Dim UserId As String
     Dim UserName As String
     Dim Language As String
@@ -45,7 +45,7 @@ Public Class PaymentTermsForm
             If default_Db_server = selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             themes()

@@ -4,7 +4,7 @@ Public Class PetrolStation_DashboardForm
 
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
 
     Dim UserId As String
     Dim UserName As String
@@ -81,7 +81,7 @@ Public Class PetrolStation_DashboardForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             themes()

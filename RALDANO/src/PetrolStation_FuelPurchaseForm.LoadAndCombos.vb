@@ -35,7 +35,7 @@ Partial Public Class PetrolStation_FuelPurchaseForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             LoadPermission()

@@ -49,7 +49,7 @@ Partial Public Class PetrolStation_FuelPurchaseForm
     ' ── Class-level declarations ──────────────────────────────────
     Dim obj As Object
     Dim obj_sqlExpress As Class1 = New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
 
     Dim UserId As String
     Dim UserName As String

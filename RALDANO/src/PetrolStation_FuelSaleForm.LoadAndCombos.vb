@@ -26,7 +26,7 @@ Partial Public Class PetrolStation_FuelSaleForm
             InitializeSharedData()
             ' obj is late-bound, and every later obj.cmd and obj.gettable call depends on this
             ' choice, so it must come before the Load calls.
-            If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then obj = obj_sqlExpress Else obj = obj_posgress
+            If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then obj = obj_sqlExpress Else obj = obj_postgres
 
             LoadPermission()
             themes()

@@ -80,7 +80,7 @@ Partial Public Class PetrolStation_FuelSaleForm
     ' ===== Connection instances =====
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
 
     ' ===== Session =====
     Private UserId As String

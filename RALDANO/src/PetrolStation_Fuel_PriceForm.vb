@@ -5,7 +5,7 @@ Public Class PetrolStation_Fuel_PriceForm
     ' create class objects
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim UserId, UserName, language, CompanyId, BranchId As String
     Dim MainFormShared As Form
 
@@ -59,7 +59,7 @@ Public Class PetrolStation_Fuel_PriceForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             ' Runs before the grids load. Only "deny" and "read" disable the button. "add" leaves

@@ -5,7 +5,7 @@
 Public Class PetrolStation_NozzleForm
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim UserId As String, UserName As String, language As String
     Dim MainFormShared As System.Windows.Forms.Form
     Dim CompanyId As String
@@ -50,7 +50,7 @@ Public Class PetrolStation_NozzleForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             ' Permission is loaded before anything else so the Save button state is set before the

@@ -9,7 +9,7 @@ Public Class PetrolStation_PumpForm
     ''' </summary>
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
 
     ' User session variables
     Dim UserId As String
@@ -50,7 +50,7 @@ Public Class PetrolStation_PumpForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             ' Tanks must be loaded before clear(), because clear() selects index 0 only when the

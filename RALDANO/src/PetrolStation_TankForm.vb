@@ -13,7 +13,7 @@ Public Class PetrolStation_TankForm
     ''' </summary>
     Dim obj As Object
     Private obj_sqlExpress As New Class1
-    Private obj_posgress As New Class_postgresqlConnection
+    Private obj_postgres As New Class_postgresqlConnection
 
     ' User and company data variables
     Private UserId As String
@@ -61,7 +61,7 @@ Public Class PetrolStation_TankForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             ' Order matters: obj must be set before the combo and grid queries. clear() runs last

@@ -11,7 +11,7 @@ Public Class PetrolStation_ZozzleMeterReadingForm
 
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
 
     Dim UserId As String
     Dim UserName As String
@@ -55,7 +55,7 @@ Public Class PetrolStation_ZozzleMeterReadingForm
             If default_Db_server = selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
             ' Localization must run before the combos load, because the placeholder texts depend
             ' on language. clear runs last so the form starts on a new, empty reading.

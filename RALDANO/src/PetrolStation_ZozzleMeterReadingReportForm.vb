@@ -1,7 +1,7 @@
 Public Class PetrolStation_ZozzleMeterReadingReportForm
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim UserId As String
     Dim UserName As String
     Dim language As String
@@ -39,7 +39,7 @@ Public Class PetrolStation_ZozzleMeterReadingReportForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             themes()

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class PetrolStation_salesReportForm
     Dim obj As Object, obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim UserId As String, UserName As String, language As String
     Dim MainFormShared As Form
     Dim CompanyId As String, BranchId As String
@@ -35,7 +35,7 @@ Public Class PetrolStation_salesReportForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
             ' obj must be chosen before LoadFilters and datafetch, which query through it.
             themes()

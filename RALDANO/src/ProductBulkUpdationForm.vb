@@ -8,7 +8,7 @@ Public Class ProductBulkUpdationForm
     ''' </summary>
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim Language As String
     Private UserId As String
     Private UserName As String
@@ -106,7 +106,7 @@ Public Class ProductBulkUpdationForm
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             LoadPermission()

@@ -5,7 +5,7 @@
 Public Class ProductMaster_simpleForm
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     ' Shared Data Variables
     Private UserId As String
     Private UserName As String
@@ -62,7 +62,7 @@ Public Class ProductMaster_simpleForm
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj = obj_sqlExpress
         Else
-            obj = obj_posgress
+            obj = obj_postgres
         End If
 
 

@@ -21,7 +21,7 @@ Public Class Security_master
 #Region "Variables"
     Dim obj
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim userPermission As String = ""
 
     ' Shared variables from Class_sharedData
@@ -59,7 +59,7 @@ Public Class Security_master
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
         End If
 
@@ -183,7 +183,7 @@ Public Class Security_master
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
         End If
 
@@ -262,7 +262,7 @@ Public Class Security_master
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj = obj_sqlExpress
         Else
-            obj = obj_posgress
+            obj = obj_postgres
         End If
 
 

@@ -5,7 +5,7 @@ Public Class SubCategoryForm
     ''' </summary>
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim CompanyId As Integer
     Dim BranchId As Integer
     Dim UserId As Integer
@@ -64,7 +64,7 @@ Public Class SubCategoryForm
                 ' This must run before new_code and datafetch, which dereference obj immediately.
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
 

@@ -4,7 +4,7 @@ Public Class TermsAndConditionsForm
     ''' Both database helpers are created with every form instance, and Load picks one of them.
     ''' </summary>
     ReadOnly obj_sqlExpress As New Class1
-    ReadOnly obj_posgress As New Class_postgresqlConnection
+    ReadOnly obj_postgres As New Class_postgresqlConnection
     Dim UserId As String
     Dim username As String
     Dim language As String
@@ -66,7 +66,7 @@ Public Class TermsAndConditionsForm
                 ' before this point.
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             ' The remaining order is table, then items, then labels, then theme.

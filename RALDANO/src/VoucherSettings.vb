@@ -17,7 +17,7 @@ Public Class VoucherSettings
     ''' </summary>
     Dim obj As Object ' Connection object, chosen by the selected database type
     ReadOnly obj_sqlExpress As New Class1
-    ReadOnly obj_posgress As New Class_postgresqlConnection
+    ReadOnly obj_postgres As New Class_postgresqlConnection
     ' Variables for user details
     Private UserId As String
     Private username As String
@@ -46,7 +46,7 @@ Public Class VoucherSettings
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj = obj_sqlExpress
         Else
-            obj = obj_posgress
+            obj = obj_postgres
         End If
         ' These are re-read on load so the form picks up shared values that changed after it was
         ' constructed.

@@ -5,7 +5,7 @@ Public Class category
     ''' </summary>
     Private obj
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
 #Region "Shared Variables"
     Private UserId As String
     Private UserName As String
@@ -54,7 +54,7 @@ Public Class category
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj = obj_sqlExpress
             Else
-                obj = obj_posgress
+                obj = obj_postgres
             End If
 
             ' obj must be set before these steps. LoadTaxCombos binds the combos, which fires

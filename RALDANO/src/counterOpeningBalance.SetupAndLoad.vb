@@ -27,7 +27,7 @@ Partial Public Class counterOpeningBalance
     End Sub
 
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim ar_cultur As New Globalization.CultureInfo("ar-sa")
     Dim en_cultur As New Globalization.CultureInfo("en-gb")
     Dim buttonsClass As New Class_buttons
@@ -105,7 +105,7 @@ Partial Public Class counterOpeningBalance
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj = obj_sqlExpress
         Else
-            obj = obj_posgress
+            obj = obj_postgres
         End If
         themes()
         ' Reloads the shared values as they stand when the form is shown, not as they stood when

@@ -20,7 +20,7 @@ Partial Public Class foodCourt
 
     Public Sub New()
         obj = New Class1()
-        obj_posgress = New Class_postgresqlConnection()
+        obj_postgres = New Class_postgresqlConnection()
         isVoucherNumberAllocated = False
         isSaving = False
         columnVisibility = New Class_column_visibility()

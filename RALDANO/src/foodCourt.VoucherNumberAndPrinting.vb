@@ -93,7 +93,7 @@ Partial Public Class foodCourt
                     Return fullNo
                 End If
             Else
-                If obj_posgress Is Nothing Then obj_posgress = New Class_postgresqlConnection()
+                If obj_postgres Is Nothing Then obj_postgres = New Class_postgresqlConnection()
 
                 ' PostgreSQL path. The trailing COMMIT in the UPDATE below pairs with this BEGIN.
                 ' FOR UPDATE makes other sessions wait on the same counter row until then.
@@ -103,7 +103,7 @@ Partial Public Class foodCourt
                     "FROM public.voucher_type_master" & vbCrLf &
                     "WHERE " & GetCompanyBranchFilter("") & " AND voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'" & vbCrLf &
                     "FOR UPDATE;" & vbCrLf
-                Dim lockTable As DataTable = obj_posgress.gettable(lockSql)
+                Dim lockTable As DataTable = obj_postgres.gettable(lockSql)
 
                 Dim prefix As String = ""
                 Dim currentStart As Long = 0
@@ -118,7 +118,7 @@ Partial Public Class foodCourt
                 Do
                     ' Unlike the SQL Server path, this check is limited to the company/branch
                     ' filter. Rows with a NULL company are not considered.
-                    Dim existsTable As DataTable = obj_posgress.gettable("SELECT 1 FROM public." & tableName.ToLower() & " WHERE voucher_no = '" & candidate.Replace("'", "''") & "' AND " & GetCompanyBranchFilter("") & " LIMIT 1")
+                    Dim existsTable As DataTable = obj_postgres.gettable("SELECT 1 FROM public." & tableName.ToLower() & " WHERE voucher_no = '" & candidate.Replace("'", "''") & "' AND " & GetCompanyBranchFilter("") & " LIMIT 1")
                     If existsTable IsNot Nothing AndAlso existsTable.Rows.Count > 0 Then
                         nextNo += 1
                         candidate = prefix & CStr(nextNo)
@@ -127,7 +127,7 @@ Partial Public Class foodCourt
                     End If
                 Loop
 
-                obj_posgress.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & CStr(nextNo) & " WHERE " & GetCompanyBranchFilter("") & " AND voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'; COMMIT;")
+                obj_postgres.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & CStr(nextNo) & " WHERE " & GetCompanyBranchFilter("") & " AND voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'; COMMIT;")
 
                 INV_ABR = prefix
                 ' CInt throws OverflowException once nextNo passes Int32.MaxValue. That is handled
@@ -159,8 +159,8 @@ Partial Public Class foodCourt
             obj.cmd.Parameters.AddWithValue("@inv_no1", new_number)
             obj.execon("update [voucher_type_master] set [voucher_no_start] = @inv_no1 where " & GetCompanyBranchFilter("") & " and voucher_name  = N'" & Replace(Parent_Voucher, "'", "''") & "'   ")
         Else
-            If obj_posgress Is Nothing Then obj_posgress = New Class_postgresqlConnection()
-            obj_posgress.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & CStr(new_number) & " WHERE " & GetCompanyBranchFilter("") & " and voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'")
+            If obj_postgres Is Nothing Then obj_postgres = New Class_postgresqlConnection()
+            obj_postgres.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & CStr(new_number) & " WHERE " & GetCompanyBranchFilter("") & " and voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'")
         End If
     End Sub
 

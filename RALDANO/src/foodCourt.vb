@@ -77,7 +77,7 @@ Partial Public Class foodCourt
     ''' before any constructor body runs.
     ''' </summary>
     Dim obj As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Public isVoucherNumberAllocated As Boolean
     ''' <summary>
     ''' Starts False and resets only when a new form instance is made.

@@ -137,7 +137,7 @@ Partial Public Class inventory_management
 
             End If
         Else
-            obj = obj_posgress
+            obj = obj_postgres
 
         End If
 

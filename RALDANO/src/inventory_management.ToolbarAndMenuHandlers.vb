@@ -8,7 +8,7 @@ Partial Public Class inventory_management
     Inherits System.Windows.Forms.Form
 
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim duty As New Class_dutyshift
     Dim columnVisibility As New Class_column_visibility
     Dim form_Open As New ClassFormOpen

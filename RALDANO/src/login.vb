@@ -42,7 +42,7 @@ Public Class login
     Private Shared ReadOnly _passwordVerificationCache As New Concurrent.ConcurrentDictionary(Of String, Boolean)()
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim duty As New Class_dutyshift
     Dim oskProcess As System.Diagnostics.Process
     Private Sub registration_data()
@@ -184,7 +184,7 @@ Public Class login
 
             Else
 
-                obj = obj_posgress
+                obj = obj_postgres
                 ' Set default theme and sound to avoid database dependency
                 theme_mode = "theme1"
                 beep_sounds_str = "no"

@@ -6,7 +6,7 @@ Public Class paymentType
     ''' </summary>
     Dim obj As Object
     Dim obj_sqlExpress As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
 
 
     Private UserId As String
@@ -79,7 +79,7 @@ Public Class paymentType
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj = obj_sqlExpress
         Else
-            obj = obj_posgress
+            obj = obj_postgres
         End If
         ' obj must be chosen before datafetch runs, since every query goes through it.
         themes()

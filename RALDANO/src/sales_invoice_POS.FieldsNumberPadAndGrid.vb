@@ -12,7 +12,7 @@ Partial Public Class sales_invoice_POS
     Dim isCalculatingTxt As Boolean = False
     Dim isLoadingData As Boolean = False
     Dim obj As New Class1
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim QRcode As String
     Public Shared saleprint As Boolean
     Dim isVoucherNumberAllocated As Boolean = False

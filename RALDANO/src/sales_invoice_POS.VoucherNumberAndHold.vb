@@ -95,7 +95,7 @@ SELECT @prefix AS voucher_prefix, @nextNo AS voucher_no_start, @candNo AS full_v
                 End If
             Else
                 ' Read next voucher_no_start to allocate
-                If obj_posgress Is Nothing Then obj_posgress = New Class_postgresqlConnection
+                If obj_postgres Is Nothing Then obj_postgres = New Class_postgresqlConnection
 
                 ' This BEGIN is closed only by the COMMIT appended to the final UPDATE below.
                 Dim allocateSqlPg As String = "
@@ -106,7 +106,7 @@ WHERE " + GetCompanyBranchFilter("") + " AND voucher_name = '" & Parent_Voucher.
 FOR UPDATE;
 "
 
-                Dim dtNext As DataTable = obj_posgress.gettable(allocateSqlPg)
+                Dim dtNext As DataTable = obj_postgres.gettable(allocateSqlPg)
                 Dim currPrefixPg As String = ""
                 Dim currStartPg As Long = 0
 
@@ -124,7 +124,7 @@ FOR UPDATE;
                 Dim tablePgLower As String = tblName.ToLower()
                 While True
                     Dim checkSql As String = "SELECT 1 FROM public." & tablePgLower & " WHERE voucher_no = '" & candidatePg.Replace("'", "''") & "' AND " + GetCompanyBranchFilter("") + " LIMIT 1"
-                    Dim dt As DataTable = obj_posgress.gettable(checkSql)
+                    Dim dt As DataTable = obj_postgres.gettable(checkSql)
                     If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                         nextNoPg = nextNoPg + 1
                         candidatePg = currPrefixPg & nextNoPg
@@ -133,7 +133,7 @@ FOR UPDATE;
                     End If
                 End While
 
-                obj_posgress.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & nextNoPg.ToString() & " WHERE " + GetCompanyBranchFilter("") + " AND voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'; COMMIT;")
+                obj_postgres.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & nextNoPg.ToString() & " WHERE " + GetCompanyBranchFilter("") + " AND voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'; COMMIT;")
 
                 INV_ABR = currPrefixPg
                 ' CInt throws OverflowException above Int32.MaxValue. That exception lands in the

@@ -6,7 +6,7 @@ Imports Npgsql
 Public Class shiftDuty
     Dim obj As Object
     Dim obj_sqlExpress As New Class1()
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     ''' <summary>
     ''' This value is kept across calls. parameters() clears it before each name lookup, so an
     ''' unmatched name leaves it empty.
@@ -76,7 +76,7 @@ Public Class shiftDuty
         If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
             obj = obj_sqlExpress
         Else
-            obj = obj_posgress
+            obj = obj_postgres
         End If
 
 

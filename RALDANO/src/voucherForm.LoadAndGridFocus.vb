@@ -56,8 +56,8 @@ Partial Public Class voucherForm
             If obj_sqlExpress Is Nothing Then obj_sqlExpress = New Class1
             obj = obj_sqlExpress
         Else
-            If obj_posgress Is Nothing Then obj_posgress = New Class_postgresqlConnection
-            obj = obj_posgress
+            If obj_postgres Is Nothing Then obj_postgres = New Class_postgresqlConnection
+            obj = obj_postgres
         End If
 
         ClassFormControls.ApplyDateFormat(entrydate, "date")

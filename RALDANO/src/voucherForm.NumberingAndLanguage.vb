@@ -187,7 +187,7 @@ FOR UPDATE;
 
                 ' voucher_no_start holds the last number issued. For example, prefix "INV" and
                 ' start 41 give the candidate INV42.
-                Dim dt As DataTable = obj_posgress.gettable(pscmd)
+                Dim dt As DataTable = obj_postgres.gettable(pscmd)
 
                 Dim prefix As String = ""
                 Dim startNo As Long = 0
@@ -202,7 +202,7 @@ FOR UPDATE;
 
                 ' Ensure candidate does not exist
                 While True
-                    Dim exists As DataTable = obj_posgress.gettable("SELECT 1 FROM public." & targetTable.ToLower() & " WHERE voucher_no = '" & candNo.Replace("'", "''") & "' AND company_name_id = " & Val(CompanyId) & " AND branch_name_id = " & Val(BranchId) & " LIMIT 1")
+                    Dim exists As DataTable = obj_postgres.gettable("SELECT 1 FROM public." & targetTable.ToLower() & " WHERE voucher_no = '" & candNo.Replace("'", "''") & "' AND company_name_id = " & Val(CompanyId) & " AND branch_name_id = " & Val(BranchId) & " LIMIT 1")
                     If exists IsNot Nothing AndAlso exists.Rows.Count > 0 Then
                         nextNo = nextNo + 1
                         candNo = prefix & nextNo
@@ -213,7 +213,7 @@ FOR UPDATE;
 
                 ' The issued number is stored back as the new start, so the next allocation begins
                 ' after it. A skipped-to number such as INV43 is stored as 43.
-                obj_posgress.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & nextNo & " WHERE company_name_id = " & Val(CompanyId) & " AND branch_name_id = " & Val(BranchId) & " AND voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'; COMMIT;")
+                obj_postgres.execon("UPDATE public.voucher_type_master SET voucher_no_start = " & nextNo & " WHERE company_name_id = " & Val(CompanyId) & " AND branch_name_id = " & Val(BranchId) & " AND voucher_name = '" & Parent_Voucher.Replace("'", "''") & "'; COMMIT;")
 
                 INV_ABR = prefix
                 new_number = nextNo

@@ -144,7 +144,7 @@ Partial Public Class voucherForm
         InitializeComponent()
     End Sub
 
-    Dim obj_posgress As New Class_postgresqlConnection
+    Dim obj_postgres As New Class_postgresqlConnection
     Dim isCalculatingTxt As Boolean = False
     Dim isLoadingData As Boolean = False
     Dim taxable_total_val As Decimal = 0.0D
