@@ -14,26 +14,7 @@ Public Class Barcode_print
     Dim obj As New Class1
     Dim p As Integer
     Public target_itemId As String = ""  ' إذا أردت جلب منتج محدد عند فتح الشاشة
-    Dim imgPath As String
-    Dim currency_symbol As Image
-    Dim comp_name_location As Integer = Nothing
-    Dim price_location As Integer = Nothing
-    Dim barcode_no_location As Integer = Nothing
-    Dim product_name_location As Integer = Nothing
-    Dim barcode_location As Decimal = Nothing
-    Dim comp_name_font As Integer = Nothing
-    Dim price_font As Integer = Nothing
-    Dim barcode_no_font As Integer = Nothing
-    Dim product_name_font As Integer = Nothing
-    Dim expire_location As Integer = Nothing
-    Dim expire_font As Integer = Nothing
-    Dim label_size_text As String
     Friend WithEvents printDoc As New System.Drawing.Printing.PrintDocument
-    Dim sf As New StringFormat()
-    Dim company_name_str As String
-    Dim company_name As String
-    Dim company_name_length_str As Decimal
-    Dim company_name_lang_str As String
 
     Public ReadOnly Property DataSharing() As String
         Get
