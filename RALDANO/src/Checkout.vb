@@ -16,7 +16,6 @@ Public Class Checkout
     Public client_ledger_id As String = ""
     Public voucherId As String = ""
     Dim paymentTableName As String
-    Dim parantGroup As String
     Dim journalentry As New ClassJournalEntries
     Dim cashTotal As Decimal = 0D
     Dim totalPaidExceptCredit As Decimal = 0D
