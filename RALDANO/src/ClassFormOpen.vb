@@ -1,9 +1,5 @@
 Public Class ClassFormOpen
 
-    Dim UserId As String
-    Dim UserName As String
-    Dim CompanyId As String
-    Dim BranchId As String
     ''' <summary>
     ''' These initializers read the session when the object is created, so a later language or
     ''' main-form change is not seen.
