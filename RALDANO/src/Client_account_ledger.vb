@@ -45,8 +45,6 @@ Partial Public Class Client_account_ledger
     ''' </summary>
     Friend MainFormShared As System.Windows.Forms.Form
 
-    Private CrTables As Tables
-    Private CrTable As Table
 
 
 End Class
