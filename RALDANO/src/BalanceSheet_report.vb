@@ -10,9 +10,6 @@ Public Class BalanceSheet_report
     ''' 0 means no financial year; the queries then send NULL.
     ''' </summary>
     Dim FinancialYearId As Integer = 0
-    Private FyStartDate As Date = Date.MinValue
-    Private FyEndDate As Date = Date.MinValue
-    Private FyIsClosed As Boolean = False
     Private FyLabel As String = ""
     Private lastLoadError As Exception = Nothing
 
