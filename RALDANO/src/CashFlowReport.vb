@@ -11,9 +11,6 @@ Public Class CashFlowReport
     Dim CompanyId As String
     Dim BranchId As String
     Dim FinancialYearId As Integer = 0
-    Dim FyStartDate As Date = Date.MinValue
-    Dim FyEndDate As Date = Date.MinValue
-    Dim FyIsClosed As Boolean = False
     Dim FyLabel As String = ""
     Dim cashFlowLoadError As Exception = Nothing
 
