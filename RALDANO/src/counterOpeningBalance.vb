@@ -49,10 +49,6 @@ Partial Public Class counterOpeningBalance
     ''' </summary>
     Dim obj As Object
     Dim reciept_ptr_str As String
-    ''' <summary>
-    ''' In VB.NET one As clause types every name in the list, so date1 and date2 are both Date.
-    ''' </summary>
-    Dim date1, date2 As Date
 
     Dim UserId As String
     Dim UserName As String
