@@ -76,15 +76,6 @@ Partial Public Class customer_services
     ''' unless integer overflow checks are turned off for the project.
     ''' </summary>
     Private ITEM_No1 As Integer
-    Private tech_name_string As String
-    Private tech_name_string1 As String
-    ''' <summary>
-    ''' Both start as Nothing. Passing Nothing as the format provider to ToString or Parse falls
-    ''' back to the current thread culture, so results then depend on the machine's regional
-    ''' settings.
-    ''' </summary>
-    Private ar_cultur As CultureInfo
-    Private en_cultur As CultureInfo
     Private item_no_str As String
     Private access_item_no_str As String
     Private ticket_no_str As String
