@@ -3,7 +3,6 @@ Public Class ClassJournalEntries
     Dim obj As Class1
 
     Dim financialYear, InvoiceTableName, paymentTableName As String
-    Dim DebitAmount, CreditAmount As Decimal
 
     Public ReadOnly Property DataSharing As String
         Get
@@ -41,7 +40,6 @@ Public Class ClassJournalEntries
 
     Dim narration_str As String = ""
 
-    Dim tax_type As String = "Item"
     Dim voucherLedger As String = ""
     Dim clientLedger As String
     Dim inputTax As String = ""
@@ -60,14 +58,6 @@ Public Class ClassJournalEntries
 
     Dim journalCreditLedgerName2 As String = ""
     'Tax variables Ends
-    'payment 2 values
-    Dim payment_2_journalDebitLedgerName1 As String = ""
-
-    Dim payment_2_journalCreditLedgerName1 As String = ""
-
-    Dim payment_2_journalDebitLedgerName2 As String = ""
-
-    Dim payment_2_journalCreditLedgerName2 As String = ""
 
     'Discount variables
     Dim journalDiscountDebit1 As String = ""
@@ -82,9 +72,6 @@ Public Class ClassJournalEntries
     'Tax variables
     Dim journalTaxDebit1 As String = ""
     Dim journalTaxCredit1 As String = ""
-
-    Dim payment_2_journalTaxDebit1 As String = ""
-    Dim payment_2_journalTaxCredit1 As String = ""
     'Tax variables Ends
 
     Dim accountsModeDr As String = ""
@@ -114,9 +101,7 @@ Public Class ClassJournalEntries
     Dim payment_type_1_str As String = ""
     Dim ledgerName As String = ""
     'Discount variables
-    Dim sub_total, discount, discountFromNet, tax_amt, freight_amt, rounding_off, net_amt, net_payable, subTotalAmount, netPayableAmount As Decimal
-    'Payment_2 values
-    Dim payment_2_netPayableAmount As Decimal
+    Dim sub_total, discount, discountFromNet, tax_amt, freight_amt, rounding_off, net_amt, net_payable, netPayableAmount As Decimal
     Dim paid1, paidAmount1, tax_for_payment_1 As Decimal
 
     Dim AccountVoucherName As String
@@ -134,10 +119,10 @@ Public Class ClassJournalEntries
     Dim vat_cgst_amount As Decimal = 0
     Dim total_amount As Decimal = 0
 
-    Dim time_obj, time_obj_plus_1_sec, next_entry_time As Date
+    Dim next_entry_time As Date
 
 
-    Dim client_id, client_name As String
+    Dim client_id As String
     Dim payment_type_1_ledger, payment_type_Name As String
     Public Sub tableName_fetch(Parent_Voucher As String)
         Dim obj As New ClassTableNameData
