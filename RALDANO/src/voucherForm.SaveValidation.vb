@@ -126,12 +126,20 @@ Partial Public Class voucherForm
                 Dim strSQL As String = ""
 
                 'get active ledger id and other details for client validation
+                If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 strSQL = "
                   SELECT  a.id,[ledger_name] ,[ledger_name_ar]   ,[tax_no]   ,[cr_no]    ,c.[country],c.country_ar  ,d.[stateName]  ,d.stateName_ar    ,e.[cityName]  ,e.cityName_ar  ,[district],[district_ar] ,[StreetName], [StreetName_ar],[Additional_StreetName],[Additional_StreetName_ar]   ,[building_no]    ,[PlotIdentification]   ,[pincode]
                           FROM [account_ledger] A inner join [account_group]B on A.parent_group=B.Id left outer join [countryMaster]C on A.country=c.id left outer join [stateMaster]D on A.state=D.id  left outer join [cityMaster]E on A.cityName=E.id  
                  
                         where status='1' and B.[account_group_name]=N'" & ParentGroup & "'  and  " & GetCompanyBranchFilter("a") & "
                 "
+                Else
+                    ' The other server has no bracket quoting; its client_details_view gives the same columns.
+                    obj.cmd.Parameters.Clear()
+                    obj.cmd.Parameters.AddWithValue("@parentGroup", ParentGroup)
+                    obj.cmd.Parameters.AddWithValue("@companyId", CompanyId)
+                    strSQL = "SELECT id, ledger_name, ledger_name_ar, tax_no, cr_no, country, country_ar, ""stateName"", ""stateName_ar"", ""cityName"", ""cityName_ar"", district, district_ar, ""StreetName"", ""StreetName_ar"", ""Additional_StreetName"", ""Additional_StreetName_ar"", building_no, ""PlotIdentification"", pincode FROM client_details_view WHERE status = '1' AND account_group_name = @parentGroup AND CAST(company AS TEXT) = @companyId"
+                End If
 
                 ' Get the selected ledger from combobox
                 Dim selectedLedger As String = client_combobox.Text.Replace("'", "''")
@@ -153,6 +161,7 @@ Partial Public Class voucherForm
                 End If
 
                 obj.gettable(strSQL)
+                obj.cmd.Parameters.Clear()
 
 
                 ' If no active ledger under ParentGroup matches, tax_id is cleared and the client
