@@ -1,6 +1,7 @@
 Imports System.Text
 Imports BroadcastAr.Arabic.Reshaper
 Imports System.Net
+Imports Newtonsoft.Json.Linq
 
 
 ''' <summary>
@@ -18,10 +19,9 @@ Public Class ClassArabicTransilator
             Using wc As New WebClient()
                 wc.Encoding = Encoding.UTF8
                 Dim result As String = wc.DownloadString(url)
-                ' Only the text between the first two double quotes of the reply is returned.
-                Dim startIndex As Integer = result.IndexOf("""")
-                Dim endIndex As Integer = result.IndexOf("""", startIndex + 1)
-                Dim translatedText As String = result.Substring(startIndex + 1, endIndex - startIndex - 1)
+                ' The reply's first element holds one [translation, source, ...] entry per sentence,
+                ' and the translations of all entries are joined.
+                Dim translatedText As String = String.Concat(JArray.Parse(result)(0).Select(Function(s) s(0).ToString()))
                 Return translatedText
             End Using
         Catch ex As Exception
