@@ -696,8 +696,8 @@ Public Class BranchProfileForm
                 Me.Close()
             End If
         Else
-            ' INSERT new branch record
-            obj.execon("
+            ' INSERT new branch record; the new Id comes back from the same batch
+            obj.gettable("
                 INSERT INTO [branch_profile]
                 (
                     [branch_name_EN],
@@ -755,13 +755,11 @@ Public Class BranchProfileForm
                     @Lan_no,
                     @email,
                     @logo
-                )
+                ); SELECT SCOPE_IDENTITY();
             ")
 
-            ' SCOPE_IDENTITY is read by a separate query. If it yields DBNull,
-            ' currentBranchProfileId keeps its previous value and the session branch is left
-            ' unchanged.
-            obj.gettable("SELECT SCOPE_IDENTITY()")
+            ' If the insert returns no Id, currentBranchProfileId keeps its previous value and the
+            ' session branch is left unchanged.
             If obj.dt.Rows.Count > 0 AndAlso Not IsDBNull(obj.dt.Rows(0)(0)) Then
                 currentBranchProfileId = obj.dt.Rows(0)(0).ToString()
 

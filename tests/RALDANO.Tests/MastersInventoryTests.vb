@@ -401,6 +401,31 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub NewBranchSavedInASessionWithoutABranchBecomesTheSessionBranch()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM branch_profile WHERE branch_name_EN = 'East 9607'")
+                            ' a user whose company has no branch yet signs in with branch 0
+                            Class_sharedData.branch_id = 0
+                            Try
+                                Menu(im, "BranchProfileToolStripMenuItem")
+                                Dim bl = Opened(Of BranchListForm)()
+                                Using OnShown(Of BranchProfileForm)(Sub(bp)
+                                                                        Field(Of TextBox)(bp, "BranchTxtEN").Text = "East 9607"
+                                                                        Field(Of ComboBox)(bp, "cityname").Text = "Riyadh"
+                                                                        Click(bp, "savebtn")
+                                                                        If bp.Visible Then bp.Close()
+                                                                    End Sub)
+                                    Click(bl, "new_btn")
+                                End Using
+                                Assert.Equal(CInt(Scalar("SELECT Id FROM [branch_profile] WHERE branch_name_EN = 'East 9607'")), Class_sharedData.branch_id)
+                            Finally
+                                Class_sharedData.branch_id = 1
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ClientMergeMovesInvoicesToTheKeptCustomerAndDropsTheOther()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
