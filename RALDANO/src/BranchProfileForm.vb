@@ -152,11 +152,13 @@ Public Class BranchProfileForm
     End Sub
     Private Sub get_branch_info()
         Try
-            ' First try to load branch by specific BranchId (agar diya gaya ho)
+            ' First try to load branch by specific BranchId (agar diya gaya ho), only within this company
+            obj.cmd.Parameters.Clear()
+            obj.cmd.Parameters.AddWithValue("@company_name", Val(CompanyId))
             Dim query As String = "SELECT TOP (1000) [Id] ,[branch_name_EN] ,[branch_name_AR] ,[company_name] ,[General_EN] ,[General_AR] ,[country] ,[state] ,[cityName] ,[district] ,[district_ar] ,[StreetName] ,[StreetName_ar] ,[Additional_StreetName] ,[Additional_StreetName_ar] ,[CitySubdivisionName] ,[CitySubdivisionName_ar] ,[building_no] ,[PlotIdentification] ,[pincode] ,[tax_no] ,[CR_no] ,[license_no] ,[Mob_no] ,[Lan_no] ,[email] ,[logo] " &
-                              "FROM [branch_profile] WHERE [Id] = '" & BranchId & "'"
+                              "FROM [branch_profile] WHERE [Id] = '" & BranchId & "' AND [company_name] = @company_name"
             obj.gettable(query)
-            ' If the session branch id has no row, the lowest-Id branch of the company is shown
+            ' If the session branch id has no row in this company, the lowest-Id branch of the company is shown
             ' instead. The save then targets that row, because PopulateFields records its Id.
             If obj.dt.Rows.Count = 0 Then
                 ' Fallback: if no branch row (eg. custom BranchId missing), load first branch of this company

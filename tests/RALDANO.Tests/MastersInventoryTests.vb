@@ -426,6 +426,31 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub BranchProfileOfACompanyWithoutABranchLeavesAnotherCompanysBranchAlone()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Dim name = CStr(Scalar("SELECT branch_name_EN FROM [branch_profile] WHERE Id = 1"))
+                            ' a user of a second company that has no branch yet signs in with branch 0
+                            Class_sharedData.company_id = 2
+                            Class_sharedData.branch_id = 0
+                            Try
+                                Dim bp As New BranchProfileForm()
+                                Dialogs.Add(bp)
+                                bp.Show()
+                                Application.DoEvents()
+                                Field(Of TextBox)(bp, "BranchTxtEN").Text = "South 9608"
+                                Click(bp, "savebtn")
+                                bp.Close()
+                                Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [branch_profile] WHERE Id = 1 AND company_name = 1 AND branch_name_EN = N'" & name & "'")))
+                                Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [branch_profile] WHERE branch_name_EN = 'South 9608' AND company_name = 2")))
+                            Finally
+                                Class_sharedData.company_id = 1
+                                Class_sharedData.branch_id = 1
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ClientMergeMovesInvoicesToTheKeptCustomerAndDropsTheOther()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
