@@ -10,7 +10,8 @@ Public Class ClassDatabaseCredentials
 
     ''' <summary>
     ''' Database configuration loaded from ServerConfig.txt:
-    ''' ServerName=... and DatabaseName=... (or line 1: server name, line 2: database name)
+    ''' ServerName=... and DatabaseName=... (or line 1: server name, line 2: database name),
+    ''' and SupportPassword=... for the support sign-in
     ''' Credentials are hardcoded below.
     ''' </summary>
     Private Shared _serverName As String = ""
@@ -54,6 +55,12 @@ Public Class ClassDatabaseCredentials
     ''' Sql user password for database connection
     ''' </summary>
     Public Shared DbPassword As String = "YOUR_DB_PASSWORD"
+
+    ''' <summary>
+    ''' Password of the support sign-in (SupportPassword= in ServerConfig.txt); left empty, that
+    ''' sign-in is off.
+    ''' </summary>
+    Public Shared SupportPassword As String = ""
 
     ''' <summary>
     ''' Tries SQL Login; if it fails, uses Windows Integrated Security.
@@ -182,6 +189,8 @@ Public Class ClassDatabaseCredentials
                         If Not String.IsNullOrEmpty(value) Then _serverName = value
                     ElseIf key = "databasename" OrElse key = "database" OrElse key = "dbname" Then
                         If Not String.IsNullOrEmpty(value) Then _databaseName = value
+                    ElseIf key = "supportpassword" Then
+                        If Not String.IsNullOrEmpty(value) Then SupportPassword = value
                     End If
                 End If
             Next

@@ -280,7 +280,7 @@ Public Class login
                 inventory_management.ToolStripStatusLabel3.Text = "superadmin"
                 inventory_management.TransactionDeleteToolStripMenuItem.Visible = True
                 Exit Sub
-            ElseIf usernametxt1.Text = "support" AndAlso PasswordText.Text = "<SUPPORT_PASSWORD>" Then
+            ElseIf usernametxt1.Text = "support" AndAlso ClassDatabaseCredentials.SupportPassword <> "" AndAlso PasswordText.Text = ClassDatabaseCredentials.SupportPassword Then
                 ShopTypeForm.Show()
                 Exit Sub
             End If

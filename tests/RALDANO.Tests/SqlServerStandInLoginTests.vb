@@ -58,4 +58,27 @@ Public Class SqlServerStandInLoginTests
             f.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SupportWithThePasswordSetInServerConfigOpensTheShopTypeScreen()
+        Dim config = Path.Combine(Application.StartupPath, "ServerConfig.txt")
+        Dim saved As String = If(File.Exists(config), File.ReadAllText(config), Nothing)
+        Try
+            File.WriteAllText(config, "SupportPassword=Help-2207")
+            ClassDatabaseCredentials.LoadConfig()
+        Finally
+            If saved Is Nothing Then File.Delete(config) Else File.WriteAllText(config, saved)
+        End Try
+        Dim captions As New List(Of String)
+        Dim f = SignIn("support", "Help-2207", captions)
+        Try
+            Assert.Contains(Application.OpenForms.OfType(Of ShopTypeForm)(), Function(s) s.Visible)
+            Assert.Null(Class_sharedData.MainForm)
+        Finally
+            For Each s In Application.OpenForms.OfType(Of ShopTypeForm)().ToList()
+                s.Dispose()
+            Next
+            f.Dispose()
+        End Try
+    End Sub
 End Class
