@@ -316,9 +316,12 @@ FROM FilteredData
     Private Sub LoadTransactionHeadercolumnPosition()
 
         If language = "AR" Then
+            margin_ledger = 780
             margin_voucherNo = 780
             margin_date = 695
+            margin_narration = 630
             margin_voucherType = 500
+            margin_particulars = 400
             margin_debitAmount = 180
             margin_creditAmount = 100
 

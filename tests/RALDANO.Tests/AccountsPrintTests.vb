@@ -52,6 +52,39 @@ Public Class AccountsPrintTests
     End Sub
 
     <Fact>
+    Public Sub LedgerReportPrintedInArabicHoldsTheParticularsOfItsEntries()
+        Dim shown As New List(Of String)
+        Dim since = DateTime.UtcNow.AddSeconds(-1)
+        Dim lang = Class_sharedData.Language
+        SignedIn("Restaurant", "theme1", shown, Sub(pf)
+                                          OfficeRentPaidInCash(pf, "64.25", "rent T9")
+
+                                          ' REPORTS > LEDGER REPORT for Office Rent, signed in in Arabic, previewed and printed from the preview
+                                          Class_sharedData.Language = "AR"
+                                          Try
+                                              Click(pf, "ReportsMainBtn")
+                                              Click(pf, "dynamicReportsBtn27")
+                                              Dim r = Screen(Of ReportLedger)()
+                                              Field(Of ComboBox)(r, "ledgercombobox").Text = "إيجار المكتب"
+                                              Using OnShown(Of PrintPreviewDialog)(Sub(ppd)
+                                                                                       Try
+                                                                                           PressPrint(ppd)
+                                                                                       Finally
+                                                                                           ppd.Close()
+                                                                                       End Try
+                                                                                   End Sub)
+                                                  Click(r, "searchBtn")
+                                              End Using
+                                              DisposeScreen(r)
+                                          Finally
+                                              Class_sharedData.Language = lang
+                                          End Try
+                                      End Sub)
+        ' the entry's row: its amount and the ledger on the other side, drawn within the page
+        Assert.Contains("Cash A/c", PrintedPdf(since, "64.25"))
+    End Sub
+
+    <Fact>
     Public Sub LedgerReportOfOneVoucherTypeKeepsItsTotals()
         Dim shown As New List(Of String)
         Dim rows As DataTable = Nothing
