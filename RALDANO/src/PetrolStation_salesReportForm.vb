@@ -396,6 +396,7 @@ Public Class PetrolStation_salesReportForm
         printObj.PumpId = GetComboInt(pumpCombo)
         printObj.FuelTypeId = GetComboInt(fuelTypeCombo)
         printObj.ClientId = GetComboInt(clientCombo)
+        printObj.UsernameId = GetComboInt(userCombo)
         ' The title is the selected combo text, which is the same in both languages.
         printObj.ReportTitle = If(reportTypeCombo.SelectedItem IsNot Nothing, reportTypeCombo.SelectedItem.ToString(), "Petrol Station Sales Report")
         printObj.Print(isPreview)

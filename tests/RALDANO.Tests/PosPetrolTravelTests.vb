@@ -247,6 +247,39 @@ Public Class PosPetrolTravelTests
     End Sub
 
     ''' <summary>
+    ''' A fuel sale by admin, then the sales report previewed for another user: the print finds none of
+    ''' admin's sales, as the grid shows none for that user.
+    ''' </summary>
+    <Fact>
+    Public Sub SalesReportPreviewedForAnotherUserLeavesOutTheAdminsSale()
+        Dim shown As New List(Of String)
+        Dim previewed As Boolean = False
+        UseTestDatabase()
+        Exec("DELETE FROM [user_master] WHERE [userID] = 81")
+        Exec("INSERT INTO [user_master] ([userID], [Username], [Password], [group_name], [status], [company], [branch]) VALUES (81, N'pump clerk', @p0, N'Standard', N'Yes', 1, 1)", user_master.Encrypt("Pump-81"))
+        Screens.SignedIn("Petrol Station", "theme1", shown, Sub(p)
+                                                             Dim tag = NewTag()
+                                                             FuelMasters(p, tag)
+                                                             Click(Field(Of Button)(p, "sales_main_btn"))
+                                                             Dim s = Opened(Of PetrolStation_FuelSaleForm)()
+                                                             SoldTenLitres(s, tag, False)
+                                                             s.Close()
+                                                             ' REPORTS > SALES REPORT for today, the user chosen is the clerk
+                                                             Dim r = Menu(Of PetrolStation_salesReportForm)(p, "reports_main_btn", "SALES REPORT")
+                                                             Field(Of ComboBox)(r, "userCombo").SelectedValue = 81
+                                                             Using OnShown(Of PrintPreviewDialog)(Sub(ppd)
+                                                                                                      previewed = True
+                                                                                                      ppd.Close()
+                                                                                                  End Sub)
+                                                                 Click(Field(Of Button)(r, "previewbtn"))
+                                                             End Using
+                                                             r.Close()
+                                                         End Sub)
+        Assert.False(previewed)
+        Assert.Contains(shown, Function(m) m.Contains("No records found to display."))
+    End Sub
+
+    ''' <summary>
     ''' With the Receipt voucher type prefixed "RV", the cash received on a fuel sale is posted under RV and
     ''' the next receipt number, and the Receipt count moves on to that number for the next receipt.
     ''' </summary>
