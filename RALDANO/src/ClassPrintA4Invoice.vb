@@ -141,6 +141,13 @@ Public Class ClassPrintA4Invoice
                 End If
             Else
                 If language = "AR" Then
+                    If invoiceprint.TaxColumn_status = "No" And invoiceprint.DiscountColumn_status = "No" Then
+                        report.Load(Application.StartupPath & "\reports\invoiceTemplate\Invoice_AR_A4_LetterHead_3.rpt")
+                    ElseIf invoiceprint.TaxColumn_status = "Yes" And invoiceprint.DiscountColumn_status = "No" Then
+                        report.Load(Application.StartupPath & "\reports\invoiceTemplate\Invoice_AR_A4_LetterHead_2.rpt")
+                    ElseIf invoiceprint.TaxColumn_status = "Yes" And invoiceprint.DiscountColumn_status = "Yes" Then
+                        report.Load(Application.StartupPath & "\reports\invoiceTemplate\Invoice_AR_A4_LetterHead_1.rpt")
+                    End If
                 Else
                     If invoiceprint.TaxColumn_status = "No" And invoiceprint.DiscountColumn_status = "No" Then
                         report.Load(Application.StartupPath & "\reports\invoiceTemplate\Invoice_EN_A4_LetterHead_3.rpt")

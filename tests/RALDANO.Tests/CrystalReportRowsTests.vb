@@ -39,6 +39,29 @@ Public Class CrystalReportRowsTests
         Assert.DoesNotContain("57.50", text)
     End Sub
 
+    <Theory>
+    <InlineData("Sales Invoice", "Invoice_AR_A4_LetterHead_3.rpt")>
+    Public Sub A4VoucherInArabicOnLetterheadIsExportedFromItsTemplate(voucher As String, template As String)
+        Dim shown As New List(Of String)
+        UseTestDatabase()
+        Class_sharedData.company_id = 1 : Class_sharedData.branch_id = 1
+        Dim pdf = Path.Combine(Application.StartupPath, "invoice", voucher & "-LH-7.pdf")
+        Directory.CreateDirectory(Path.GetDirectoryName(pdf))
+        File.Delete(pdf)
+        ' the voucher's print settings, as the invoice format screen keeps them: printed on letterhead
+        Exec("UPDATE [invoicePrintFields] SET [require] = 'Yes' WHERE [fields_en] = 'Header Format With Letterhead' AND [voucher_name] = (SELECT [id] FROM [voucher_type_master] WHERE [voucher_name] = @p0)", voucher)
+        Try
+            Using AnswerMessageBoxes(shown)
+                Dim a4 As New ClassPrintA4Invoice() With {.language = "AR", .Parent_Voucher = voucher, .VoucherNo = "LH-7", .PrintMode = "Pdf"}
+                a4.A4_InvoicePrint()
+            End Using
+        Finally
+            Exec("UPDATE [invoicePrintFields] SET [require] = 'No' WHERE [fields_en] = 'Header Format With Letterhead' AND [voucher_name] = (SELECT [id] FROM [voucher_type_master] WHERE [voucher_name] = @p0)", voucher)
+        End Try
+        Assert.Empty(shown)
+        Assert.Contains(template, PdfText(pdf))
+    End Sub
+
     <Fact>
     Public Sub BelowMinimumStockReportListsOnlyTheItemsBelowTheirMinimum()
         Dim shown As New List(Of String)
