@@ -114,6 +114,7 @@ Public Class ClassPrintA4Invoice
                 End If
             Else
                 If language = "AR" Then
+                    report.Load(Application.StartupPath & "\reports\invoiceTemplate\Invoice_AR_A4_LetterHead_4.rpt")
                 Else
                     report.Load(Application.StartupPath & "\reports\invoiceTemplate\Invoice_EN_A4_LetterHead_4.rpt")
                 End If

@@ -41,6 +41,7 @@ Public Class CrystalReportRowsTests
 
     <Theory>
     <InlineData("Sales Invoice", "Invoice_AR_A4_LetterHead_3.rpt")>
+    <InlineData("Delivery Challan", "Invoice_AR_A4_LetterHead_4.rpt")>
     Public Sub A4VoucherInArabicOnLetterheadIsExportedFromItsTemplate(voucher As String, template As String)
         Dim shown As New List(Of String)
         UseTestDatabase()
