@@ -245,12 +245,19 @@ Public Class ReportAccountVoucher
                     crystalformula = crystalformula & " and {account_ledger.ledger_name} = '" & ledgercombobox.Text.Replace("'", "''") & "' "
                 End If
             End If
-            ' This compares against ledger_name, which the payment type combo lists in both languages.
+            ' The cash or bank ledger is the opposite ledger of the party and expense rows, so it is
+            ' matched by its id against the voucher's opposit_ledger_name. It is looked up by
+            ' ledger_name, which the payment type combo lists in both languages.
             If payment_type.Text <> "" Then
+                obj.cmd.Parameters.Clear()
+                obj.cmd.Parameters.AddWithValue("@paymentLedger", payment_type.Text)
+                obj.gettable("SELECT [id] FROM [account_ledger] WHERE [ledger_name] = @paymentLedger and " & GetCompanyBranchFilter(""))
+                obj.cmd.Parameters.Clear()
+                Dim paymentLedgerId As Integer = If(obj.dt.Rows.Count > 0, CInt(obj.dt.Rows(0)(0)), 0)
                 If language = "AR" Then
-                    crystalformula = crystalformula & " and {account_ledger.ledger_name} = '" & payment_type.Text.Replace("'", "''") & "' "
+                    crystalformula = crystalformula & " and {" & If(ParentVoucher = "Receipt", "receipt_voucher", "payments_voucher") & ".opposit_ledger_name} = " & paymentLedgerId & " "
                 Else
-                    crystalformula = crystalformula & " and {account_ledger.ledger_name} = '" & payment_type.Text.Replace("'", "''") & "' "
+                    crystalformula = crystalformula & " and {" & If(ParentVoucher = "Receipt", "receipt_voucher", "payments_voucher") & ".opposit_ledger_name} = " & paymentLedgerId & " "
                 End If
             End If
             If username_txt.Text <> "" Then

@@ -131,6 +131,27 @@ Public Class AccountsAndReportsTests
     End Sub
 
     <Fact>
+    Public Sub ReceiptReportOfACustomerPaidInCashListsItsCashReceipts()
+        Dim im = SignIn()
+        Dim customer = NewCustomer(im, "Cash Report Customer")
+        PostVoucher(im, "Receipt", customer, "Cash A/c", "318.40")
+        Dim cash = CInt(Scalar("SELECT id FROM account_ledger WHERE ledger_name = 'Cash A/c'"))
+
+        ' FINANCIAL REPORTS > RECEIPT REPORT for today, the customer and the cash account chosen
+        Menu(im, "ReceiptReportToolStripMenuItem")
+        Dim r = Screen(Of ReportAccountVoucher)()
+        Field(Of ComboBox)(r, "ledgercombobox").Text = "Cash Report Customer"
+        Field(Of ComboBox)(r, "payment_type").Text = "Cash A/c"
+        Click(r, "searchBtn")
+        Dim rows = CType(AllControls(Field(Of CrystalReportViewer)(Screen(Of report)(), "CrystalReportViewer1")).OfType(Of DataGridView)().Single().DataSource, DataTable).Rows.Cast(Of DataRow)()
+        Screen(Of report)().Close()
+        DisposeScreen(r)
+        ' the customer's receipt is listed, and every row listed was received into the cash account
+        Assert.Contains(rows, Function(x) CInt(x("ledger_name")) = customer AndAlso CDec(x("credit_amount")) = 318.4D)
+        Assert.All(rows, Sub(x) Assert.Equal(cash, CInt(x("opposit_ledger_name"))))
+    End Sub
+
+    <Fact>
     Public Sub CounterOpeningBalanceIsSavedAndShownAsTheOpenRegister()
         Dim im = SignIn()
         Dim obj As New Class1
