@@ -170,11 +170,12 @@ Public Class ReturnForm
    LEFT OUTER JOIN (
        SELECT 
            E.itemId,
-           E.qty,
+           SUM(E.qty) AS qty,
            D.[originalInvoice_no]
        FROM [Sales_Return] AS D
        INNER JOIN [Sales_transaction_return] AS E 
            ON D.voucher_no = E.voucher_no
+       GROUP BY E.itemId, D.[originalInvoice_no]
    ) AS SR 
        ON B.voucher_no = SR. [originalInvoice_no] 
        AND B.itemId = SR.itemId
@@ -311,9 +312,10 @@ Public Class ReturnForm
 
             ret_status.Visible = True
 
-            ' Rounding happens before the compare. For example, 99.996 with "0.00" becomes 100.00
-            ' and counts as fully returned against a net of 100.00.
-            Dim return_amt As Decimal = Format(Val(obj.dt.Rows(0)(0).ToString()), DecimalPoint)
+            ' The net amounts of all the invoice's returns are summed. Rounding happens before the
+            ' compare. For example, 99.996 with "0.00" becomes 100.00 and counts as fully returned
+            ' against a net of 100.00.
+            Dim return_amt As Decimal = Format(Val(obj.dt.Compute("SUM(net_amt)", "").ToString()), DecimalPoint)
             ' A return total at or above the invoice net locks both add-all and the grid. A
             ' smaller one locks only add-all, so single items can still be moved.
             If return_amt >= Val(grid_net_tot_txt.Text) Then

@@ -322,4 +322,40 @@ Public Class PosScreenTests
                         End Sub)
         Assert.Equal("Print", button)
     End Sub
+
+    <Fact>
+    Public Sub PosSaleReturnedInTwoPartsShowsItsLineOnceWithBothReturns()
+        Dim shown As New List(Of String)
+        Dim lines As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PT830", "40", "50")
+                            Dim p = Pos(im, "PT830", "PT830")
+                            Dim sold = Field(Of Control)(p, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(p, "savebtn").PerformClick()
+                            End Using
+                            ' one unit on each of two returns, by the line's "+" cell
+                            For i = 1 To 2
+                                Returned(im, sold, Sub(rf)
+                                                       Dim g = Field(Of DataGridView)(rf, "DataGridView2")
+                                                       g.CurrentCell = g.Rows(0).Cells(14)
+                                                       Raise(rf, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, 0))
+                                                   End Sub)
+                            Next
+                            ' the return form opened for the sale a third time
+                            Class_sharedData.ParentVoucher = "Credit Note"
+                            im.sales_POS_form_open()
+                            Dim r = Opened(Of sales_invoice_POS)()
+                            Field(Of TextBox)(r, "origin_invoice_no").Text = sold
+                            Using OnShown(Of ReturnForm)(Sub(rf)
+                                                             Dim g = Field(Of DataGridView)(rf, "DataGridView2")
+                                                             lines = String.Join("; ", g.Rows.Cast(Of DataGridViewRow)().Where(Function(x) Not x.IsNewRow).Select(Function(x) CStr(x.Cells(0).Value) & " sold " & Format(Val(x.Cells(4).Value), "0") & " returned " & Format(Val(x.Cells(13).Value), "0"))) & ", " & Field(Of Label)(rf, "ret_status").Text
+                                                             Field(Of Button)(rf, "OK").PerformClick()
+                                                         End Sub)
+                                Raise(r, "returnVoucherFindBtn_Click", EventArgs.Empty)
+                            End Using
+                            DisposeScreen(r)
+                        End Sub)
+        Assert.Equal("PT830 sold 2 returned 2, Fully Returned", lines)
+    End Sub
 End Class
