@@ -255,6 +255,15 @@ Public Class Stock_report
                 End If
             End If
 
+            If warehouse_button.Checked AndAlso warehouse.Text.Trim() <> "" Then
+                ' The report keeps each item's warehouse by its ID, so the chosen name is looked up.
+                obj.cmd.Parameters.Clear()
+                obj.cmd.Parameters.AddWithValue("@warehouse", warehouse.Text.Trim())
+                obj.gettable("SELECT [ID] FROM [warehouse_master] WHERE ([warehouseEN] = @warehouse OR [warehouseAR] = @warehouse) AND " & GetCompanyBranchFilter(""))
+                obj.cmd.Parameters.Clear()
+                If obj.dt.Rows.Count > 0 Then conditions.Add("{stock_rpt.warehouse}=" & obj.dt.Rows(0)(0).ToString())
+            End If
+
             If below_min_qty_check.Checked Then
                 ' Items with no minimum, or a minimum of 0, never count as low. The comparison is
                 ' inclusive: with min 5, a stock of 5 is listed and 6 is not.

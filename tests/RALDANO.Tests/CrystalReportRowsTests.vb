@@ -90,6 +90,34 @@ Public Class CrystalReportRowsTests
     End Sub
 
     <Fact>
+    Public Sub StockReportOfAWarehouseListsOnlyTheItemsKeptInIt()
+        Dim shown As New List(Of String)
+        Dim listed As String() = Nothing
+        SignedIn(shown, Sub(im)
+                            ' a warehouse of its own, and two items of one category of which only the first is kept in it, as the product master keeps them
+                            Exec("DELETE FROM [warehouse_master] WHERE [ID] = 9102")
+                            Exec("INSERT INTO [warehouse_master] ([ID], [warehouseEN], [warehouseAR], [status], [company], [branch]) VALUES (9102, 'SW Store', N'مخزن الأصناف', 1, 1, 1)")
+                            NewProduct(im, "SW100", "4", "5")
+                            NewProduct(im, "SW200", "4", "5")
+                            Exec("UPDATE [Product_master] SET [store] = 9102 WHERE [ProductId] = (SELECT [ProductId] FROM [product_items] WHERE [barcode] = 'SW100')")
+                            Exec("UPDATE [Product_master] SET [category] = (SELECT [category] FROM [Product_master] WHERE [ProductId] = (SELECT [ProductId] FROM [product_items] WHERE [barcode] = 'SW100')) WHERE [ProductId] = (SELECT [ProductId] FROM [product_items] WHERE [barcode] = 'SW200')")
+                            ' REPORTS > STOCK DETAILS, the category and the warehouse chosen
+                            Menu(im, "StockDetailsToolStripMenuItem")
+                            Dim s = Screen(Of Stock_report)()
+                            Dim cat = Field(Of ComboBox)(s, "category")
+                            cat.SelectedIndex = cat.FindStringExact("Cat SW100")
+                            Field(Of RadioButton)(s, "warehouse_button").Checked = True
+                            Dim box = Field(Of ComboBox)(s, "warehouse")
+                            box.SelectedIndex = box.FindStringExact("SW Store")
+                            Click(s, "searchBtn")
+                            Dim grid = Controls(Field(Of Control)(Screen(Of report)(), "CrystalReportViewer1")).OfType(Of DataGridView)().Single()
+                            listed = CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("barcode"))).OrderBy(Function(b) b).ToArray()
+                            DisposeScreen(s)
+                        End Sub)
+        Assert.Equal({"SW100"}, listed)
+    End Sub
+
+    <Fact>
     Public Sub GoodsTransferReportInArabicListsTheTransfersOfTheChosenWarehouse()
         Dim shown As New List(Of String)
         Dim listed As String() = Nothing
