@@ -163,12 +163,12 @@ Partial Public Class counterOpeningBalance
             Else
                 totalsalesReturnAmount.Text = "0.00"
             End If
-            ' Expected cash is opening plus cash sales minus cash returns. For example, 500 + 1200
-            ' - 200 = 1500. The opening balance comes from the control as it stands before it is
-            ' reloaded further down.
-            totalAmount.Text = Format(Val(openingBalanceAmount.Text) + Val(totalCashAmount.Text) - Val(totalsalesReturnAmount.Text), "0.00")
+            ' The total is cash sales minus cash returns, printed as "Sales After Return". For
+            ' example, 1200 - 200 = 1000. The closing balance adds the opening balance as the
+            ' control stands before it is reloaded further down, e.g. 500 + 1000 = 1500.
+            totalAmount.Text = Format(Val(totalCashAmount.Text) - Val(totalsalesReturnAmount.Text), "0.00")
             closingBalanceAmount.Text = Format(Val(openingBalanceAmount.Text) + Val(totalAmount.Text), "0.00")
-            ' The difference is only recalculated when expected cash is positive; otherwise the
+            ' The difference is only recalculated when that total is positive; otherwise the
             ' label keeps its previous text.
             If Val(totalAmount.Text) > 0 Then
                 differenceAmount.Text = Format(Val(cashInCounter.Text) - Val(totalAmount.Text), "0.00")

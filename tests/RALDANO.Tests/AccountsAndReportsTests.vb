@@ -177,6 +177,28 @@ Public Class AccountsAndReportsTests
     End Sub
 
     <Fact>
+    Public Sub CounterRegisterReloadedWithItsOpeningBalanceCountsItOnce()
+        Dim im = SignIn()
+        Dim obj As New Class1
+        obj.execon("DELETE FROM cashier_register")
+        Menu(im, "CounterRegisterToolStripMenuItem")
+        Dim c = Screen(Of counterOpeningBalance)()
+        Dim tabs = Field(Of TabControl)(c, "TabControl1")
+        Using AnswerMessageBoxes(New List(Of String), DialogResult.OK)
+            tabs.SelectedIndex = 1
+            Field(Of TextBox)(c, "openingAmount").Text = "750"
+            Click(c, "saveOpeningBalanceBtn")
+        End Using
+        ' the register tab, then the opening balance tab, each reload the shift with its opening balance of 750
+        tabs.SelectedIndex = 0
+        tabs.SelectedIndex = 1
+        Dim sales = Val(Field(Of Control)(c, "totalCashAmount").Text) - Val(Field(Of Control)(c, "totalsalesReturnAmount").Text)
+        Assert.Equal(Format(sales, "0.00") & " " & Format(750 + sales, "0.00"), Field(Of Control)(c, "totalAmount").Text & " " & Field(Of Control)(c, "closingBalanceAmount").Text)
+        DisposeScreen(c)
+        obj.execon("DELETE FROM cashier_register")
+    End Sub
+
+    <Fact>
     Public Sub DueReportShowsTheCustomersOpenBalanceFromItsProcedure()
         Dim im = SignIn()
         Dim customer = NewCustomer(im, "Due Customer")
