@@ -292,9 +292,9 @@ Partial Public Class PetrolStation_FuelSaleForm
 
             Dim subTotal As Decimal = Math.Round(quantity * unitPriceWithoutTax, 2)
             Dim grossAmt As Decimal = subTotal
-            ' Only vatPct is applied here. Example: 10 litres at 2.000 with 5% gives 20.00 + 1.00
-            ' = 21.00.
-            Dim taxVal As Decimal = Math.Round(grossAmt * (vatPct / 100D), 2)
+            ' The same tax as the shown rate: vatPct, plus SGST, IGST and cess in India. Example:
+            ' 10 litres at 2.000 with 5% gives 20.00 + 1.00 = 21.00.
+            Dim taxVal As Decimal = Math.Round(grossAmt * ((vatPct + If(IsIndia(), sgstPct + igstPct + cessPct, 0D)) / 100D), 2)
 
             Dim netAmt As Decimal = Math.Round(grossAmt + taxVal, 2)
 
@@ -324,13 +324,14 @@ Partial Public Class PetrolStation_FuelSaleForm
                 netAmt = 0D
             End If
 
-            ' Quantity divides by the tax-inclusive rate shown to the cashier, but the gross is
-            ' backed out with vatPct only. Example: net 21.00, rate 2.100 → 10.000 litres; with 5%
+            ' Quantity divides by the tax-inclusive rate shown to the cashier, and the gross is
+            ' backed out with the same tax. Example: net 21.00, rate 2.100 → 10.000 litres; with 5%
             ' VAT the gross is 21.00 / 1.05 = 20.00.
             Dim rateWithTax As Decimal = GetRateWithTax(currentUnitPriceWithoutTax)
             ' A zero rate (no fuel selected) gives 0 litres rather than dividing by zero.
             Dim quantity As Decimal = If(rateWithTax > 0D, Math.Round(netAmt / rateWithTax, 3), 0D)
-            Dim grossAmt As Decimal = If(vatPct > 0D, Math.Round(netAmt / (1D + (vatPct / 100D)), 2), Math.Round(netAmt, 2))
+            Dim totalTaxPct As Decimal = vatPct + If(IsIndia(), sgstPct + igstPct + cessPct, 0D)
+            Dim grossAmt As Decimal = If(totalTaxPct > 0D, Math.Round(netAmt / (1D + (totalTaxPct / 100D)), 2), Math.Round(netAmt, 2))
             ' Tax is taken as the remainder, so gross plus tax always equals the entered net
             ' amount despite rounding.
             Dim taxVal As Decimal = Math.Round(netAmt - grossAmt, 2)

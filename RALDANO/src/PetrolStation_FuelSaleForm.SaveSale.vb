@@ -24,8 +24,8 @@ Partial Public Class PetrolStation_FuelSaleForm
             ' Val reads only the leading number and accepts only "." as the decimal point.
             ' "1,234.50" gives 1, and text with no number gives 0.
             Dim CGSTAmt As Decimal = CDec(Val(vat_lbl.Text))
-            ' Only VAT is stored, in vat_cgst_amount. The SGST, IGST and cess columns always
-            ' receive 0.
+            ' The whole tax shown (in India with SGST, IGST and cess) is stored in
+            ' vat_cgst_amount. The SGST, IGST and cess columns always receive 0.
             Dim SGSTAmt As Decimal = 0
             Dim IGSTAmt As Decimal = 0
             Dim CESSAmt As Decimal = 0

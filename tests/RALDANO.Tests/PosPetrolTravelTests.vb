@@ -389,6 +389,39 @@ Public Class PosPetrolTravelTests
     End Sub
 
     ''' <summary>
+    ''' In India, 10 L of a fuel with 15 % SGST beside its 15 % VAT are charged both taxes of the rate the sale
+    ''' screen shows, and that net amount typed back into the screen gives the same litres, amount and tax.
+    ''' </summary>
+    <Fact>
+    Public Sub IndianFuelSaleChargesEveryTaxOfTheShownRate()
+        Dim tag As String = Nothing, voucherNo As String = Nothing, reverse As String = Nothing
+        Dim country = Class_sharedData.company_country
+        Try
+            SignedIn("Petrol Station", "theme1", Sub(p)
+                                                     tag = NewTag()
+                                                     FuelMasters(p, tag)
+                                                     ' the SGST as the fuel type master keeps it for a company in India
+                                                     Exec("UPDATE [PetrolStation_FuelTypes] SET [sgst_tax_id] = (SELECT MIN([id]) FROM [tax_master] WHERE [tax_percentage] = 15) WHERE [FuelName] = @p0", "Diesel " & tag)
+                                                     Class_sharedData.company_country = "India"
+                                                     Click(Field(Of Button)(p, "sales_main_btn"))
+                                                     Dim s = Opened(Of PetrolStation_FuelSaleForm)()
+                                                     voucherNo = SoldTenLitres(s, tag, False)
+                                                     ' the net amount typed by the cashier on the next sale
+                                                     Click(ButtonCaptioned(Field(Of Control)(s, "FuelTypePanel"), "Diesel " & tag))
+                                                     Field(Of TextBox)(s, "netAmttxt").Text = "26.00"
+                                                     s.GetType().GetMethod("CalculateFromNetAmount", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(s, Nothing)
+                                                     reverse = Field(Of Control)(s, "unitPricetxt").Text & " " & Field(Of TextBox)(s, "qtytxt").Text & " " & Field(Of Control)(s, "amt_lbl").Text & " " & Field(Of Control)(s, "vat_lbl").Text
+                                                     s.Close()
+                                                 End Sub)
+        Finally
+            Class_sharedData.company_country = country
+        End Try
+        ' 10 L at 2.00 before tax (2.30 with its VAT) is 20.00, with 15 % VAT and 15 % SGST 6.00
+        Assert.Equal(26D, CDec(Scalar("SELECT [net_amt] FROM [PetrolStation_Sales] WHERE [voucher_no] = '" & voucherNo & "'")))
+        Assert.Equal("2.600 10.000 20.00 6.00", reverse)
+    End Sub
+
+    ''' <summary>
     ''' A ticket entered on the travel service invoice is saved under the invoice with the passenger and
     ''' the totals, and saving the invoice stores its QR code and exports it as PDF under the invoice number.
     ''' </summary>
