@@ -446,7 +446,7 @@ Public Class ReturnForm
             inner join sales_invoice C on a.voucher_no=c.voucher_no 
             inner join product_master_quick_search D on A.itemid=D.itemid
             where " + GetCompanyBranchFilter("c") + " 
-            union all select 0 as sales,qty as return_qty,D.barcode,c.voucher_no from sales_transaction_return A  
+            union all select 0 as sales,qty as return_qty,D.barcode,c.originalInvoice_no from sales_transaction_return A  
             inner join sales_return C on a.voucher_no=c.voucher_no 
             inner join product_master_quick_search D on A.itemid=D.itemid
             where " + GetCompanyBranchFilter("c") + ") as abcd    
@@ -715,7 +715,7 @@ Public Class ReturnForm
 
 
 
-            obj.gettable("select SUM(sales)-SUM([return_qty]),barcode,voucher_no FROM (select qty as sales,0 as return_qty,a.barcode,a.voucher_no from sales_transaction A inner join sales_invoice C on a.voucher_no=c.voucher_no where " + GetCompanyBranchFilter("c") + " union all select 0 as sales,qty as return_qty,a.barcode,c.voucher_no from sales_transaction_return A inner join sales_return C on a.voucher_no=c.voucher_no where " + GetCompanyBranchFilter("c") + ") as abcd where voucher_no= '" + SqlText(origin_voucherNo) + "' and barcode= '" + SqlText(DataGridView2.CurrentRow.Cells(0).Value) + "' group by barcode,voucher_no ")
+            obj.gettable("select SUM(sales)-SUM([return_qty]),barcode,voucher_no FROM (select qty as sales,0 as return_qty,D.barcode,a.voucher_no from sales_transaction A inner join sales_invoice C on a.voucher_no=c.voucher_no inner join product_master_quick_search D on A.itemid=D.itemid where " + GetCompanyBranchFilter("c") + " union all select 0 as sales,qty as return_qty,D.barcode,c.originalInvoice_no from sales_transaction_return A inner join sales_return C on a.voucher_no=c.voucher_no inner join product_master_quick_search D on A.itemid=D.itemid where " + GetCompanyBranchFilter("c") + ") as abcd where voucher_no= '" + SqlText(origin_voucherNo) + "' and barcode= '" + SqlText(DataGridView2.CurrentRow.Cells(0).Value) + "' group by barcode,voucher_no ")
 
             Dim uniqueitem_qty As Decimal
             Dim newQty As Decimal

@@ -358,4 +358,31 @@ Public Class PosScreenTests
                         End Sub)
         Assert.Equal("PT830 sold 2 returned 2, Fully Returned", lines)
     End Sub
+
+    <Fact>
+    Public Sub PosSaleReturnedInPartLeavesOnlyTheRestForTheNextReturn()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PT840", "40", "50")
+                            Dim p = Pos(im, "PT840", "PT840")
+                            Dim sold = Field(Of Control)(p, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(p, "savebtn").PerformClick()
+                            End Using
+                            Dim plus = Sub(rf As ReturnForm)
+                                           Dim g = Field(Of DataGridView)(rf, "DataGridView2")
+                                           g.CurrentCell = g.Rows(0).Cells(14)
+                                           Raise(rf, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, 0))
+                                       End Sub
+                            ' one of the two units returned, then the line's "+" cell clicked twice on the next return
+                            Returned(im, sold, plus)
+                            no = Returned(im, sold, Sub(rf)
+                                                        plus(rf)
+                                                        plus(rf)
+                                                    End Sub)
+                        End Sub)
+        Assert.Contains(shown, Function(m) m.EndsWith("Qty Exceeded"))
+        Assert.Equal(1D, CDec(Scalar("SELECT SUM([qty]) FROM [Sales_transaction_return] WHERE [voucher_no] = '" & no & "'")))
+    End Sub
 End Class

@@ -343,6 +343,40 @@ Public Class SalesAndMastersTests
     End Sub
 
     <Fact>
+    Public Sub SalesInvoiceReturnedInPartLeavesOnlyTheRestForTheNextReturn()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "SR410", "40", "50")
+                            ' a sale before it, so the invoice's number is not that of its first return
+                            Save(Voucher(im, "SalesInvoiceToolStripMenuItem", "SR410", Nothing))
+                            Dim s = Voucher(im, "SalesInvoiceToolStripMenuItem", "SR410", Nothing)
+                            Field(Of TextBox)(s, "barcode_txt").Text = "SR410"
+                            Raise(s, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Dim sold = Save(s)
+                            ' one of the two units returned, then the line's "+" cell clicked twice on the next return
+                            For Each clicks In {1, 2}
+                                Menu(im, "PurchaseInvoiceToolStripMenuItem")   ' the Sales Return menu
+                                Dim v = Opened(Of voucherForm)()
+                                Field(Of TextBox)(v, "origin_invoice_no").Text = sold
+                                Using OnShown(Of ReturnForm)(Sub(r)
+                                                                 Dim g = Field(Of DataGridView)(r, "DataGridView2")
+                                                                 For i = 1 To clicks
+                                                                     g.CurrentCell = g.Rows(0).Cells(14)
+                                                                     Raise(r, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, 0))
+                                                                 Next
+                                                                 Field(Of Button)(r, "OK").PerformClick()
+                                                             End Sub)
+                                    Field(Of Button)(v, "returnVoucherFindBtn").PerformClick()
+                                End Using
+                                no = Save(v)
+                            Next
+                        End Sub)
+        Assert.Contains(shown, Function(m) m.EndsWith("Qty Exceeded"))
+        Assert.Equal(1D, CDec(Scalar("SELECT SUM([qty]) FROM [Sales_transaction_return] WHERE [voucher_no] = '" & no & "'")))
+    End Sub
+
+    <Fact>
     Public Sub OpeningStockIsShownByTheStockStatusScreen()
         Dim shown As New List(Of String)
         Dim row As DataGridViewRow = Nothing
