@@ -215,8 +215,13 @@ Public Class staff_master
             obj.gettable("SELECT staff_id FROM [staff_master] WHERE staff_id='" & Replace(staff_id_txt.Text, "'", "''") & "'")
             If obj.dt.Rows.Count > 0 Then
                 If MsgBox(inventory_management.save_msg, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
+                    ' The delete and save's inserts share one transaction, so a failed insert
+                    ' leaves the old record.
+                    obj.cmd.Transaction = obj.getconn().BeginTransaction()
                     obj.execon("delete [staff_master] WHERE staff_id='" & Replace(staff_id_txt.Text, "'", "''") & "'")
                     Call save()
+                    obj.cmd.Transaction.Commit()
+                    obj.cmd.Transaction = Nothing
                     Call clear()
                     staff_id_txt.Text = ""
                     Me.ActiveControl = staff_id_txt
@@ -232,6 +237,7 @@ Public Class staff_master
             End If
             staff_data_fetch()
         Catch ex As Exception
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

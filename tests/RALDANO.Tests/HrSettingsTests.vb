@@ -227,6 +227,38 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub StaffUpdateWhoseUserIsGoneKeepsTheStoredStaff()
+        UseTestDatabase()
+        SignedInAs(1)
+        Exec("DELETE FROM [staff_master] WHERE [staff_id] = 'S-12'")
+        Exec("INSERT INTO [staff_master] ([staff_id], [first_name], [date_of_birth], [joining_date], [basic_salary], [overtime_mode], [overtime_rate]) VALUES ('S-12', N'Khalid', '1990-01-01', '2024-01-01', 2500, 'Fixed Per Hour', 20)")
+        ' the signed-in user was renamed elsewhere, so the insert of the edited staff fails
+        Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+        Dim user = label.Text
+        label.Text = "hr_clerk_renamed"
+        Dim captions As New List(Of String)
+        Dim f As New staff_master()
+        Try
+            Using AnswerMessageBoxes(captions, DialogResult.OK)
+                f.Show()
+                Field(Of TextBox)(f, "staff_id_txt").Text = "S-12"
+                PressEnter(Field(Of TextBox)(f, "staff_id_txt"))
+                Field(Of TextBox)(f, "first_name_txt").Text = "Khalid Omar"
+                Field(Of Button)(f, "savebtn").PerformClick()
+                Assert.Contains(captions, Function(c) c.StartsWith("Connection Error"))
+                Assert.Equal("Khalid", Convert.ToString(Scalar("SELECT [first_name] FROM [staff_master] WHERE [staff_id] = 'S-12'")))
+                ' saved again once the user is found
+                label.Text = "admin"
+                Field(Of Button)(f, "savebtn").PerformClick()
+            End Using
+        Finally
+            label.Text = user
+            DisposeScreen(f)
+        End Try
+        Assert.Equal("Khalid Omar", Convert.ToString(Scalar("SELECT [first_name] FROM [staff_master] WHERE [staff_id] = 'S-12'")))
+    End Sub
+
+    <Fact>
     Public Sub StaffSalarySlipHistorySearchesUnderAMonthFirstCultureWithTheStaffIdHeader()
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
