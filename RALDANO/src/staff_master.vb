@@ -118,7 +118,7 @@ Public Class staff_master
             End If
             obj.cmd.Parameters.AddWithValue("@dateof_entry", DateTime.Now)
             obj.cmd.Parameters.AddWithValue("@overtime_mode", overtime_cal_comb.Text)
-            obj.cmd.Parameters.AddWithValue("@overtime_calc", over_time_txt.Text)
+            obj.cmd.Parameters.AddWithValue("@overtime_calc", If(over_time_txt.Text = "", "0", over_time_txt.Text))
             obj.cmd.Parameters.AddWithValue("@login_id", login_id_txt.Text)
             Dim res As String = obj.execon("insert into [staff_master] values (@staff_id,@first_name,@second_name,@last_name,@place,@post,@district,@state,@country,@gender, @dateof_birth,@mobile,@email,@basic_salary,@hra,@food_a,@transportation,@commission,@joining_date,@designation,@id1,@id2,@id3,@image,@user,@dateof_entry,@overtime_mode,@overtime_calc,@login_id)")
             ' execon returns the error text instead of throwing.

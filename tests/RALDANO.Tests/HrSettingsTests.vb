@@ -259,6 +259,31 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub StaffWithoutAnOvertimeRateIsSaved()
+        UseTestDatabase()
+        SignedInAs(1)
+        Exec("DELETE FROM [staff_master] WHERE [staff_id] = 'S-13'")
+        Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+        Dim user = label.Text
+        label.Text = "admin"
+        Dim captions As New List(Of String)
+        Dim f As New staff_master()
+        Try
+            Using AnswerMessageBoxes(captions, DialogResult.OK)
+                f.Show()
+                Field(Of TextBox)(f, "staff_id_txt").Text = "S-13"
+                Field(Of TextBox)(f, "first_name_txt").Text = "Salem"
+                Field(Of Button)(f, "savebtn").PerformClick()
+            End Using
+            Assert.DoesNotContain(captions, Function(c) c.StartsWith("Connection Error"))
+        Finally
+            label.Text = user
+            DisposeScreen(f)
+        End Try
+        Assert.Equal("Salem", Convert.ToString(Scalar("SELECT [first_name] FROM [staff_master] WHERE [staff_id] = 'S-13'")))
+    End Sub
+
+    <Fact>
     Public Sub StaffSalarySlipHistorySearchesUnderAMonthFirstCultureWithTheStaffIdHeader()
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
