@@ -149,7 +149,9 @@ Public Class staff_master
         Dim SN As Integer = New Integer()
         SN = 0
         obj.gettable("SELECT max(SN) FROM [staff_salary_details] WHERE staff_id='" & Replace(staff_id_txt.Text, "'", "''") & "'")
-        If obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
+        ' No row comes back when the query fails, as where staff_salary_details is missing; the
+        ' history insert below then fails without stopping the staff save.
+        If obj.dt.Rows.Count = 0 OrElse obj.dt.Rows(0)(0).ToString = DBNull.Value.ToString Then
             SN = 1
 
         Else

@@ -284,6 +284,37 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub StaffWithASalaryIsSavedAndItsSalaryChanged()
+        UseTestDatabase()
+        SignedInAs(1)
+        Exec("DELETE FROM [staff_master] WHERE [staff_id] = 'S-14'")
+        Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+        Dim user = label.Text
+        label.Text = "admin"
+        Dim captions As New List(Of String)
+        Dim f As New staff_master()
+        Try
+            Using AnswerMessageBoxes(captions, DialogResult.OK)
+                f.Show()
+                Field(Of TextBox)(f, "staff_id_txt").Text = "S-14"
+                Field(Of TextBox)(f, "first_name_txt").Text = "Nasser"
+                Field(Of TextBox)(f, "basic_salary_txt").Text = "3000"
+                Field(Of Button)(f, "savebtn").PerformClick()
+                Assert.Equal(3000D, CDec(Scalar("SELECT [basic_salary] FROM [staff_master] WHERE [staff_id] = 'S-14'")))
+                Field(Of TextBox)(f, "staff_id_txt").Text = "S-14"
+                PressEnter(Field(Of TextBox)(f, "staff_id_txt"))
+                Field(Of TextBox)(f, "basic_salary_txt").Text = "3500"
+                Field(Of Button)(f, "savebtn").PerformClick()
+            End Using
+            Assert.DoesNotContain(captions, Function(c) c.StartsWith("Connection Error"))
+        Finally
+            label.Text = user
+            DisposeScreen(f)
+        End Try
+        Assert.Equal(3500D, CDec(Scalar("SELECT [basic_salary] FROM [staff_master] WHERE [staff_id] = 'S-14'")))
+    End Sub
+
+    <Fact>
     Public Sub StaffSalarySlipHistorySearchesUnderAMonthFirstCultureWithTheStaffIdHeader()
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
