@@ -219,6 +219,9 @@ Public Class Warehouse_transfer
 
                     obj.cmd.Parameters.Clear()
                     obj.cmd.Parameters.AddWithValue("@Trxnotxt", Trxnotxt.Text)
+                    ' The delete and save's inserts share one transaction, which save commits
+                    ' before the note is shown or rolls back when an insert fails.
+                    obj.cmd.Transaction = obj.getconn().BeginTransaction()
                     obj.execon("delete [Warehouse_stock] WHERE Transaction_no=@Trxnotxt")
 
                     save()
@@ -359,6 +362,7 @@ Public Class Warehouse_transfer
 
                 End If
             Next
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
             If Printcheck.Checked Or save_pdf_check.Checked Then
                 report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.Transaction_no}=" & Trxnotxt.Text & " "
 
@@ -368,6 +372,7 @@ Public Class Warehouse_transfer
             End If
         Catch ex As Exception
             save_failed = True
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

@@ -122,6 +122,43 @@ Public Class TransferViewsTests
     End Sub
 
     <Fact>
+    Public Sub GoodsTransferResavedWhileItsUserIsGoneKeepsTheTransfer()
+        Dim shown As New List(Of String)
+        Dim kept, resaved As Integer
+        SignedIn(shown, Sub(im)
+                            ProductInStock(im, "GT640", "10")
+                            NewClient(im, "CustomerMasterToolStripMenuItem", "Site Customer GR")
+                            Exec("DELETE FROM [Warehouse_stock] WHERE [Transaction_no] = 9201")
+                            Exec("INSERT INTO [Warehouse_stock] ([Transaction_no], [barcode], [date], [Qty], [From_warehouse], [status]) VALUES (9201, 'GT640', @p0, 3, 1, 'Open')", Date.Today)
+                            Menu(im, "GoodsTransferToolStripMenuItem")
+                            Dim gt = Opened(Of Warehouse_transfer)()
+                            ' the same number saved again with another qty after the signed-in user was renamed elsewhere
+                            Field(Of Control)(gt, "Trxnotxt").Text = "9201"
+                            Field(Of Control)(gt, "customercombo").Text = "Site Customer GR"
+                            Field(Of Control)(gt, "Barcodetxt").Text = "GT640"
+                            Raise(gt, "Barcodetxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Field(Of Control)(gt, "qtytxt").Text = "5"
+                            Raise(gt, "qtytxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+                            Dim user = label.Text
+                            label.Text = "admin renamed"
+                            Try
+                                Click(gt, "savebtn")
+                            Finally
+                                label.Text = user
+                            End Try
+                            kept = CInt(Scalar("SELECT COUNT(*) FROM [Warehouse_stock] WHERE [Transaction_no] = 9201 AND [barcode] = 'GT640' AND [Qty] = 3"))
+                            ' the grid kept after the failure saves once the user is found
+                            Click(gt, "savebtn")
+                            resaved = CInt(Scalar("SELECT ISNULL(SUM([Qty]), 0) FROM [Warehouse_stock] WHERE [Transaction_no] = 9201"))
+                            Exec("DELETE FROM [Warehouse_stock] WHERE [Transaction_no] = 9201")
+                        End Sub)
+        Assert.Contains(shown, Function(m) m.StartsWith("Connection Error"))
+        Assert.Equal(1, kept)
+        Assert.Equal(5, resaved)
+    End Sub
+
+    <Fact>
     Public Sub BillEntrySavesTheChosenSupplier()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
