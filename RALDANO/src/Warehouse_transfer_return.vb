@@ -149,6 +149,9 @@ Public Class Warehouse_transfer_return
                 If (MsgBox(inventory_management.save_msg, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok) Then
                     obj.cmd.Parameters.Clear()
                     obj.cmd.Parameters.AddWithValue("@Trxnotxt", Trxnotxt.Text)
+                    ' The delete and save's inserts share one transaction, which save commits or
+                    ' rolls back when an insert fails.
+                    obj.cmd.Transaction = obj.getconn().BeginTransaction()
                     obj.execon("delete [Warehouse_stock_return] WHERE Transaction_no=@Trxnotxt")
                 Else
                     Exit Sub
@@ -264,8 +267,10 @@ Public Class Warehouse_transfer_return
                 End If
 
             Next
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
         Catch ex As Exception
             save_failed = True
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
             MsgBox("Error: " + ex.Source + ": " + ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

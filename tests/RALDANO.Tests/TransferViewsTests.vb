@@ -159,6 +159,34 @@ Public Class TransferViewsTests
     End Sub
 
     <Fact>
+    Public Sub GoodsTransferReturnResavedWhileItsUserIsGoneKeepsTheReturn()
+        Dim shown As New List(Of String)
+        Dim kept As Integer
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM [Warehouse_stock_return] WHERE [Transaction_no] = 9202")
+                            Exec("INSERT INTO [Warehouse_stock_return] ([Transaction_no], [barcode], [date], [Qty], [status]) VALUES (9202, 'GR650', @p0, 2, 'Open')", Date.Today)
+                            Menu(im, "ToolStripButton13")
+                            Dim gr = Opened(Of Warehouse_transfer_return)()
+                            ' the same number saved again with another qty after the signed-in user was renamed elsewhere
+                            Field(Of Control)(gr, "Trxnotxt").Text = "9202"
+                            Field(Of DataGridView)(gr, "DataGridView1").Rows.Add("GR650", "Item GR650", "", "", "4")
+                            Field(Of Control)(gr, "item_count").Text = "1"
+                            Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+                            Dim user = label.Text
+                            label.Text = "admin renamed"
+                            Try
+                                Click(gr, "savebtn")
+                            Finally
+                                label.Text = user
+                            End Try
+                            kept = CInt(Scalar("SELECT COUNT(*) FROM [Warehouse_stock_return] WHERE [Transaction_no] = 9202 AND [barcode] = 'GR650' AND [Qty] = 2"))
+                            Exec("DELETE FROM [Warehouse_stock_return] WHERE [Transaction_no] = 9202")
+                        End Sub)
+        Assert.Contains(shown, Function(m) m.StartsWith("Connection Error"))
+        Assert.Equal(1, kept)
+    End Sub
+
+    <Fact>
     Public Sub BillEntrySavesTheChosenSupplier()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
