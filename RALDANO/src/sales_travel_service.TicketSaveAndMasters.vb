@@ -230,6 +230,9 @@ Partial Public Class sales_travel_service
                     ' @bill_no is still on the command from the lookup above, so the delete
                     ' removes only this passenger's line on this invoice.
                     obj.cmd.Parameters.AddWithValue("@passenger_id", existing_passenger_id)
+                    ' The delete and save's writes share one transaction, which save commits or
+                    ' rolls back when its insert fails.
+                    obj.cmd.Transaction = obj.getconn().BeginTransaction()
                     obj.execon("delete [sales_travel_agency] where Bill_no = @bill_no and  Passenger_id = @passenger_id")
                     ' Parameters are cleared so the delete's parameters do not carry into save().
                     obj.cmd.Parameters.Clear()

@@ -524,4 +524,30 @@ Public Class PosPetrolTravelTests
         Assert.Equal("065-TR3A", Scalar("SELECT [ticket_no] FROM [sales_travel_agency] WHERE [Bill_no] = '" & first & "'"))
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [sales_travel_agency] WHERE [ticket_no] = '065-TR3B'")))
     End Sub
+
+    ''' <summary>A passenger's ticket saved again on its invoice after the signed-in user was renamed elsewhere keeps the saved ticket.</summary>
+    <Fact>
+    Public Sub TicketUpdateThatFailsKeepsTheSavedTicket()
+        Dim inv As String = Nothing
+        SignedIn("Travels", "theme1", Sub(p)
+                                          Click(Field(Of Button)(p, "saleButton"))
+                                          Dim f = Opened(Of sales_travel_service)()
+                                          inv = Field(Of TextBox)(f, "invoicenotxt").Text
+                                          For Each t In {"065-TR4", "065-TR4X"}
+                                              Field(Of ComboBox)(f, "suppliercombo").Text = "Saudia TR4"
+                                              Field(Of ComboBox)(f, "travel_from_comb").Text = "RUH"
+                                              Field(Of ComboBox)(f, "travel_to_comb").Text = "JED"
+                                              Field(Of TextBox)(f, "ticket_no_txt").Text = t
+                                              Field(Of ComboBox)(f, "Passenger_name_txt").Text = "Khalid TR4"
+                                              For Each a In {"airline_gross_amt|400", "airlines_tax_amt|50", "service_amt_txt|100"}
+                                                  Typed(Field(Of TextBox)(f, a.Split("|"c)(0)), a.Split("|"c)(1))
+                                              Next
+                                              ' the passenger's line saved again after the signed-in user was renamed
+                                              If t.EndsWith("X") Then Field(Of Label)(f, "userlabel").Text = "admin renamed"
+                                              Click(Field(Of Button)(f, "save_btn"))
+                                          Next
+                                          f.Close()
+                                      End Sub)
+        Assert.Equal("065-TR4", Scalar("SELECT [ticket_no] FROM [sales_travel_agency] WHERE [Bill_no] = '" & inv & "'"))
+    End Sub
 End Class
