@@ -39,9 +39,9 @@ Partial Public Class Settings
             If existingTable IsNot Nothing AndAlso existingTable.Rows.Count > 0 Then
                 obj.execon("UPDATE [InvoiceSettings] SET [gratitude_message_en] = @gratitude_message_en, [gratitude_message_ar] = @gratitude_message_ar, [recordType] = @recordType, [username] = @username, [editeddate] = @editeddate WHERE " & GetCompanyBranchFilter(""))
             Else
-                ' With no row for this company and branch, the lowest-Id row of any company is
-                ' moved to this one; a new row is inserted only when the table is empty.
-                Dim firstSetting As DataTable = obj.gettable("SELECT TOP 1 [Id] FROM [InvoiceSettings] ORDER BY [Id] ASC")
+                ' Only a row of this company and branch is taken; the rows of other companies keep
+                ' their messages, and a new row is inserted for this one.
+                Dim firstSetting As DataTable = obj.gettable("SELECT TOP 1 [Id] FROM [InvoiceSettings] WHERE [company] = @company AND [branch] = @branch ORDER BY [Id] ASC")
                 If firstSetting IsNot Nothing AndAlso firstSetting.Rows.Count > 0 Then
                     Dim targetId As Int64 = Convert.ToInt64(firstSetting.Rows(0)("Id"))
                     obj.cmd.Parameters.AddWithValue("@id", targetId)

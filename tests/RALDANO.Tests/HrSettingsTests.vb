@@ -378,6 +378,30 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub InvoiceMessagesSavedForACompanyWithoutThemLeaveTheOtherCompanysMessages()
+        UseTestDatabase()
+        SignedInAs(1)
+        Exec("DELETE FROM [InvoiceSettings] WHERE [company] = 2")
+        Dim other As String = Convert.ToString(Scalar("SELECT [gratitude_message_en] FROM [InvoiceSettings] WHERE [company] = 1 AND [branch] = 1"))
+        ' the messages of a second company, which has no row yet
+        Class_sharedData.company_id = 2
+        Dim f As New Settings()
+        Try
+            Using AnswerMessageBoxes(New List(Of String), DialogResult.OK)
+                f.Show()
+                Field(Of TextBox)(f, "gratitude_message_en_txt").Text = "Thank you, company two"
+                GetType(Settings).GetMethod("SaveOrUpdateInvoiceSettings", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)
+            End Using
+        Finally
+            DisposeScreen(f)
+            Class_sharedData.company_id = 1
+        End Try
+        Assert.Equal(other, Convert.ToString(Scalar("SELECT [gratitude_message_en] FROM [InvoiceSettings] WHERE [company] = 1 AND [branch] = 1")))
+        Assert.Equal("Thank you, company two", Convert.ToString(Scalar("SELECT [gratitude_message_en] FROM [InvoiceSettings] WHERE [company] = 2")))
+        Exec("DELETE FROM [InvoiceSettings] WHERE [company] = 2")
+    End Sub
+
+    <Fact>
     Public Sub SettingsOpenOnAComputerThatHasNoComputerSettingsRow()
         UseTestDatabase()
         SignedInAs(1)
