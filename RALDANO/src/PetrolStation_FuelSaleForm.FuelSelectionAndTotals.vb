@@ -152,9 +152,13 @@ Partial Public Class PetrolStation_FuelSaleForm
         End If
     End Sub
 
-    Private Function GetRateWithTax(ByVal rateWithoutTax As Decimal) As Decimal
+    Private Function GetTotalTaxPercent() As Decimal
         ' SGST, IGST and cess are added only when IsIndia() is true; VAT always applies.
-        Dim totalTaxPercent As Decimal = vatPct + (If(IsIndia(), sgstPct + igstPct + cessPct, 0D))
+        Return vatPct + (If(IsIndia(), sgstPct + igstPct + cessPct, 0D))
+    End Function
+
+    Private Function GetRateWithTax(ByVal rateWithoutTax As Decimal) As Decimal
+        Dim totalTaxPercent As Decimal = GetTotalTaxPercent()
         If totalTaxPercent <= 0D OrElse rateWithoutTax <= 0D Then
             Return Math.Round(rateWithoutTax, 3)
         End If
@@ -294,7 +298,7 @@ Partial Public Class PetrolStation_FuelSaleForm
             Dim grossAmt As Decimal = subTotal
             ' The same tax as the shown rate: vatPct, plus SGST, IGST and cess in India. Example:
             ' 10 litres at 2.000 with 5% gives 20.00 + 1.00 = 21.00.
-            Dim taxVal As Decimal = Math.Round(grossAmt * ((vatPct + If(IsIndia(), sgstPct + igstPct + cessPct, 0D)) / 100D), 2)
+            Dim taxVal As Decimal = Math.Round(grossAmt * (GetTotalTaxPercent() / 100D), 2)
 
             Dim netAmt As Decimal = Math.Round(grossAmt + taxVal, 2)
 
@@ -330,7 +334,7 @@ Partial Public Class PetrolStation_FuelSaleForm
             Dim rateWithTax As Decimal = GetRateWithTax(currentUnitPriceWithoutTax)
             ' A zero rate (no fuel selected) gives 0 litres rather than dividing by zero.
             Dim quantity As Decimal = If(rateWithTax > 0D, Math.Round(netAmt / rateWithTax, 3), 0D)
-            Dim totalTaxPct As Decimal = vatPct + If(IsIndia(), sgstPct + igstPct + cessPct, 0D)
+            Dim totalTaxPct As Decimal = GetTotalTaxPercent()
             Dim grossAmt As Decimal = If(totalTaxPct > 0D, Math.Round(netAmt / (1D + (totalTaxPct / 100D)), 2), Math.Round(netAmt, 2))
             ' Tax is taken as the remainder, so gross plus tax always equals the entered net
             ' amount despite rounding.
