@@ -128,7 +128,7 @@ Public Class CrystalReportRowsTests
                             Exec("INSERT INTO [warehouse_master] ([ID], [warehouseEN], [warehouseAR], [status], [company], [branch]) VALUES (9101, 'GT Store', N'مخزن النقل', 1, 1, 1)")
                             Exec("INSERT INTO [Warehouse_stock] ([Transaction_no], [barcode], [date], [Qty], [From_warehouse], [status]) VALUES (9101, 'GT100', @p0, 5, 9101, 'Open')", Date.Today)
                             ' REPORTS > GOODS TRANSFER DETAILS in Arabic, the warehouse chosen by its Arabic name
-                            Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel5")
+                            Dim label = Item(Screen(Of inventory_management)(), "ToolStripStatusLabel5")
                             Dim lang = label.Text
                             label.Text = "AR"
                             Try

@@ -233,7 +233,7 @@ Public Class HrSettingsTests
         Exec("DELETE FROM [staff_master] WHERE [staff_id] = 'S-12'")
         Exec("INSERT INTO [staff_master] ([staff_id], [first_name], [date_of_birth], [joining_date], [basic_salary], [overtime_mode], [overtime_rate]) VALUES ('S-12', N'Khalid', '1990-01-01', '2024-01-01', 2500, 'Fixed Per Hour', 20)")
         ' the signed-in user was renamed elsewhere, so the insert of the edited staff fails
-        Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+        Dim label = Item(Screen(Of inventory_management)(), "ToolStripStatusLabel3")
         Dim user = label.Text
         label.Text = "hr_clerk_renamed"
         Dim captions As New List(Of String)
@@ -263,7 +263,7 @@ Public Class HrSettingsTests
         UseTestDatabase()
         SignedInAs(1)
         Exec("DELETE FROM [staff_master] WHERE [staff_id] = 'S-13'")
-        Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+        Dim label = Item(Screen(Of inventory_management)(), "ToolStripStatusLabel3")
         Dim user = label.Text
         label.Text = "admin"
         Dim captions As New List(Of String)
@@ -288,7 +288,7 @@ Public Class HrSettingsTests
         UseTestDatabase()
         SignedInAs(1)
         Exec("DELETE FROM [staff_master] WHERE [staff_id] = 'S-14'")
-        Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+        Dim label = Item(Screen(Of inventory_management)(), "ToolStripStatusLabel3")
         Dim user = label.Text
         label.Text = "admin"
         Dim captions As New List(Of String)

@@ -207,7 +207,7 @@ Public Class PosScreenTests
                                                                  rows = String.Join(";", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
                                                                  pc.Close()
                                                              End Sub)
-                                Controls(im).OfType(Of ToolStrip)().SelectMany(Function(st) AllItems(st.Items)).First(Function(i) i.Name = "pricecheckIcon").PerformClick()
+                                Item(im, "pricecheckIcon").PerformClick()
                             End Using
                         End Sub)
         Assert.StartsWith("PC500|Item PC500|92.00", rows)

@@ -135,7 +135,7 @@ Public Class SalesScreenTests
         Dim enabled As Boolean
         SignedIn(shown, Sub(im)
                             Using OnShown(Of PriceCheckForm)(Sub(pc) Field(Of Button)(pc, "exitbtn").PerformClick())
-                                Controls(im).OfType(Of ToolStrip)().SelectMany(Function(st) AllItems(st.Items)).First(Function(i) i.Name = "pricecheckIcon").PerformClick()
+                                Item(im, "pricecheckIcon").PerformClick()
                             End Using
                             Application.DoEvents()
                             enabled = im.Enabled

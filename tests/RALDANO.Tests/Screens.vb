@@ -36,8 +36,12 @@ Public Module Screens
         Next
     End Function
 
+    Public Function Item(f As Control, name As String) As ToolStripItem
+        Return Controls(f).OfType(Of ToolStrip)().SelectMany(Function(s) AllItems(s.Items)).First(Function(i) i.Name = name)
+    End Function
+
     Public Sub Menu(im As Form, name As String)
-        Controls(im).OfType(Of ToolStrip)().SelectMany(Function(s) AllItems(s.Items)).First(Function(i) i.Name = name).PerformClick()
+        Item(im, name).PerformClick()
         Application.DoEvents()
     End Sub
 

@@ -139,7 +139,7 @@ Public Class TransferViewsTests
                             Raise(gt, "Barcodetxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
                             Field(Of Control)(gt, "qtytxt").Text = "5"
                             Raise(gt, "qtytxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
-                            Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+                            Dim label = Item(Screen(Of inventory_management)(), "ToolStripStatusLabel3")
                             Dim user = label.Text
                             label.Text = "admin renamed"
                             Try
@@ -171,7 +171,7 @@ Public Class TransferViewsTests
                             Field(Of Control)(gr, "Trxnotxt").Text = "9202"
                             Field(Of DataGridView)(gr, "DataGridView1").Rows.Add("GR650", "Item GR650", "", "", "4")
                             Field(Of Control)(gr, "item_count").Text = "1"
-                            Dim label = Controls(Screen(Of inventory_management)()).OfType(Of ToolStrip)().SelectMany(Function(t) AllItems(t.Items)).First(Function(i) i.Name = "ToolStripStatusLabel3")
+                            Dim label = Item(Screen(Of inventory_management)(), "ToolStripStatusLabel3")
                             Dim user = label.Text
                             label.Text = "admin renamed"
                             Try
