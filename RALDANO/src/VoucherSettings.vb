@@ -213,9 +213,12 @@ Public Class VoucherSettings
                     obj.cmd.Parameters.AddWithValue("@voucherType", voucherTypeId)
                     obj.cmd.Parameters.AddWithValue("@productSearchBy", searchCriteria)
                     obj.cmd.Parameters.AddWithValue("@username", UserId)
-                    ' This only updates, so a row for this voucher type must already exist.
-                    ' Otherwise zero rows change.
-                    qry = "UPDATE [voucherSettings] SET [productSearchBy] = @productSearchBy, [username] = @username WHERE [voucherType] = @voucherType and " & GetCompanyBranchFilter("")
+                    obj.cmd.Parameters.AddWithValue("@company", Val(CompanyId))
+                    obj.cmd.Parameters.AddWithValue("@branch", Val(BranchId))
+                    ' When no row for this voucher type exists yet, the update changes nothing and
+                    ' a row is inserted, as the PostgreSQL upsert does.
+                    qry = "UPDATE [voucherSettings] SET [productSearchBy] = @productSearchBy, [username] = @username WHERE [voucherType] = @voucherType and " & GetCompanyBranchFilter("") &
+                          " IF @@ROWCOUNT = 0 INSERT INTO [voucherSettings] ([company], [branch], [voucherType], [productSearchBy], [username]) VALUES (@company, @branch, @voucherType, @productSearchBy, @username)"
                 Else
                     ' PostgreSQL: insert, or update on conflict
                     obj.cmd.Parameters.Clear()

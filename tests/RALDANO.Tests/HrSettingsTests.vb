@@ -402,6 +402,31 @@ Public Class HrSettingsTests
     End Sub
 
     <Fact>
+    Public Sub VoucherSettingSavedForAVoucherTypeWithoutASettingsRowIsKept()
+        UseTestDatabase()
+        SignedInAs(1)
+        Dim type As Integer = CInt(Scalar("SELECT [Id] FROM [voucher_type_master] WHERE [voucher_name] = N'Contract' AND [company] = 1 AND [branch] = 1"))
+        Dim row As String = "FROM [voucherSettings] WHERE [voucherType] = " & type & " AND [company] = 1 AND [branch] = 1"
+        ' the Contract voucher has no settings row yet
+        Exec("DELETE " & row)
+        Dim f As New VoucherSettings()
+        Try
+            Using AnswerMessageBoxes(New List(Of String), DialogResult.OK)
+                f.Show()
+                Field(Of ComboBox)(f, "voucherType_combo").SelectedIndex = 7
+                Field(Of RadioButton)(f, "itemsearchBy_textbox").Checked = True
+                Field(Of Button)(f, "saveBtn").PerformClick()
+            End Using
+            Assert.Equal("TextBox", Convert.ToString(Scalar("SELECT [productSearchBy] " & row)))
+        Finally
+            DisposeScreen(f)
+            ' the seeded row goes back for the other tests
+            Exec("DELETE " & row)
+            Exec("INSERT INTO [voucherSettings] ([company], [branch], [voucherType], [productSearchBy], [username]) VALUES (1, 1, " & type & ", 'FullTextBox', 1)")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SettingsOpenOnAComputerThatHasNoComputerSettingsRow()
         UseTestDatabase()
         SignedInAs(1)
