@@ -761,9 +761,11 @@ Public Class BranchProfileForm
             ")
 
             ' If the insert returns no Id, currentBranchProfileId keeps its previous value and the
-            ' session branch is left unchanged.
+            ' session branch is left unchanged. Otherwise the form now edits the inserted row, so a
+            ' later save updates it.
             If obj.dt.Rows.Count > 0 AndAlso Not IsDBNull(obj.dt.Rows(0)(0)) Then
                 currentBranchProfileId = obj.dt.Rows(0)(0).ToString()
+                OpenMode = "Edit"
 
                 ' Session branch context update karo taa ke naya branch live ho (approve screen ke baghair bhi)
                 If Class_sharedData.branch_id = 0 Then

@@ -451,6 +451,26 @@ Public Class MastersInventoryTests
     End Sub
 
     <Fact>
+    Public Sub NewBranchSavedAndSavedAgainOnAFormLeftOpenIsUpdated()
+        Dim shown As New List(Of String)
+        SignedIn(shown, Sub(im)
+                            Exec("DELETE FROM branch_profile WHERE branch_name_EN = 'West 9609'")
+                            ' the branch screen shown on its own, not as a dialog, stays open after a save
+                            Dim bp As New BranchProfileForm With {.OpenMode = "New", .TargetBranchId = "0"}
+                            Dialogs.Add(bp)
+                            bp.Show()
+                            Application.DoEvents()
+                            Field(Of TextBox)(bp, "BranchTxtEN").Text = "West 9609"
+                            Click(bp, "savebtn")
+                            Field(Of TextBox)(bp, "Mobilenotxt").Text = "0509609000"
+                            Click(bp, "savebtn")
+                            bp.Close()
+                            Assert.DoesNotContain(shown, Function(m) m.Contains("Branch name already exists"))
+                            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [branch_profile] WHERE branch_name_EN = 'West 9609' AND Mob_no = '0509609000'")))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ClientMergeMovesInvoicesToTheKeptCustomerAndDropsTheOther()
         Dim shown As New List(Of String)
         SignedIn(shown, Sub(im)
