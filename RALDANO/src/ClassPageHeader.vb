@@ -146,8 +146,9 @@ Public Class ClassPageHeader
                                                                      e.Graphics.DrawString(text, font, brush, x, yPos)
                                                                  End Sub
 
-        ' The right side is filled only for numeric values that convert to Int64, and leading
-        ' zeros are lost: "0501234567" gives "٥٠١٢٣٤٥٦٧". The left side prints the raw text.
+        ' The right side is filled only for numeric values. The tax, CR and licence numbers go
+        ' through Int64, so their leading zeros are lost; the mobile number keeps its digits as the
+        ' left side prints them: "0501234567" gives "٠٥٠١٢٣٤٥٦٧". The left side prints the raw text.
         Dim taxNoValue As String = If(row("tax_no") IsNot DBNull.Value AndAlso IsNumeric(row("tax_no")),
                                       ConvertToArabicNumerals(Convert.ToInt64(row("tax_no")).ToString()), "")
         Dim crNoValue As String = If(row("CR_no") IsNot DBNull.Value AndAlso IsNumeric(row("CR_no")),
@@ -155,7 +156,7 @@ Public Class ClassPageHeader
         Dim licenseNoValue As String = If(row("license_no") IsNot DBNull.Value AndAlso IsNumeric(row("license_no")),
                                           ConvertToArabicNumerals(Convert.ToInt64(row("license_no")).ToString()), "")
         Dim mobileNoValue As String = If(row("Mob_no") IsNot DBNull.Value AndAlso IsNumeric(row("Mob_no")),
-                                         ConvertToArabicNumerals(Convert.ToInt64(row("Mob_no")).ToString()), "")
+                                         ConvertToArabicNumerals(row("Mob_no").ToString()), "")
 
         ' Tax No
         invoiceTaxNoText = row("tax_no").ToString()

@@ -52,4 +52,31 @@ Public Class PrintingTests
                         End Sub)
         Assert.Contains("4,321.00", PrintedPdf(since, "Rana Fakhoury"))
     End Sub
+
+    <Fact>
+    Public Sub CompanyHeaderPrintsTheMobileNumberWithItsLeadingZeroOnTheArabicSide()
+        Dim since = DateTime.Now
+        UseTestDatabase()
+        Class_sharedData.company_id = 1
+        Dim mobile = Scalar("SELECT [Mob_no] FROM [company_profile] WHERE [id] = 1")
+        Exec("UPDATE [company_profile] SET [Mob_no] = @p0 WHERE [id] = 1", "0551239610")
+        Try
+            ' the page header that the ledger, voucher summary and receipt prints start with, on the PDF queue
+            Using pd As New Drawing.Printing.PrintDocument()
+                pd.PrinterSettings.PrinterName = "PDF"
+                AddHandler pd.PrintPage, Sub(s, e)
+                                             ' at half size, so that the right-hand Arabic side, which libgdiplus
+                                             ' places about 1.39 times further out, stays on the page
+                                             e.Graphics.ScaleTransform(0.5F, 0.5F)
+                                             Dim y As Integer = 10
+                                             Dim header As New ClassPageHeader()
+                                             header.PrintHeader(e, y)
+                                         End Sub
+                pd.Print()
+            End Using
+        Finally
+            Exec("UPDATE [company_profile] SET [Mob_no] = @p0 WHERE [id] = 1", If(mobile, DBNull.Value))
+        End Try
+        Assert.Contains("٠٥٥١٢٣٩٦١٠", PrintedPdf(since, "0551239610"))
+    End Sub
 End Class
