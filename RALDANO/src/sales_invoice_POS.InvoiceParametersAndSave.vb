@@ -4,6 +4,8 @@ Imports Newtonsoft.Json
 Partial Public Class sales_invoice_POS
     Inherits System.Windows.Forms.Form
 
+    Private lastSaveFailed As Boolean = False
+
 #Region "Function / Procedure"
 
     Private Sub insertParameters()
@@ -157,6 +159,9 @@ Partial Public Class sales_invoice_POS
     End Sub
 
     Public Sub save()
+        ' Stays set until the save's rows are committed, so save2 neither prints nor clears a sale
+        ' that was not stored.
+        lastSaveFailed = True
         Try
             Dim stepErrors As String = Nothing
 
@@ -215,7 +220,10 @@ Partial Public Class sales_invoice_POS
 
             ' This column list and the edit-history insert below must stay in step with
             ' insertParameters. amount_received and change_return go only to this table.
-            obj.execon($"insert into [{InvoiceTableName}] (
+            ' The invoice row and the rows below up to the lines share one transaction, committed
+            ' after the lines and rolled back in the Catch.
+            If obj.cmd.Transaction Is Nothing Then obj.cmd.Transaction = obj.getconn().BeginTransaction()
+            Dim invoiceRes As String = obj.execon($"insert into [{InvoiceTableName}] (
                 [company]   ,[branch]   ,[voucher_no]   ,[invoice_type]   ,[client]   ,[walk_in_client]   ,[date]   ,[time]   ,
                 [taxable_amt]   ,[nontaxable_amt]   ,[sub_total]   ,[discount]   ,[taxable_disc_amt]   ,[gross_amt] ,[vat_cgst_amount],[sgst_amount] ,[igst_amount],[cess_amount],
                 [net_amt]   ,[Return_amt]   ,[freight_amt]   ,[discountFromNet]   ,[rounding_off]   ,[Net_payable]   ,[Paid_amt]  
@@ -232,6 +240,8 @@ Partial Public Class sales_invoice_POS
                 @client_balanace  ,@originalInvoice_no  ,@return_trx_no  ,@quotation_no  ,@contract_no  ,@order_no  ,@refer_no  ,@dueOrderdate  ,
                 @amount_in_words  ,@service_ticket_no  ,@service_item_no  ,@aditional_terms  ,@Hijri_date  ,@financial_year  ,@username  ,
                 @entryDate  ,@editDate ,@voucher_type_id ,@narration)")
+            ' execon returns the error text instead of throwing.
+            If Not IsNumeric(invoiceRes) Then Throw New Exception(invoiceRes)
 
             If Parent_Voucher = "Sales Invoice" Then
                 ' Edit history numbers start at 1 and rise by one for each save of the same
@@ -337,6 +347,12 @@ Partial Public Class sales_invoice_POS
 
             Save_Transaction("saveBtn", "")
 
+            ' The history, vehicle and transactionVoucher rows above are checked here; a failed one
+            ' undoes the save in the Catch.
+            If stepErrors IsNot Nothing Then Throw New Exception(stepErrors)
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
+            lastSaveFailed = False
+
 
             'For QR code generation
             If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Or Parent_Voucher = "Debit Note" Then
@@ -366,11 +382,10 @@ Partial Public Class sales_invoice_POS
 
             End If
 
-            ' The history, vehicle and transactionVoucher rows above are checked and reported here.
-            If stepErrors IsNot Nothing Then MsgBox("Error: " & stepErrors, MsgBoxStyle.OkOnly, "Save Error")
         Catch ex As Exception
-            ' Every failure ends here as a message box, and save returns normally. Nothing in this
-            ' method undoes rows written before the failing step.
+            ' Every failure ends here as a message box, and save returns normally. A failure before
+            ' the commit rolls back the rows written and leaves lastSaveFailed set.
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try
 

@@ -411,7 +411,7 @@ Partial Public Class sales_invoice_POS
 
     ''' <summary>
     ''' Stores the voucher, replacing the existing record when editing, then prints, clears the form
-    ''' and moves to the next number.
+    ''' and moves to the next number. A failed save stops before printing and keeps the sale on screen.
     ''' </summary>
     Sub save2()
         ' When editing, the stored voucher is deleted and then saved again under the same number.
@@ -437,12 +437,14 @@ Partial Public Class sales_invoice_POS
 
             If obj.dt.Rows.Count > 0 Then
                 save()
+                If lastSaveFailed Then Exit Sub
                 print()
                 clear()
                 newnumber()
                 Exit Sub
             Else
                 save()
+                If lastSaveFailed Then Exit Sub
                 print()
                 clear()
                 newnumber()
@@ -452,6 +454,7 @@ Partial Public Class sales_invoice_POS
             ' not take a second number.
             If isVoucherNumberAllocated = False Then AllocateNextVoucherNumber()
             save()
+            If lastSaveFailed Then Exit Sub
             print()
             clear()
             newnumber()

@@ -185,7 +185,8 @@ Partial Public Class sales_invoice_POS
 
                 If mode = "saveBtn" Then
 
-                    obj.execon("insert into [" & TransactionTableName & "]
+                    ' A failed line throws to save, which rolls the whole save back.
+                    Dim res As String = obj.execon("insert into [" & TransactionTableName & "]
                         (
                              [company], [branch], [voucher_no], [invoice_no_id], [itemid], [exp_date], [batch_no], [um], [qty], [price], [disc_type], [item_discount], [amount],
                     [vat_cgst_rate], [vat_cgst_amount], [sgst_rate], [sgst_amount], [igst_rate], [igst_amount], [cess_rate], [cess_amount],
@@ -196,12 +197,13 @@ Partial Public Class sales_invoice_POS
                         @company, @branch, @inv_no, @invoice_no_id, @itemId, @EXPIRY, @batch_no, @unit, @qty, @price, @disc_type, @item_discount, @subtotal, @trans_vat_cgst_rate, @trans_vat_cgst_amount,
                         @trans_sgst_rate, @trans_sgst_amount, @trans_igst_rate, @trans_igst_amount, @trans_cess_rate, @trans_cess_amount, @Item_total, @warehouse, @status,
                         @sl_no, @financial_year, @size, @color, @voucher_type_id)")
+                    If Not IsNumeric(res) Then Throw New Exception(res)
 
                     ' The edit-history copy reuses this row's parameters and adds only the edit
                     ' number, so it must follow the main insert inside the same loop pass.
                     If Parent_Voucher = "Sales Invoice" Then
                         obj.cmd.Parameters.AddWithValue("@A", editing_Number)
-                        obj.execon("insert into [" & TransactionEditTableName & "]
+                        res = obj.execon("insert into [" & TransactionEditTableName & "]
                         (
                          [company], [branch], [voucher_no], [invoice_no_id], [itemid], [exp_date], [batch_no], [um], [qty], [price], [disc_type], [item_discount], [amount], [vat_cgst_rate],
                       [vat_cgst_amount], [sgst_rate], [sgst_amount], [igst_rate], [igst_amount], [cess_rate],
@@ -210,6 +212,7 @@ Partial Public Class sales_invoice_POS
                         values 
                         (
                             @company, @branch, @inv_no, @invoice_no_id, @itemId, @EXPIRY, @batch_no, @unit, @qty, @price, @disc_type, @item_discount, @subtotal, @trans_vat_cgst_rate, @trans_vat_cgst_amount, @trans_sgst_rate, @trans_sgst_amount, @trans_igst_rate, @trans_igst_amount, @trans_cess_rate, @trans_cess_amount, @Item_total, @warehouse, @status, @sl_no, @financial_year, @size, @color, @voucher_type_id, @A)")
+                        If Not IsNumeric(res) Then Throw New Exception(res)
 
                     End If
                 ElseIf mode = "holdBtn" Then

@@ -163,6 +163,43 @@ Public Class SalesScreenTests
         Assert.Equal("tech1", Scalar("SELECT [Username] FROM [user_master] WHERE status='Yes' AND user_type LIKE 'Service Center'"))
     End Sub
 
+    ''' <summary>Scans barcode into the POS screen and pays the sale in cash in its checkout.</summary>
+    Private Shared Sub SellOnPos(p As sales_invoice_POS, barcode As String)
+        Field(Of TextBox)(p, "Barcode_txt").Text = barcode
+        Raise(p, "Barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+        Using OnShown(Of Checkout)(Sub(c)
+                                       Raise(c, "cash_click_handler", EventArgs.Empty)
+                                       Field(Of Button)(c, "checkout_save_btn").PerformClick()
+                                       If c.Visible Then Field(Of Button)(c, "checkout_exit_btn").PerformClick()
+                                   End Sub)
+            Field(Of Button)(p, "savebtn").PerformClick()
+        End Using
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A POS sale whose save fails, the signed-in user renamed elsewhere, leaves no lines stored and stays on the screen.</summary>
+    <Fact>
+    Public Sub PosSaleWhoseSaveFailsStoresNoLinesAndStaysOnScreen()
+        Dim lines As Integer
+        Dim kept As String = Nothing
+        SignedIn(New List(Of String), Sub(im)
+                                          NewProduct(im, "ST600", "20", "32")
+                                          Menu(im, "SalesInvoicePOSToolStripMenuItem")
+                                          Dim p = Opened(Of sales_invoice_POS)()
+                                          lines = CInt(Scalar("SELECT COUNT(*) FROM [Sales_transaction]"))
+                                          Try
+                                              Exec("UPDATE [user_master] SET [Username] = @p0 WHERE [Username] = @p1", "admin renamed", "admin")
+                                              SellOnPos(p, "ST600")
+                                          Finally
+                                              Exec("UPDATE [user_master] SET [Username] = @p0 WHERE [Username] = @p1", "admin", "admin renamed")
+                                          End Try
+                                          lines = CInt(Scalar("SELECT COUNT(*) FROM [Sales_transaction]")) - lines
+                                          kept = String.Join(",", Field(Of DataGridView)(p, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Barcode").Value)))
+                                          DisposeScreen(p)
+                                      End Sub)
+        Assert.Equal("ST600 0", kept & " " & lines)
+    End Sub
+
     ''' <summary>A mouse click on a control, as the control raises it.</summary>
     Private Shared Sub Clicked(c As Control)
         GetType(Control).GetMethod("OnClick", Flags).Invoke(c, {EventArgs.Empty})
