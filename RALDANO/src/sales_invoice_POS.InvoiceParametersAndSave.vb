@@ -220,8 +220,9 @@ Partial Public Class sales_invoice_POS
 
             ' This column list and the edit-history insert below must stay in step with
             ' insertParameters. amount_received and change_return go only to this table.
-            ' The invoice row and the rows below up to the lines share one transaction, committed
-            ' after the lines and rolled back in the Catch.
+            ' The invoice row and the rows below up to the lines share one transaction (an edit's
+            ' begins in save2, before its old rows are deleted), committed after the lines and
+            ' rolled back in the Catch.
             If obj.cmd.Transaction Is Nothing Then obj.cmd.Transaction = obj.getconn().BeginTransaction()
             Dim invoiceRes As String = obj.execon($"insert into [{InvoiceTableName}] (
                 [company]   ,[branch]   ,[voucher_no]   ,[invoice_type]   ,[client]   ,[walk_in_client]   ,[date]   ,[time]   ,

@@ -420,6 +420,9 @@ Partial Public Class sales_invoice_POS
             Dim voucherNo As String = invoicenotxt.Text.Replace("'", "''")
             obj.gettable("SELECT voucher_no FROM [" & InvoiceTableName & "] WHERE voucher_no='" + voucherNo + "' and " + GetCompanyBranchFilter(""))
             If obj.dt.Rows.Count > 0 Then
+                ' The deletes and save's writes share one transaction, which save commits or rolls
+                ' back when a write fails.
+                obj.cmd.Transaction = obj.getconn().BeginTransaction()
                 obj.execon("delete [" & TransactionTableName & "] WHERE voucher_no='" + voucherNo + "' and " + GetCompanyBranchFilter(""))
                 obj.execon("delete [" & InvoiceTableName & "] WHERE voucher_no='" + voucherNo + "' and " + GetCompanyBranchFilter(""))
                 If InvoiceQRTableName <> "" Then

@@ -177,6 +177,28 @@ Public Class SalesScreenTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A POS invoice opened again and saved after the signed-in user was renamed elsewhere keeps the saved invoice.</summary>
+    <Fact>
+    Public Sub PosInvoiceSavedAgainWhenTheSaveFailsKeepsTheSavedInvoice()
+        Dim no As String = Nothing
+        SignedIn(New List(Of String), Sub(im)
+                                          NewProduct(im, "ST500", "20", "32")
+                                          Menu(im, "SalesInvoicePOSToolStripMenuItem")
+                                          Dim p = Opened(Of sales_invoice_POS)()
+                                          SellOnPos(p, "ST500")
+                                          Click(p, "backbtn")
+                                          no = Field(Of Control)(p, "invoicenotxt").Text
+                                          Try
+                                              Exec("UPDATE [user_master] SET [Username] = @p0 WHERE [Username] = @p1", "admin renamed", "admin")
+                                              SellOnPos(p, "ST500")
+                                          Finally
+                                              Exec("UPDATE [user_master] SET [Username] = @p0 WHERE [Username] = @p1", "admin", "admin renamed")
+                                          End Try
+                                          DisposeScreen(p)
+                                      End Sub)
+        Assert.Equal("1 1", Scalar("SELECT COUNT(*) FROM [Sales_invoice] WHERE voucher_no = '" & no & "'").ToString() & " " & Scalar("SELECT COUNT(*) FROM [Sales_transaction] WHERE voucher_no = '" & no & "'").ToString())
+    End Sub
+
     ''' <summary>A POS sale whose save fails, the signed-in user renamed elsewhere, leaves no lines stored and stays on the screen.</summary>
     <Fact>
     Public Sub PosSaleWhoseSaveFailsStoresNoLinesAndStaysOnScreen()
