@@ -191,7 +191,7 @@ Partial Public Class voucherForm
             End If
             If default_Db_server = selected_Db_server Then
 
-                obj.execon("insert into [" & InvoiceTableName & "] (
+                Dim res As String = obj.execon("insert into [" & InvoiceTableName & "] (
                 [company]   ,[branch]   ,[voucher_no]   ,[invoice_type]   ,[client]   ,[walk_in_client]   ,[date]   ,[time]   ,
                 [taxable_amt]   ,[nontaxable_amt]   ,[sub_total]   ,[discount]   ,[taxable_disc_amt]   ,[gross_amt] ,[vat_cgst_amount],[sgst_amount] ,[igst_amount],[cess_amount],
                 [net_amt]   ,[Return_amt]   ,[freight_amt]   ,[discountFromNet]   ,[rounding_off]   ,[Net_payable]   ,[Paid_amt]  
@@ -208,6 +208,8 @@ Partial Public Class voucherForm
                 @client_balanace  ,@originalInvoice_no  ,@return_trx_no  ,@quotation_no  ,@contract_no  ,@order_no  ,@refer_no  ,@dueOrderdate  ,
                 @amount_in_words  ,@service_ticket_no  ,@service_item_no  ,@aditional_terms  ,@Hijri_date  ,@financial_year  ,@username  ,
                 @entryDate  ,@editDate ,@voucher_type_id ,@paymentTerms ,@narration)")
+                ' execon returns the error text instead of throwing.
+                If Not IsNumeric(res) Then Throw New Exception(res)
 
                 Try
                     ' Get the last inserted ID
@@ -483,9 +485,11 @@ Partial Public Class voucherForm
             Catch ex As Exception
 
             End Try
-            ' Save_Transaction has no Try of its own. If it throws, the save ends as failed and
-            ' the QR code, journal entry and tax submission steps never run.
+            ' Save_Transaction has no Try of its own. If it throws, the save ends as failed, a
+            ' re-save's deletes are rolled back, and the QR code, journal entry and tax
+            ' submission steps never run.
             Save_Transaction("saveBtn")
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
             Try
                 If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Or Parent_Voucher = "Debit Note" Then
                     ' Debit notes also get a QR code, although they are not submitted above.
@@ -531,6 +535,7 @@ Partial Public Class voucherForm
 
         Catch ex As Exception
             isLastSaveSuccessful = False
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
             ' Every uncaught failure is reported under the same title, whatever its cause.
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
 

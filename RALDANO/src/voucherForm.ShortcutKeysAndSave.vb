@@ -152,8 +152,10 @@ Partial Public Class voucherForm
         ' to "Yes".
         Dim previousTotal As String = My.Forms.voucherSummaryPanelForm.total_label.Text
         ' A visible editing label means an existing voucher is re-saved: its old records are
-        ' deleted first, then it is saved anew.
+        ' deleted first, then it is saved anew. The deletes and save's writes share one
+        ' transaction, which save commits or rolls back when it fails.
         If Editing_Label.Visible Then
+            obj.cmd.Transaction = obj.getconn().BeginTransaction()
             If Class_db_selection.default_Db_server = Class_db_selection.selected_Db_server Then
                 obj.gettable(String.Format("SELECT voucher_no FROM [{0}] WHERE voucher_no='", InvoiceTableName) & invoicenotxt.Text.Replace("'", "''") & "' and  " & GetCompanyBranchFilter("") & " ")
                 If obj.dt.Rows.Count > 0 Then

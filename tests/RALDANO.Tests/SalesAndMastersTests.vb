@@ -426,4 +426,36 @@ Public Class SalesAndMastersTests
         Assert.Matches("Invoice_EN_A4_\d\.rpt$", previewed.FileName)
         Assert.Contains("{voucher_invoice_view.voucher_no}='" & no & "'", selection)
     End Sub
+
+    <Fact>
+    Public Sub SalesInvoiceEditedAndRefusedOnSaveKeepsWhatWasSaved()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        Dim kept, resaved As Decimal
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "ED700", "40", "50")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "ED700", Nothing)
+                            no = Save(v)
+                            ' the saved invoice reopened for editing and a second unit added
+                            Field(Of TextBox)(v, "Edittxt").Text = no
+                            Raise(v, "Edittxt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Field(Of TextBox)(v, "barcode_txt").Text = "ED700"
+                            Raise(v, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            ' the server refuses the edited invoice
+                            Exec("ALTER TABLE [Sales_invoice] ADD CONSTRAINT [ck_ed700] CHECK ([voucher_no] <> N'" & no & "' OR [net_amt] < 100)")
+                            Try
+                                Save(v)
+                            Finally
+                                Exec("ALTER TABLE [Sales_invoice] DROP CONSTRAINT [ck_ed700]")
+                            End Try
+                            kept = CDec(Scalar("SELECT SUM([qty]) FROM [Sales_transaction] WHERE [voucher_no] = '" & no & "'"))
+                            ' the edit kept on the screen saves once the server takes it
+                            Save(v)
+                            resaved = CDec(Scalar("SELECT SUM([qty]) FROM [Sales_transaction] WHERE [voucher_no] = '" & no & "'"))
+                        End Sub)
+        Assert.Contains(shown, Function(m) m.StartsWith("Connection Error"))
+        Assert.Equal(1D, kept)
+        Assert.Equal(2D, resaved)
+        Assert.Equal(115D, CDec(Scalar("SELECT [net_amt] FROM [Sales_invoice] WHERE [voucher_no] = '" & no & "'")))
+    End Sub
 End Class
