@@ -214,6 +214,8 @@ Partial Public Class voucherForm
             Ksa_Sample_1.Print()
         End If
     End Sub
+    ' Set by hold when the held invoice could not be stored, so hold1 keeps it on the screen.
+    Private lastHoldFailed As Boolean = False
     Public Sub hold1()
         Try
             If DataGridView1.Rows.Count > 0 Then
@@ -241,7 +243,7 @@ Partial Public Class voucherForm
                     End If
 
                     hold()
-                    clear()
+                    If Not lastHoldFailed Then clear()
 
                 End If
             End If
@@ -252,10 +254,11 @@ Partial Public Class voucherForm
     End Sub
 
     Public Sub hold()
+        lastHoldFailed = False
         Try
 
             insertParameters()
-            obj.execon("insert into [holded_invoice] (
+            Dim res As String = obj.execon("insert into [holded_invoice] (
                 [company]   ,[branch]   ,[voucher_no]   ,[invoice_type]   ,[client]   ,[walk_in_client]   ,[date]   ,[time]   ,
                 [taxable_amt]   ,[nontaxable_amt]   ,[sub_total]   ,[discount]   ,[taxable_disc_amt]   ,[gross_amt] ,[vat_cgst_amount],[sgst_amount] ,[igst_amount],[cess_amount],
                 [net_amt]   ,[Return_amt]   ,[freight_amt]   ,[discountFromNet]   ,[rounding_off]   ,[Net_payable]   ,[Paid_amt]  
@@ -272,8 +275,11 @@ Partial Public Class voucherForm
                 @client_balanace  ,@originalInvoice_no  ,@return_trx_no  ,@quotation_no  ,@contract_no  ,@order_no  ,@refer_no  ,@dueOrderdate  ,
                 @amount_in_words  ,@service_ticket_no  ,@service_item_no  ,@aditional_terms  ,@Hijri_date  ,@financial_year  ,@username  ,
                 @entryDate  ,@editDate,@voucher_type_id ,@paymentTerms ,@narration )")
+            ' execon returns the error text instead of throwing.
+            If Not IsNumeric(res) Then Throw New Exception(res)
             Save_Transaction("holdBtn")
         Catch ex As Exception
+            lastHoldFailed = True
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

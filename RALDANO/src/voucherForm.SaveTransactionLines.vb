@@ -332,7 +332,7 @@ Partial Public Class voucherForm
                 ElseIf mode = "holdBtn" Then
                     ' Held rows always go to the fixed holded_transaction table with the SQL
                     ' Server parameter set, whichever database server is selected.
-                    obj.execon("insert into [holded_transaction]
+                    Dim holdRes As String = obj.execon("insert into [holded_transaction]
                         (
                              [company], [branch], [voucher_no], [invoice_no_id], [itemid], [exp_date], [batch_no], [um], [qty], [price], [disc_type], [item_discount], [amount], [vat_cgst_rate],
                       [vat_cgst_amount], [sgst_rate], [sgst_amount], [igst_rate], [igst_amount], [cess_rate],
@@ -341,6 +341,8 @@ Partial Public Class voucherForm
                         values
                         (
                         @company, @branch, @inv_no, @invoice_no_id, @itemId, @EXPIRY, @batch_no, @unit, @qty, @price, @disc_type, @item_discount, @subtotal, @trans_vat_cgst_rate, @trans_vat_cgst_amount, @trans_sgst_rate, @trans_sgst_amount, @trans_igst_rate, @trans_igst_amount, @trans_cess_rate, @trans_cess_amount, @Item_total, @warehouse, @status, @sl_no, @financial_year, @size, @color, @voucher_type_id)")
+                    ' A held line that is not stored fails the hold, so the invoice stays on screen.
+                    If Not IsNumeric(holdRes) Then Throw New Exception(holdRes)
                 End If
 
             End If

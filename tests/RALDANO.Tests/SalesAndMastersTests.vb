@@ -458,4 +458,24 @@ Public Class SalesAndMastersTests
         Assert.Equal(2D, resaved)
         Assert.Equal(115D, CDec(Scalar("SELECT [net_amt] FROM [Sales_invoice] WHERE [voucher_no] = '" & no & "'")))
     End Sub
+
+    <Fact>
+    Public Sub SalesInvoiceWhoseHoldIsRefusedStaysOnTheScreen()
+        Dim shown As New List(Of String)
+        Dim lines As Integer
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "HD710", "40", "43.21")
+                            Dim v = Voucher(im, "SalesInvoiceToolStripMenuItem", "HD710", Nothing)
+                            ' the server refuses the held invoice (43.21 with 15 % VAT)
+                            Exec("ALTER TABLE [holded_invoice] ADD CONSTRAINT [ck_hd710] CHECK ([net_amt] <> 49.69)")
+                            Try
+                                Click(v, "holdbtn")
+                            Finally
+                                Exec("ALTER TABLE [holded_invoice] DROP CONSTRAINT [ck_hd710]")
+                            End Try
+                            lines = Field(Of DataGridView)(v, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Count(Function(r) CStr(r.Cells("Barcode").Value) = "HD710")
+                        End Sub)
+        Assert.Contains(shown, Function(m) m.StartsWith("Connection Error"))
+        Assert.Equal(1, lines)
+    End Sub
 End Class
