@@ -211,6 +211,9 @@ Partial Public Class voucherForm
         ' With no receipt printer configured, nothing is printed and no message is shown.
         If Len(reciept_ptr_str) > 0 Then
             Ksa_Sample_1.PrinterSettings.PrinterName = reciept_ptr_str
+            ' A PDF saved earlier set the document to print to its file, so that is undone here
+            ' and the receipt goes to the printer.
+            Ksa_Sample_1.PrinterSettings.PrintToFile = False
             Ksa_Sample_1.Print()
         End If
     End Sub
