@@ -375,6 +375,14 @@ Public Class Sales_report
                 End If
 
             End If
+            ' A credit invoice type disables the payment type combo, and then it filters nothing.
+            If paytypecomb.Enabled And paytypecomb.Text <> "" Then
+                If language = "AR" Then
+                    str = str + " and {voucher_payment_details.payment_type_name_ar} = '" + paytypecomb.Text.Replace("'", "''") + "' "
+                Else
+                    str = str + " and {voucher_payment_details.payment_type_name} = '" + paytypecomb.Text.Replace("'", "''") + "' "
+                End If
+            End If
             ' Category and barcode filter only the item-wise report. For the other two reports
             ' these fields are ignored.
             If detailradbtn_2.Checked = True Then

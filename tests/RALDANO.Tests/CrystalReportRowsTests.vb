@@ -64,6 +64,25 @@ Public Class CrystalReportRowsTests
     End Sub
 
     <Fact>
+    Public Sub SalesReportOfAPaymentTypeSelectsOnlyThatPaymentType()
+        Dim shown As New List(Of String)
+        Dim formula As String = Nothing
+        SignedIn(shown, Sub(im)
+                            ' the sales report screen, the payment type Cash chosen
+                            Dim s As New Sales_report()
+                            s.Show()
+                            Application.DoEvents()
+                            Dim pay = Field(Of ComboBox)(s, "paytypecomb")
+                            pay.SelectedIndex = pay.FindStringExact("Cash")
+                            Click(s, "searchBtn")
+                            formula = Field(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)(Screen(Of report)(), "CrystalReportViewer1").SelectionFormula
+                            Screen(Of report)().Close()
+                            DisposeScreen(s)
+                        End Sub)
+        Assert.Contains("{voucher_payment_details.payment_type_name} = 'Cash'", formula)
+    End Sub
+
+    <Fact>
     Public Sub BelowMinimumStockReportListsOnlyTheItemsBelowTheirMinimum()
         Dim shown As New List(Of String)
         Dim listed As String() = Nothing
