@@ -58,6 +58,9 @@ Partial Class ReturnForm
         Me.returnedqty = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column15 = New System.Windows.Forms.DataGridViewButtonColumn()
         Me.itemId = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.sgst_rate = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.igst_rate = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.cess_rate = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.GunaLabel2 = New Guna.UI.WinForms.GunaLabel()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.clientidTxt = New System.Windows.Forms.TextBox()
@@ -241,7 +244,7 @@ Partial Class ReturnForm
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.DataGridView2.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle9
         Me.DataGridView2.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
-        Me.DataGridView2.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column1, Me.Column2, Me.Column3, Me.Column4, Me.Column5, Me.Column6, Me.Column7, Me.Column8, Me.Column9, Me.Column10, Me.Column11, Me.Column12, Me.Column13, Me.returnedqty, Me.Column15, Me.itemId})
+        Me.DataGridView2.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column1, Me.Column2, Me.Column3, Me.Column4, Me.Column5, Me.Column6, Me.Column7, Me.Column8, Me.Column9, Me.Column10, Me.Column11, Me.Column12, Me.Column13, Me.returnedqty, Me.Column15, Me.itemId, Me.sgst_rate, Me.igst_rate, Me.cess_rate})
         DataGridViewCellStyle11.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle11.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle11.Font = New System.Drawing.Font("Segoe UI", 10.5!)
@@ -375,6 +378,21 @@ Partial Class ReturnForm
         resources.ApplyResources(Me.itemId, "itemId")
         Me.itemId.Name = "itemId"
         '
+        'sgst_rate
+        '
+        Me.sgst_rate.Name = "sgst_rate"
+        Me.sgst_rate.Visible = False
+        '
+        'igst_rate
+        '
+        Me.igst_rate.Name = "igst_rate"
+        Me.igst_rate.Visible = False
+        '
+        'cess_rate
+        '
+        Me.cess_rate.Name = "cess_rate"
+        Me.cess_rate.Visible = False
+        '
         'GunaLabel2
         '
         resources.ApplyResources(Me.GunaLabel2, "GunaLabel2")
@@ -448,6 +466,9 @@ Partial Class ReturnForm
     Friend WithEvents returnedqty As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column15 As System.Windows.Forms.DataGridViewButtonColumn
     Friend WithEvents itemId As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents sgst_rate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents igst_rate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cess_rate As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents GunaLabel2 As Guna.UI.WinForms.GunaLabel
     Friend WithEvents Label1 As Label
     Friend WithEvents clientidTxt As TextBox

@@ -273,8 +273,9 @@ Public Class ReturnForm
 
                 ' The order of these values is a contract. Other methods read cells by index: 0
                 ' barcode, 4 sold qty, 5 rate, 6 disc type, 7 discount, 9 vat rate, 12 warehouse,
-                ' 13 returned qty, 14 the "+" button and 15 itemId.
-                DataGridView2.Rows.Add(barcode, product_name, batch, um, qty, rate, disctype, discamount, Amount, vat_per, vat_amt, total, warehouse, returnedqty, "+", itemIdValue)
+                ' 13 returned qty, 14 the "+" button and 15 itemId. The hidden sgst_rate, igst_rate
+                ' and cess_rate columns follow and are read by name.
+                DataGridView2.Rows.Add(barcode, product_name, batch, um, qty, rate, disctype, discamount, Amount, vat_per, vat_amt, total, warehouse, returnedqty, "+", itemIdValue, gstRate, igstRate, cessRate)
 
 
             Next
@@ -813,12 +814,12 @@ Public Class ReturnForm
                         Dim total As Decimal = Format(Val(amount_before_vat), "0.00")
                         ' Arguments follow sales_invoice_POS.DataGridView1's column order, and the
                         ' new row always starts at qty 1.
-                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, 0, 0, 0, 0, 0, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
+                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, DataGridView2.CurrentRow.Cells("sgst_rate").Value, 0, DataGridView2.CurrentRow.Cells("igst_rate").Value, 0, DataGridView2.CurrentRow.Cells("cess_rate").Value, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
 
                     Else
                         vat_amt = Val(amount_before_vat) * Val(DataGridView2.CurrentRow.Cells(9).Value) / 100
                         Dim total As Decimal = Format(Val(amount_before_vat + vat_amt), "0.00")
-                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, 0, 0, 0, 0, 0, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
+                        sales_invoice_POS.DataGridView1.Rows.Add(DataGridView2.CurrentRow.Cells(0).Value, DataGridView2.CurrentRow.Cells(1).Value, "", DataGridView2.CurrentRow.Cells(2).Value, "", "", DataGridView2.CurrentRow.Cells(3).Value, 1, DataGridView2.CurrentRow.Cells(5).Value, DataGridView2.CurrentRow.Cells(6).Value, total_item_discount, amount_before_vat, DataGridView2.CurrentRow.Cells(9).Value, vat_amt, DataGridView2.CurrentRow.Cells("sgst_rate").Value, 0, DataGridView2.CurrentRow.Cells("igst_rate").Value, 0, DataGridView2.CurrentRow.Cells("cess_rate").Value, 0, total, DataGridView2.CurrentRow.Cells(15).Value, DataGridView2.CurrentRow.Cells(12).Value, DataGridView2.CurrentRow.Cells(1).Value, sales_invoice_POS.DataGridView1.Rows.Count, "X", DataGridView2.CurrentRow.Cells(5).Value)
                     End If
                 End If
 

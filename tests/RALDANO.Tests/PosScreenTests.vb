@@ -385,4 +385,29 @@ Public Class PosScreenTests
         Assert.Contains(shown, Function(m) m.EndsWith("Qty Exceeded"))
         Assert.Equal(1D, CDec(Scalar("SELECT SUM([qty]) FROM [Sales_transaction_return] WHERE [voucher_no] = '" & no & "'")))
     End Sub
+
+    <Fact>
+    Public Sub PosItemReturnedFromALineWithSgstIgstAndCessKeepsThoseRates()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "PT850", "40", "50")
+                            Dim p = Pos(im, "PT850")
+                            Dim sold = Field(Of Control)(p, "invoicenotxt").Text
+                            Using OnShown(Of Checkout)(AddressOf PayInCash)
+                                Field(Of Button)(p, "savebtn").PerformClick()
+                            End Using
+                            ' the sold line's SGST, IGST and cess rates, as a sale of an item taxed with them keeps them
+                            Exec("UPDATE [Sales_transaction] SET [sgst_rate] = 5, [igst_rate] = 2, [cess_rate] = 1 WHERE [voucher_no] = @p0", sold)
+                            ' the line taken onto the return by its "+" cell
+                            no = Returned(im, sold, Sub(rf)
+                                                        Dim g = Field(Of DataGridView)(rf, "DataGridView2")
+                                                        g.CurrentCell = g.Rows(0).Cells(14)
+                                                        Raise(rf, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, 0))
+                                                    End Sub)
+                        End Sub)
+        Dim obj As New Class1
+        obj.gettable("SELECT [sgst_rate], [igst_rate], [cess_rate] FROM [Sales_transaction_return] WHERE [voucher_no] = '" & no & "'")
+        Assert.Equal("5 2 1", String.Join(" ", obj.dt.Rows(0).ItemArray.Select(Function(x) Format(Val(x.ToString()), "0"))))
+    End Sub
 End Class
