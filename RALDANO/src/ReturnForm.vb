@@ -496,6 +496,12 @@ Public Class ReturnForm
                             Dim price As Decimal = Convert.ToDecimal(row.Cells("Price").Value)
                             Dim disctype As String = row.Cells("disctype").Value.ToString()
                             Dim itemDisc As Decimal = Val(row.Cells("Discount").Value)
+                            ' A fixed Discount cell holds the whole row's discount, so it grows by
+                            ' one unit's share of the sold line's discount, as the new row took it.
+                            If disctype <> "%" Then
+                                itemDisc += DataGridView2.CurrentRow.Cells(7).Value / DataGridView2.CurrentRow.Cells(4).Value
+                                row.Cells("Discount").Value = Format(itemDisc, "")
+                            End If
 
                             Dim amt As Decimal
                             ' The Discount cell is taken as an amount for the whole row, not per

@@ -410,4 +410,38 @@ Public Class PosScreenTests
         obj.gettable("SELECT [sgst_rate], [igst_rate], [cess_rate] FROM [Sales_transaction_return] WHERE [voucher_no] = '" & no & "'")
         Assert.Equal("5 2 1", String.Join(" ", obj.dt.Rows(0).ItemArray.Select(Function(x) Format(Val(x.ToString()), "0"))))
     End Sub
+
+    <Fact>
+    Public Sub SalesInvoiceLineWithAFixedDiscountReturnedUnitByUnitGivesBackItsWholeDiscount()
+        Dim shown As New List(Of String)
+        Dim no As String = Nothing
+        SignedIn(shown, Sub(im)
+                            NewProduct(im, "SR495", "40", "50")
+                            Dim s = Voucher(im, "SalesInvoiceToolStripMenuItem", "SR495", Nothing)
+                            Field(Of TextBox)(s, "barcode_txt").Text = "SR495"
+                            Raise(s, "barcode_txt_KeyPress", New KeyPressEventArgs(ChrW(13)))
+                            Dim sold = Save(s)
+                            ' the two units' line with a fixed discount of 10, as the sales screen keeps it
+                            Exec("UPDATE [Sales_transaction] SET [disc_type] = 'Fixed', [item_discount] = 10, [amount] = 90 WHERE [voucher_no] = @p0", sold)
+                            ' both units taken onto one sales return by the line's "+" cell
+                            Menu(im, "PurchaseInvoiceToolStripMenuItem")   ' the Sales Return menu
+                            Dim v = Opened(Of voucherForm)()
+                            Field(Of TextBox)(v, "origin_invoice_no").Text = sold
+                            Using OnShown(Of ReturnForm)(Sub(r)
+                                                             Dim g = Field(Of DataGridView)(r, "DataGridView2")
+                                                             For i = 1 To 2
+                                                                 g.CurrentCell = g.Rows(0).Cells(14)
+                                                                 Raise(r, "DataGridView2_CellContentClick", New DataGridViewCellEventArgs(14, 0))
+                                                             Next
+                                                             Field(Of Button)(r, "OK").PerformClick()
+                                                         End Sub)
+                                Field(Of Button)(v, "returnVoucherFindBtn").PerformClick()
+                            End Using
+                            no = Save(v)
+                        End Sub)
+        Dim obj As New Class1
+        obj.gettable("SELECT [qty], [item_discount], [amount] FROM [Sales_transaction_return] WHERE [voucher_no] = '" & no & "'")
+        Dim line = obj.dt.Rows(0)
+        Assert.Equal("2 10.00 90.00", Format(CDec(line(0)), "0") & " " & Format(CDec(line(1)), "0.00") & " " & Format(CDec(line(2)), "0.00"))
+    End Sub
 End Class
