@@ -118,11 +118,13 @@ Public Class Stock_transfer
                     If MsgBox(update_msg, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
                         obj.cmd.Parameters.Clear()
                         obj.cmd.Parameters.AddWithValue("@transfer_no", transfer_no_txt.Text)
+                        ' The deletes and save's inserts share one transaction, which save commits
+                        ' or rolls back when an insert fails, so a failed save keeps the old rows.
+                        obj.cmd.Transaction = obj.getconn().BeginTransaction()
                         obj.execon("delete stock_transfer_invoice WHERE transfer_no=@transfer_no")
                         ' The header goes first and the lines second; save() then re-inserts both
-                        ' under the same number. save() catches its own errors, so a failure there
-                        ' still leaves the old rows deleted, and the form is cleared and
-                        ' renumbered below.
+                        ' under the same number. save() catches its own errors, so the form is
+                        ' cleared and renumbered below even after a failed save.
                         obj.execon("delete [stock_transfer_transaction] WHERE transfer_no=@transfer_no ")
 
                         save()
@@ -143,6 +145,7 @@ Public Class Stock_transfer
                 transfer_no_txt.Text = obj.dt.Rows(0).Item(0).ToString() + 1
                 Dim save_msg As String = RALDANO.Class_MessageHelper.SaveMessage
                 If MsgBox(save_msg, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
+                    obj.cmd.Transaction = obj.getconn().BeginTransaction()
                     save()
                     clear()
                     newnumber()
@@ -154,8 +157,9 @@ Public Class Stock_transfer
         End Try
     End Sub
     ''' <summary>
-    ''' Writes the header, then one line per grid row that has a barcode. Errors are caught here, so
-    ''' callers go on to clear and renumber even after a failed save.
+    ''' Writes the header, then one line per grid row that has a barcode, in the transaction save1
+    ''' began, which is committed after the last write or rolled back on an error. Errors are caught
+    ''' here, so callers go on to clear and renumber even after a failed save.
     ''' </summary>
     Sub save()
         Try
@@ -195,7 +199,9 @@ Public Class Stock_transfer
             obj.cmd.Parameters.AddWithValue("@user", inventory_management.ToolStripStatusLabel3.Text)
             ' The values are positional, so their order has to match the column order of
             ' stock_transfer_invoice. @supp is always 1, and @time is the clock time as text.
-            obj.execon("insert into [stock_transfer_invoice] values (@transfer_no,@inv_type,@ref_no,@supp,@date2,@time,@dis,@grand,@vatamt,@net,@user,@branch)")
+            Dim res As String = obj.execon("insert into [stock_transfer_invoice] values (@transfer_no,@inv_type,@ref_no,@supp,@date2,@time,@dis,@grand,@vatamt,@net,@user,@branch)")
+            ' execon returns the error text instead of throwing.
+            If Not IsNumeric(res) Then Throw New Exception(res)
 
             Dim due As Date = New Date
 
@@ -209,8 +215,8 @@ Public Class Stock_transfer
                     obj.cmd.Parameters.AddWithValue("@year", transfer_date.Value)
                     ' The expiry cell holds text: the picker's short date for rows added here, or
                     ' the stored value for loaded rows. The current culture turns it back into a
-                    ' Date. A blank or unreadable cell throws, and the Catch then stops the save
-                    ' after the header and earlier lines are already written.
+                    ' Date. A blank or unreadable cell throws, and the Catch then rolls back the
+                    ' header and earlier lines.
                     due = DataGridView1.Item(3, k).Value.ToString()
                     obj.cmd.Parameters.AddWithValue("@EXPIRY", due)
                     obj.cmd.Parameters.AddWithValue("@date2", transfer_date.Value)
@@ -222,7 +228,8 @@ Public Class Stock_transfer
                     obj.cmd.Parameters.AddWithValue("@amount", Convert.ToString(DataGridView1.Item(9, k).Value))
                     obj.cmd.Parameters.AddWithValue("@vat", Convert.ToString(DataGridView1.Item(10, k).Value))
                     obj.cmd.Parameters.AddWithValue("@item_total", Convert.ToString(DataGridView1.Item(11, k).Value))
-                    obj.execon("insert into [stock_transfer_transaction]  values (@transfer_no,@barcode, @EXPIRY ,@batch_no,@oum,@qty,@price,@amount,@vat,@item_total)")
+                    res = obj.execon("insert into [stock_transfer_transaction]  values (@transfer_no,@barcode, @EXPIRY ,@batch_no,@oum,@qty,@price,@amount,@vat,@item_total)")
+                    If Not IsNumeric(res) Then Throw New Exception(res)
 
                 End If
 
@@ -235,7 +242,9 @@ Public Class Stock_transfer
                 'UPDATE NUMBER 
                 obj.execon("update [invoice_no_master] set [stock_transfer_no] = @transfer_no ")
             End If
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
         Catch ex As Exception
+            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

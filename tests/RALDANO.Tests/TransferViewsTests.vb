@@ -96,6 +96,34 @@ Public Class TransferViewsTests
     End Sub
 
     <Fact>
+    Public Sub StockTransferResavedWithALineWithoutExpiryKeepsTheTransfer()
+        Dim shown As New List(Of String)
+        Dim headers, lines As Integer
+        SignedIn(shown, Sub(im)
+                            ProductInStock(im, "ST660", "10")
+                            ' a saved transfer whose line has no expiry
+                            Exec("DELETE FROM [stock_tranfer_invoice] WHERE [transfer_no] = 9601")
+                            Exec("DELETE FROM [stock_tranfer_transaction] WHERE [transfer_no] = 9601")
+                            Exec("INSERT INTO [stock_tranfer_invoice] ([transfer_no], [invoice_type], [refer_no], [supplier], [date], [discount], [Gross_amt], [Vat_amt], [net_amt], [username], [Branch]) VALUES (9601, 'Cash', '', 1, @p0, 0, 160, 24, 184, 'admin', 1)", Date.Today)
+                            Exec("INSERT INTO [stock_tranfer_transaction] ([transfer_no], [barcode], [exp_date], [batch_no], [oum], [qty], [price], [amount], [vat_percetage], [Item_total]) VALUES (9601, 'ST660', NULL, '', 'PCS', 4, 40, 160, 15, 184)")
+                            Menu(im, "StockTransferToolStripMenuItem")
+                            Dim st = Opened(Of Stock_transfer)()
+                            ' the transfer loaded by its number and saved again
+                            Click(st, "Editbtn")
+                            Field(Of Control)(st, "Edittxt").Text = "9601"
+                            Click(st, "Okbtnpanel")
+                            Click(st, "savebtn")
+                            headers = CInt(Scalar("SELECT COUNT(*) FROM [stock_tranfer_invoice] WHERE [transfer_no] = 9601"))
+                            lines = CInt(Scalar("SELECT COUNT(*) FROM [stock_tranfer_transaction] WHERE [transfer_no] = 9601 AND [barcode] = 'ST660' AND [qty] = 4"))
+                            Exec("DELETE FROM [stock_tranfer_invoice] WHERE [transfer_no] = 9601")
+                            Exec("DELETE FROM [stock_tranfer_transaction] WHERE [transfer_no] = 9601")
+                        End Sub)
+        Assert.Contains(shown, Function(m) m.StartsWith("Connection Error"))
+        Assert.Equal(1, headers)
+        Assert.Equal(1, lines)
+    End Sub
+
+    <Fact>
     Public Sub GoodsTransferTakesTheStockAndPrintsItsNote()
         Dim shown As New List(Of String)
         Dim formula As String = Nothing
