@@ -235,13 +235,14 @@ Partial Public Class UpdateClass2
             ' voucher_no, which matches the header's voucher_no, so each line stays tied to its
             ' quotation. vat_percetage and vat_amt map to tax_percentage and tax_amount. exp_date
             ' is blank, and warehouse, status, sl_no and financial_year are all set to 1. barcode
-            ' is NOT NULL in the new table, so an old line with a null barcode makes this insert
-            ' fail.
+            ' is NOT NULL in the new table, so an old line with a null barcode is copied with an
+            ' empty one; otherwise that line would fail the whole insert, and as the header copy
+            ' above has made Quotation_invoice, no later run would copy the lines again.
             obj.execon("
                  INSERT INTO [quotation_transaction]
               SELECT 
   quotation_no
-      ,[barcode]
+      ,ISNULL([barcode], '')
       ,''
       ,[batch_no]
       ,[um]

@@ -118,6 +118,25 @@ Public Class SqlServerStandInMaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub UpgradeCopiesOldQuotationLinesWithTheirQuotations()
+        UseOldDatabase("inventory_tests_upgrade")
+        Try
+            Exec("CREATE TABLE [Quotation_invoice]([Quotation_no] nvarchar(50), [Cutomer] int, [date] date, [time] time, [gross_amt] decimal(18,2), [discount] decimal(18,2), [vat_amt] decimal(18,2), [net_amt] decimal(18,2), [refer_no] nvarchar(50), [amount_in_words] nvarchar(300), [username] int)")
+            Exec("INSERT INTO [Quotation_invoice] VALUES ('Q1', 4, '2024-01-02', '10:00', 100, 0, 15, 115, 'REF-Q1', '', 3)")
+            Exec("CREATE TABLE [quotation_transaction]([quotation_no] nvarchar(50), [barcode] varchar(100), [exp_date] nvarchar(50), [batch_no] nvarchar(500), [um] nvarchar(50), [qty] numeric(18,3), [price] decimal(18,5), [disc_type] varchar(50), [item_discount] decimal(18,2), [amount] decimal(18,5), [vat_percetage] decimal(18,2), [vat_amt] decimal(18,5), [Item_total] decimal(18,5))")
+            ' a line with a product and a line without a barcode
+            Exec("INSERT INTO [quotation_transaction] VALUES ('Q1', 'QT1', '', '', 'PCS', 1, 60, '', 0, 60, 15, 9, 69), ('Q1', NULL, '', '', 'PCS', 1, 40, '', 0, 40, 15, 6, 46)")
+
+            RunStep(New UpdateClass2, "createNew_tableForOrders")
+
+            Assert.Equal("REF-Q1", Scalar("SELECT [refer_no] FROM [Quotation_invoice] WHERE [voucher_no] = 'Q1'"))
+            Assert.Equal(115D, CDec(Scalar("SELECT SUM([Item_total]) FROM [quotation_transaction] WHERE [voucher_no] = 'Q1'")))
+        Finally
+            UseTestDatabase()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UpgradeMapsEachTravelSaleClientToItsOwnLedgerOnce()
         UseOldDatabase("inventory_tests_upgrade")
         Try
