@@ -17,6 +17,11 @@ Public Class PetrolStation_NozzleForm
     ''' </summary>
     Dim currentId As Integer = 0
     ''' <summary>
+    ''' The fuel type stored on the nozzle being edited. A type made inactive since is not listed in
+    ''' fuelTypeCombo, which then selects nothing, and Save keeps this Id.
+    ''' </summary>
+    Dim storedFuelTypeId As Object = DBNull.Value
+    ''' <summary>
     ''' Save and delete treat an empty value as "full permission". They compare it trimmed and
     ''' lower-cased.
     ''' </summary>
@@ -337,7 +342,7 @@ Public Class PetrolStation_NozzleForm
             End If
 
             Dim pumpId As Object = GetSelectedComboId(pumpCombo)
-            Dim fuelTypeId As Object = GetSelectedComboId(fuelTypeCombo)
+            Dim fuelTypeId As Object = If(currentId > 0 AndAlso fuelTypeCombo.SelectedIndex < 0, storedFuelTypeId, GetSelectedComboId(fuelTypeCombo))
             ' With nothing selected the status is saved as "Active".
             Dim status As String = If(statusCombo.SelectedItem Is Nothing, "Active", statusCombo.SelectedItem.ToString())
             Dim emp_permission As String = If(Not String.IsNullOrEmpty(userPermission), userPermission.Trim().ToLower(), "full permission")
@@ -547,6 +552,7 @@ Public Class PetrolStation_NozzleForm
                     pumpCombo.SelectedIndex = 0
                 End If
 
+                storedFuelTypeId = row(3)
                 If Not IsDBNull(row(3)) AndAlso IsNumeric(row(3)) Then
                     fuelTypeCombo.SelectedValue = CInt(row(3))
                 ElseIf fuelTypeCombo.Items.Count > 0 Then

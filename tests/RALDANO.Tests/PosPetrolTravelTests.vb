@@ -363,6 +363,26 @@ Public Class PosPetrolTravelTests
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [PetrolStation_Pumps] WHERE [PumpName] = 'Pump " & tag & "B'")))
     End Sub
 
+    ''' <summary>A nozzle edited and saved after its fuel type was made inactive keeps its fuel type.</summary>
+    <Fact>
+    Public Sub NozzleSavedAfterItsFuelTypeWasMadeInactiveKeepsTheFuelType()
+        Dim tag As String = Nothing
+        SignedIn("Petrol Station", "theme1", Sub(p)
+                                                 tag = NewTag()
+                                                 FuelMasters(p, tag)
+                                                 ' the fuel type made inactive, as its master's Active box unticked keeps it
+                                                 Exec("UPDATE [PetrolStation_FuelTypes] SET [status] = 0 WHERE [FuelName] = @p0", "Diesel " & tag)
+                                                 Dim nz = Menu(Of PetrolStation_NozzleForm)(p, "Fuel_master_main_btn", "NOZZLE MASTER")
+                                                 Dim grid = Field(Of DataGridView)(nz, "records_Gridview")
+                                                 Dim row = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Nozzle Name").Value) = "Nozzle " & tag)
+                                                 Raise(nz, "records_Gridview_CellClick", New DataGridViewCellEventArgs(grid.Columns("btn").Index, row.Index))
+                                                 Field(Of TextBox)(nz, "meterReadingtxt").Text = "150"
+                                                 Click(Field(Of Button)(nz, "savebtn"))
+                                                 nz.Close()
+                                             End Sub)
+        Assert.Equal("150.00 Diesel " & tag, Scalar("SELECT CAST(CAST(n.[CurrentMeterReading] AS DECIMAL(10, 2)) AS NVARCHAR(20)) + ' ' + ISNULL(f.[FuelName], '') FROM [PetrolStation_Nozzles] n LEFT JOIN [PetrolStation_FuelTypes] f ON f.[Id] = n.[FuelTypeID] WHERE n.[NozzleName] = 'Nozzle " & tag & "'"))
+    End Sub
+
     ''' <summary>A dip of 9985 L in a full 10000 L tank is kept with its -15 L variance, and Tank Stock then shows the dip.</summary>
     <Fact>
     Public Sub TankDipReadingKeepsTheVarianceAndSetsTheTankToTheDip()
