@@ -166,12 +166,15 @@ Partial Public Class UpdateClass2
 
             ' There is no column list, so the values go in by position into the 15 columns created
             ' above. Adding, dropping or reordering a column there breaks this copy. Every line
-            ' gets a tax percentage of 15.00 and warehouse 1, whatever the old row held.
+            ' gets a tax percentage of 15.00 and warehouse 1, whatever the old row held. barcode is
+            ' NOT NULL here, so an old line without one is copied with an empty barcode; otherwise
+            ' it would fail the whole insert, and as holded_Sales_invoice now exists, no later run
+            ' would copy the lines again.
             obj.execon("
                  INSERT INTO [holded_Sales_transaction]
                     SELECT " _
                     & " [hold_no] " _
-                    & " ,[barcode] " _
+                    & " ,ISNULL([barcode], '') " _
                     & " ,[exp_date] " _
                     & " ,[batch_no] " _
                     & " ,[um] " _
@@ -455,14 +458,15 @@ Partial Public Class UpdateClass2
             ' This copy is also positional, against the 17 columns of opening_stock_transaction.
             ' Each old row becomes one line, tied to its header by voucher_no = Transaction_no.
             ' disc_type is 'SR', the discount is 0, and warehouse, status, sl_no and
-            ' financial_year are all 1. barcode is NOT NULL in the new table, so one old row
-            ' without a barcode makes the whole statement fail.
+            ' financial_year are all 1. barcode is NOT NULL in the new table, so an old row
+            ' without a barcode is copied with an empty one; otherwise it would fail the whole
+            ' statement, and as opening_stock now exists, no later run would copy the lines again.
             obj.execon("
                  INSERT INTO [opening_stock_transaction]
                       " _
                    & "   SELECT " _
                    & " [Transaction_no]  " _
-                   & " ,[barcode] " _
+                   & " ,ISNULL([barcode], '') " _
                    & " ,'' " _
                    & " ,[batch_no] " _
                    & " ,[um]  " _

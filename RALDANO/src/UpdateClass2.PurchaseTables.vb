@@ -228,11 +228,12 @@ Partial Public Class UpdateClass2
             End Try
             ' The values line up with the 17 columns of purchase_transaction in order. oum feeds
             ' um, the old discount feeds item_discount, disc_type is fixed to 'SR' and
-            ' financial_year to 1. barcode is NOT NULL, so a single old row with a null barcode
-            ' makes SQL Server reject the whole INSERT ... SELECT.
+            ' financial_year to 1. barcode is NOT NULL, so an old row with a null barcode is
+            ' copied with an empty one; otherwise SQL Server would reject the whole INSERT ...
+            ' SELECT, and as purchase_invoice now exists, no later run would copy the lines again.
             obj.execon("
                  INSERT INTO [purchase_transaction]
-                   SELECT  [Purchase_no]  ,[barcode] ,[exp_date]      ,[batch_no] ,[oum]  ,[qty]  ,[price]  ,'SR'
+                   SELECT  [Purchase_no]  ,ISNULL([barcode], '') ,[exp_date]      ,[batch_no] ,[oum]  ,[qty]  ,[price]  ,'SR'
                   ,[discount]  ,[amount]  ,[vat_percetage]     ,[tax_amount]  ,[Item_total]   ,[warehouse]  ,[status]  ,[sl_no]  ,1
               FROM [purchase_transaction_old]  
             ")
@@ -432,10 +433,12 @@ Partial Public Class UpdateClass2
             Catch ex As Exception
             End Try
             ' exp_date is left empty and item_discount is 0. warehouse, status, sl_no and
-            ' financial_year are set to 1 for every copied line.
+            ' financial_year are set to 1 for every copied line. barcode is NOT NULL, so an old
+            ' line with a null barcode is copied with an empty one; otherwise it would fail the
+            ' whole insert, and as purchase_return now exists, no later run would copy the lines.
             obj.execon("
                  INSERT INTO [purchase_transaction_return]
-                                                            SELECT  [trx_no]   ,[barcode]  ,''  ,[batch_no]  ,[um]    ,[qty] ,[price]  ,'SR' ,0 ,[amount]
+                                                            SELECT  [trx_no]   ,ISNULL([barcode], '')  ,''  ,[batch_no]  ,[um]    ,[qty] ,[price]  ,'SR' ,0 ,[amount]
     ,[vat_percetage]   ,[tax_amount]   ,[Item_total]   ,1  ,1    ,1    ,1
 FROM [purchase_transaction_return_old]  
             ")

@@ -320,8 +320,8 @@ Partial Public Class UpdateClass2
         End Try
 
 
-        ' Line-level return detail. barcode is the only NOT NULL column, so copied rows need a
-        ' barcode.
+        ' Line-level return detail. barcode is the only NOT NULL column, so the copy below gives
+        ' an old line without a barcode an empty one.
         strSQL = "CREATE TABLE [Sales_transaction_return](" &
         "[voucher_no] [nvarchar](50) NULL," &
         "	[barcode] [varchar](100) NOT NULL," &
@@ -369,7 +369,7 @@ Partial Public Class UpdateClass2
         ' not unique per voucher after the copy.
         obj.execon("
                  INSERT INTO [Sales_transaction_return]
-                      SELECT  [Trx_no]   ,[barcode]  ,''  ,[batch_no]  ,[um]    ,[qty] ,[price]  ,[disc_type] ,[item_discount] ,[amount]
+                      SELECT  [Trx_no]   ,ISNULL([barcode], '')  ,''  ,[batch_no]  ,[um]    ,[qty] ,[price]  ,[disc_type] ,[item_discount] ,[amount]
                   ,[vat_percetage]   ,[tax_amount]   ,[Item_total]   ,[warehouse]  ,[status]    ,1    ,1
               FROM [Sales_transaction_return_old]   
             ")
