@@ -28,6 +28,11 @@ Public Class PetrolStation_TankForm
     ''' edited and Save updates that row.
     ''' </summary>
     Private currentId As Integer = 0
+    ''' <summary>
+    ''' The fuel type stored on the tank being edited. A type made inactive since is not listed in
+    ''' fuelTypeCombo, which then selects nothing, and Save keeps this Id.
+    ''' </summary>
+    Private storedFuelTypeId As Object = DBNull.Value
 
     ' Permission variable
     Private userPermission As String = ""
@@ -312,7 +317,7 @@ Public Class PetrolStation_TankForm
                 Return
             End If
 
-            Dim fuelTypeId As Object = GetSelectedFuelTypeId()
+            Dim fuelTypeId As Object = If(currentId > 0 AndAlso fuelTypeCombo.SelectedIndex < 0, storedFuelTypeId, GetSelectedFuelTypeId())
             ' If no status is selected, "Active" is saved.
             Dim selectedStatus As String = If(statusCombo.SelectedItem Is Nothing, "Active", statusCombo.SelectedItem.ToString())
             ' An empty permission is treated as full permission. The value is trimmed and
@@ -550,6 +555,7 @@ Public Class PetrolStation_TankForm
                 tankCodetxt.Text = If(Not IsDBNull(row(0)), row(0).ToString(), "")
                 tankNametxt.Text = If(Not IsDBNull(row(1)), row(1).ToString(), "")
 
+                storedFuelTypeId = row(2)
                 ' Non-numeric or NULL fuel ids fall back to the placeholder row at index 0.
                 If Not IsDBNull(row(2)) AndAlso IsNumeric(row(2)) Then
                     fuelTypeCombo.SelectedValue = CInt(row(2))

@@ -383,6 +383,25 @@ Public Class PosPetrolTravelTests
         Assert.Equal("150.00 Diesel " & tag, Scalar("SELECT CAST(CAST(n.[CurrentMeterReading] AS DECIMAL(10, 2)) AS NVARCHAR(20)) + ' ' + ISNULL(f.[FuelName], '') FROM [PetrolStation_Nozzles] n LEFT JOIN [PetrolStation_FuelTypes] f ON f.[Id] = n.[FuelTypeID] WHERE n.[NozzleName] = 'Nozzle " & tag & "'"))
     End Sub
 
+    ''' <summary>A tank edited and saved after its fuel type was made inactive keeps its fuel type.</summary>
+    <Fact>
+    Public Sub TankSavedAfterItsFuelTypeWasMadeInactiveKeepsTheFuelType()
+        Dim tag As String = Nothing
+        SignedIn("Petrol Station", "theme1", Sub(p)
+                                                 tag = NewTag()
+                                                 FuelMasters(p, tag)
+                                                 Exec("UPDATE [PetrolStation_FuelTypes] SET [status] = 0 WHERE [FuelName] = @p0", "Diesel " & tag)
+                                                 Dim tk = Menu(Of PetrolStation_TankForm)(p, "Fuel_master_main_btn", "TANK MASTER")
+                                                 Dim grid = Field(Of DataGridView)(tk, "records_Gridview")
+                                                 Dim row = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Tank Name").Value) = "Tank " & tag)
+                                                 Raise(tk, "records_Gridview_CellClick", New DataGridViewCellEventArgs(grid.Columns("btn").Index, row.Index))
+                                                 Field(Of TextBox)(tk, "minThresholdtxt").Text = "1500"
+                                                 Click(Field(Of Button)(tk, "savebtn"))
+                                                 tk.Close()
+                                             End Sub)
+        Assert.Equal("1500.00 Diesel " & tag, Scalar("SELECT CAST(CAST(t.[MinThresholdLiters] AS DECIMAL(10, 2)) AS NVARCHAR(20)) + ' ' + ISNULL(f.[FuelName], '') FROM [PetrolStation_Tanks] t LEFT JOIN [PetrolStation_FuelTypes] f ON f.[Id] = t.[FuelTypeID] WHERE t.[TankName] = 'Tank " & tag & "'"))
+    End Sub
+
     ''' <summary>A dip of 9985 L in a full 10000 L tank is kept with its -15 L variance, and Tank Stock then shows the dip.</summary>
     <Fact>
     Public Sub TankDipReadingKeepsTheVarianceAndSetsTheTankToTheDip()
