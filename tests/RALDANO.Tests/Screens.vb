@@ -247,6 +247,12 @@ Public Module Screens
 
     ''' <summary>Presses the Print button of a print preview: under Mono the first button of its ToolBar.</summary>
     Public Sub PressPrint(ppd As PrintPreviewDialog)
+        ' the preview draws its pages first, as a person sees them before pressing Print; a page drawn
+        ' after the press would take the document back to the preview's print controller
+        For i = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
         Dim tb = ppd.Controls.OfType(Of ToolBar)().First()
         GetType(ToolBar).GetMethod("OnButtonClick", Flags).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
     End Sub
