@@ -54,6 +54,14 @@ Public Class Class1
         cmd.Connection = con
         Return con
     End Function
+    ''' <summary>Commits the transaction begun on cmd, if there is one, and leaves cmd without it.</summary>
+    Public Sub CommitTransaction()
+        If cmd.Transaction IsNot Nothing Then cmd.Transaction.Commit() : cmd.Transaction = Nothing
+    End Sub
+    ''' <summary>Rolls back the transaction begun on cmd, if there is one, and leaves cmd without it.</summary>
+    Public Sub RollbackTransaction()
+        If cmd.Transaction IsNot Nothing Then cmd.Transaction.Rollback() : cmd.Transaction = Nothing
+    End Sub
     ''' <summary>
     ''' Runs whatever text, type and parameters the caller already put on cmd. Errors propagate to
     ''' the caller.

@@ -242,9 +242,9 @@ Public Class Stock_transfer
                 'UPDATE NUMBER 
                 obj.execon("update [invoice_no_master] set [stock_transfer_no] = @transfer_no ")
             End If
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
+            obj.CommitTransaction()
         Catch ex As Exception
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
+            obj.RollbackTransaction()
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

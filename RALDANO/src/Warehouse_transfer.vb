@@ -362,7 +362,7 @@ Public Class Warehouse_transfer
 
                 End If
             Next
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
+            obj.CommitTransaction()
             If Printcheck.Checked Or save_pdf_check.Checked Then
                 report.CrystalReportViewer1.SelectionFormula = "{goods_transfer.Transaction_no}=" & Trxnotxt.Text & " "
 
@@ -372,7 +372,7 @@ Public Class Warehouse_transfer
             End If
         Catch ex As Exception
             save_failed = True
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
+            obj.RollbackTransaction()
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

@@ -267,10 +267,10 @@ Public Class Warehouse_transfer_return
                 End If
 
             Next
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
+            obj.CommitTransaction()
         Catch ex As Exception
             save_failed = True
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
+            obj.RollbackTransaction()
             MsgBox("Error: " + ex.Source + ": " + ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

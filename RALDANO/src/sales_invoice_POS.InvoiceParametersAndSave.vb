@@ -351,7 +351,7 @@ Partial Public Class sales_invoice_POS
             ' The history, vehicle and transactionVoucher rows above are checked here; a failed one
             ' undoes the save in the Catch.
             If stepErrors IsNot Nothing Then Throw New Exception(stepErrors)
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
+            obj.CommitTransaction()
             lastSaveFailed = False
 
 
@@ -386,7 +386,7 @@ Partial Public Class sales_invoice_POS
         Catch ex As Exception
             ' Every failure ends here as a message box, and save returns normally. A failure before
             ' the commit rolls back the rows written and leaves lastSaveFailed set.
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
+            obj.RollbackTransaction()
             MsgBox("Error: " & ex.Source & ": " & ex.Message, , "Connection Error !!")
         End Try
 

@@ -312,9 +312,9 @@ Partial Public Class sales_travel_service
             Dim res As String = obj.execon("insert into [sales_travel_agency] values (@inv_no,@date,@hijri_date,@time,@supplier,@agent_no,@issuing_date,@travel_from,@travel_to,@ticket_no,@referance_no,@flight_no,@class,@departure_date,@departure_time,@arrival_date,@arrival_time,@baggage,@customer,@passenger, @airline_gross_amt,@airline_vat_amt,@airline_net_amt,@from_bank_holder_code,@from_bank_ref_no, @Service_charge,@gross,@vat_amt,@net,@to_bank_holder_code,@to_bank_ref_no,@username,@passport_no,@national_id,@ticket_type)")
             ' execon returns the error text instead of throwing.
             If Not IsNumeric(res) Then Throw New Exception(res)
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
+            obj.CommitTransaction()
         Catch ex As Exception
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
+            obj.RollbackTransaction()
             MsgBox("Error: " & ex.Source + ": " + ex.Message, , "Connection Error !!")
         End Try
     End Sub

@@ -222,8 +222,7 @@ Public Class staff_master
                     obj.cmd.Transaction = obj.getconn().BeginTransaction()
                     obj.execon("delete [staff_master] WHERE staff_id='" & Replace(staff_id_txt.Text, "'", "''") & "'")
                     Call save()
-                    obj.cmd.Transaction.Commit()
-                    obj.cmd.Transaction = Nothing
+                    obj.CommitTransaction()
                     Call clear()
                     staff_id_txt.Text = ""
                     Me.ActiveControl = staff_id_txt
@@ -239,7 +238,7 @@ Public Class staff_master
             End If
             staff_data_fetch()
         Catch ex As Exception
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
+            obj.RollbackTransaction()
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
         End Try
     End Sub

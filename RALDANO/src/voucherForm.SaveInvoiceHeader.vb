@@ -489,7 +489,7 @@ Partial Public Class voucherForm
             ' re-save's deletes are rolled back, and the QR code, journal entry and tax
             ' submission steps never run.
             Save_Transaction("saveBtn")
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Commit() : obj.cmd.Transaction = Nothing
+            obj.CommitTransaction()
             Try
                 If Parent_Voucher = "Sales Invoice" Or Parent_Voucher = "Credit Note" Or Parent_Voucher = "Debit Note" Then
                     ' Debit notes also get a QR code, although they are not submitted above.
@@ -535,7 +535,7 @@ Partial Public Class voucherForm
 
         Catch ex As Exception
             isLastSaveSuccessful = False
-            If obj.cmd.Transaction IsNot Nothing Then obj.cmd.Transaction.Rollback() : obj.cmd.Transaction = Nothing
+            obj.RollbackTransaction()
             ' Every uncaught failure is reported under the same title, whatever its cause.
             MsgBox("Error: " & ex.Source & ": " & ex.Message, MsgBoxStyle.OkOnly, "Connection Error !!")
 
